@@ -1,0 +1,55 @@
+Partial Class DX_taisetF
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents baseL14 As System.Windows.Forms.Label
+    Public WithEvents baseL15 As System.Windows.Forms.Label
+    Public WithEvents baseL16 As System.Windows.Forms.Label
+    Public WithEvents baseL17 As System.Windows.Forms.Label
+    Public WithEvents baseL18 As System.Windows.Forms.Label
+    Public WithEvents baseL19 As System.Windows.Forms.Label
+    Public WithEvents baseL20 As System.Windows.Forms.Label
+    Public WithEvents activ_prL As System.Windows.Forms.Label
+    Public WithEvents baseL21 As System.Windows.Forms.Label
+    Public WithEvents baseL22 As System.Windows.Forms.Label
+    Public WithEvents naiL0 As System.Windows.Forms.Label
+    Public WithEvents gaiL0 As System.Windows.Forms.Label
+    Public WithEvents tonL0 As System.Windows.Forms.Label
+    Public WithEvents baseL23 As System.Windows.Forms.Label
+    Public WithEvents baseL24 As System.Windows.Forms.Label
+    Public WithEvents baseL25 As System.Windows.Forms.Label
+    Public WithEvents baseL26 As System.Windows.Forms.Label
+    Public WithEvents GB2 As System.Windows.Forms.GroupBox
+    Public WithEvents taidrRB4 As System.Windows.Forms.RadioButton
+    Public WithEvents tai_autoCH As System.Windows.Forms.CheckBox
+    Public WithEvents taidrRB3 As System.Windows.Forms.RadioButton
+    Public WithEvents taidrRB2 As System.Windows.Forms.RadioButton
+    Public WithEvents taidrRB1 As System.Windows.Forms.RadioButton
+    Public WithEvents taidrRB0 As System.Windows.Forms.RadioButton
+    Public WithEvents GB3 As System.Windows.Forms.GroupBox
+    Public WithEvents parTyanOP1 As System.Windows.Forms.RadioButton
+    Public WithEvents parTyanOP0 As System.Windows.Forms.RadioButton
+    Public WithEvents t_sizeCH4 As System.Windows.Forms.CheckBox
+    Public WithEvents t_sizeCH3 As System.Windows.Forms.CheckBox
+    Public WithEvents t_sizeCH2 As System.Windows.Forms.CheckBox
+    Public WithEvents t_sizeCH1 As System.Windows.Forms.CheckBox
+    Public WithEvents t_sizeCH0 As System.Windows.Forms.CheckBox
+    Public WithEvents t_outT0 As System.Windows.Forms.TextBox
+    Public WithEvents t_zaiCH0 As System.Windows.Forms.CheckBox
+    Public WithEvents t_zaiCH1 As System.Windows.Forms.CheckBox
+    Public WithEvents t_zaiCH2 As System.Windows.Forms.CheckBox
+    Public WithEvents t_outT1 As System.Windows.Forms.TextBox
+    Public WithEvents t_outT2 As System.Windows.Forms.TextBox
+    Public WithEvents t_outT3 As System.Windows.Forms.TextBox
+    Public WithEvents t_outT4 As System.Windows.Forms.TextBox
+    Public WithEvents taiL17 As System.Windows.Forms.Label
+    Public WithEvents taiL1 As System.Windows.Forms.Label
+    Public WithEvents taiL3 As System.Windows.Forms.Label
+    Public WithEvents taiL4 As System.Windows.Forms.Label
+    Public WithEvents taiL5 As System.Windows.Forms.Label
+    Public WithEvents taiL6 As System.Windows.Forms.Label
+    Public WithEvents taiL7 As System.Windows.Forms.Label
+    Public WithEvents taiL16 As System.Windows.Forms.Label
+    Public WithEvents GB1 As System.Windows.Forms.GroupBox
+    Public WithEvents t_owariC As System.Windows.Forms.Button
+    Public WithEvents deluxeP As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,51 @@
+Partial Class DoctDataF
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents closeB As System.Windows.Forms.Button
+    Friend WithEvents cancelB As System.Windows.Forms.Button
+    Friend WithEvents okB As System.Windows.Forms.Button
+    Friend WithEvents deleteB As System.Windows.Forms.Button
+    Friend WithEvents updateB As System.Windows.Forms.Button
+    Friend WithEvents addB As System.Windows.Forms.Button
+    Public WithEvents doctP As System.Windows.Forms.Panel
+    Public WithEvents doctorCO0 As System.Windows.Forms.ComboBox
+    Public WithEvents dhd_delB As System.Windows.Forms.Button
+    Public WithEvents hosp_showB As System.Windows.Forms.Button
+    Public WithEvents doct_showB As System.Windows.Forms.Button
+    Public WithEvents depa_furiganaT As System.Windows.Forms.TextBox
+    Public WithEvents depa_nameT As System.Windows.Forms.TextBox
+    Public WithEvents departmentCO0 As System.Windows.Forms.ComboBox
+    Public WithEvents dhd_hyouziCH As System.Windows.Forms.CheckBox
+    Public WithEvents doct_hyouziCH As System.Windows.Forms.CheckBox
+    Public WithEvents doct_hyouziB As System.Windows.Forms.Button
+    Public WithEvents depa_noT As System.Windows.Forms.TextBox
+    Public WithEvents depa_showB As System.Windows.Forms.Button
+    Public WithEvents doct_nameT As System.Windows.Forms.TextBox
+    Public WithEvents hosp_addT As System.Windows.Forms.TextBox
+    Public WithEvents hosp_telIDT As System.Windows.Forms.TextBox
+    Public WithEvents hosp_nameT As System.Windows.Forms.TextBox
+    Public WithEvents hosp_furiganaT As System.Windows.Forms.TextBox
+    Public WithEvents doct_idT As System.Windows.Forms.TextBox
+    Public WithEvents doct_furiganaT As System.Windows.Forms.TextBox
+    Public WithEvents hospitalCO0 As System.Windows.Forms.ComboBox
+    Public WithEvents hospitalCO1 As System.Windows.Forms.ComboBox
+    Public WithEvents departmentCO1 As System.Windows.Forms.ComboBox
+    Public WithEvents doctorCO1 As System.Windows.Forms.ComboBox
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents customerL2 As System.Windows.Forms.Label
+    Public WithEvents customerL10 As System.Windows.Forms.Label
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents customerL6 As System.Windows.Forms.Label
+    Public WithEvents customerL9 As System.Windows.Forms.Label
+    Public WithEvents customerL8 As System.Windows.Forms.Label
+    Public WithEvents customerL3 As System.Windows.Forms.Label
+    Public WithEvents customerL5 As System.Windows.Forms.Label
+    Public WithEvents customerL13 As System.Windows.Forms.Label
+    Public WithEvents customerL16 As System.Windows.Forms.Label
+    Public WithEvents customerL17 As System.Windows.Forms.Label
+    Public WithEvents customerL1 As System.Windows.Forms.Label
+    Public WithEvents customerL0 As System.Windows.Forms.Label
+    Public WithEvents customerL4 As System.Windows.Forms.Label
+    Friend WithEvents hosp_kenCO As System.Windows.Forms.ComboBox
+End Class

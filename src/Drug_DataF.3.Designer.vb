@@ -1,0 +1,55 @@
+Partial Class Drug_DataF
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents furiganaT As System.Windows.Forms.TextBox
+    Public WithEvents drugT12 As System.Windows.Forms.TextBox
+    Public WithEvents drugT11 As System.Windows.Forms.TextBox
+    Public WithEvents drugT9 As System.Windows.Forms.TextBox
+    Public WithEvents drugT10 As System.Windows.Forms.TextBox
+    Public WithEvents saiyouCH As System.Windows.Forms.CheckBox
+    Public WithEvents kouhatuCO As System.Windows.Forms.ComboBox
+    Public WithEvents kiseiCO As System.Windows.Forms.ComboBox
+    Public WithEvents drugT0 As System.Windows.Forms.TextBox
+    Public WithEvents drugT1 As System.Windows.Forms.TextBox
+    Public WithEvents drugT2 As System.Windows.Forms.TextBox
+    Public WithEvents drugT3 As System.Windows.Forms.TextBox
+    Public WithEvents drugT4 As System.Windows.Forms.TextBox
+    Public WithEvents zaigataCO As System.Windows.Forms.ComboBox
+    Public WithEvents drugT5 As System.Windows.Forms.TextBox
+    Public WithEvents taniCO As System.Windows.Forms.ComboBox
+    Public WithEvents drugnameCO0 As System.Windows.Forms.ComboBox
+    Public WithEvents drugL20 As System.Windows.Forms.Label
+    Public WithEvents drugL19 As System.Windows.Forms.Label
+    Public WithEvents drugL17 As System.Windows.Forms.Label
+    Public WithEvents IMdrug As System.Windows.Forms.PictureBox
+    Public WithEvents drugL15 As System.Windows.Forms.Label
+    Public WithEvents drugL16 As System.Windows.Forms.Label
+    Public WithEvents drugL18 As System.Windows.Forms.Label
+    Public WithEvents drugL12 As System.Windows.Forms.Label
+    Public WithEvents drugL11 As System.Windows.Forms.Label
+    Public WithEvents drugL10 As System.Windows.Forms.Label
+    Public WithEvents drugL9 As System.Windows.Forms.Label
+    Public WithEvents drugL6 As System.Windows.Forms.Label
+    Public WithEvents drugL5 As System.Windows.Forms.Label
+    Public WithEvents drugL4 As System.Windows.Forms.Label
+    Public WithEvents drugL3 As System.Windows.Forms.Label
+    Public WithEvents drugL2 As System.Windows.Forms.Label
+    Public WithEvents drugL1 As System.Windows.Forms.Label
+    Public WithEvents drugL0 As System.Windows.Forms.Label
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents drugnameCO1 As System.Windows.Forms.ComboBox
+    Public WithEvents geneDividCO As System.Windows.Forms.ComboBox
+    Public WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents generalT0 As System.Windows.Forms.TextBox
+    Public WithEvents Label14 As System.Windows.Forms.Label
+    Public WithEvents Label19 As System.Windows.Forms.Label
+    Public WithEvents Label18 As System.Windows.Forms.Label
+    Public WithEvents Label17 As System.Windows.Forms.Label
+    Public WithEvents Label16 As System.Windows.Forms.Label
+    Public WithEvents Label22 As System.Windows.Forms.Label
+    Public WithEvents Label21 As System.Windows.Forms.Label
+    Public WithEvents Label20 As System.Windows.Forms.Label
+    Public WithEvents generalT1 As System.Windows.Forms.TextBox
+    Public WithEvents generalT2 As System.Windows.Forms.TextBox
+    Public WithEvents generalT3 As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,51 @@
+Partial Class PrescriptionF
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents pub2ZyukyuT As System.Windows.Forms.TextBox
+    Public WithEvents pub2NoT As System.Windows.Forms.TextBox
+    Public WithEvents datePresT As System.Windows.Forms.TextBox
+    Public WithEvents insuKigouT As System.Windows.Forms.TextBox
+    Public WithEvents insuBangouT As System.Windows.Forms.TextBox
+    Public WithEvents pub1ZyukyuT As System.Windows.Forms.TextBox
+    Public WithEvents insuNoT As System.Windows.Forms.TextBox
+    Public WithEvents pub1NoT As System.Windows.Forms.TextBox
+    Public WithEvents itemL16 As System.Windows.Forms.Label
+    Public WithEvents itemL15 As System.Windows.Forms.Label
+    Public WithEvents itemL14 As System.Windows.Forms.Label
+    Public WithEvents itemL9 As System.Windows.Forms.Label
+    Public WithEvents itemL4 As System.Windows.Forms.Label
+    Public WithEvents itemL3 As System.Windows.Forms.Label
+    Public WithEvents itemL2 As System.Windows.Forms.Label
+    Public WithEvents itemL1 As System.Windows.Forms.Label
+    Public WithEvents itemL0 As System.Windows.Forms.Label
+    Public WithEvents dateConsT As System.Windows.Forms.TextBox
+    Public WithEvents itemL22 As System.Windows.Forms.Label
+    Friend WithEvents controlPA As System.Windows.Forms.Panel
+    Public WithEvents ambiguousB As System.Windows.Forms.Button
+    Public WithEvents drugAllB As System.Windows.Forms.Button
+    Public WithEvents drYouhouT As System.Windows.Forms.TextBox
+    Public WithEvents drSuuT As System.Windows.Forms.TextBox
+    Public WithEvents drRyouT As System.Windows.Forms.TextBox
+    Public WithEvents drYouhouLI As System.Windows.Forms.ListBox
+    Public WithEvents ziGB As System.Windows.Forms.GroupBox
+    Public WithEvents drZiRB2 As System.Windows.Forms.RadioButton
+    Public WithEvents drZiRB1 As System.Windows.Forms.RadioButton
+    Public WithEvents drZiRB0 As System.Windows.Forms.RadioButton
+    Public WithEvents futanGB As System.Windows.Forms.GroupBox
+    Public WithEvents futanCH0 As System.Windows.Forms.CheckBox
+    Public WithEvents futanCH1 As System.Windows.Forms.CheckBox
+    Public WithEvents futanCH2 As System.Windows.Forms.CheckBox
+    Public WithEvents zaiGB As System.Windows.Forms.GroupBox
+    Public WithEvents drZaiRB9 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB8 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB7 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB6 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB5 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB4 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB3 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB2 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB1 As System.Windows.Forms.RadioButton
+    Public WithEvents drZaiRB0 As System.Windows.Forms.RadioButton
+    Public WithEvents youhouGB As System.Windows.Forms.GroupBox
+    Public WithEvents youhouRB0 As System.Windows.Forms.RadioButton
+End Class

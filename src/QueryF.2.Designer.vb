@@ -1,0 +1,60 @@
+Partial Class QueryF
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents date_yearCO As System.Windows.Forms.ComboBox
+    Public WithEvents date_monthCO As System.Windows.Forms.ComboBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents date_dayCO As System.Windows.Forms.ComboBox
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents yearB As System.Windows.Forms.Button
+    Friend WithEvents dayB As System.Windows.Forms.Button
+    Friend WithEvents monthB As System.Windows.Forms.Button
+    Friend WithEvents practiceB As System.Windows.Forms.Button
+    Friend WithEvents cancelB As System.Windows.Forms.Button
+    Friend WithEvents printB As System.Windows.Forms.Button
+    Friend WithEvents previewB As System.Windows.Forms.Button
+    Friend WithEvents csvB As System.Windows.Forms.Button
+    Friend WithEvents closeB As System.Windows.Forms.Button
+    Friend WithEvents sansyouL As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents quDateBackDTP As System.Windows.Forms.DateTimePicker
+    Friend WithEvents quDateFrontDTP As System.Windows.Forms.DateTimePicker
+    Friend WithEvents monthPA As System.Windows.Forms.Panel
+    Friend WithEvents insuGB As System.Windows.Forms.GroupBox
+    Friend WithEvents moGaiRB As System.Windows.Forms.RadioButton
+    Friend WithEvents moKokuRB As System.Windows.Forms.RadioButton
+    Friend WithEvents moSyaRB As System.Windows.Forms.RadioButton
+    Friend WithEvents formGB As System.Windows.Forms.GroupBox
+    Friend WithEvents moDetailsRB As System.Windows.Forms.RadioButton
+    Friend WithEvents moSimpleRB As System.Windows.Forms.RadioButton
+    Friend WithEvents moZihiRB As System.Windows.Forms.RadioButton
+    Friend WithEvents moCuFutanRB As System.Windows.Forms.RadioButton
+    Friend WithEvents moCuPointRB As System.Windows.Forms.RadioButton
+    Friend WithEvents queryDGV As System.Windows.Forms.DataGridView
+    Friend WithEvents queryPA As System.Windows.Forms.Panel
+    Friend WithEvents quDrugCO0 As System.Windows.Forms.ComboBox
+    Friend WithEvents quDrugCO1 As System.Windows.Forms.ComboBox
+    Friend WithEvents quHospCO0 As System.Windows.Forms.ComboBox
+    Friend WithEvents quHospCO1 As System.Windows.Forms.ComboBox
+    Friend WithEvents quDoctCO0 As System.Windows.Forms.ComboBox
+    Friend WithEvents quDoctCO1 As System.Windows.Forms.ComboBox
+    Friend WithEvents quCustCO0 As System.Windows.Forms.ComboBox
+    Friend WithEvents quCustCO1 As System.Windows.Forms.ComboBox
+    Friend WithEvents applyPA As System.Windows.Forms.Panel
+    Friend WithEvents indicateGB As System.Windows.Forms.GroupBox
+    Friend WithEvents indiKouhatuRB As System.Windows.Forms.RadioButton
+    Friend WithEvents indiPubRB As System.Windows.Forms.RadioButton
+    Friend WithEvents detailsGB As System.Windows.Forms.GroupBox
+    Friend WithEvents deDrugRB As System.Windows.Forms.RadioButton
+    Friend WithEvents deHospRB As System.Windows.Forms.RadioButton
+    Friend WithEvents deDoctRB As System.Windows.Forms.RadioButton
+    Friend WithEvents deCustRB As System.Windows.Forms.RadioButton
+    Friend WithEvents scopeGB As System.Windows.Forms.GroupBox
+    Friend WithEvents kaisuuCH As System.Windows.Forms.CheckBox
+    Friend WithEvents scopeL As System.Windows.Forms.Label
+    Friend WithEvents scopeT As System.Windows.Forms.TextBox
+    Friend WithEvents quCustPA As System.Windows.Forms.Panel
+    Friend WithEvents quCustRekiRB As System.Windows.Forms.RadioButton
+
+End Class

@@ -1,0 +1,61 @@
+Partial Class TT_initialF
+    Inherits System.Windows.Forms.Form
+#Region "Windows フォーム デザイナーで生成されたコード "
+
+    Public WithEvents syokiL5 As System.Windows.Forms.Label
+    Public WithEvents GB0 As System.Windows.Forms.GroupBox
+    Public WithEvents GB2 As System.Windows.Forms.GroupBox
+    Public WithEvents kounou_tackCH As System.Windows.Forms.CheckBox
+    Public WithEvents color_tackCH As System.Windows.Forms.CheckBox
+    Public WithEvents tack_setT7 As System.Windows.Forms.TextBox
+    Public WithEvents tack_setT1 As System.Windows.Forms.TextBox
+    Public WithEvents tack_setT0 As System.Windows.Forms.TextBox
+    Public WithEvents tack_setT2 As System.Windows.Forms.TextBox
+    Public WithEvents tack_setT3 As System.Windows.Forms.TextBox
+    Public WithEvents tack_setT4 As System.Windows.Forms.TextBox
+    Public WithEvents tack_setT5 As System.Windows.Forms.TextBox
+    Public WithEvents tack_setT6 As System.Windows.Forms.TextBox
+    Public WithEvents setteiL0 As System.Windows.Forms.Label
+    Public WithEvents Picture1 As System.Windows.Forms.Panel
+    Public WithEvents setteiL5 As System.Windows.Forms.Label
+    Public WithEvents setteiL3 As System.Windows.Forms.Label
+    Public WithEvents setteiL2 As System.Windows.Forms.Label
+    Public WithEvents setteiL1 As System.Windows.Forms.Label
+    Public WithEvents GB4 As System.Windows.Forms.GroupBox
+    Public WithEvents color_zyouCH As System.Windows.Forms.CheckBox
+    Public WithEvents zyouhouP As System.Windows.Forms.Panel
+    Public WithEvents pictureCH As System.Windows.Forms.CheckBox
+    Public WithEvents youhouCH As System.Windows.Forms.CheckBox
+    Public WithEvents zyouT0 As System.Windows.Forms.TextBox
+    Public WithEvents zyouT1 As System.Windows.Forms.TextBox
+    Public WithEvents zyouT2 As System.Windows.Forms.TextBox
+    Public WithEvents zyouT3 As System.Windows.Forms.TextBox
+    Public WithEvents zyouT4 As System.Windows.Forms.TextBox
+    Public WithEvents zyouT5 As System.Windows.Forms.TextBox
+    Public WithEvents syokiL19 As System.Windows.Forms.Label
+    Public WithEvents syokiL20 As System.Windows.Forms.Label
+    Public WithEvents syokiL21 As System.Windows.Forms.Label
+    Public WithEvents Frame4 As System.Windows.Forms.GroupBox
+    Public WithEvents dr_pic_dirT As System.Windows.Forms.TextBox
+    Public WithEvents baseL1 As System.Windows.Forms.Label
+    Public WithEvents GB1 As System.Windows.Forms.GroupBox
+    Public WithEvents printer_drLI As System.Windows.Forms.ListBox
+    Public WithEvents printerT1 As System.Windows.Forms.TextBox
+    Public WithEvents printerT0 As System.Windows.Forms.TextBox
+    Public WithEvents activ_prL As System.Windows.Forms.Label
+    Public WithEvents baseL21 As System.Windows.Forms.Label
+    Public WithEvents GB3 As System.Windows.Forms.GroupBox
+    Public WithEvents setteiP As System.Windows.Forms.Panel
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents baseL As System.Windows.Forms.Label
+    Public WithEvents iryouT As System.Windows.Forms.TextBox
+    Public WithEvents printerT As System.Windows.Forms.TextBox
+    Public WithEvents setteiL As System.Windows.Forms.Label
+    Public WithEvents syokiL As System.Windows.Forms.Label
+    Public WithEvents tack_setT As System.Windows.Forms.TextBox
+    Public WithEvents yakuzaisiT As System.Windows.Forms.TextBox
+    Public WithEvents zyouT As System.Windows.Forms.TextBox
+    Public WithEvents zyouhouOP As System.Windows.Forms.RadioButton
+#End Region 
+End Class

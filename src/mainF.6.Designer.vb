@@ -1,0 +1,51 @@
+Partial Class mainF
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents preparePA As System.Windows.Forms.Panel
+    Friend WithEvents prepareDGV As System.Windows.Forms.DataGridView
+    Public WithEvents cust_selectL2 As System.Windows.Forms.Label
+    Public WithEvents cust_selectL1 As System.Windows.Forms.Label
+    Public WithEvents cust_selectL0 As System.Windows.Forms.Label
+    Friend WithEvents cons_dr_syuB As System.Windows.Forms.Button
+    Friend WithEvents teiseiB As System.Windows.Forms.Button
+    Friend WithEvents cons_deleteB As System.Windows.Forms.Button
+    Friend WithEvents cons_nyuB As System.Windows.Forms.Button
+    Friend WithEvents cons_syuB As System.Windows.Forms.Button
+    Friend WithEvents cancelB As System.Windows.Forms.Button
+    Friend WithEvents printB As System.Windows.Forms.Button
+    Friend WithEvents medi_receiveB As System.Windows.Forms.Button
+    Friend WithEvents yakurekiB As System.Windows.Forms.Button
+    Friend WithEvents yakutaiB As System.Windows.Forms.Button
+    Public WithEvents basis_addT As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT16 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT17 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT18 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT19 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT12 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT13 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT14 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT15 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT8 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT9 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT10 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT11 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT4 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT5 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT6 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT7 As System.Windows.Forms.TextBox
+    Public WithEvents cons_depaCO As System.Windows.Forms.ComboBox
+    Public WithEvents santei_consCH As System.Windows.Forms.CheckBox
+    Public WithEvents santei_baseCH As System.Windows.Forms.CheckBox
+    Public WithEvents cons_hospCO As System.Windows.Forms.ComboBox
+    Public WithEvents custT0 As System.Windows.Forms.TextBox
+    Public WithEvents kubunCO As System.Windows.Forms.ComboBox
+    Public WithEvents yakuzaisiCO As System.Windows.Forms.ComboBox
+    Public WithEvents m_receT As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT3 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT2 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT1 As System.Windows.Forms.TextBox
+    Public WithEvents kouhiT0 As System.Windows.Forms.TextBox
+    Public WithEvents considerationT8 As System.Windows.Forms.TextBox
+    Public WithEvents considerationT7 As System.Windows.Forms.TextBox
+    Public WithEvents considerationT6 As System.Windows.Forms.TextBox
+End Class

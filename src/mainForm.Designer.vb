@@ -1,0 +1,57 @@
+Partial Class mainF
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents cons_nomikataLI3 As System.Windows.Forms.ListBox
+    Friend WithEvents pre_custB As System.Windows.Forms.Button
+    Friend WithEvents pre_jyouB As System.Windows.Forms.Button
+    Friend WithEvents pre_noteB As System.Windows.Forms.Button
+    Friend WithEvents pre_accoB As System.Windows.Forms.Button
+    Friend WithEvents pre_drugB As System.Windows.Forms.Button
+    Public WithEvents lengthL As System.Windows.Forms.Label
+    Friend WithEvents set_vdM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents folderFBD As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents basCO As System.Windows.Forms.ComboBox
+    Friend WithEvents QRcodeM As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents kouhatuGB As System.Windows.Forms.GroupBox
+    Public WithEvents kouhatuRB1 As System.Windows.Forms.RadioButton
+    Public WithEvents kouhatuRB0 As System.Windows.Forms.RadioButton
+    Friend WithEvents kouhatuPrintB As System.Windows.Forms.Button
+    Public WithEvents kouhatuRB2 As System.Windows.Forms.RadioButton
+    Public WithEvents j_kouhatuPriCB As System.Windows.Forms.CheckBox
+    Friend WithEvents do2B As System.Windows.Forms.Button
+    Friend WithEvents mainte_importM As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents j_kouhatuCO0 As System.Windows.Forms.ComboBox
+    Public WithEvents j_kouJyouPriCB As System.Windows.Forms.CheckBox
+    Public WithEvents custT6b As System.Windows.Forms.TextBox
+    Friend WithEvents standardCB As System.Windows.Forms.CheckBox
+    Public WithEvents cons_drugCO3 As System.Windows.Forms.ComboBox
+    Friend WithEvents dr_generalB As System.Windows.Forms.Button
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents enoughT As System.Windows.Forms.TextBox
+    Public WithEvents cons_hospT3 As System.Windows.Forms.TextBox
+    Public WithEvents hospL2 As System.Windows.Forms.Label
+    Friend WithEvents generalB As System.Windows.Forms.Button
+    Friend WithEvents no_styleGB As System.Windows.Forms.GroupBox
+    Friend WithEvents no_stEffectCH As System.Windows.Forms.CheckBox
+    Friend WithEvents no_stGeneCH As System.Windows.Forms.CheckBox
+    Friend WithEvents no_stPreserveB As System.Windows.Forms.Button
+    Friend WithEvents no_stInterCH As System.Windows.Forms.CheckBox
+    Friend WithEvents no_stPicturCH As System.Windows.Forms.CheckBox
+    Friend WithEvents no_stCommentGB As System.Windows.Forms.GroupBox
+    Friend WithEvents no_stCoNumL As System.Windows.Forms.Label
+    Friend WithEvents no_stCoSayouCH As System.Windows.Forms.CheckBox
+    Friend WithEvents no_stCoTyuuiCH As System.Windows.Forms.CheckBox
+    Friend WithEvents no_stCoNumCO As System.Windows.Forms.ComboBox
+    Friend WithEvents no_stCoRandRB As System.Windows.Forms.RadioButton
+    Friend WithEvents no_stCoDangerRB As System.Windows.Forms.RadioButton
+    Friend WithEvents no_stCoInputRB As System.Windows.Forms.RadioButton
+    Public WithEvents j_EnglishCB As System.Windows.Forms.CheckBox
+    Friend WithEvents set_engM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TaToPA As System.Windows.Forms.Panel
+    Public WithEvents tato_custCO0 As System.Windows.Forms.ComboBox
+    Public WithEvents midasiL7 As System.Windows.Forms.Label
+    Public WithEvents tato_custCO1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TaToReadB As System.Windows.Forms.Button
+    Friend WithEvents TaToTimerB As System.Windows.Forms.Button
+    Public WithEvents Label14 As System.Windows.Forms.Label
+End Class
