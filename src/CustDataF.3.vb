@@ -775,7 +775,7 @@ Err_Renamed:
         End If
         ' A 4-character number starting with "39", such as "3912", gets the caret at the end so
         ' digits can be appended. Lengths 6 or 8 go through SelCtlCo instead.
-        If Len(insu_noCO.Text) = 4 And Left(insu_noCO.Text, 2) = "39" Then
+        If Len(insu_noCO.Text) = 4 And Strings.Left(insu_noCO.Text, 2) = "39" Then
             insu_noCO.SelectionStart = 4
             insu_noCO.SelectionLength = 0
         ElseIf Len(insu_noCO.Text) = 6 Or Len(insu_noCO.Text) = 8 Then

@@ -52,7 +52,7 @@ Partial Public Class CustDataF
             insu_futanT.Text = AcquSyubetuFutanInsu(Sdata, cust_kindCO.Text, cust_birthT.Text, Format(Now, "yyyy/MM/dd"))
             ' Eight-digit numbers starting with "39" skip the symbol box and go straight to the
             ' number box.
-            If Len(insu_noCO.Text) = 8 And Left(insu_noCO.Text, 2) = "39" Then
+            If Len(insu_noCO.Text) = 8 And Strings.Left(insu_noCO.Text, 2) = "39" Then
                 If insu_bangouT.Enabled = True Then
                     insu_bangouT.Focus()
                 End If
@@ -206,7 +206,7 @@ Partial Public Class CustDataF
         Else
             Sin_mode = ScustS_mode
         End If
-        If Left(Sin_mode, 1) = "0" Then
+        If Strings.Left(Sin_mode, 1) = "0" Then
             receRB0.Checked = True
         Else
             receRB1.Checked = True

@@ -305,7 +305,7 @@ Partial Public Class CustDataF
         '被保険者番号
         If IniB.Breki_pr(0) Then
             '色の設定
-            If Len(Trim(insu_noCO.Text)) = 8 And Left(Trim(insu_noCO.Text), 2) = "39" Then
+            If Len(Trim(insu_noCO.Text)) = 8 And Strings.Left(Trim(insu_noCO.Text), 2) = "39" Then
                 '社保
                 sb.Color = B_color(3)
             Else

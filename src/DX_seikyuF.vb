@@ -1343,13 +1343,13 @@ er:
             .DrawRectangle(shingu_Pen, (ix * SIbairitu), (iy * SIbairitu), (ix + 182) * SIbairitu - (ix * SIbairitu), (iy + 103) * SIbairitu - (iy * SIbairitu))
 
             shingu_Pen.Width = 0.1
-            .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5) * SIbairitu, (ix + 7) * SIbairitu, (iy + 7.5 + Iy_rate * 19) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 15) * SIbairitu, (iy + 7.5 + Iy_rate * 0) * SIbairitu, (ix + 15) * SIbairitu, (iy + 7.5 + Iy_rate * 18) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5F) * SIbairitu, (ix + 7) * SIbairitu, (iy + 7.5F + Iy_rate * 19) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 15) * SIbairitu, (iy + 7.5F + Iy_rate * 0) * SIbairitu, (ix + 15) * SIbairitu, (iy + 7.5F + Iy_rate * 18) * SIbairitu)
             .DrawLine(shingu_Pen, (ix + 55) * SIbairitu, (iy + 0) * SIbairitu, (ix + 55) * SIbairitu, (iy + 103) * SIbairitu)
 
-            .DrawLine(shingu_Pen, (ix + 87.3) * SIbairitu, (iy + 0) * SIbairitu, (ix + 87.3) * SIbairitu, (iy + 7.5 + Iy_rate * 19) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 119.5) * SIbairitu, (iy + 0) * SIbairitu, (ix + 119.5) * SIbairitu, (iy + 103) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 151.7) * SIbairitu, (iy + 0) * SIbairitu, (ix + 151.7) * SIbairitu, (iy + 103) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 87.3F) * SIbairitu, (iy + 0) * SIbairitu, (ix + 87.3F) * SIbairitu, (iy + 7.5F + Iy_rate * 19) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 119.5F) * SIbairitu, (iy + 0) * SIbairitu, (ix + 119.5F) * SIbairitu, (iy + 103) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 151.7F) * SIbairitu, (iy + 0) * SIbairitu, (ix + 151.7F) * SIbairitu, (iy + 103) * SIbairitu)
 
             shingu_Pen.Width = 0.1
             '***　点線
@@ -1361,26 +1361,26 @@ er:
                     Case 0, 19
                         shingu_Pen.Width = 0.1
                         shingu_Pen.DashStyle = Drawing2D.DashStyle.Solid
-                        .DrawLine(shingu_Pen, (ix) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                        .DrawLine(shingu_Pen, (ix) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
                     Case 6, 12
                         shingu_Pen.Width = 0.1
                         shingu_Pen.DashStyle = Drawing2D.DashStyle.Solid
-                        .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                        .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
                     Case 18
                         shingu_Pen.Width = 0.2
                         shingu_Pen.DashStyle = Drawing2D.DashStyle.Solid
-                        .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                        .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
                     Case 7, 9, 11
                         shingu_Pen.Width = 0.1
                         shingu_Pen.DashStyle = Drawing2D.DashStyle.Dash
-                        .DrawLine(shingu_Pen, (ix + 15) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                        .DrawLine(shingu_Pen, (ix + 15) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
                     
                     Case Else
                         shingu_Pen.Width = 0.1
                         shingu_Pen.DashStyle = Drawing2D.DashStyle.Solid
-                        .DrawLine(shingu_Pen, (ix + 15) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                        .DrawLine(shingu_Pen, (ix + 15) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
                 End Select
 
@@ -1393,13 +1393,13 @@ er:
                         shingu_Pen.DashStyle = Drawing2D.DashStyle.Solid
                         ' These diagonals strike out the 受付回数, 点数 and 一部負担金 cells of the ② total
                         ' row (row 18). makeB_Click writes only the 件数 cell of that row, (10, 18).
-                        .DrawLine(shingu_Pen, (ix + 87.3) * SIbairitu, (iy + 7.5 + Iy_rate * i_row + Iy_rate) * SIbairitu, _
+                        .DrawLine(shingu_Pen, (ix + 87.3F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row + Iy_rate) * SIbairitu, _
                                               (ix + 119.5) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
 
-                        .DrawLine(shingu_Pen, (ix + 119.5) * SIbairitu, (iy + 7.5 + Iy_rate * i_row + Iy_rate) * SIbairitu, _
+                        .DrawLine(shingu_Pen, (ix + 119.5F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row + Iy_rate) * SIbairitu, _
                                               (ix + 151.7) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
 
-                        .DrawLine(shingu_Pen, (ix + 151.7) * SIbairitu, (iy + 7.5 + Iy_rate * i_row + Iy_rate) * SIbairitu, _
+                        .DrawLine(shingu_Pen, (ix + 151.7F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row + Iy_rate) * SIbairitu, _
                                               (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
 
 
@@ -1513,28 +1513,28 @@ er:
             ' The main table is 182 mm wide and 250 mm tall: a 7.5 mm header band plus 51 rows.
             .DrawRectangle(shingu_Pen, (ix * SIbairitu), (iy * SIbairitu), (ix + 182) * SIbairitu - (ix * SIbairitu), (iy + 250) * SIbairitu - (iy * SIbairitu))
             shingu_Pen.Width = 0.1
-            .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5) * SIbairitu, (ix + 7) * SIbairitu, (iy + 250) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 7) * SIbairitu, (iy + 7.5F) * SIbairitu, (ix + 7) * SIbairitu, (iy + 250) * SIbairitu)
             ' The rule at x = 14 is broken at each section header row (0, 11, 20, 32 and 41),
             ' since those rows are boxed across the full width from x = 7.
-            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 1) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 11) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 12) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 20) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 21) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 32) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 33) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 41) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 42) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * 50) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 1) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 11) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 12) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 20) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 21) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 32) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 33) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 41) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 42) * SIbairitu, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * 50) * SIbairitu)
 
             ' Rules at x = 34.5 split off sub-rows: rows 2–3, 6–7, 13–16, 22–23 and 26–27.
-            .DrawLine(shingu_Pen, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 2) * SIbairitu, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 4) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 6) * SIbairitu, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 8) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 13) * SIbairitu, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 17) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 22) * SIbairitu, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 24) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 26) * SIbairitu, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * 28) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 2) * SIbairitu, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 4) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 6) * SIbairitu, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 8) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 13) * SIbairitu, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 17) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 22) * SIbairitu, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 24) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 26) * SIbairitu, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * 28) * SIbairitu)
 
             .DrawLine(shingu_Pen, (ix + 55) * SIbairitu, (iy + 0) * SIbairitu, (ix + 55) * SIbairitu, (iy + 250) * SIbairitu)
             .DrawLine(shingu_Pen, (ix + 97) * SIbairitu, (iy + 0) * SIbairitu, (ix + 97) * SIbairitu, (iy + 250) * SIbairitu)
             .DrawLine(shingu_Pen, (ix + 140) * SIbairitu, (iy + 0) * SIbairitu, (ix + 140) * SIbairitu, (iy + 250) * SIbairitu)
 
             shingu_Pen.Width = 0.1
-            .DrawLine(shingu_Pen, (ix + 0) * SIbairitu, (iy + 7.5) * SIbairitu, (ix + 7) * SIbairitu, (iy + 7.5) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 0) * SIbairitu, (iy + 7.5F) * SIbairitu, (ix + 7) * SIbairitu, (iy + 7.5F) * SIbairitu)
             '***　点線
             For i_row = 0 To 50
                 Select Case i_row
@@ -1543,17 +1543,17 @@ er:
                     ' high. These row numbers match the header rows set in FG_syaho2_GRIDSHOW.
                     Case 0, 11, 20, 32, 41, 50
                         shingu_Pen.Width = 0.3
-                        .DrawRectangle(shingu_Pen, ((ix + 7) * SIbairitu), ((iy + 7.5 + Iy_rate * i_row) * SIbairitu), ((ix + 182) * SIbairitu - ((ix + 7) * SIbairitu)), ((iy + 7.5 + Iy_rate + Iy_rate * i_row) * SIbairitu - ((iy + 7.5 + Iy_rate * i_row) * SIbairitu)))
+                        .DrawRectangle(shingu_Pen, ((ix + 7) * SIbairitu), ((iy + 7.5F + Iy_rate * i_row) * SIbairitu), ((ix + 182) * SIbairitu - ((ix + 7) * SIbairitu)), ((iy + 7.5F + Iy_rate + Iy_rate * i_row) * SIbairitu - ((iy + 7.5F + Iy_rate * i_row) * SIbairitu)))
 
                     ' These short rules from x = 34.5 separate the sub-row pairs inside a merged
                     ' caption cell.
                     Case 3, 7, 14, 16, 23, 27
                         shingu_Pen.Width = 0.1
-                        .DrawLine(shingu_Pen, (ix + 34.5) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                        .DrawLine(shingu_Pen, (ix + 34.5F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
                     Case Else
                         shingu_Pen.Width = 0.1
-                        .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                        .DrawLine(shingu_Pen, (ix + 14) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
                 End Select
             Next
@@ -1561,8 +1561,8 @@ er:
             shingu_Pen.Width = 0.1
             ' These diagonals strike out the 受付回数 and 点数 cells of the ① total row (row 50).
             ' makeB_Click writes only the 件数 cell of that row.
-            .DrawLine(shingu_Pen, (ix + 97) * SIbairitu, (iy + 7.5 + Iy_rate * 51) * SIbairitu, (ix + 140) * SIbairitu, (iy + 7.5 + Iy_rate * 50) * SIbairitu)
-            .DrawLine(shingu_Pen, (ix + 140) * SIbairitu, (iy + 7.5 + Iy_rate * 51) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * 50) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 97) * SIbairitu, (iy + 7.5F + Iy_rate * 51) * SIbairitu, (ix + 140) * SIbairitu, (iy + 7.5F + Iy_rate * 50) * SIbairitu)
+            .DrawLine(shingu_Pen, (ix + 140) * SIbairitu, (iy + 7.5F + Iy_rate * 51) * SIbairitu, (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * 50) * SIbairitu)
 
             shing_Font = New System.Drawing.Font("標準ゴシック", 10 * SIbairitu)
             ret = Tate_print(e, "医療保険", shing_Font, shing_Brush, ((ix + 2) * SIbairitu), ((120 + iy) * SIbairitu), ((140 + iy) * SIbairitu))

@@ -508,8 +508,8 @@ Partial Public Class DX_yakurekiF
             If ISUU > 0 Then
                 Iinspe_count = 0
                 ' Printer slot 4 applies from grade 2 up, and grade 4 also sets its paper source.
-                If MainB.Igrade > 1 And 1 = 1 Then PrintB.SetPrinterPrint(IniB.Spr_name(4))
-                If MainB.Igrade = 4 Then PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(4))
+                If MainB.Igrade > 1 And 1 = 1 Then 調剤支援v12.PrintB.SetPrinterPrint(IniB.Spr_name(4))
+                If MainB.Igrade = 4 Then 調剤支援v12.PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(4))
                 YakurekiHandlerPrint(MainB.PrinDocu, True, False)
             End If
             '終了処理

@@ -73,8 +73,8 @@ Partial Public Class DX_yakurekiF
             Iinspe_ID = 0
             If Irec_count > 0 Then
                 Iinspe_count = 0
-                If mainB.Igrade > 1 Then PrintB.SetPrinterPrint(IniB.Spr_name(4))
-                If mainB.Igrade = 4 Then PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(4))
+                If mainB.Igrade > 1 Then 調剤支援v12.PrintB.SetPrinterPrint(IniB.Spr_name(4))
+                If mainB.Igrade = 4 Then 調剤支援v12.PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(4))
 
                 YakurekiHandlerPrint(mainB.PrinDocu, True, False)
             End If
@@ -175,8 +175,8 @@ Partial Public Class DX_yakurekiF
             Iinspe_ID = 0
             If Irec_count > 0 Then
                 Iinspe_count = 0
-                If mainB.Igrade > 1 Then PrintB.SetPrinterPrint(IniB.Spr_name(4))
-                If mainB.Igrade = 4 Then PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(4))
+                If mainB.Igrade > 1 Then 調剤支援v12.PrintB.SetPrinterPrint(IniB.Spr_name(4))
+                If mainB.Igrade = 4 Then 調剤支援v12.PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(4))
                 YakurekiHandlerPrint(mainB.PrinDocu, False, False)
             End If
             If Not Scom Is Nothing Then Scom.Dispose()

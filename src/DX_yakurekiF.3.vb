@@ -143,7 +143,7 @@ Partial Public Class DX_yakurekiF
                     ' header. It pushes that group's two header lines down.
                     If str3future = False Then
                         STR6 = InsuB.SharpRemoveInsu(Scust_data(1, Icust_No, 4))
-                        SXX2 = PrintB.PrintTextYmm(e, STR6, TKF, TKB, 0.6 * SIbairitu + SIx, SXX2 + 0.6 * SIbairitu + SIy, 25.0 * SIbairitu + SIx, 0.4 * SIbairitu, 0, 300.0 * SIbairitu)
+                        SXX2 = 調剤支援v12.PrintB.PrintTextYmm(e, STR6, TKF, TKB, 0.6 * SIbairitu + SIx, SXX2 + 0.6 * SIbairitu + SIy, 25.0 * SIbairitu + SIx, 0.4 * SIbairitu, 0, 300.0 * SIbairitu)
                         ' PrintTextYmm returns an absolute Y, so SIy is removed to keep SXX2
                         ' relative.
                         SXX2 = SXX2 - SIy
@@ -217,7 +217,7 @@ Partial Public Class DX_yakurekiF
                         End If
 
                         STR6 = Sdrug_data(siz2, 1)
-                        SXX3 = PrintB.PrintTextYmm(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SCX2 + 0.6 * SIbairitu + SIy, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
+                        SXX3 = 調剤支援v12.PrintB.PrintTextYmm(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SCX2 + 0.6 * SIbairitu + SIy, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
 
                         ' With Breki_syohou on, codes ending in "ZZZ" get a general-name line.
                         ' Other 9-character codes get a 【処】 line. All other codes get no second
@@ -227,11 +227,11 @@ Partial Public Class DX_yakurekiF
                             If Strings.Right(Sdrug_data(siz2, 4), 3) = "ZZZ" Then
                                 TKB.Color = BRI(8)
                                 STR6 = InsuB.ConvGeneralInsu(dr_dppCON, Sdrug_data(siz2, 4), 2)
-                                SXX3 = PrintB.PrintTextYmm(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, CSng(SXX3 + 0.4 * SIbairitu), 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
+                                SXX3 = 調剤支援v12.PrintB.PrintTextYmm(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, CSng(SXX3 + 0.4 * SIbairitu), 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
                             ElseIf Len(Sdrug_data(siz2, 4)) = 9 Then
                                 TKB.Color = BRI(9)
                                 STR6 = "【処】" & InsuB.ConvDrugInsu(dr_dppCON, Sdrug_data(siz2, 4), 1)
-                                SXX3 = PrintB.PrintTextYmm(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SXX3 + 0.4 * SIbairitu, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
+                                SXX3 = 調剤支援v12.PrintB.PrintTextYmm(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SXX3 + 0.4 * SIbairitu, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
                             End If
                         End If
 
@@ -278,7 +278,7 @@ Partial Public Class DX_yakurekiF
 
                 TKB.Color = BRI(4)
                 STR1 = Szai_data(siz, 4) & "　" & Szai_data(siz, 5)
-                SXX3 = PrintB.PrintTextYmm(e, STR1, TKF, TKB, 41.0 * SIbairitu + SIx, SXX3 + SIy, 89.0 * SIbairitu + SIx, 0.2, 0, 300)
+                SXX3 = 調剤支援v12.PrintB.PrintTextYmm(e, STR1, TKF, TKB, 41.0 * SIbairitu + SIx, SXX3 + SIy, 89.0 * SIbairitu + SIx, 0.2, 0, 300)
                 If siz < UBound(Szai_data) Then
                     ' When the next row starts a new column-1 group and this group's two header
                     ' lines end below the drug rows, the next group starts under the header
@@ -451,7 +451,7 @@ Err_exit:
 
                     If str3future = False Then
                         STR6 = InsuB.SharpRemoveInsu(Scust_data(1, Icust_No, 4))
-                        SXX2 = PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 0.6 * SIbairitu + SIx, SXX2 + 0.6 * SIbairitu + SIy, 25.0 * SIbairitu + SIx, 0.4 * SIbairitu, 0, 300.0 * SIbairitu)
+                        SXX2 = 調剤支援v12.PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 0.6 * SIbairitu + SIx, SXX2 + 0.6 * SIbairitu + SIy, 25.0 * SIbairitu + SIx, 0.4 * SIbairitu, 0, 300.0 * SIbairitu)
                         SXX2 = SXX2 - SIy
 
                         str3future = True
@@ -517,18 +517,18 @@ Err_exit:
                         End If
 
                         STR6 = Sdrug_data(siz2, 1)
-                        SXX3 = PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SCX2 + 0.6 * SIbairitu + SIy, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
+                        SXX3 = 調剤支援v12.PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SCX2 + 0.6 * SIbairitu + SIy, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
 
                         If IniB.Breki_syohou Then
 
                             If Strings.Right(Sdrug_data(siz2, 4), 3) = "ZZZ" Then
                                 TKB.Color = BRI(8)
                                 STR6 = InsuB.ConvGeneralInsu(dr_dppCON, Sdrug_data(siz2, 4), 2)
-                                SXX3 = PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, CSng(SXX3 + 0.4 * SIbairitu), 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
+                                SXX3 = 調剤支援v12.PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, CSng(SXX3 + 0.4 * SIbairitu), 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
                             ElseIf Len(Sdrug_data(siz2, 4)) = 9 Then
                                 TKB.Color = BRI(9)
                                 STR6 = "【処】" & InsuB.ConvDrugInsu(dr_dppCON, Sdrug_data(siz2, 4), 1)
-                                SXX3 = PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SXX3 + 0.4 * SIbairitu, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
+                                SXX3 = 調剤支援v12.PrintB.PrintTextYmmPic(e, STR6, TKF, TKB, 35.0 * SIbairitu + SIx, SXX3 + 0.4 * SIbairitu, 80.0 * SIbairitu + SIx, 0.2 * SIbairitu, 0, 300.0 * SIbairitu)
                             End If
                         End If
 
@@ -573,7 +573,7 @@ Err_exit:
 
                 STR1 = Szai_data(siz, 4) & "　" & Szai_data(siz, 5)
 
-                SXX3 = PrintB.PrintTextYmmPic(e, STR1, TKF, TKB, 41.0 * SIbairitu + SIx, SXX3 + SIy, 89.0 * SIbairitu + SIx, 0.2, 0, 300)
+                SXX3 = 調剤支援v12.PrintB.PrintTextYmmPic(e, STR1, TKF, TKB, 41.0 * SIbairitu + SIx, SXX3 + SIy, 89.0 * SIbairitu + SIx, 0.2, 0, 300)
 
                 If siz < UBound(Szai_data) Then
                     If Szai_data(siz + 1, 1) <> S7 And SXX2 + SC1 > SXX3 - SIy Then

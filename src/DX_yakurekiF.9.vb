@@ -320,20 +320,20 @@ Partial Public Class DX_yakurekiF
                     ' bound changes matters. When the new oldest date lies past the current
                     ' MaxDate, MaxDate is raised first. Otherwise MinDate is lowered first, which
                     ' also covers a new range lying wholly below the old one.
-                    If inspDateFrontDTP.MaxDate < CDate(Left(StrCheck(re_ccncREADER.Item("min_date")), 10)) Then
-                        inspDateFrontDTP.MaxDate = CDate(Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
-                        inspDateBackDTP.MaxDate = CDate(Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
-                        inspDateFrontDTP.MinDate = CDate(Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
-                        inspDateBackDTP.MinDate = CDate(Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
+                    If inspDateFrontDTP.MaxDate < CDate(Strings.Left(StrCheck(re_ccncREADER.Item("min_date")), 10)) Then
+                        inspDateFrontDTP.MaxDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
+                        inspDateBackDTP.MaxDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
+                        inspDateFrontDTP.MinDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
+                        inspDateBackDTP.MinDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
                     Else
-                        inspDateFrontDTP.MinDate = CDate(Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
-                        inspDateBackDTP.MinDate = CDate(Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
-                        inspDateFrontDTP.MaxDate = CDate(Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
-                        inspDateBackDTP.MaxDate = CDate(Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
+                        inspDateFrontDTP.MinDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
+                        inspDateBackDTP.MinDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
+                        inspDateFrontDTP.MaxDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
+                        inspDateBackDTP.MaxDate = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
                     End If
                     ' The values are set after both bounds so they always fall inside the range.
-                    inspDateFrontDTP.Value = CDate(Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
-                    inspDateBackDTP.Value = CDate(Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
+                    inspDateFrontDTP.Value = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("min_date")), 10))
+                    inspDateBackDTP.Value = CDate(Strings.Left(StrCheck(re_ccncREADER.Item("max_date")), 10))
                 Else : MsgBox("参照できる薬歴データはありません。")
                 End If
             End While

@@ -268,7 +268,7 @@ ErrorHandle:
                         to_olCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "Yakusoku.mdb", "")
                         to_olCON.Open()
                         Dim todr_olCON As New OleDb.OleDbConnection
-                        todr_olCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<DrugDbPassword>")
+                        todr_olCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                         todr_olCON.Open()
                         ' UpdateOk asks for confirmation on every call, so with a mirror the user
                         ' is asked again here, and answering No leaves the mirror unchanged. The
@@ -321,7 +321,7 @@ ErrorHandle:
                         to_olCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "Yakusoku.mdb", "")
                         to_olCON.Open()
                         Dim todr_olCON As New OleDb.OleDbConnection
-                        todr_olCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<DrugDbPassword>")
+                        todr_olCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                         todr_olCON.Open()
                         ' The duplicate-name check above looked only at the list loaded from the
                         ' main database, not at the mirror. The result is ignored, and Bflug False

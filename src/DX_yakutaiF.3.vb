@@ -222,7 +222,7 @@ Partial Friend Class DX_yakutaiF
                 End Select
                 f = New Font(Tdrugfont, CShort(30 * SIbairitu * fnsize), FontStyle.Bold)
             End If
-            zenex = PrintB.CenterX(e, Sstr_, f, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
+            zenex = 調剤支援v12.PrintB.CenterX(e, Sstr_, f, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
             zeney = (Iy_iti + 8 * Yheight) * SIbairitu
             .DrawString(Sstr_, f, jBrush, zenex, zeney)
 
@@ -250,14 +250,14 @@ Partial Friend Class DX_yakutaiF
             jBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_gai(0))
             f = New Font(Tdrugfont, CShort(25 * SIbairitu * fnsize), FontStyle.Bold)
             Sstr_ = SYmitu(6)
-            zenex = PrintB.RightX(e, Sstr_, f, (Ix_iti + 160) * SIbairitu)
+            zenex = 調剤支援v12.PrintB.RightX(e, Sstr_, f, (Ix_iti + 160) * SIbairitu)
             zeney = (Iy_iti + 40 * Yheight) * SIbairitu
             .DrawString(Sstr_, f, jBrush, zenex, zeney)
 
             jBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_gai(1))
             f = New Font(Tdrugfont, CShort(30 * SIbairitu * fnsize), FontStyle.Bold)
             Sstr_ = SYmitu(7)
-            SizeE = PrintB.PrintTextYmm(e, Sstr_, f, jBrush, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * Yheight) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
+            SizeE = 調剤支援v12.PrintB.PrintTextYmm(e, Sstr_, f, jBrush, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * Yheight) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
             ' If the usage text runs below the quantity line, Iy_iti is pushed down by the
             ' overflow. Everything after this point then moves down with it. Iy_iti is ByVal, so
             ' the caller's value is unchanged.
@@ -266,7 +266,7 @@ Partial Friend Class DX_yakutaiF
             jBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_gai(2))
             f = New Font(Tdrugfont, CShort(30 * SIbairitu * fnsize), FontStyle.Bold)
             Sstr_ = SYmitu(8)
-            zenex = PrintB.RightX(e, Sstr_, f, (Ix_iti + 170) * SIbairitu)
+            zenex = 調剤支援v12.PrintB.RightX(e, Sstr_, f, (Ix_iti + 170) * SIbairitu)
             zeney = (Iy_iti + 78 * Yheight) * SIbairitu
             .DrawString(Sstr_, f, jBrush, zenex, zeney)
 
@@ -297,7 +297,7 @@ Partial Friend Class DX_yakutaiF
                             f = New Font(Tdrugfont, 16 * BB * SIbairitu, FontStyle.Bold)
                             If I2 > 3 Then
                                 Sstr_ = SYmitu(9)
-                                zenex = PrintB.CenterX(e, Sstr_, f, (Xme + 0) * SIbairitu, (Xme + Ybara(0)) * SIbairitu)
+                                zenex = 調剤支援v12.PrintB.CenterX(e, Sstr_, f, (Xme + 0) * SIbairitu, (Xme + Ybara(0)) * SIbairitu)
                                 zeney = (Y2height + 1 * BB) * SIbairitu
                                 .DrawString(Sstr_, f, jBrush, zenex, zeney)
                             End If
@@ -315,14 +315,14 @@ Partial Friend Class DX_yakutaiF
                             End Select
                             Select Case I2
                                 Case 2, 3
-                                    zenex = PrintB.CenterX(e, Sstr_, f, (Xme + 0) * SIbairitu, (Xme + Ybara(1)) * SIbairitu)
+                                    zenex = 調剤支援v12.PrintB.CenterX(e, Sstr_, f, (Xme + 0) * SIbairitu, (Xme + Ybara(1)) * SIbairitu)
                                 Case 4, 5, 6
-                                    zenex = PrintB.CenterX(e, Sstr_, f, (Xme + Ybara(0)) * SIbairitu, (Xme + Ybara(1)) * SIbairitu)
+                                    zenex = 調剤支援v12.PrintB.CenterX(e, Sstr_, f, (Xme + Ybara(0)) * SIbairitu, (Xme + Ybara(1)) * SIbairitu)
                             End Select
                             zeney = (Y2height + 1 * BB) * SIbairitu
                             .DrawString(Sstr_, f, jBrush, zenex, zeney)
                             Sstr_ = SYmitu(13)
-                            zenex = PrintB.CenterX(e, Sstr_, f, (Xme + Ybara(1)) * SIbairitu, (Xme + Ybara(2)) * SIbairitu)
+                            zenex = 調剤支援v12.PrintB.CenterX(e, Sstr_, f, (Xme + Ybara(1)) * SIbairitu, (Xme + Ybara(2)) * SIbairitu)
                             zeney = (Y2height + 1 * BB) * SIbairitu
                             .DrawString(Sstr_, f, jBrush, zenex, zeney)
                         End If
@@ -356,7 +356,7 @@ Partial Friend Class DX_yakutaiF
                                         f = New Font(Tdrugfont, CShort(13 * SIbairitu * BB))
                                     End If
 
-                                    SizeE = PrintB.PrintTextYmm(e, straa, f, jBrush, (Xme + 0.6) * SIbairitu, (Y2height + 8.5 * BB + 1.5 + Xkugiri * ii) * SIbairitu, (Xme + 19.5) * SIbairitu, 0.6, 0, 300)
+                                    SizeE = 調剤支援v12.PrintB.PrintTextYmm(e, straa, f, jBrush, (Xme + 0.6) * SIbairitu, (Y2height + 8.5 * BB + 1.5 + Xkugiri * ii) * SIbairitu, (Xme + 19.5) * SIbairitu, 0.6, 0, 300)
                                 End If
 
                             End If
@@ -512,8 +512,8 @@ Partial Friend Class DX_yakutaiF
 
                                     jBrush.Color = Color.FromArgb(255, 0, 0, 150)
 
-                                    f = PrintB.Font_EngJap_Tai(f, -1, InsuDataB.Benglish(IpresNo))
-                                    SizeE = PrintB.PrintTextYmm(e, straa, f, jBrush, (Xme + Ybara(0) + 0.5) * SIbairitu, (Y2height + 15.5 * BB + Xkugiri * ii) * SIbairitu, (Xme + Ybara(1)) * SIbairitu, 0, 0, 300)
+                                    f = 調剤支援v12.PrintB.Font_EngJap_Tai(f, -1, InsuDataB.Benglish(IpresNo))
+                                    SizeE = 調剤支援v12.PrintB.PrintTextYmm(e, straa, f, jBrush, (Xme + Ybara(0) + 0.5) * SIbairitu, (Y2height + 15.5 * BB + Xkugiri * ii) * SIbairitu, (Xme + Ybara(1)) * SIbairitu, 0, 0, 300)
 
                                 End If
 
@@ -536,7 +536,7 @@ Partial Friend Class DX_yakutaiF
                         Else
                             zeney = (Y2height + 9.5 * BB + Xkugiri * ii) * SIbairitu
                         End If
-                        zenex = PrintB.CenterX(e, Sstr_, f, (Xme + Ybara(1)) * SIbairitu, (Xme + Ybara(2)) * SIbairitu)
+                        zenex = 調剤支援v12.PrintB.CenterX(e, Sstr_, f, (Xme + Ybara(1)) * SIbairitu, (Xme + Ybara(2)) * SIbairitu)
                         .DrawString(Sstr_, f, jBrush, zenex, zeney)
 
                         jBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_gai(3))
@@ -570,7 +570,7 @@ Partial Friend Class DX_yakutaiF
                 Sstr_ = IniB.Simg_blank
                 f = New Font(Tdrugfont, CShort(18 * SIbairitu * fnsize))
                 jBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(5))
-                Xislge = PrintB.PrintTextYmm(e, Sstr_, f, jBrush, (Ix_iti + 1 * (1 / Yheight)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - fnsize) + 15 * fnsize) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
+                Xislge = 調剤支援v12.PrintB.PrintTextYmm(e, Sstr_, f, jBrush, (Ix_iti + 1 * (1 / Yheight)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - fnsize) + 15 * fnsize) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
 
             ElseIf IniB.Itai_blank = 4 And mainB.Igrade = 4 And InsuB.AcquNameInsu(Scust_pres_name(IpresNo)) = kihonT0.Text Then
                 Dim bar_dat As String
@@ -578,7 +578,7 @@ Partial Friend Class DX_yakutaiF
                 bar_dat = FileOutB.JAHISTC_OUT(yr_gpCON, dr_gpCON, 2, 1)
 
                 ' The returned QR height places the caption just under the code.
-                Qhei_f = PrintB.QRcood_pri(e, bar_dat, (Ix_iti + 1 * (1 / Yheight)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - fnsize) + 12 * fnsize) * SIbairitu, 1)
+                Qhei_f = 調剤支援v12.PrintB.QRcood_pri(e, bar_dat, (Ix_iti + 1 * (1 / Yheight)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - fnsize) + 12 * fnsize) * SIbairitu, 1)
 
                 f = New Font(IniB.Spr_font(3), 11 * SIbairitu)
                 Sstr_ = "お薬手帳データ"
@@ -600,7 +600,7 @@ Partial Friend Class DX_yakutaiF
 
             jBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_gai(5))
             f = New Font(Tdrugfont, CShort(16 * SIbairitu * fnsize))
-            SizeE = PrintB.PrintTextYmm(e, SYmitu(15), f, jBrush, X2 * SIbairitu, Y2height * SIbairitu, (X2 + 95) * SIbairitu, 1, 0, 300)
+            SizeE = 調剤支援v12.PrintB.PrintTextYmm(e, SYmitu(15), f, jBrush, X2 * SIbairitu, Y2height * SIbairitu, (X2 + 95) * SIbairitu, 1, 0, 300)
             ' An address that wraps past its line pushes the phone, shop name and pharmacist lines
             ' down.
             If SizeE > (Y2height + 7 * fnsize) * SIbairitu Then Y2height = Y2height + (SizeE - (Y2height + 7 * fnsize) * SIbairitu)

@@ -246,7 +246,7 @@ Partial Friend Class DX_yakutaiF
 			Sifont = New System.Drawing.Font(Aw_font_type, CShort(30 * SIbairitu * zaikei_rate), FontStyle.Bold)
 		End If
 		'中央位置を得る
-		ct_top = PrintB.CenterX(e, SIprint_str, Sifont, CSng(Ix_iti + 20) * SIbairitu, CSng(Ix_iti + 160) * SIbairitu)
+		ct_top = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng(Ix_iti + 20) * SIbairitu, CSng(Ix_iti + 160) * SIbairitu)
 
 		SIct_top = (Iy_iti + 8 * syosai_tyuuiM) * SIbairitu
 		Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_top, SIct_top)
@@ -275,7 +275,7 @@ Partial Friend Class DX_yakutaiF
 		SIfn_color.Color = System.Drawing.ColorTranslator.FromOle(Lcolor_nai(0))
 		Sifont = New System.Drawing.Font(Aw_font_type, CShort(25 * SIbairitu * zaikei_rate), FontStyle.Bold)
 		SIprint_str = Siname_arr(8)
-		ct_top = PrintB.RightX(e, SIprint_str, Sifont, CSng(Ix_iti + 160) * SIbairitu)
+		ct_top = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, CSng(Ix_iti + 160) * SIbairitu)
 		SIct_top = (Iy_iti + 40 * syosai_tyuuiM) * SIbairitu
 		Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_top, SIct_top)
 
@@ -295,7 +295,7 @@ Partial Friend Class DX_yakutaiF
 			Sifont = New System.Drawing.Font(Aw_font_type, CShort(20 * SIbairitu * zaikei_rate))
 		End If
 		'用法
-		rct_eri = PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((Ix_iti + 10) * SIbairitu), CSng((Iy_iti + 60 * syosai_tyuuiM) * SIbairitu), CSng((Ix_iti + 175) * SIbairitu), 1, 0, 300)
+		rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((Ix_iti + 10) * SIbairitu), CSng((Iy_iti + 60 * syosai_tyuuiM) * SIbairitu), CSng((Ix_iti + 175) * SIbairitu), 1, 0, 300)
 		' If the usage text wrapped below row 78, Iy_iti is moved down by the overflow. All rows
 		' drawn after this shift with it.
 		If rct_eri > (Iy_iti + 78 * syosai_tyuuiM) * SIbairitu Then
@@ -323,7 +323,7 @@ Partial Friend Class DX_yakutaiF
 				SIprint_str = Trim(y_suuT(Iprint_ID).Text) & " " & Trim(y_taniT(Iprint_ID).Text)
 			End If
 		End If
-		ct_top = PrintB.RightX(e, SIprint_str, Sifont, CSng(Ix_iti + 170) * SIbairitu)
+		ct_top = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, CSng(Ix_iti + 170) * SIbairitu)
 		SIct_top = (Iy_iti + 78 * syosai_tyuuiM) * SIbairitu
 		Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_top, SIct_top)
 
@@ -353,10 +353,10 @@ Partial Friend Class DX_yakutaiF
 					If st_Siimage = 0 Then
 						Gr.DrawLine(SIpen, CSng(ct_top * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu), CSng(raku_SItop * SIbairitu))
 						Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
-						Sifont = PrintB.Font_EngJap_Tai(Sifont, -3, Benglish(IpresNo))
+						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -3, Benglish(IpresNo))
 						If line_tai_suu > 3 Then
 							SIprint_str = Siname_arr(10)
-							ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + 0) * SIbairitu), CSng((ct_top + raku_ct(0)) * SIbairitu))
+							ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + 0) * SIbairitu), CSng((ct_top + raku_ct(0)) * SIbairitu))
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 						End If
@@ -379,9 +379,9 @@ Partial Friend Class DX_yakutaiF
 						If IniB.Ball_suu_print = True Then SitajiY2 = SitajiY2 - 15 * SIbairitu
 						Select Case line_tai_suu
 							Case 2, 3
-								ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + 0) * SIbairitu), SitajiY2)
+								ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + 0) * SIbairitu), SitajiY2)
 							Case 4, 5, 6
-								ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(0)) * SIbairitu), SitajiY2)
+								ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(0)) * SIbairitu), SitajiY2)
 						End Select
 						SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
@@ -389,20 +389,20 @@ Partial Friend Class DX_yakutaiF
 						If IniB.Ball_suu_print = True Then
 							Sifont = New System.Drawing.Font(Aw_font_type, 12 * Scom_width * SIbairitu)
 							SIprint_str = Siname_arr(15)
-							ct_left = PrintB.RightX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu))
+							ct_left = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu))
 							SIct_top = (raku_SItop + 2 * Scom_width) * SIbairitu
 							Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
 						End If
 
 						SIprint_str = Siname_arr(16)
-						ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((ct_top + raku_ct(2)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((ct_top + raku_ct(2)) * SIbairitu))
 						' The AsaHiruBanF index 0-4 matches wake to bedtime. A hit gives the
 						' heading bold type on a pale yellow box 13 units wide, the column width;
 						' otherwise a smaller regular font is drawn 0.6 units lower.
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 0) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
-							Sifont = PrintB.Font_EngJap_Tai(New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold), 2, Benglish(IpresNo))
+							Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold), 2, Benglish(IpresNo))
 							Dim brushColor As New SolidBrush(Color.FromArgb(255, 255, 255, 150))
 							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(1) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), CSng(13 * SIbairitu), CSng(7.5 * Scom_width * SIbairitu))
 							brushColor.Dispose()
@@ -410,11 +410,11 @@ Partial Friend Class DX_yakutaiF
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
 							Sifont = New System.Drawing.Font(Aw_font_type, 14 * Scom_width * SIbairitu)
 						End If
-						Sifont = PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
+						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(17)
-						ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(2)) * SIbairitu), CSng((ct_top + raku_ct(3)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(2)) * SIbairitu), CSng((ct_top + raku_ct(3)) * SIbairitu))
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 1) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
@@ -425,11 +425,11 @@ Partial Friend Class DX_yakutaiF
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
 							Sifont = New System.Drawing.Font(Aw_font_type, 14 * Scom_width * SIbairitu)
 						End If
-						Sifont = PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
+						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(18)
-						ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(3)) * SIbairitu), CSng((ct_top + raku_ct(4)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(3)) * SIbairitu), CSng((ct_top + raku_ct(4)) * SIbairitu))
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 2) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
@@ -440,11 +440,11 @@ Partial Friend Class DX_yakutaiF
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
 							Sifont = New System.Drawing.Font(Aw_font_type, 14 * Scom_width * SIbairitu)
 						End If
-						Sifont = PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
+						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(19)
-						ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(4)) * SIbairitu), CSng((ct_top + raku_ct(5)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(4)) * SIbairitu), CSng((ct_top + raku_ct(5)) * SIbairitu))
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 3) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
@@ -455,11 +455,11 @@ Partial Friend Class DX_yakutaiF
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
 							Sifont = New System.Drawing.Font(Aw_font_type, 14 * Scom_width * SIbairitu)
 						End If
-						Sifont = PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
+						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(20)
-						ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(5)) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(5)) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu))
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 4) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
@@ -512,7 +512,7 @@ Partial Friend Class DX_yakutaiF
 								Else
 									Sifont = New System.Drawing.Font(Aw_font_type, CShort(13 * SIbairitu * Scom_width))
 								End If
-								rct_eri = PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((ct_top + 0.6) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + 1.5 + Scom_space * st_Siimage) * SIbairitu), CSng((ct_top + 19.5) * SIbairitu), 0.6, 0, 300)
+								rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((ct_top + 0.6) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + 1.5 + Scom_space * st_Siimage) * SIbairitu), CSng((ct_top + 19.5) * SIbairitu), 0.6, 0, 300)
 							End If
 						End If
 					End If
@@ -567,7 +567,7 @@ Partial Friend Class DX_yakutaiF
 						SIprint_str = SIprint_str & ConvUnitPrintInsu(Mid(InsuDataB.Spres_drug(IpresNo, 2, c), Len(Format(Val(InsuDataB.Spres_drug(IpresNo, 2, c)), "")) + 1))
 						SiCLF = New PrintFontLen(SIprint_str, Aw_font_type, CShort(14 * SIbairitu * Scom_width), (ct_top + raku_ct(1)) * SIbairitu - (ct_top + 100) * SIbairitu)
 						Sifont = SiCLF.ChSiseFont(e)
-						ct_left = PrintB.RightX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu))
 						SIct_top = CSng((raku_SItop + 10.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu)
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 					End If
@@ -785,8 +785,8 @@ Partial Friend Class DX_yakutaiF
 								End If
 								SIfn_color.Color = System.Drawing.Color.FromArgb(255, 100, 0, 0)
 								'日英表示の場合フォントを大きくする
-								Sifont = PrintB.Font_EngJap_Tai(Sifont, -1, Benglish(IpresNo))
-								rct_eri = PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((ct_top + raku_ct(0) + 0.5) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + 7.3 * Scom_width + Scom_space * st_Siimage) * SIbairitu), CSng((ct_top + 179.5) * SIbairitu), -Sifont.Height / mmY / 7, 0, 300)
+								Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -1, Benglish(IpresNo))
+								rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((ct_top + raku_ct(0) + 0.5) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + 7.3 * Scom_width + Scom_space * st_Siimage) * SIbairitu), CSng((ct_top + 179.5) * SIbairitu), -Sifont.Height / mmY / 7, 0, 300)
 							End If
 							' The reader is closed and the command disposed for every row, so the
 							' next row's query starts with no reader left open on dr_npCON.
@@ -814,23 +814,23 @@ Partial Friend Class DX_yakutaiF
 					End If
 
 					SIprint_str = Trim(y_okiT(c).Text)
-					ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((ct_top + raku_ct(2)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((ct_top + raku_ct(2)) * SIbairitu))
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_asaT(c).Text)
-					ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(2)) * SIbairitu), CSng((ct_top + raku_ct(3)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(2)) * SIbairitu), CSng((ct_top + raku_ct(3)) * SIbairitu))
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_hiruT(c).Text)
-					ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(3)) * SIbairitu), CSng((ct_top + raku_ct(4)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(3)) * SIbairitu), CSng((ct_top + raku_ct(4)) * SIbairitu))
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_yuuT(c).Text)
-					ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(4)) * SIbairitu), CSng((ct_top + raku_ct(5)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(4)) * SIbairitu), CSng((ct_top + raku_ct(5)) * SIbairitu))
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_neruT(c).Text)
-					ct_left = PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(5)) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(5)) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu))
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					st_Siimage = CShort(st_Siimage + 1)
@@ -888,7 +888,7 @@ Partial Friend Class DX_yakutaiF
 			SIprint_str = IniB.Simg_blank
 			Sifont = New System.Drawing.Font(Aw_font_type, CShort(18 * SIbairitu * zaikei_rate))
 			SIfn_color.Color = System.Drawing.ColorTranslator.FromOle(Lcolor_nai(5))
-			rct_eri = PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((Ix_iti + 1 * (1 / syosai_tyuuiM)) * SIbairitu), (Iy_iti + 180 + 40 * (1 - zaikei_rate) + 15 * zaikei_rate) * SIbairitu, CSng(Ix_iti + 85) * SIbairitu, CSng(0.8 * SIbairitu), 0, 50 * SIbairitu)
+			rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((Ix_iti + 1 * (1 / syosai_tyuuiM)) * SIbairitu), (Iy_iti + 180 + 40 * (1 - zaikei_rate) + 15 * zaikei_rate) * SIbairitu, CSng(Ix_iti + 85) * SIbairitu, CSng(0.8 * SIbairitu), 0, 50 * SIbairitu)
 		ElseIf Itai_blank = 4 And Igrade = 4 And InsuB.AcquNameInsu(Scust_pres_name(IpresNo)) = kihonT0.Text Then
 			'****20120201 5番目お薬手帳QRコード呼び出し
 			Dim JASHISTCdata As String
@@ -896,7 +896,7 @@ Partial Friend Class DX_yakutaiF
 
 			Dim QR_height As Single
 			' The returned QR height places the caption directly below the code.
-			QR_height = PrintB.QRcood_pri(e, JASHISTCdata, CSng((Ix_iti + 1 * (1 / syosai_tyuuiM)) * SIbairitu), CSng(Iy_iti + 180 + 40 * (1 - zaikei_rate) + 12 * zaikei_rate) * SIbairitu, 1)
+			QR_height = 調剤支援v12.PrintB.QRcood_pri(e, JASHISTCdata, CSng((Ix_iti + 1 * (1 / syosai_tyuuiM)) * SIbairitu), CSng(Iy_iti + 180 + 40 * (1 - zaikei_rate) + 12 * zaikei_rate) * SIbairitu, 1)
 			Sifont = New Font(Spr_font(3), 11 * SIbairitu)
 			SIprint_str = "お薬手帳データ"
 			ct_left = CSng((Ix_iti + 1 * (1 / syosai_tyuuiM)) * SIbairitu) + (1 * SIbairitu)
@@ -919,7 +919,7 @@ Partial Friend Class DX_yakutaiF
 
 		SIfn_color.Color = System.Drawing.ColorTranslator.FromOle(Lcolor_nai(5))
 		Sifont = New System.Drawing.Font(Aw_font_type, CShort(16 * SIbairitu * zaikei_rate))
-		rct_eri = PrintB.PrintTextYmm(e, Siname_arr(22), Sifont, SIfn_color, ct_top * SIbairitu, raku_SItop * SIbairitu, (ct_top + 95) * SIbairitu, 1, 0, 300)
+		rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, Siname_arr(22), Sifont, SIfn_color, ct_top * SIbairitu, raku_SItop * SIbairitu, (ct_top + 95) * SIbairitu, 1, 0, 300)
 		'住所が３行以上あればTELを段落させる
 		If rct_eri > (raku_SItop + 7 * zaikei_rate) * SIbairitu Then
 			raku_SItop = raku_SItop + rct_eri - (raku_SItop + 7 * zaikei_rate) * SIbairitu

@@ -203,7 +203,7 @@ Partial Friend Class DX_yakutaiF
                 Sjisyou = yak_top(1)
                 myFont = New Font(Sfont, CShort(30 * SIbairitu * Sj1), FontStyle.Bold) '太字フラグ
             End If
-            J_x = PrintB.CenterX(e, Sjisyou, myFont, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
+            J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
             J_y = (Iy_iti + 8 * Pitch) * SIbairitu
             .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
             bPen.Width = 2 * SIbairitu
@@ -226,7 +226,7 @@ Partial Friend Class DX_yakutaiF
             sBrush.Color = ColorTranslator.FromOle(Lcolor_nai(0))
             myFont = New Font(Sfont, CShort(25 * SIbairitu * Sj1), FontStyle.Bold) '太字フラグ
             Sjisyou = yak_top(2)
-            J_x = PrintB.RightX(e, Sjisyou, myFont, (Ix_iti + 160) * SIbairitu)
+            J_x = 調剤支援v12.PrintB.RightX(e, Sjisyou, myFont, (Ix_iti + 160) * SIbairitu)
             J_y = (Iy_iti + 40 * Pitch) * SIbairitu
             .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
 
@@ -240,7 +240,7 @@ Partial Friend Class DX_yakutaiF
                 Sjisyou = yak_top(3)
             End If
 
-            yj1 = PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * Pitch) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
+            yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * Pitch) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
             ' If the wrapped dosage ends below the days line, Iy_iti moves down by the overflow so
             ' everything after it follows. Iy_iti is ByVal, so the shift stays inside this call.
             If yj1 > (Iy_iti + 78 * Pitch) * SIbairitu Then Iy_iti = CShort(Iy_iti + yj1 - ((Iy_iti + 78 * Pitch) * SIbairitu)) '20130813
@@ -248,7 +248,7 @@ Partial Friend Class DX_yakutaiF
             sBrush.Color = ColorTranslator.FromOle(Lcolor_nai(2))
             myFont = New Font(Sfont, CShort(30 * SIbairitu * Sj1), FontStyle.Bold) '太字フラグ
             Sjisyou = yak_top(4)
-            J_x = PrintB.RightX(e, Sjisyou, myFont, (Ix_iti + 150) * SIbairitu)
+            J_x = 調剤支援v12.PrintB.RightX(e, Sjisyou, myFont, (Ix_iti + 150) * SIbairitu)
             J_y = (Iy_iti + 78 * Pitch) * SIbairitu
             .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
 
@@ -345,17 +345,17 @@ Partial Friend Class DX_yakutaiF
                             If Rec_return = True Then
                                 myFont = New Font(Sfont, 12 * Sj3 * SIbairitu)
                                 Sjisyou = yak_top(5)
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 0) * SIbairitu, (St_x + 20) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 0) * SIbairitu, (St_x + 20) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                                 myFont = New Font(Sfont, 16 * Sj3 * SIbairitu)
                                 Sjisyou = yak_top(6)
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 20) * SIbairitu, (St_x + 115) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 20) * SIbairitu, (St_x + 115) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             Else
                                 Sjisyou = yak_top(7)
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 0) * SIbairitu, (St_x + 115) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 0) * SIbairitu, (St_x + 115) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             End If
@@ -364,23 +364,23 @@ Partial Friend Class DX_yakutaiF
                             ' ending at 180. A single time uses one column, 115–150.
                             If Isate_MIN = 5 Then
                                 Sjisyou = yak_top(8) '起床
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 128) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 128) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                                 Sjisyou = yak_top(9) '朝
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 128) * SIbairitu, (St_x + 141) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 128) * SIbairitu, (St_x + 141) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                                 Sjisyou = yak_top(10) '昼
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 141) * SIbairitu, (St_x + 154) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 141) * SIbairitu, (St_x + 154) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                                 Sjisyou = yak_top(11) '夕分
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 154) * SIbairitu, (St_x + 167) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 154) * SIbairitu, (St_x + 167) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                                 Sjisyou = yak_top(12) '寝る前
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 167) * SIbairitu, (St_x + 180) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 167) * SIbairitu, (St_x + 180) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
 
@@ -403,7 +403,7 @@ Partial Friend Class DX_yakutaiF
                                         Sjisyou = yak_top(12) '寝る前
                                 End Select
 
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 150) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 150) * SIbairitu)
                                 J_y = (Cur_y + (1.5 * Sj3)) * SIbairitu
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             End If
@@ -438,8 +438,8 @@ Partial Friend Class DX_yakutaiF
                                     myFont = New Font(Sfont, CShort(14 * SIbairitu * Sj3))
                                 End If
 
-                                myFont = PrintB.Font_EngJap_Tai(myFont, -1, Benglish(IpresNo))
-                                yj1 = PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 1.1) * SIbairitu, (Cur_y + (8.5 * Sj3) + 1.5 + (Sj2 * tate)) * SIbairitu, (St_x + 19.5) * SIbairitu, 0.6, 0, 300)
+                                myFont = 調剤支援v12.PrintB.Font_EngJap_Tai(myFont, -1, Benglish(IpresNo))
+                                yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 1.1) * SIbairitu, (Cur_y + (8.5 * Sj3) + 1.5 + (Sj2 * tate)) * SIbairitu, (St_x + 19.5) * SIbairitu, 0.6, 0, 300)
                             End If
 
                             Sjisyou = Trim(y_drugT(j).Text)
@@ -555,11 +555,11 @@ Partial Friend Class DX_yakutaiF
                                         End If
                                     End If
                                     sBrush.Color = Color.FromArgb(255, 100, 0, 0)
-                                    myFont = PrintB.Font_EngJap_Tai(myFont, -1, Benglish(IpresNo))
+                                    myFont = 調剤支援v12.PrintB.Font_EngJap_Tai(myFont, -1, Benglish(IpresNo))
                                     ' Font height divided by J_3 gives millimetres, and a seventh
                                     ' of that, negated, is passed on. Example: a height of 40 with
                                     ' J_3 = 4 passes −1.43.
-                                    yj1 = PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 20.5) * SIbairitu, (Cur_y + (8.5 * Sj3) + (7.3 * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + weltxy) * SIbairitu, -(myFont.Height / J_3 / 7), 0, 300)
+                                    yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 20.5) * SIbairitu, (Cur_y + (8.5 * Sj3) + (7.3 * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + weltxy) * SIbairitu, -(myFont.Height / J_3 / 7), 0, 300)
                                 End If
                             Else
                                 Sjisyou = Trim(y_kikimeT(j).Text)
@@ -581,8 +581,8 @@ Partial Friend Class DX_yakutaiF
 
                             If Len(Sjisyou) > 0 Then
                                 myFont = New Font(Sfont, CShort(10 * SIbairitu * Sj3))
-                                myFont = PrintB.Font_EngJap_Tai(myFont, -1, Benglish(IpresNo))
-                                yj1 = PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 0.7) * SIbairitu, (Cur_y + (9 * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + 19.5) * SIbairitu, 0, 0, 300)
+                                myFont = 調剤支援v12.PrintB.Font_EngJap_Tai(myFont, -1, Benglish(IpresNo))
+                                yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 0.7) * SIbairitu, (Cur_y + (9 * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + 19.5) * SIbairitu, 0, 0, 300)
                             End If
 
                             Sjisyou = Trim(y_drugT(j).Text)
@@ -626,14 +626,14 @@ Partial Friend Class DX_yakutaiF
                             ' as it is.
                             If IsNumeric(Trim(y_okiT(j).Text)) Then
                                 Sjisyou = Trim(y_okiT(j).Text)
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 128) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 128) * SIbairitu)
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             End If
 
 
                             If IsNumeric(Trim(y_asaT(j).Text)) Then
                                 Sjisyou = Trim(y_asaT(j).Text) 'suuryou
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 128) * SIbairitu, (St_x + 141) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 128) * SIbairitu, (St_x + 141) * SIbairitu)
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             End If
 
@@ -641,19 +641,19 @@ Partial Friend Class DX_yakutaiF
                                 Sjisyou = Trim(y_hiruT(j).Text) 'suuryou
 
 
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 141) * SIbairitu, (St_x + 154) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 141) * SIbairitu, (St_x + 154) * SIbairitu)
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             End If
 
                             If IsNumeric(Trim(y_yuuT(j).Text)) Then
                                 Sjisyou = Trim(y_yuuT(j).Text) 'suuryou
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 154) * SIbairitu, (St_x + 167) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 154) * SIbairitu, (St_x + 167) * SIbairitu)
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             End If
 
                             If IsNumeric(Trim(y_neruT(j).Text)) Then
                                 Sjisyou = Trim(y_neruT(j).Text) 'suuryou
-                                J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 167) * SIbairitu, (St_x + 180) * SIbairitu)
+                                J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 167) * SIbairitu, (St_x + 180) * SIbairitu)
                                 .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                             End If
 
@@ -671,7 +671,7 @@ Partial Friend Class DX_yakutaiF
                                     Sjisyou = Trim(y_neruT(j).Text)
                             End Select
 
-                            J_x = PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 150) * SIbairitu)
+                            J_x = 調剤支援v12.PrintB.CenterX(e, Sjisyou, myFont, (St_x + 115) * SIbairitu, (St_x + 150) * SIbairitu)
                             .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
                         End If
 
@@ -719,14 +719,14 @@ Partial Friend Class DX_yakutaiF
                 Sjisyou = Simg_blank
                 myFont = New Font(Sfont, CShort(18 * SIbairitu * Sj1))
                 sBrush.Color = ColorTranslator.FromOle(Lcolor_nai(5))
-                gitaiavi = PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (Ix_iti + 1 * (1 / Pitch)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - Sj1) + 15 * Sj1) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
+                gitaiavi = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (Ix_iti + 1 * (1 / Pitch)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - Sj1) + 15 * Sj1) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
 
             ElseIf Itai_blank = 4 And Igrade = 4 And AcquNameInsu(Scust_pres_name(IpresNo)) = kihonT0.Text Then
                 ' The notebook QR code prints only for grade 4, and only when the prescription's
                 ' name matches the patient name on the form.
                 Dim jahistcText As String = FileOutB.JAHISTC_OUT(yr_hpCON, dr_hpCON, 2, 1)
                 ' The returned value is added to y so the caption sits under the code.
-                Dim qrYoko As Single = PrintB.QRcood_pri(e, jahistcText, (Ix_iti + 1 * (1 / Pitch)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - Sj1) + 12 * Sj1) * SIbairitu, 1)
+                Dim qrYoko As Single = 調剤支援v12.PrintB.QRcood_pri(e, jahistcText, (Ix_iti + 1 * (1 / Pitch)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - Sj1) + 12 * Sj1) * SIbairitu, 1)
                 myFont = New Font(Spr_font(3), 11 * SIbairitu)
                 Sjisyou = "お薬手帳データ"
                 J_x = ((Ix_iti + 1 * (1 / Pitch)) * SIbairitu) + (1 * SIbairitu)
@@ -747,7 +747,7 @@ Partial Friend Class DX_yakutaiF
             Cur_y = Iy_iti + 190 + 40 * (1 - Sj1) + (15 * Sj1)
             sBrush.Color = ColorTranslator.FromOle(Lcolor_nai(5))
             myFont = New Font(Sfont, CShort(16 * SIbairitu * Sj1))
-            yj1 = PrintB.PrintTextYmm(e, yak_top(14), myFont, sBrush, St_x * SIbairitu, Cur_y * SIbairitu, (St_x + 95) * SIbairitu, 1, 0, 300)
+            yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, yak_top(14), myFont, sBrush, St_x * SIbairitu, Cur_y * SIbairitu, (St_x + 95) * SIbairitu, 1, 0, 300)
             ' A wrapped address pushes the telephone, pharmacy name and pharmacist lines down by
             ' the overflow.
             If yj1 > (Cur_y + (7 * Sj1)) * SIbairitu Then Cur_y = Cur_y + yj1 - ((Cur_y + (7 * Sj1)) * SIbairitu)

@@ -137,7 +137,7 @@ Partial Friend Class DX_yakutaiF
                 PFont = New Font(FontN, CShort(30 * SIbairitu * Mm4X), FontStyle.Bold)
             End If
 
-            P_namaeX = PrintB.CenterX(e, Adds, PFont, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
+            P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
             ' P_thight, Mm4X, Maxyokuyou_y and A_width are assigned nowhere else in this method,
             ' so every spacing and font size below depends on the TaiArrange call.
             P_titleY = (Iy_iti + 8 * P_thight) * SIbairitu
@@ -164,7 +164,7 @@ Partial Friend Class DX_yakutaiF
             PFont = New Font(FontN, CShort(25 * SIbairitu * Mm4X), FontStyle.Bold)
             Adds = kihonT0.Text
 
-            P_namaeX = PrintB.RightX(e, Adds, PFont, (Ix_iti + 160) * SIbairitu)
+            P_namaeX = 調剤支援v12.PrintB.RightX(e, Adds, PFont, (Ix_iti + 160) * SIbairitu)
             P_titleY = (Iy_iti + 40 * P_thight) * SIbairitu
 
 
@@ -181,7 +181,7 @@ Partial Friend Class DX_yakutaiF
             PFont = New Font(FontN, CShort(30 * SIbairitu * Mm4X), FontStyle.Bold)
             Adds = Trim(y_youhouT(Iprint_ID).Text)
 
-            P_aidaY = PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * P_thight) * SIbairitu, _
+            P_aidaY = 調剤支援v12.PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * P_thight) * SIbairitu, _
                                    (Ix_iti + 175) * SIbairitu, 1.0, 0, 300)
             ' Usage text that wraps past the 78*P_thight line pushes Iy_iti down by the overflow,
             ' so the count, table and footer all move with it.
@@ -193,7 +193,7 @@ Partial Friend Class DX_yakutaiF
 
                 PFont = New Font(FontN, CShort(30 * SIbairitu * Mm4X), FontStyle.Bold)
                 Adds = Trim(y_suuT(Iprint_ID).Text) & " " & Trim(y_taniT(Iprint_ID).Text)
-                P_namaeX = PrintB.RightX(e, Adds, PFont, (Ix_iti + 180) * SIbairitu)
+                P_namaeX = 調剤支援v12.PrintB.RightX(e, Adds, PFont, (Ix_iti + 180) * SIbairitu)
 
                 ''処方数印字
 
@@ -242,7 +242,7 @@ Partial Friend Class DX_yakutaiF
                             '項目の項目　薬　用法
                             If I_kijyounai > 3 Then
                                 Adds = "写真"
-                                P_namaeX = PrintB.CenterX(e, Adds, PFont, (Sm + 0) * SIbairitu, (Sm + L_teisuuWr(0)) * (SIbairitu))
+                                P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, (Sm + 0) * SIbairitu, (Sm + L_teisuuWr(0)) * (SIbairitu))
                                 P_titleY = (Mokuyou_y + 1.0 * A_width) * SIbairitu
                                 .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
 
@@ -261,9 +261,9 @@ Partial Friend Class DX_yakutaiF
 
                             Select Case I_kijyounai
                                 Case 2, 3
-                                    P_namaeX = PrintB.CenterX(e, Adds, PFont, (Sm + 0) * SIbairitu, (P_drug))
+                                    P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, (Sm + 0) * SIbairitu, (P_drug))
                                 Case 4, 5, 6
-                                    P_namaeX = PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(0)) * SIbairitu, (P_drug))
+                                    P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(0)) * SIbairitu, (P_drug))
                             End Select
 
                             .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
@@ -273,7 +273,7 @@ Partial Friend Class DX_yakutaiF
                             If IniB.Ball_suu_print Then
                                 PFont = New Font(FontN, 12 * A_width * SIbairitu)
                                 Adds = "全数量"
-                                P_namaeX = PrintB.RightX(e, Adds, PFont, P_drug)
+                                P_namaeX = 調剤支援v12.PrintB.RightX(e, Adds, PFont, P_drug)
                                 P_titleY = (Mokuyou_y + 2.0 * A_width) * SIbairitu
                                 .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
                                 PFont = New Font(FontN, 16 * A_width * SIbairitu, FontStyle.Bold)
@@ -284,7 +284,7 @@ Partial Friend Class DX_yakutaiF
 
                                 Adds = "調剤日数"
 
-                                P_namaeX = PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(1)) * (SIbairitu), (Sm + L_teisuuWr(2)) * SIbairitu)
+                                P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(1)) * (SIbairitu), (Sm + L_teisuuWr(2)) * SIbairitu)
                                 P_titleY = (Mokuyou_y + 1.5 * A_width) * SIbairitu
                                 .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
                                 '罫線
@@ -292,7 +292,7 @@ Partial Friend Class DX_yakutaiF
                             End If
                             Adds = Trim(y_youhouT(Iprint_ID).Text)
 
-                            P_namaeX = PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(2)) * (SIbairitu), (Sm + L_teisuuWr(3)) * SIbairitu)
+                            P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(2)) * (SIbairitu), (Sm + L_teisuuWr(3)) * SIbairitu)
                             P_titleY = (Mokuyou_y + 1.5 * A_width) * SIbairitu
                             .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
                             '罫線
@@ -366,7 +366,7 @@ Partial Friend Class DX_yakutaiF
                                     Else
                                         PFont = New Font(FontN, CShort(13 * SIbairitu * A_width))
                                     End If
-                                    P_aidaY = PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Sm + 0.6) * SIbairitu, _
+                                    P_aidaY = 調剤支援v12.PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Sm + 0.6) * SIbairitu, _
                                         (Mokuyou_y + (8.5 * A_width) + 1.5 + Maxyokuyou_y * i) * SIbairitu, (Sm + 19.5) * SIbairitu, 0.6, 0, 300)
                                 End If
 
@@ -417,7 +417,7 @@ Partial Friend Class DX_yakutaiF
                             Adds = Adds & InsuB.ConvUnitPrintInsu(Mid(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, I_drug), Len(Format(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, I_drug)), "")) + 1))
                             R = New PrintFontLen(Adds, FontN, CShort(14 * SIbairitu * A_width), CSng((15 * SIbairitu)))
                             PFont = R.ChSiseFont(e)
-                            P_namaeX = PrintB.RightX(e, Adds, PFont, P_drug)
+                            P_namaeX = 調剤支援v12.PrintB.RightX(e, Adds, PFont, P_drug)
                             P_titleY = (Mokuyou_y + (10.5 * A_width) + Maxyokuyou_y * i) * (SIbairitu)
                             .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
                         End If
@@ -543,7 +543,7 @@ Partial Friend Class DX_yakutaiF
 
                                     Brush.Color = Color.FromArgb(255, 100, 0, 0)
 
-                                    P_aidaY = PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Sm + L_teisuuWr(0) + 0.5) * SIbairitu, _
+                                    P_aidaY = 調剤支援v12.PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Sm + L_teisuuWr(0) + 0.5) * SIbairitu, _
                                                        (Mokuyou_y + (15.5 * A_width) + Maxyokuyou_y * i) * SIbairitu, (Sm + L_teisuuWr(3)) * SIbairitu, 0, 0, 300)
                                 End If
 
@@ -580,12 +580,12 @@ Partial Friend Class DX_yakutaiF
                         ' 150.
                         If IthisPoint = 1 Then
                             Adds = InsuB.AcquTyouzaiSuuInsu(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, I_drug)), 1) & "日分"
-                            P_namaeX = PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(1)) * (SIbairitu), (Sm + L_teisuuWr(2)) * SIbairitu)
+                            P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, (Sm + L_teisuuWr(1)) * (SIbairitu), (Sm + L_teisuuWr(2)) * SIbairitu)
                             .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
                         End If
 
                         Adds = Format(H_asa_hiru, "###,##0.##")
-                        P_namaeX = PrintB.CenterX(e, Adds, PFont, ((Sm + L_teisuuWr(2)) * SIbairitu), ((Sm + L_teisuuWr(3)) * SIbairitu))
+                        P_namaeX = 調剤支援v12.PrintB.CenterX(e, Adds, PFont, ((Sm + L_teisuuWr(2)) * SIbairitu), ((Sm + L_teisuuWr(3)) * SIbairitu))
                         '日数
                         .DrawString(Adds, PFont, Brush, P_namaeX, P_titleY)
                         ' bangou_row keeps the printed row count for the closing frame. With no
@@ -636,7 +636,7 @@ Partial Friend Class DX_yakutaiF
                 PFont = New Font(FontN, CShort(18 * SIbairitu * Mm4X))
                 Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(5)))
 
-                P_aidaY = PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Ix_iti + (1 * (1 / P_thight))) * SIbairitu, _
+                P_aidaY = 調剤支援v12.PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Ix_iti + (1 * (1 / P_thight))) * SIbairitu, _
                                             (Iy_iti + 180 + (40 * (1 - Mm4X)) + (15 * Mm4X)) * SIbairitu, _
                                             (Ix_iti + 85) * SIbairitu, (0.8 * SIbairitu), 0, 50 * SIbairitu)
             ElseIf IniB.Itai_blank = 4 And mainB.Igrade = 4 And InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) = kihonT0.Text Then
@@ -644,7 +644,7 @@ Partial Friend Class DX_yakutaiF
                 ' The QR payload comes from JAHISTC_OUT. This branch also needs grade 4 and a
                 ' prescription name matching kihonT0.
                 Pr_text1 = FileOutB.JAHISTC_OUT(yr_ppCON, dr_ppCON, 2, 1)
-                Dim yy As Single = PrintB.QRcood_pri(e, Pr_text1, CSng((Ix_iti + (1 * (1 / P_thight))) * SIbairitu), _
+                Dim yy As Single = 調剤支援v12.PrintB.QRcood_pri(e, Pr_text1, CSng((Ix_iti + (1 * (1 / P_thight))) * SIbairitu), _
                                            CSng(((Iy_iti + 180) + (40 * (1 - Mm4X)) + (12 * Mm4X)) * SIbairitu), 1.0)
                 PFont = New Font((IniB.Spr_font(3)), 11 * SIbairitu)
                 ' The label sits below the QR code, offset by the value QRcood_pri returns.
@@ -662,7 +662,7 @@ Partial Friend Class DX_yakutaiF
             Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(5)))
 
             PFont = New Font(FontN, CShort(16 * SIbairitu * Mm4X))
-            P_aidaY = PrintB.PrintTextYmm(e, PrivateB7.C_addres, PFont, Brush, (Sm * SIbairitu), Smokuyou_y * SIbairitu, _
+            P_aidaY = 調剤支援v12.PrintB.PrintTextYmm(e, PrivateB7.C_addres, PFont, Brush, (Sm * SIbairitu), Smokuyou_y * SIbairitu, _
                               (Sm + 95) * SIbairitu, 1.0, 0, 300)
 
             ' An address that wraps past 7*Mm4X moves the phone, shop name and position lines down

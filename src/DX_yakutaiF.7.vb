@@ -201,7 +201,7 @@ Partial Friend Class DX_yakutaiF
                 T_naiyou = str_kizamis(1)
                 myFont = New Font(Sfont, CShort(30 * SIbairitu * Fsize2), FontStyle.Bold)
             End If
-            ix_pos = PrintB.CenterX(e, T_naiyou, myFont, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
+            ix_pos = 調剤支援v12.PrintB.CenterX(e, T_naiyou, myFont, (Ix_iti + 20) * SIbairitu, (Ix_iti + 160) * SIbairitu)
             iy_pos = (Iy_iti + (8 * Fsize3)) * SIbairitu
             .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
 
@@ -224,14 +224,14 @@ Partial Friend Class DX_yakutaiF
             myBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_ton(0))
             myFont = New Font(Sfont, CShort(25 * SIbairitu * Fsize2), FontStyle.Bold)
             T_naiyou = str_kizamis(2)
-            ix_pos = PrintB.RightX(e, T_naiyou, myFont, (Ix_iti + 160) * SIbairitu)
+            ix_pos = 調剤支援v12.PrintB.RightX(e, T_naiyou, myFont, (Ix_iti + 160) * SIbairitu)
             iy_pos = (Iy_iti + (40 * Fsize3)) * SIbairitu
             .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
 
             myBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_ton(1))
             myFont = New Font(Sfont, CShort(30 * SIbairitu * Fsize2), FontStyle.Bold)
             T_naiyou = str_kizamis(3)
-            y_ten = PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (Ix_iti + 10) * SIbairitu, (Iy_iti + (60 * Fsize3)) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
+            y_ten = 調剤支援v12.PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (Ix_iti + 10) * SIbairitu, (Iy_iti + (60 * Fsize3)) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
             ' When the usage text wraps below its slot at 78, Iy_iti grows by the overrun so the
             ' quantity and everything after it move down. Iy_iti is ByVal, so the caller's value
             ' is untouched.
@@ -241,7 +241,7 @@ Partial Friend Class DX_yakutaiF
             myBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_ton(2))
             myFont = New Font(Sfont, CShort(30 * SIbairitu * Fsize2), FontStyle.Bold)
             T_naiyou = str_kizamis(4)
-            ix_pos = PrintB.RightX(e, T_naiyou, myFont, (Ix_iti + 170) * SIbairitu)
+            ix_pos = 調剤支援v12.PrintB.RightX(e, T_naiyou, myFont, (Ix_iti + 170) * SIbairitu)
             iy_pos = (Iy_iti + (78 * Fsize3)) * SIbairitu
             .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
 
@@ -269,7 +269,7 @@ Partial Friend Class DX_yakutaiF
                             myFont = New Font(Sfont, (16 * FsizeTai) * SIbairitu, FontStyle.Bold)
                             If Itai_taisyou_suu > 3 Then
                                 T_naiyou = str_kizamis(5)
-                                ix_pos = PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + 0) * SIbairitu, (ix_taisyou + Wlen(0)) * SIbairitu)
+                                ix_pos = 調剤支援v12.PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + 0) * SIbairitu, (ix_taisyou + Wlen(0)) * SIbairitu)
                                 iy_pos = (iy_taisyou + (1 * FsizeTai)) * SIbairitu
                                 .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
                             End If
@@ -287,16 +287,16 @@ Partial Friend Class DX_yakutaiF
                             Select Case Itai_taisyou_suu
                                 Case 2, 3
 
-                                    ix_pos = PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + 0) * SIbairitu, (ix_taisyou + Wlen(1)) * SIbairitu)
+                                    ix_pos = 調剤支援v12.PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + 0) * SIbairitu, (ix_taisyou + Wlen(1)) * SIbairitu)
                                 Case 4, 5, 6
-                                    ix_pos = PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + Wlen(0)) * SIbairitu, (ix_taisyou + Wlen(1)) * SIbairitu)
+                                    ix_pos = 調剤支援v12.PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + Wlen(0)) * SIbairitu, (ix_taisyou + Wlen(1)) * SIbairitu)
                             End Select
                             iy_pos = (iy_taisyou + (1 * FsizeTai)) * SIbairitu
                             .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
                             If IniB.Ball_suu_print Then
                                 myFont = New Font(Sfont, 12 * FsizeTai * SIbairitu)
                                 T_naiyou = str_kizamis(9)
-                                ix_pos = PrintB.RightX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu)
+                                ix_pos = 調剤支援v12.PrintB.RightX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu)
                                 iy_pos = (iy_taisyou + (2 * FsizeTai)) * SIbairitu
                                 .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
                                 ' Restores the bold header font that the smaller Total caption
@@ -304,7 +304,7 @@ Partial Friend Class DX_yakutaiF
                                 myFont = New Font(Sfont, (16 * FsizeTai) * SIbairitu, FontStyle.Bold)
                             End If
                             T_naiyou = str_kizamis(10)
-                            ix_pos = PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu, (ix_taisyou + Wlen(2)) * SIbairitu)
+                            ix_pos = 調剤支援v12.PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu, (ix_taisyou + Wlen(2)) * SIbairitu)
                             iy_pos = (iy_taisyou + (1 * FsizeTai)) * SIbairitu
                             .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
                         End If
@@ -340,7 +340,7 @@ Partial Friend Class DX_yakutaiF
                                     Else
                                         myFont = New Font(Sfont, CShort(13 * SIbairitu * FsizeTai))
                                     End If
-                                    y_ten = PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (ix_taisyou + 0.6) * SIbairitu, (iy_taisyou + (8.5 * FsizeTai) + 1.5 + (Itai_takasa * Ietu)) * SIbairitu, (ix_taisyou + 19.5) * SIbairitu, 0.6, 0, 300)
+                                    y_ten = 調剤支援v12.PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (ix_taisyou + 0.6) * SIbairitu, (iy_taisyou + (8.5 * FsizeTai) + 1.5 + (Itai_takasa * Ietu)) * SIbairitu, (ix_taisyou + 19.5) * SIbairitu, 0.6, 0, 300)
                                 End If
                             End If
                         End If
@@ -395,7 +395,7 @@ Partial Friend Class DX_yakutaiF
                             T_naiyou = T_naiyou & InsuB.ConvUnitPrintInsu(Mid(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, Ido), Len(Format(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, Ido)), "")) + 1))
                             PFL = New PrintFontLen(T_naiyou, Sfont, CShort(14 * SIbairitu * FsizeTai), (ix_taisyou + Wlen(1)) * SIbairitu - ((ix_taisyou + 100) * SIbairitu))
                             myFont = PFL.ChSiseFont(e)
-                            ix_pos = PrintB.RightX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu)
+                            ix_pos = 調剤支援v12.PrintB.RightX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu)
                             iy_pos = (iy_taisyou + (10.5 * FsizeTai) + (Itai_takasa * Ietu)) * SIbairitu
                             .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
                         End If
@@ -500,8 +500,8 @@ Partial Friend Class DX_yakutaiF
                                         End If
                                     End If
                                     myBrush.Color = Color.FromArgb(255, 100, 0, 100)
-                                    myFont = PrintB.Font_EngJap_Tai(myFont, -1, InsuDataB.Benglish(InsuDataB.IpresNo))
-                                    y_ten = PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (ix_taisyou + Wlen(0) + 0.5) * SIbairitu, (iy_taisyou + (15.5 * FsizeTai) + (Itai_takasa * Ietu)) * SIbairitu, (ix_taisyou + Wlen(1)) * SIbairitu, 0, 0, 300)
+                                    myFont = 調剤支援v12.PrintB.Font_EngJap_Tai(myFont, -1, InsuDataB.Benglish(InsuDataB.IpresNo))
+                                    y_ten = 調剤支援v12.PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (ix_taisyou + Wlen(0) + 0.5) * SIbairitu, (iy_taisyou + (15.5 * FsizeTai) + (Itai_takasa * Ietu)) * SIbairitu, (ix_taisyou + Wlen(1)) * SIbairitu, 0, 0, 300)
 
                                 End If
                                 If Not dr.IsClosed Then dr.Close()
@@ -519,7 +519,7 @@ Partial Friend Class DX_yakutaiF
                         Else
                             iy_pos = (iy_taisyou + (9.5 * FsizeTai) + (Itai_takasa * Ietu)) * SIbairitu
                         End If
-                        ix_pos = PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu, (ix_taisyou + Wlen(2)) * SIbairitu)
+                        ix_pos = 調剤支援v12.PrintB.CenterX(e, T_naiyou, myFont, (ix_taisyou + Wlen(1)) * SIbairitu, (ix_taisyou + Wlen(2)) * SIbairitu)
                         .DrawString(T_naiyou, myFont, myBrush, ix_pos, iy_pos)
                         ' One past the last printed row; the closing border is drawn there.
                         ii = Ietu + 1
@@ -548,12 +548,12 @@ Partial Friend Class DX_yakutaiF
                 T_naiyou = IniB.Simg_blank
                 myFont = New Font(Sfont, CShort(18 * SIbairitu * Fsize2))
                 myBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(5))
-                y_taisyou = PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (Ix_iti + (1 * (1 / Fsize3))) * SIbairitu, (Iy_iti + 180 + (40 * (1 - Fsize2)) + (15 * Fsize2)) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
+                y_taisyou = 調剤支援v12.PrintB.PrintTextYmm(e, T_naiyou, myFont, myBrush, (Ix_iti + (1 * (1 / Fsize3))) * SIbairitu, (Iy_iti + 180 + (40 * (1 - Fsize2)) + (15 * Fsize2)) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
             ElseIf IniB.Itai_blank = 4 And mainB.Igrade = 4 And InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) = kihonT0.Text Then
 
                 Dim QRdata As String = FileOutB.JAHISTC_OUT(yr_tpCON, dr_tpCON, 2, 1)
                 ' The returned height places the caption directly under the code.
-                Dim tate_mood As Single = PrintB.QRcood_pri(e, QRdata, (Ix_iti + (1 * (1 / Fsize3))) * SIbairitu, (Iy_iti + 180 + (40 * (1 - Fsize2)) + (12 * Fsize2)) * SIbairitu, 1)
+                Dim tate_mood As Single = 調剤支援v12.PrintB.QRcood_pri(e, QRdata, (Ix_iti + (1 * (1 / Fsize3))) * SIbairitu, (Iy_iti + 180 + (40 * (1 - Fsize2)) + (12 * Fsize2)) * SIbairitu, 1)
                 myFont = New Font(IniB.Spr_font(3), 11 * SIbairitu)
                 T_naiyou = "お薬手帳データ"
                 ix_pos = ((Ix_iti + (1 * (1 / Fsize3))) * SIbairitu) + (1 * SIbairitu)
@@ -572,7 +572,7 @@ Partial Friend Class DX_yakutaiF
             iy_taisyou = Iy_iti + 190 + (40 * (1 - Fsize2)) + (15 * Fsize2)
             myBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_ton(5))
             myFont = New Font(Sfont, CShort(Fsize2 * 16 * SIbairitu))
-            y_ten = PrintB.PrintTextYmm(e, str_kizamis(12), myFont, myBrush, (ix_taisyou) * SIbairitu, (iy_taisyou) * SIbairitu, (ix_taisyou + 95) * SIbairitu, 1, 0, 300)
+            y_ten = 調剤支援v12.PrintB.PrintTextYmm(e, str_kizamis(12), myFont, myBrush, (ix_taisyou) * SIbairitu, (iy_taisyou) * SIbairitu, (ix_taisyou + 95) * SIbairitu, 1, 0, 300)
             ' Same shift for a wrapped address: telephone, pharmacy name and pharmacist move down
             ' by the overrun.
             If y_ten > ((iy_taisyou + (7 * Fsize2)) * SIbairitu) Then

@@ -120,7 +120,7 @@ Partial Public Class Drug_DataF
                         If IniB.Bmirror = True Then
                             If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                                 DBMirror_CON02 = New OleDbConnection
-                                DBMirror_CON02.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "DB_PASSWORD")
+                                DBMirror_CON02.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                                 DBMirror_CON02.Open()
                                 Call DrUpdateOk(DBMirror_CON02)
                                 If DBMirror_CON02 Is Nothing = False Then DBMirror_CON02.Close()
@@ -157,7 +157,7 @@ Partial Public Class Drug_DataF
                         If IniB.Bmirror = True Then
                             If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                                 DBMirror_CON03 = New OleDbConnection
-                                DBMirror_CON03.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "DB_PASSWORD")
+                                DBMirror_CON03.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                                 DBMirror_CON03.Open()
                                 Call DrAddOk(DBMirror_CON03)
                                 If DBMirror_CON03 Is Nothing = False Then DBMirror_CON03.Close()
@@ -181,7 +181,7 @@ Partial Public Class Drug_DataF
                         If IniB.Bmirror = True Then
                             If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                                 DBMirror_CON04 = New OleDbConnection
-                                DBMirror_CON04.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "DB_PASSWORD")
+                                DBMirror_CON04.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                                 DBMirror_CON04.Open()
                                 Call DrDeleteOk(DBMirror_CON04)
                                 If DBMirror_CON04 Is Nothing = False Then DBMirror_CON04.Close()
@@ -224,7 +224,7 @@ Partial Public Class Drug_DataF
                         If IniB.Bmirror = True Then
                             If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                                 DBMirror_CON05 = New OleDbConnection
-                                DBMirror_CON05.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "DB_PASSWORD")
+                                DBMirror_CON05.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                                 DBMirror_CON05.Open()
                                 Call GeUpdateOk(DBMirror_CON05)
                                 If DBMirror_CON05 Is Nothing = False Then DBMirror_CON05.Close()
@@ -256,7 +256,7 @@ Partial Public Class Drug_DataF
                         If IniB.Bmirror = True Then
                             If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                                 DBMirror_CON = New OleDbConnection
-                                DBMirror_CON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "DB_PASSWORD")
+                                DBMirror_CON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                                 DBMirror_CON.Open()
                                 Call GeAddOk(DBMirror_CON)
                                 If DBMirror_CON Is Nothing = False Then DBMirror_CON.Close()
@@ -280,7 +280,7 @@ Partial Public Class Drug_DataF
                         If IniB.Bmirror = True Then
                             If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                                 DBMirror_CON = New OleDbConnection
-                                DBMirror_CON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "DB_PASSWORD")
+                                DBMirror_CON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                                 DBMirror_CON.Open()
                                 Call GeDeleteOk(DBMirror_CON)
                                 If DBMirror_CON Is Nothing = False Then DBMirror_CON.Close()

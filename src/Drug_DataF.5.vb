@@ -325,7 +325,7 @@ Partial Public Class Drug_DataF
                 'ミラーデータベース更新の場合
                 If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                     Dim dr_Dr As New OleDb.OleDbConnection
-                    dr_Dr.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<db-password>")
+                    dr_Dr.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                     dr_Dr.Open()
                     Dim st_Dr As New OleDb.OleDbConnection
                     ' Blist False keeps the displayed list tied to the main database. The result
@@ -479,7 +479,7 @@ Exit_Renamed:
                 'ミラーデータベース更新の場合
                 If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") = True Then
                     Dim dr_Dr As New OleDb.OleDbConnection
-                    dr_Dr.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<db-password>")
+                    dr_Dr.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                     dr_Dr.Open()
                     Dim st_Dr As New OleDb.OleDbConnection
                     KouDelOk(dr_Dr, st_Dr, False)

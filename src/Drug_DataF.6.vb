@@ -35,7 +35,7 @@ Partial Public Class Drug_DataF
                     If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") Then
                         Dim drMICON As New OleDb.OleDbConnection
                         ' OleDBコネクションの設定
-                        drMICON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<mirror-db-password>")
+                        drMICON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                         drMICON.Open()
                         Dim stockmirrorcon As New OleDb.OleDbConnection
                         If KouUpdateOk(drMICON, stockmirrorcon, False) = False Then
@@ -211,7 +211,7 @@ Partial Public Class Drug_DataF
                 If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") Then
                     Dim drugmirrorcon As New OleDb.OleDbConnection
                     ' OleDBコネクションの設定
-                    drugmirrorcon.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<mirror-db-password>")
+                    drugmirrorcon.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                     drugmirrorcon.Open()
                     If RegiGeneAddOk(drugmirrorcon) = False Then
                     End If
@@ -261,7 +261,7 @@ Partial Public Class Drug_DataF
                 If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "drugDB12.mdb") Then
                     Dim drugmirrorcon As New OleDb.OleDbConnection
                     ' OleDBコネクションの設定
-                    drugmirrorcon.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<mirror-db-password>")
+                    drugmirrorcon.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
                     drugmirrorcon.Open()
                     If RegiGeneDelOk(drugmirrorcon) = False Then
                     End If

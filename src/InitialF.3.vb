@@ -438,7 +438,7 @@ ERR_:
     ''' return.
     ''' </summary>
     Private Shared Function CheckFor45DotVersion( _
-                releaseKey As [Integer]) As [String]
+                releaseKey As Integer) As String
         If releaseKey >= 393295 Then
             Return "4.6 or later"
         End If

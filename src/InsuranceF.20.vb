@@ -40,26 +40,26 @@ Partial Friend Class InsuranceF
 					kingaku(4) = kingaku(4) + ReseP(4) * Val(ReseB.SCZ(5, Len2))
 					
 					If (Ir_hoken(0) <> 2) And (Ir_hoken(1) > 1) And (IrCo_hoken(1) > 1) Then
-						If InsuB.BoolFutanInsu(Left(ReseB.SCZ(7, Len2), 1), 0, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
+						If InsuB.BoolFutanInsu(Strings.Left(ReseB.SCZ(7, Len2), 1), 0, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
 							kingaku(0) = kingaku(0) + Val(ReseB.SCZ(8, Len2))
 						End If
 					Else
 						kingaku(0) = kingaku(0) + Val(ReseB.SCZ(8, Len2))
 					End If
 					
-					If InsuB.BoolFutanInsu(Left(ReseB.SCZ(7, Len2), 1), 1, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
+					If InsuB.BoolFutanInsu(Strings.Left(ReseB.SCZ(7, Len2), 1), 1, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
 						kingaku(1) = kingaku(1) + Val(ReseB.SCZ(8, Len2))
 					End If
 					
-					If InsuB.BoolFutanInsu(Left(ReseB.SCZ(7, Len2), 1), 2, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
+					If InsuB.BoolFutanInsu(Strings.Left(ReseB.SCZ(7, Len2), 1), 2, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
 						kingaku(2) = kingaku(2) + Val(ReseB.SCZ(8, Len2))
 					End If
 					
-					If InsuB.BoolFutanInsu(Left(ReseB.SCZ(7, Len2), 1), 3, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
+					If InsuB.BoolFutanInsu(Strings.Left(ReseB.SCZ(7, Len2), 1), 3, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
 						kingaku(3) = kingaku(3) + Val(ReseB.SCZ(8, Len2))
 					End If
 					
-					If InsuB.BoolFutanInsu(Left(ReseB.SCZ(7, Len2), 1), 4, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
+					If InsuB.BoolFutanInsu(Strings.Left(ReseB.SCZ(7, Len2), 1), 4, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then
 						kingaku(4) = kingaku(4) + Val(ReseB.SCZ(8, Len2))
 					End If
 					

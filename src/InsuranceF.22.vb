@@ -154,10 +154,10 @@ ErrorHandler:
         '仮に、レーザープリンタ指定
         Cursor.Current = Cursors.WaitCursor
         If mainB.Igrade > 1 Then
-            PrintB.SetPrinterPrint(IniB.Spr_nameM)
+            調剤支援v12.PrintB.SetPrinterPrint(IniB.Spr_nameM)
         End If
         If mainB.Igrade = 4 Then
-            PrintB.SetPaperSourcePrint(0)
+            調剤支援v12.PrintB.SetPaperSourcePrint(0)
         End If
 
         ' Nothing prints unless Istate_i is 3 or B_all_print is set.

@@ -305,7 +305,7 @@ Partial Friend Class InsuranceF
             ElseIf ReseB.Bcu_kouhi(1) = False And ReseB.Bcu_kouhi(2) = True Then
                 Iheiyou = 2
             ElseIf ReseB.Bcu_kouhi(1) = True And ReseB.Bcu_kouhi(2) = True Then
-                If Len(DBin_outB.SinsuS_no) = 8 And Left(DBin_outB.SinsuS_no, 2) = "12" Then
+                If Len(DBin_outB.SinsuS_no) = 8 And Strings.Left(DBin_outB.SinsuS_no, 2) = "12" Then
                     Iheiyou = 3
                 Else
                     Iheiyou = 4

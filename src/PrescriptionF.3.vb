@@ -171,7 +171,7 @@ Partial Public Class PrescriptionF
                             If Len(DBin_outB.SinsuS_no) < 1 Then
                                 ret = DBin_outB.UpdateCustInOut(yr_csCON, DBin_outB.ScustS_tel, DBin_outB.ScustS_name, _
                                                 DBin_outB.ScustS_furigana, DBin_outB.ScustS_disti, DBin_outB.ScustS_birth, _
-                                                Left(Trim(custKindCO.Text), 1), Format(Val(custKubunT.Text) - 1, ""), DBin_outB.ScustS_address, _
+                                                Strings.Left(Trim(custKindCO.Text), 1), Format(Val(custKubunT.Text) - 1, ""), DBin_outB.ScustS_address, _
                                                 DBin_outB.ScustS_allergy, DBin_outB.ScustS_dr_allergy, DBin_outB.ScustS_heiyou, _
                                                 DBin_outB.ScustS_otc_heiyou, DBin_outB.ScustS_fukusayou, DBin_outB.ScustS_taisitu, _
                                                 DBin_outB.ScustS_comment, DBin_outB.ScustS_yakkyoku, DBin_outB.ScustS_kakari_ya, _
@@ -206,7 +206,7 @@ Partial Public Class PrescriptionF
                 ' the patient up by that same full text.
                 ret = DBin_outB.AddCustInOut(yr_csCON, Sqr_tel, Trim(custNameCO.Text), Trim(custFuriT.Text), Trim(custDistiT.Text), _
                                                 Format(DateValue(custBirthT.Text), "yyyy/MM/dd"), _
-                                                Left(Trim(custKindCO.Text), 1), Format(Val(custKubunT.Text) - 1, ""), Sqr_address, _
+                                                Strings.Left(Trim(custKindCO.Text), 1), Format(Val(custKubunT.Text) - 1, ""), Sqr_address, _
                                                 "", "", "", "", _
                                                 "", "", "", _
                                                 "", "", "0000000000", "2000000000", "", Trim(insuNoT.Text), _
@@ -232,7 +232,7 @@ Partial Public Class PrescriptionF
                         '新しく患者を追加
                         ret = DBin_outB.AddCustInOut(mirror_CON, Sqr_tel, Trim(custNameCO.Text), Trim(custFuriT.Text), Trim(custDistiT.Text), _
                                                         Format(DateValue(custBirthT.Text), "yyyy/MM/dd"), _
-                                                        Left(Trim(custKindCO.Text), 1), Format(Val(custKubunT.Text) - 1, ""), Sqr_address, _
+                                                        Strings.Left(Trim(custKindCO.Text), 1), Format(Val(custKubunT.Text) - 1, ""), Sqr_address, _
                                                         "", "", "", "", _
                                                         "", "", "", _
                                                         "", "", "0000000000", "2000000000", "", Trim(insuNoT.Text), _

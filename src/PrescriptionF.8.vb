@@ -308,7 +308,7 @@ ErrorHandler:
                     yr_cpmyBCON1.ConnectionString = ReadConnectDbMain(IniB.Smirror_folder & "Prepare12.mdb", "") '各データベースコネクション取得
                     yr_cpmyBCON1.Open()
                     yr_cpmyBCON2 = New OleDbConnection
-                    yr_cpmyBCON2.ConnectionString = ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "<drug-db-password>")  '薬品データベースコネクション取得
+                    yr_cpmyBCON2.ConnectionString = ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)  '薬品データベースコネクション取得
                     yr_cpmyBCON2.Open()
                     If CustSyori(yr_cpmyBCON1, yr_cpmyBCON2) = False Then
                         Exit Sub
@@ -536,7 +536,7 @@ ErrorHandler:
     Private Sub insuNoT_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles insuNoT.Enter
         ' For a four-character entry starting with "39", the caret goes after the prefilled digits
         ' with nothing selected, so typing appends instead of replacing.
-        If Len(insuNoT.Text) = 4 And Left(insuNoT.Text, 2) = "39" Then '後期高齢者の場合市町村（上4桁）は入力不要で自動
+        If Len(insuNoT.Text) = 4 And Strings.Left(insuNoT.Text, 2) = "39" Then '後期高齢者の場合市町村（上4桁）は入力不要で自動
             insuNoT.SelectionStart = 4
             insuNoT.SelectionLength = 0
         Else
@@ -563,7 +563,7 @@ ErrorHandler:
             custFtanT.Text = AcquSyubetuFutanInsu(insuNoT.Text, custKindCO.Text, custBirthT.Text, Format(Now(), "yyyy/MM/dd")) 'レセプト種別と負担率計算
             ' Only an eight-character number starting with "39" skips the symbol box; Tab always
             ' goes to the symbol box.
-            If Len(insuNoT.Text) = 8 And Left(insuNoT.Text, 2) = "39" Then '後期高齢者の場合
+            If Len(insuNoT.Text) = 8 And Strings.Left(insuNoT.Text, 2) = "39" Then '後期高齢者の場合
                 insuBangouT.Focus() '被保険者番号入力エレメントへ
             Else
                 insuKigouT.Focus() '記号入力エレメントへ

@@ -146,7 +146,7 @@ Partial Class PrescriptionF
                     Tcon.Open()
 
                     Dim Dcon As New OleDb.OleDbConnection
-                    Dcon.ConnectionString = ReadConnectDbMain(Smirror_folder & "drugDB12.mdb", "YOUR_DB_PASSWORD")
+                    Dcon.ConnectionString = ReadConnectDbMain(Smirror_folder & "drugDB12.mdb", C_drug_pass)
                     Dcon.Open()
 
                     If CustSyori(Tcon, Dcon) = False Then

@@ -468,7 +468,7 @@ ErrEND:
         Dim FormY As Single
         '------------------------------------------------------------------------
         Dim PrintFontLen As New PrintFontLen
-        Call PrintB.FontYomi(SIbairitu)
+        Call 調剤支援v12.PrintB.FontYomi(SIbairitu)
         '------------------------------------------------------------------------
         Dim X_po As Single
         Dim Y_Po As Single
@@ -502,7 +502,7 @@ ErrEND:
             fontq = New Font("ＭＳ Ｐゴシック", CInt(11 * SIbairitu), FontStyle.Bold)
             '--------------------------------------------------------------------
             Strings = Me.commentT.Text
-            X_po = PrintB.CenterX(e, Strings, fontq, SItopX * SIbairitu, SIendX * SIbairitu)
+            X_po = 調剤支援v12.PrintB.CenterX(e, Strings, fontq, SItopX * SIbairitu, SIendX * SIbairitu)
             Y_Po = CInt(FormY * SIbairitu)
             .DrawString(Strings, fontq, KoteiB, X_po, Y_Po)
             '------------------------------------------------------------------------
@@ -514,14 +514,14 @@ ErrEND:
         If Me.Idata_kind(0) > 40 Then
             ' This call passes ObjG.RowCount - 1 as the last row and False as the final flag. The
             ' last branch passes ObjG.RowCount and True, so the two calls are not interchangeable.
-            If PrintB.PrintDataGridViewSetHirei(e, ObjG, Irow_count, Ipage_count, Irow_No, DOcolSum, 0.1, 10 * SIbairitu, SItopX * SIbairitu, (SItopY + 15) * SIbairitu, SIendX * SIbairitu, SIendY * SIbairitu, 0, 0, ObjG.ColumnCount - 1, ObjG.RowCount - 1, 0.5 * SIbairitu, 2, 2, True, "", True, False, False) Then
+            If 調剤支援v12.PrintB.PrintDataGridViewSetHirei(e, ObjG, Irow_count, Ipage_count, Irow_No, DOcolSum, 0.1, 10 * SIbairitu, SItopX * SIbairitu, (SItopY + 15) * SIbairitu, SIendX * SIbairitu, SIendY * SIbairitu, 0, 0, ObjG.ColumnCount - 1, ObjG.RowCount - 1, 0.5 * SIbairitu, 2, 2, True, "", True, False, False) Then
             End If
         ElseIf Me.Idata_kind(0) > 10 And Me.Idata_kind(0) < 20 Then
             ' This call passes ObjG.ColumnCount and ObjG.RowCount as they are. The other two calls
             ' pass ColumnCount - 1 as the last column.
-            Rkei = PrintB.PrintDataGridViewSetHireiXY(e, ObjG, Irow_count, Icol_count, Irow_No, Icol_No, Ipage_count, 50, 11, 2, 2, 0.1, 10 * SIbairitu, SItopX * SIbairitu, (SItopY + 15) * SIbairitu, SIendX * SIbairitu, SIendY * SIbairitu, 0, 0, ObjG.ColumnCount, ObjG.RowCount, 0.5 * SIbairitu, 2, 2, True)
+            Rkei = 調剤支援v12.PrintB.PrintDataGridViewSetHireiXY(e, ObjG, Irow_count, Icol_count, Irow_No, Icol_No, Ipage_count, 50, 11, 2, 2, 0.1, 10 * SIbairitu, SItopX * SIbairitu, (SItopY + 15) * SIbairitu, SIendX * SIbairitu, SIendY * SIbairitu, 0, 0, ObjG.ColumnCount, ObjG.RowCount, 0.5 * SIbairitu, 2, 2, True)
         Else
-            PrintB.PrintDataGridViewSetHirei(e, ObjG, Irow_count, Ipage_count, Irow_No, DOcolSum, 0.1, 10 * SIbairitu, SItopX * SIbairitu, (SItopY + 15) * SIbairitu, SIendX * SIbairitu, SIendY * SIbairitu, 0, 0, ObjG.ColumnCount - 1, ObjG.RowCount, 0.5 * SIbairitu, 2, 2, True, "", True, False, True)
+            調剤支援v12.PrintB.PrintDataGridViewSetHirei(e, ObjG, Irow_count, Ipage_count, Irow_No, DOcolSum, 0.1, 10 * SIbairitu, SItopX * SIbairitu, (SItopY + 15) * SIbairitu, SIendX * SIbairitu, SIendY * SIbairitu, 0, 0, ObjG.ColumnCount - 1, ObjG.RowCount, 0.5 * SIbairitu, 2, 2, True, "", True, False, True)
         End If
     End Sub
 #Region " ScopeSQL 患者にスコープする "

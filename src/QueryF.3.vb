@@ -521,7 +521,7 @@ Partial Public Class QueryF
             If mainB.Igrade > 1 Then
 
                 ' プリンタを選択
-                PrintB.SetPrinterPrint(IniB.Spr_nameM)
+                調剤支援v12.PrintB.SetPrinterPrint(IniB.Spr_nameM)
 
             End If
 
@@ -530,11 +530,11 @@ Partial Public Class QueryF
             If mainB.Igrade = 4 Then
 
                 '本所
-                PrintB.SetPaperSourcePrint(0)
+                調剤支援v12.PrintB.SetPaperSourcePrint(0)
 
             End If
 
-            PrintB.PapersSizePrint(1, False)
+            調剤支援v12.PrintB.PapersSizePrint(1, False)
 
             '行番号リセット
             Irow_count = 0

@@ -478,6 +478,126 @@ Partial Module Usefle
     End Function
 
     '=========================================================================================
+    '   関数名      : RightStr
+    '   機能        : 指定された文字の右を返す
+    '   返り値      : 指定右の文字列
+    '=========================================================================================
+    Public Function RightStr(ByVal Sdata As String, ByVal Sinstr As String) As String
+
+        If InStr(Sdata, Sinstr) > 0 Then
+            ' Text after the first Sinstr; "" when it is absent.
+            RightStr = Mid(Sdata, InStr(Sdata, Sinstr) + Len(Sinstr))
+        Else
+            RightStr = ""
+        End If
+
+    End Function
+
+    '=========================================================================================
+    '   関数名      : RightStrS
+    '   機能        : 指定された文字の右を返す
+    '   返り値      : 指定右の文字列
+    '=========================================================================================
+    Public Function RightStrS(ByVal Sdata As String, ByVal Sinstr As String) As String
+
+        If InStr(Sdata, Sinstr) > 0 Then
+            ' As RightStr, but Sdata unchanged when Sinstr is absent.
+            RightStrS = Mid(Sdata, InStr(Sdata, Sinstr) + Len(Sinstr))
+        Else
+            RightStrS = Sdata
+        End If
+
+    End Function
+
+    '=========================================================================================
+    '   関数名      : LeftRight / RightRight
+    '   機能        : 最後の指定文字の左 / 右を返す
+    '=========================================================================================
+    Public Function LeftRight(ByVal Sdata As String, ByVal Sinstr As String) As String
+
+        If InStrRev(Sdata, Sinstr) > 0 Then
+            LeftRight = Left(Sdata, InStrRev(Sdata, Sinstr) - 1)
+        Else
+            LeftRight = ""
+        End If
+
+    End Function
+
+    Public Function RightRight(ByVal Sdata As String, ByVal Sinstr As String) As String
+
+        If InStrRev(Sdata, Sinstr) > 0 Then
+            RightRight = Mid(Sdata, InStrRev(Sdata, Sinstr) + Len(Sinstr))
+        Else
+            RightRight = Sdata
+        End If
+
+    End Function
+
+    '=========================================================================================
+    '   関数名      : SeekStrRight
+    '   機能        : n個目の区切り文字の右の項目を返す（次の区切り文字または末尾まで）
+    '   返り値      : 項目、区切り文字がn個ないときは""
+    '=========================================================================================
+    Public Function SeekStrRight(ByVal Sdata As String, ByVal Sinstr As String, ByVal n As Integer) As String
+        Dim Iiti As Integer
+
+        Iiti = 1 - Len(Sinstr)
+        For i As Integer = 1 To n
+            Iiti = InStr(Iiti + Len(Sinstr), Sdata, Sinstr)
+            If Iiti = 0 Then Return ""
+        Next
+        Sdata = Mid(Sdata, Iiti + Len(Sinstr))
+        Return LeftStrS(Sdata, Sinstr)
+
+    End Function
+
+    '=========================================================================================
+    '   関数名      : SeekStrLeft
+    '   機能        : n個目の区切り文字の左の項目を返す
+    '   返り値      : 項目、区切り文字がn個ないときは""
+    '=========================================================================================
+    Public Function SeekStrLeft(ByVal Sdata As String, ByVal Sinstr As String, ByVal n As Integer) As String
+        Dim Istart, Iiti As Integer
+
+        Iiti = 1 - Len(Sinstr)
+        For i As Integer = 1 To n
+            Istart = Iiti + Len(Sinstr)
+            Iiti = InStr(Istart, Sdata, Sinstr)
+            If Iiti = 0 Then Return ""
+        Next
+        Return Mid(Sdata, Istart, Iiti - Istart)
+
+    End Function
+
+    '=========================================================================================
+    '   関数名      : NumStrChangeL
+    '   機能        : Ibasyo文字目からIketa文字をSnewに置き換えて返す
+    '   返り値      : 変換後の文字列、足りないときはそのまま
+    '=========================================================================================
+    Public Function NumStrChangeL(ByVal Sdata As String, ByVal Snew As String, ByVal Iketa As Integer, ByVal Ibasyo As Integer) As String
+
+        If Len(Sdata) < Ibasyo + Iketa - 1 Then Return Sdata
+        Return Left(Sdata, Ibasyo - 1) & Snew & Mid(Sdata, Ibasyo + Iketa)
+
+    End Function
+
+    '=========================================================================================
+    '   関数名      : CheckData
+    '   機能        : ファイルが存在し読み込めるかを調べる
+    '=========================================================================================
+    Public Function CheckData(ByVal Spath As String) As Boolean
+
+        Try
+            System.IO.File.OpenRead(Spath).Close()
+            CheckData = True
+        Catch ex As Exception
+            MsgBox("ファイルが読み込めません。" & vbCrLf & Spath, MsgBoxStyle.Exclamation)
+            CheckData = False
+        End Try
+
+    End Function
+
+    '=========================================================================================
     '   関数名      : BoxID
     '   機能        : コンボボックスのサーチ
     '=========================================================================================

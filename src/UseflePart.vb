@@ -13,6 +13,10 @@ Partial Module Usefle
 		Public Const CHK_NUM As Integer = 2
 		Public Const CHK_DATE As Integer = 3
 		Public Const MSG_ERR000 As String = "例外エラーが発生しました。"
+		Public Const HWND_TOPMOST As Integer = -1
+		Private aj, am, an As Integer
+		Private ao, ap As String
+		Public Enb(), Enb1() As Boolean
 
 		Public Declare Function GetVersion Lib "Kernel" () As Integer
 		Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA"  (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer

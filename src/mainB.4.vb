@@ -10,11 +10,6 @@ Imports ADOX
 
 Partial Module mainB
 
-	''' <summary>
-	''' Password used only by OpenNewDrugCON. The drug database is the only one opened with this
-	''' fixed password; the history database takes its password from IniB.Sreki_db_p.
-	''' </summary>
-	Public Const C_drug_pass As String = "DRUG_DB_PASSWORD"
 
 
 

@@ -196,7 +196,7 @@ Partial Friend Class mainF
                 Skubun_mozi = "薬学管理料の負担区分選択"
                 ' For public-subsidy numbers starting "10", some category codes map to another
                 ' dialog variant, e.g. "2" and "3" both use "_1".
-                If Left(Spub1_pres_No(IpresNo), 2) = "10" Then
+                If Strings.Left(Spub1_pres_No(IpresNo), 2) = "10" Then
                     If Skubun_DX(IpresNo) = "2" Then
                         Skubun_mozi = Skubun_mozi & "_1"             'もう一処方箋区分がない。
                     ElseIf Skubun_DX(IpresNo) = "3" Then

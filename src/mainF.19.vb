@@ -545,7 +545,7 @@ ERR:
                     TyouzaimiCON.Open()
 
                     Dim DrugmiCON As New OleDb.OleDbConnection
-                    DrugmiCON.ConnectionString = ReadConnectDbMain(Smirror_folder & "drugDB12.mdb", "DRUG_DB_PASSWORD")
+                    DrugmiCON.ConnectionString = ReadConnectDbMain(Smirror_folder & "drugDB12.mdb", C_drug_pass)
                     DrugmiCON.Open()
 
                     Dim StockmiCON As OleDb.OleDbConnection = New OleDb.OleDbConnection

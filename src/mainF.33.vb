@@ -41,7 +41,7 @@ Partial Friend Class mainF
                     Dim dr_jsCON2 As OleDbConnection
                     dr_jsCON2 = New OleDbConnection
 
-                    dr_jsCON2.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", "")
+                    dr_jsCON2.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)
 
                     dr_jsCON2.Open()
                     J_Data_Update(dr_jsCON2)

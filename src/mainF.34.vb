@@ -89,7 +89,7 @@ Partial Class mainF
                                     If My.Computer.FileSystem.FileExists(Smirror_folder & "drugDB12.mdb") Then
                                         Dim cmir_DB As New OleDb.OleDbConnection
 
-                                        cmir_DB.ConnectionString = ReadConnectDbMain(Smirror_folder & "drugDB12.mdb", "DB_PASSWORD_PLACEHOLDER")
+                                        cmir_DB.ConnectionString = ReadConnectDbMain(Smirror_folder & "drugDB12.mdb", C_drug_pass)
                                         cmir_DB.Open()
                                         SynchroDrugDataInOut(cmir_DB, Sdrug_pres_Data(IpresNo, 0, i), Sdrug_pres_Data(IpresNo, 1, i), Sdrug_pres_Data(IpresNo, 2, i), Sdrug_pres_Data(IpresNo, 4, i))
 

@@ -206,11 +206,11 @@ Partial Friend Class mainF
                             ' starts. The page-count text follows the name, and the date follows
                             ' the page count. The page-count text gets the width from the end of
                             ' the name to 106.
-                            f_name_len = PrintB.PrintEndX(e, f_name, Sfont, brush1, Sx * SIbairitu, (SSy + 2) * SIbairitu)
+                            f_name_len = 調剤支援v12.PrintB.PrintEndX(e, f_name, Sfont, brush1, Sx * SIbairitu, (SSy + 2) * SIbairitu)
 
                             f_name = SrankingName(1)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(14.0! * SIbairitu), ((Sx + 106) * SIbairitu - f_name_len))
-                            f_name_len = PrintB.PrintEndX(e, f_name, f_len.ChSiseFont(e), brush1, f_name_len, (SSy + 3) * SIbairitu)
+                            f_name_len = 調剤支援v12.PrintB.PrintEndX(e, f_name, f_len.ChSiseFont(e), brush1, f_name_len, (SSy + 3) * SIbairitu)
 
                             f_name = SrankingName(2)
                             e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType(f_name_len + (7 * SIbairitu), Single), CType((SSy + 0) * SIbairitu, Single))
@@ -232,7 +232,7 @@ Partial Friend Class mainF
                                 Sfont = New Font(IniB.Spr_font(0), 9.0! * SIbairitu, FontStyle.Bold)
                             End If
                             brush1.Color() = SGcolor(6)
-                            f_name_len = PrintB.PrintTextYmm(e, f_name, Sfont, brush1, (Sx + 1) * SIbairitu, (SSy + 9) * SIbairitu, (Sx + 145) * SIbairitu, (0.8 * SIbairitu), 0, 300 * SIbairitu)
+                            f_name_len = 調剤支援v12.PrintB.PrintTextYmm(e, f_name, Sfont, brush1, (Sx + 1) * SIbairitu, (SSy + 9) * SIbairitu, (Sx + 145) * SIbairitu, (0.8 * SIbairitu), 0, 300 * SIbairitu)
 
                             f_name = SrankingName(5)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), ((Sx + 235) * SIbairitu - (Sx + 160) * SIbairitu))
@@ -277,17 +277,17 @@ Partial Friend Class mainF
                             Next Sk
 
                             brush1.Color() = SGcolor(0)
-                            e.Graphics.DrawString(SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType(Sx * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType(Sx * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
 
-                            e.Graphics.DrawString(SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
 
-                            e.Graphics.DrawString(SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 110) * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 110) * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
 
-                            e.Graphics.DrawString(SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 170) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 170) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
 
                             Sfont = New Font(IniB.Spr_font(0), 11.0! * SIbairitu)
                             f_name = "No"
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(PrintB.CenterX(e, f_name, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
 
                             ' The photo-column heading must follow the same condition as the band
                             ' layout drawn for each row.
@@ -306,7 +306,7 @@ Partial Friend Class mainF
                             Else
                                 Sfont = New Font(IniB.Spr_font(0), 10.0! * SIbairitu)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(PrintB.CenterX(e, f_name, Sfont, CType((Sx + 8) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 8) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
 
                             f_name = SrankingName(15)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
@@ -315,7 +315,7 @@ Partial Friend Class mainF
                             Else
                                 Sfont = New Font(IniB.Spr_font(0), 11.0! * SIbairitu)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(PrintB.CenterX(e, f_name, Sfont, CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
 
                             ' In Japanese, this and the remaining timing labels reuse the 11-point
                             ' font set for the first one.
@@ -324,31 +324,31 @@ Partial Friend Class mainF
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(PrintB.CenterX(e, f_name, Sfont, CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
 
                             f_name = SrankingName(17)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(PrintB.CenterX(e, f_name, Sfont, CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
 
                             f_name = SrankingName(18)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(PrintB.CenterX(e, f_name, Sfont, CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
 
                             f_name = SrankingName(19)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(PrintB.CenterX(e, f_name, Sfont, CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
 
                             f_name = ""
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), brush1, CType(PrintB.CenterX(e, f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), CType((Sx + 20.0!) * SIbairitu, Single), CType((Sx + 160.0!) * SIbairitu, Single)), Single), CType((SSy + 10.0!) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), CType((Sx + 20.0!) * SIbairitu, Single), CType((Sx + 160.0!) * SIbairitu, Single)), Single), CType((SSy + 10.0!) * SIbairitu, Single))
 
                             Sx = SIx
                             SSy = SSy + 15
@@ -434,7 +434,7 @@ Partial Friend Class mainF
                         '通常フォント
                         Sfont = New Font(IniB.Spr_font(0), 10.0! * SIbairitu)
                         Swf = Trim(j_noL(i).Text)
-                        e.Graphics.DrawString(Swf, Sfont, brush1, CType(PrintB.CenterX(e, Swf, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 8 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawString(Swf, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, Swf, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 8 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
 
                         'Hマーク
                         If InsuB.BoolHiRiskDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, i)) And Igrade > 3 Then
@@ -468,9 +468,9 @@ Partial Friend Class mainF
                                 ' Imprint codes over 15 characters drop from 10 to 8 point and
                                 ' wrap between 9 and 29.
                                 If Len(Swf) > 15 Then
-                                    SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 8 * SIbairitu, FontStyle.Bold), brush1, (Sx + 9) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 29) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
+                                    SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 8 * SIbairitu, FontStyle.Bold), brush1, (Sx + 9) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 29) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
                                 Else
-                                    SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 10 * SIbairitu, FontStyle.Bold), brush1, (Sx + 9) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 29) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
+                                    SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 10 * SIbairitu, FontStyle.Bold), brush1, (Sx + 9) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 29) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
                                 End If
                             End If
                         End If
@@ -535,17 +535,17 @@ Partial Friend Class mainF
                             Swf = Trim(j_seibunT(i).Text)
                             If Len(Swf) > 0 Then
                                 If Len(Swf) > 15 Then
-                                    SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 8 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
+                                    SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 8 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
                                 Else
-                                    SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 10 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
+                                    SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 10 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 7 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6 * SIbairitu, 0, 300 * SIbairitu)
                                 End If
                             End If
                             Swf = Trim(j_kikimeT(i).Text)
                             If Len(Swf) > 0 Then
                                 If Len(Swf) > 15 Then
-                                    SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 8 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 17 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6, 0, 300)
+                                    SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 8 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 17 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6, 0, 300)
                                 Else
-                                    SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 10 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 17 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6, 0, 300)
+                                    SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), 10 * SIbairitu), brush1, (Sx + 29) * SIbairitu, (SSy + 17 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 64) * SIbairitu, 0.6, 0, 300)
                                 End If
                             End If
 
@@ -558,11 +558,11 @@ Partial Friend Class mainF
                         ' slot, each centred in its 9-unit cell between 65 and 110. Anything else
                         ' gets one string centred across the whole usage column.
                         If AcquZaikeiRese(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 5, i), "") = "内用薬" And PPzai_name <> "屯服" Then
-                            e.Graphics.DrawString(Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(PrintB.CenterX(e, Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
                         Else
                             '頓服表示
                             If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, CType(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), Integer)) = "屯服" Then
@@ -574,7 +574,7 @@ Partial Friend Class mainF
                             Else
                                 Swf = Trim(j_okiT(i).Text)
                             End If
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), brush1, CType(PrintB.CenterX(e, Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.CenterX(e, Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
                         End If
 
                         '従来は薬の作用が色変化あり⇒なしへ
@@ -593,7 +593,7 @@ Partial Friend Class mainF
                             Yy = 12.0!
                         End If
 
-                        SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), Yy * SIbairitu, FontStyle.Bold), brush1, (Sx + 66) * SIbairitu, (SSy + 11 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 109) * SIbairitu, 0.2 * SIbairitu, 0, 300 * SIbairitu)
+                        SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), Yy * SIbairitu, FontStyle.Bold), brush1, (Sx + 66) * SIbairitu, (SSy + 11 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 109) * SIbairitu, 0.2 * SIbairitu, 0, 300 * SIbairitu)
 
                         If AcquZaikeiRese(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 5, i), "") = "内用薬" Then
 
@@ -625,7 +625,7 @@ Partial Friend Class mainF
                                 brush1.Color() = SGcolor(6)
                             End If
 
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType(PrintB.RightX(e, Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), CType((Sx + 109) * SIbairitu, Single)), Single), CType((SSy + 21 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.RightX(e, Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), CType((Sx + 109) * SIbairitu, Single)), Single), CType((SSy + 21 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
 
                         End If
 
@@ -657,7 +657,7 @@ Partial Friend Class mainF
                             End If
 
                         End If
-                        SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), Yy * SIbairitu), brush1, (Sx + 111) * SIbairitu, (SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 169) * SIbairitu, 0.5, 0, 300)
+                        SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), Yy * SIbairitu), brush1, (Sx + 111) * SIbairitu, (SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 169) * SIbairitu, 0.5, 0, 300)
 
                         Swf = Trim(j_tyuuiT(i).Text)
                         '20130405変更
@@ -682,7 +682,7 @@ Partial Friend Class mainF
                             End If
 
                         End If
-                        SStx1 = PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), Yy * SIbairitu), brush1, (Sx + 171) * SIbairitu, (SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 229) * SIbairitu, 0.5, 0, 300)
+                        SStx1 = 調剤支援v12.PrintB.PrintTextYmm(e, Swf, New Font(IniB.Spr_font(0), Yy * SIbairitu), brush1, (Sx + 171) * SIbairitu, (SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 229) * SIbairitu, 0.5, 0, 300)
 
                         ' WW_cnt is incremented first, so the closing line lands on the top edge
                         ' of the next row's slot. SIy_end reports that y.

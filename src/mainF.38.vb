@@ -279,12 +279,12 @@ Partial Friend Class mainF
 
                             ' PrintEndX returns where the patient name ended. The page label
                             ' starts there, with the width left up to FJx + 106.
-                            sflen = PrintB.PrintEndX(e, sendmes, FONT, BRSH_Red, FJx * SIbairitu, (FlenB + 2) * SIbairitu)
+                            sflen = 調剤支援v12.PrintB.PrintEndX(e, sendmes, FONT, BRSH_Red, FJx * SIbairitu, (FlenB + 2) * SIbairitu)
 
                             sendmes = Comment_Teikei(1)
                             PFlen2 = New PrintFontLen(sendmes, IniB.Spr_font(0), (14 * SIbairitu), ((FJx + 106) * SIbairitu) - sflen)
                             FONT = PFlen2.ChSiseFont(e)
-                            sflen = PrintB.PrintEndX(e, sendmes, FONT, BRSH_Red, sflen, (FlenB + 3) * SIbairitu)
+                            sflen = 調剤支援v12.PrintB.PrintEndX(e, sendmes, FONT, BRSH_Red, sflen, (FlenB + 3) * SIbairitu)
 
                             sendmes = Comment_Teikei(2)
 
@@ -328,7 +328,7 @@ Partial Friend Class mainF
                                 FONT = New System.Drawing.Font(IniB.Spr_font(0), (9 * SIbairitu), System.Drawing.FontStyle.Bold)
                             End If
                             BRSH_Red.Color = ZI_bu_cs(6)
-                            sflen = PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, ((FJx + 1) * SIbairitu), (FlenB + 9) * SIbairitu, sflen + (7 * SIbairitu), (0.8 * SIbairitu), 0, 300 * SIbairitu)
+                            sflen = 調剤支援v12.PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, ((FJx + 1) * SIbairitu), (FlenB + 9) * SIbairitu, sflen + (7 * SIbairitu), (0.8 * SIbairitu), 0, 300 * SIbairitu)
 
                             '機関
                             sendmes = Comment_Teikei(5)
@@ -392,29 +392,29 @@ Partial Friend Class mainF
                             BRSH_Red.Color = ZI_bu_cs(0)
 
                             sendmes = Comment_Teikei(9)
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx) * SIbairitu), ((FJx + 65) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx) * SIbairitu), ((FJx + 65) * SIbairitu))
                             sydeb = ((FlenB + 2) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             sendmes = Comment_Teikei(10)
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 110) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 110) * SIbairitu))
                             sydeb = ((FlenB + 2) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             sendmes = Comment_Teikei(11)
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 110) * SIbairitu), ((FJx + 170) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 110) * SIbairitu), ((FJx + 170) * SIbairitu))
                             sydeb = ((FlenB + 6) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             sendmes = Comment_Teikei(12)
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 170) * SIbairitu), ((FJx + 230) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 170) * SIbairitu), ((FJx + 230) * SIbairitu))
                             sydeb = ((FlenB + 6) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (11 * SIbairitu))
 
                             sendmes = "No"
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx) * SIbairitu), ((FJx + 8) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx) * SIbairitu), ((FJx + 8) * SIbairitu))
                             sydeb = ((FlenB + 9) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -433,7 +433,7 @@ Partial Friend Class mainF
                             Else
                                 FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu))
                             End If
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 8) * SIbairitu), ((FJx + 65) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 8) * SIbairitu), ((FJx + 65) * SIbairitu))
                             sydeb = ((FlenB + 9) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -449,7 +449,7 @@ Partial Friend Class mainF
                                 FONT = New System.Drawing.Font(IniB.Spr_font(0), (11 * SIbairitu))
                             End If
 
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 74) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 74) * SIbairitu))
                             sydeb = ((FlenB + 9) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -459,7 +459,7 @@ Partial Friend Class mainF
                                 PFlen2 = New PrintFontLen(sendmes, IniB.Spr_font(0), (11 * SIbairitu), 9 * SIbairitu)
                                 FONT = PFlen2.ChSiseFont(e)
                             End If
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 74) * SIbairitu), ((FJx + 83) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 74) * SIbairitu), ((FJx + 83) * SIbairitu))
                             sydeb = ((FlenB + 9) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -469,7 +469,7 @@ Partial Friend Class mainF
                                 PFlen2 = New PrintFontLen(sendmes, IniB.Spr_font(0), (11 * SIbairitu), 9 * SIbairitu)
                                 FONT = PFlen2.ChSiseFont(e)
                             End If
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 83) * SIbairitu), ((FJx + 92) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 83) * SIbairitu), ((FJx + 92) * SIbairitu))
                             sydeb = ((FlenB + 9) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -479,7 +479,7 @@ Partial Friend Class mainF
                                 PFlen2 = New PrintFontLen(sendmes, IniB.Spr_font(0), (11 * SIbairitu), 9 * SIbairitu)
                                 FONT = PFlen2.ChSiseFont(e)
                             End If
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 92) * SIbairitu), ((FJx + 101) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 92) * SIbairitu), ((FJx + 101) * SIbairitu))
                             sydeb = ((FlenB + 9) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -489,14 +489,14 @@ Partial Friend Class mainF
                                 PFlen2 = New PrintFontLen(sendmes, IniB.Spr_font(0), (11 * SIbairitu), 9 * SIbairitu)
                                 FONT = PFlen2.ChSiseFont(e)
                             End If
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 101) * SIbairitu), ((FJx + 110) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 101) * SIbairitu), ((FJx + 110) * SIbairitu))
                             sydeb = ((FlenB + 9) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             '用法用量　訂正用　記号
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu))
                             sendmes = ""
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 20) * SIbairitu), ((FJx + 160) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 20) * SIbairitu), ((FJx + 160) * SIbairitu))
                             sydeb = ((FlenB + 10) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -587,7 +587,7 @@ Partial Friend Class mainF
                         BRSH_Red.Color = ZI_bu_cs(0)
                         FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu))
                         sendmes = Trim(Me.j_noL(Idrug_i).Text)
-                        sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx) * SIbairitu), ((FJx + 8) * SIbairitu))
+                        sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx) * SIbairitu), ((FJx + 8) * SIbairitu))
                         sydeb = ((FlenB + 8 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu)
                         e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -624,7 +624,7 @@ Partial Friend Class mainF
                                 Else
                                     FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu), System.Drawing.FontStyle.Bold)
                                 End If
-                                sflen = PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 9) * SIbairitu, (FlenB + 7 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, (((FJx + 29) * SIbairitu)), (0.6 * SIbairitu), 0, 300 * SIbairitu)
+                                sflen = 調剤支援v12.PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 9) * SIbairitu, (FlenB + 7 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, (((FJx + 29) * SIbairitu)), (0.6 * SIbairitu), 0, 300 * SIbairitu)
                             End If
                         End If
 
@@ -699,7 +699,7 @@ Partial Friend Class mainF
                                 Else
                                     FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu))
                                 End If
-                                sflen = PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 29) * SIbairitu, (FlenB + 7 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, (((FJx + 64) * SIbairitu)), (0.6 * SIbairitu), 0, 300 * SIbairitu)
+                                sflen = 調剤支援v12.PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 29) * SIbairitu, (FlenB + 7 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, (((FJx + 64) * SIbairitu)), (0.6 * SIbairitu), 0, 300 * SIbairitu)
                             End If
 
                             sendmes = Trim(Me.j_kikimeT(Idrug_i).Text)
@@ -711,7 +711,7 @@ Partial Friend Class mainF
                                     FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu))
                                 End If
 
-                                sflen = PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 29) * SIbairitu, (FlenB + 17 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, (((FJx + 64) * SIbairitu)), 0.6, 0, 300)
+                                sflen = 調剤支援v12.PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 29) * SIbairitu, (FlenB + 17 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, (((FJx + 64) * SIbairitu)), 0.6, 0, 300)
 
                             End If
                         End If
@@ -723,31 +723,31 @@ Partial Friend Class mainF
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (12 * SIbairitu), System.Drawing.FontStyle.Bold)
 
                             sendmes = Trim(Me.j_okiT(Idrug_i).Text)
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 74) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 74) * SIbairitu))
                             sydeb = ((FlenB + 2 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             sendmes = Trim(Me.j_asaT(Idrug_i).Text)
 
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 74) * SIbairitu), ((FJx + 83) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 74) * SIbairitu), ((FJx + 83) * SIbairitu))
                             sydeb = ((FlenB + 2 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             sendmes = Trim(Me.j_hiruT(Idrug_i).Text)
 
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 83) * SIbairitu), ((FJx + 92) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 83) * SIbairitu), ((FJx + 92) * SIbairitu))
                             sydeb = ((FlenB + 2 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             sendmes = Trim(Me.j_yuuT(Idrug_i).Text)
 
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 92) * SIbairitu), ((FJx + 101) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 92) * SIbairitu), ((FJx + 101) * SIbairitu))
                             sydeb = ((FlenB + 2 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
                             sendmes = Trim(Me.j_neruT(Idrug_i).Text)
 
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 101) * SIbairitu), ((FJx + 110) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 101) * SIbairitu), ((FJx + 110) * SIbairitu))
                             sydeb = ((FlenB + 2 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -765,7 +765,7 @@ Partial Friend Class mainF
                             End If
 
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (12 * SIbairitu))
-                            sxdeb = PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 110) * SIbairitu))
+                            sxdeb = 調剤支援v12.PrintB.CenterX(e, sendmes, FONT, ((FJx + 65) * SIbairitu), ((FJx + 110) * SIbairitu))
                             sydeb = ((FlenB + 2 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu)
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
 
@@ -782,7 +782,7 @@ Partial Friend Class mainF
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (12 * SIbairitu), System.Drawing.FontStyle.Bold)
                         End If
 
-                        sflen = PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 66) * SIbairitu, (FlenB + 11 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, ((FJx + 109) * SIbairitu), (0.8 * SIbairitu), 0, 300 * SIbairitu)
+                        sflen = 調剤支援v12.PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 66) * SIbairitu, (FlenB + 11 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, ((FJx + 109) * SIbairitu), (0.8 * SIbairitu), 0, 300 * SIbairitu)
 
 
                         ' The total is shown for every 内用薬, including 屯服 lines, which use the
@@ -819,7 +819,7 @@ Partial Friend Class mainF
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (11 * SIbairitu))
                             ' Right-aligned to FJx + 109, one unit inside the usage column's right
                             ' edge.
-                            sxdeb = PrintB.RightX(e, sendmes, FONT, (FJx + 109) * SIbairitu)
+                            sxdeb = 調剤支援v12.PrintB.RightX(e, sendmes, FONT, (FJx + 109) * SIbairitu)
                             sydeb = (FlenB + 21 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu
                             e.Graphics.DrawString(sendmes, FONT, BRSH_Red, sxdeb, sydeb)
                         End If
@@ -843,8 +843,8 @@ Partial Friend Class mainF
                         Else
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu))
                         End If
-                        FONT = PrintB.Font_EngJap_Tai(FONT, 2, InsuDataB.Benglish(InsuDataB.IpresNo))
-                        sflen = PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 111) * SIbairitu, (FlenB + 1 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, ((FJx + 169) * SIbairitu), 0.5, 0, 300)
+                        FONT = 調剤支援v12.PrintB.Font_EngJap_Tai(FONT, 2, InsuDataB.Benglish(InsuDataB.IpresNo))
+                        sflen = 調剤支援v12.PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, (FJx + 111) * SIbairitu, (FlenB + 1 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, ((FJx + 169) * SIbairitu), 0.5, 0, 300)
 
                         sendmes = Trim(Me.j_tyuuiT(Idrug_i).Text)
                         If Microsoft.VisualBasic.Len(sendmes) > 300 Then
@@ -860,9 +860,9 @@ Partial Friend Class mainF
                         Else
                             FONT = New System.Drawing.Font(IniB.Spr_font(0), (10 * SIbairitu))
                         End If
-                        FONT = PrintB.Font_EngJap_Tai(FONT, 2, InsuDataB.Benglish(InsuDataB.IpresNo))
+                        FONT = 調剤支援v12.PrintB.Font_EngJap_Tai(FONT, 2, InsuDataB.Benglish(InsuDataB.IpresNo))
 
-                        sflen = PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, ((FJx + 171) * SIbairitu), (FlenB + 1 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, ((FJx + 229) * SIbairitu), 0.5, 0, 300)
+                        sflen = 調剤支援v12.PrintB.PrintTextYmm(e, sendmes, FONT, BRSH_Red, ((FJx + 171) * SIbairitu), (FlenB + 1 + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, ((FJx + 229) * SIbairitu), 0.5, 0, 300)
 
                         PEN.Width = 0.5!
                         ' The bottom rule sits where the next row's top rule starts.

@@ -45,18 +45,18 @@ Partial Friend Class mainF
         g.DrawString(sprn, prfont, collc, SIfontx * SIbairitu, SIfonty * SIbairitu)
         prfont = New Font(IniB.Spr_font(0), 10 * SIbairitu)
         sprn = "(減少する支払額は、数10円程度の誤差が生じる場合があります。)"
-        SIp1 = PrintB.PrintTextYmm(e, sprn, prfont, collc, (SItenx + 0) * SIbairitu, (SItieny + 10) * SIbairitu, (SItenx + 60) * SIbairitu, 0.5, 0, 300)
+        SIp1 = 調剤支援v12.PrintB.PrintTextYmm(e, sprn, prfont, collc, (SItenx + 0) * SIbairitu, (SItieny + 10) * SIbairitu, (SItenx + 60) * SIbairitu, 0.5, 0, 300)
         prfont = New Font(IniB.Spr_font(0), 12 * SIbairitu)
         sprn = "処方された医薬品"
-        SIfontx = PrintB.CenterX(e, sprn, prfont, (SItenx + 60) * SIbairitu, (SItenx + 130) * SIbairitu)
+        SIfontx = 調剤支援v12.PrintB.CenterX(e, sprn, prfont, (SItenx + 60) * SIbairitu, (SItenx + 130) * SIbairitu)
         SIfonty = (1.2 + SItieny) * SIbairitu
         g.DrawString(sprn, prfont, collc, SIfontx, SIfonty)
         sprn = "ジェネリック医薬品"
-        SIfontx = PrintB.CenterX(e, sprn, prfont, (SItenx + 130) * SIbairitu, (SItenx + 200) * SIbairitu)
+        SIfontx = 調剤支援v12.PrintB.CenterX(e, sprn, prfont, (SItenx + 130) * SIbairitu, (SItenx + 200) * SIbairitu)
         SIfonty = (1.2 + SItieny) * SIbairitu
         g.DrawString(sprn, prfont, collc, SIfontx, SIfonty)
         sprn = "金額差"
-        SIfontx = PrintB.CenterX(e, sprn, prfont, (SItenx + 200) * SIbairitu, (SItenx + 230) * SIbairitu)
+        SIfontx = 調剤支援v12.PrintB.CenterX(e, sprn, prfont, (SItenx + 200) * SIbairitu, (SItenx + 230) * SIbairitu)
         SIfonty = (1.2 + SItieny) * SIbairitu
         g.DrawString(sprn, prfont, collc, SIfontx, SIfonty)
         pen1.Width = 0.3
@@ -113,7 +113,7 @@ Partial Friend Class mainF
                     SIwork = (SIjyouhouhirou * SIwork_suu) - (SIwork_yakka * SIwork_suu)
                     SIjyouhou_gokei += SIwork
                     sprn = Format(SIwork, "#######.0")
-                    SIfontx = PrintB.RightX(e, sprn, prfont, (230 + SItenx) * SIbairitu)
+                    SIfontx = 調剤支援v12.PrintB.RightX(e, sprn, prfont, (230 + SItenx) * SIbairitu)
                     SIfonty = (SItieny + 0.8) * SIbairitu
                     g.DrawString(sprn, prfont, collc, SIfontx, SIfonty)
                     SItieny = Sgyou + SItieny ' 改行
@@ -200,7 +200,7 @@ ErrSection:
         SItieny = (SIy)
         prfont = New Font(IniB.Spr_font(0), 12 * SIbairitu)
         sprn = IniB.Sj_info
-        SIp1 = PrintB.PrintTextYmm(e, sprn, prfont, collc, (SItenx + 0) * SIbairitu, (SItieny + 1) * SIbairitu, (SItenx + 180) * SIbairitu, 0.5, 0, 300)
+        SIp1 = 調剤支援v12.PrintB.PrintTextYmm(e, sprn, prfont, collc, (SItenx + 0) * SIbairitu, (SItieny + 1) * SIbairitu, (SItenx + 180) * SIbairitu, 0.5, 0, 300)
 
         '----------------
         g = Nothing
@@ -466,10 +466,10 @@ ErrSection:
         ' Grades above 1 send to the second configured printer, and grade 4 also sets its paper
         ' source.
         If mainB.Igrade > 1 Then
-            PrintB.SetPrinterPrint(IniB.Spr_name(1))
+            調剤支援v12.PrintB.SetPrinterPrint(IniB.Spr_name(1))
         End If
         If mainB.Igrade = 4 Then
-            PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(1))
+            調剤支援v12.PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(1))
         End If
         If Bflug = True Then
             Dim bumn As Integer
@@ -512,7 +512,7 @@ ErrSection:
         End If
         Try
             If TypeOf Pri_obj Is System.Drawing.Printing.PrintDocument And Pic_obj Is Nothing Then
-                PrintB.PapersSizePrint(1, False)
+                調剤支援v12.PrintB.PapersSizePrint(1, False)
                 If Bpreview = True Then
                     Dim ppdg As New System.Windows.Forms.PrintPreviewDialog
                     ' The handler is attached only for this preview or print and removed

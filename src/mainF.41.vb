@@ -85,7 +85,7 @@ Partial Friend Class mainF
             SPblue_br.Color = Sbrush(6)
             Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size)         'Item Printing 2005.09.20
             StateSGra = Usefle.DateJapan(CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)), 1) & "　　" & InsuB.SharpRemoveInsu(cons_hospT0.Text)
-            BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 5 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+            BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 5 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
         End If
 
         '医薬品名印刷
@@ -111,7 +111,7 @@ Partial Friend Class mainF
                 StateSGra = Q_kigou & "　　" & Q_contents & " 医師"
                 ' DocYw keeps the header bottom for the vertical lines drawn at the next doctor
                 ' and at the end.
-                DocYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+                DocYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
 
                 Spen1.Width = 0.1
                 gra.DrawLine(Spen1, (SIw * 1 * SIbairitu) + SIx, DocYw, (SIw * Gyou_spaces(0) * SIbairitu) + SIx, DocYw)  'docter start down line
@@ -177,17 +177,17 @@ Partial Friend Class mainF
                     ' adds the 見本です mark below.
                     If mainB.NoPrivate = False Then
                         StateSGra = Trim(j_drugT(Qk).Text)
-                        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * 80 * SIbairitu + SIx, 0.1, 0, 300)
+                        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * 80 * SIbairitu + SIx, 0.1, 0, 300)
                     Else
                         StateSGra = Microsoft.VisualBasic.Left(Trim(j_drugT(Qk).Text), 5)
-                        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * 80 * SIbairitu + SIx, 0.1, 0, 300)
+                        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * 80 * SIbairitu + SIx, 0.1, 0, 300)
                     End If
 
                     SPblue_br.Color = Sbrush(5)     'Item Gray_flame Printing2015/04
                     ' Val followed by Format drops trailing zeros. For example "2.0" with unit
                     ' "mg" prints as "2mg", since only the first two unit characters are kept.
                     StateSGra = Format(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, Qk)), "") & Microsoft.VisualBasic.Left(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 3, Qk), 2)
-                    BaseYw2 = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 80 * SIbairitu + SIx, BaseYw2 + 0.6 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
+                    BaseYw2 = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 80 * SIbairitu + SIx, BaseYw2 + 0.6 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
 
                     ' The ZZZ test runs first, so a nine-character code ending in ZZZ goes through
                     ' the general-name lookup. Other nine-character codes get the 【処】 prefix.
@@ -195,17 +195,17 @@ Partial Friend Class mainF
                         'general medicine
                         SPblue_br.Color = Sbrush(8)
                         StateSGra = InsuB.ConvGeneralInsu(MKYC, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk), 2, False)
-                        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
+                        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
                     ElseIf no_stGeneCH.Checked = True AndAlso Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk)) = 9 Then
                         'general medicine
                         SPblue_br.Color = Sbrush(8)
                         StateSGra = "【処】" & InsuB.ConvDrugInsu(MKYC, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk), 1, False)
-                        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
+                        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
                     End If
                     If IniB.Btack_kounou = True And no_stEffectCH.Checked = True Then
                         SPblue_br.Color = Sbrush(4)     'Item Kikime Yellow Printing
                         StateSGra = j_kikimeT(Qk).Text
-                        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
+                        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
                     End If
 
                     ' Take the lower of the two columns so the next item never overlaps either.
@@ -222,7 +222,7 @@ Partial Friend Class mainF
             SPblue_br.Color = Sbrush(6)     'Item Ca day Blue Printing
             ' Q_by_ku is the kind of the last drug that changed the header.
             StateSGra = Q_by_ku & "　" & Trim(j_youhouT(Mi).Text)
-            BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 30 * SIbairitu + SIx, BaseYw, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+            BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 30 * SIbairitu + SIx, BaseYw, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
             'next line
             If Qii < InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) Then
                 gra.DrawLine(Spen1, (SIw * 20 * SIbairitu) + SIx, BaseYw, SIw * Gyou_spaces(0) * SIbairitu + SIx, BaseYw)
@@ -236,18 +236,18 @@ Partial Friend Class mainF
         If DX_BasB.Bsougo_nasi = True And no_stInterCH.Checked = True Then
             SPblue_br.Color = Sbrush(1)     'Item Final Red
             StateSGra = "[ 相互作用確認済み ]"
-            BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 2 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+            BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 2 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
         End If
 
         SPblue_br.Color = Sbrush(6)
         StateSGra = no_commentT.Text
-        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 2 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 2 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
 
         ' The memo prints only above grade 3.
         If mainB.Igrade > 3 Then
             SPblue_br.Color = Sbrush(1)     'Item Final Red
             StateSGra = no_memoT.Text
-            BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 2 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+            BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 2 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
         End If
 
         ' The regular pharmacist prints only when a name is set and the pharmacy field is empty.
@@ -256,17 +256,17 @@ Partial Friend Class mainF
                 Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1, FontStyle.Bold)  'Item Printing 2005.09.20
                 SPblue_br.Color = Sbrush(1)     'Item Final Red
                 StateSGra = "かかりつけ薬剤師 " & InsuDataB.Scust_pres_kakari_ya(InsuDataB.IpresNo)
-                BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+                BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
             End If
         End If
 
         Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1)  'Item Printing 2005.09.20
         SPblue_br.Color = Sbrush(7)
         StateSGra = PrivateB7.C_tenmei & "　　" & PrivateB7.C_tel
-        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 5 * SIbairitu + SIx, BaseYw + 1.5 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 5 * SIbairitu + SIx, BaseYw + 1.5 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
         SPblue_br.Color = Sbrush(7)
         StateSGra = "調剤　" & PrivateB7.C_position & " " & IniB.S_yakuzai
-        BaseYw = PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 1.5 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
+        BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 1.5 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
         ' The value is set before the sample mark, so that mark does not move the returned bottom.
         NotebookPicPrint = BaseYw
 

@@ -159,24 +159,24 @@ Partial Friend Class mainF
     Public Sub AccountKirokuHandlerPrint(ByRef P_obj As PrintDocument, ByVal Bpreview As Boolean)
         ' Printer slot 2 is applied only when Igrade is above 1, and its paper source only when
         ' Igrade is 4.
-        If Igrade > 1 Then PrintB.SetPrinterPrint(IniB.Spr_name(2))
-        If Igrade = 4 Then PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(2))
+        If Igrade > 1 Then 調剤支援v12.PrintB.SetPrinterPrint(IniB.Spr_name(2))
+        If Igrade = 4 Then 調剤支援v12.PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(2))
         '用紙の設定
         Select Case IniB.Ikiroku
             Case 1
                 ' Scale is the paper factor times the configured percent. For example, 0.83 at 100
                 ' gives 0.83, and the preview becomes 498 by 830.
                 SIratio = 0.83 * IniB.SIpr_bairitu(2) / 100
-                PrintB.PapersSizePrint(3, False)
+                調剤支援v12.PrintB.PapersSizePrint(3, False)
             Case 2
                 SIratio = 1 * IniB.SIpr_bairitu(2) / 100
-                PrintB.PapersSizePrint(2, False)
+                調剤支援v12.PrintB.PapersSizePrint(2, False)
             Case 3
                 SIratio = 1.15 * IniB.SIpr_bairitu(2) / 100
-                PrintB.PapersSizePrint(1, False)
+                調剤支援v12.PrintB.PapersSizePrint(1, False)
             Case 4
                 SIratio = 0.83 * IniB.SIpr_bairitu(2) / 100
-                PrintB.PapersSizePrint(1, True)
+                調剤支援v12.PrintB.PapersSizePrint(1, True)
         End Select
         With P_obj
             Try

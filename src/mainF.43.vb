@@ -452,7 +452,7 @@ Jump1:
             ' print the raw amount field.
             If stamp = "内服" Or stamp = "内服_1" Or stamp = "一包" Or stamp = "屯服" Or stamp = "浸煎" Or stamp = "湯" Then
                 ' 20100311
-                C_drugTani = Format(Val(Spres_drug(IpresNo, 2, Ie)), "") & Left(Sdrug_pres_Data(IpresNo, 3, Ie), 2) & "×" & Format(Val(AcquTyouzaiSuuInsu(Spres_drug(IpresNo, 0, Ie), 1)), "")
+                C_drugTani = Format(Val(Spres_drug(IpresNo, 2, Ie)), "") & Strings.Left(Sdrug_pres_Data(IpresNo, 3, Ie), 2) & "×" & Format(Val(AcquTyouzaiSuuInsu(Spres_drug(IpresNo, 0, Ie), 1)), "")
                 Sname = C_drugTani
             Else
                 Sname = Spres_drug(IpresNo, 2, Ie)
@@ -547,9 +547,9 @@ Jump2:
             ' 1,234". "B" is tested first, so a flag holding both letters prints B. A fee of 0
             ' formats as empty under "###,###", which leaves just the letter.
             If InStr(Spres_zai(IpresNo, 18, Ie), "B") > 0 Then
-                g.DrawString(Right(Space(10) & "B " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myPen, StartX, StartY)
+                g.DrawString(Strings.Right(Space(10) & "B " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myPen, StartX, StartY)
             ElseIf InStr(Spres_zai(IpresNo, 18, Ie), "T") > 0 Then
-                g.DrawString(Right(Space(10) & "T " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myPen, StartX, StartY)
+                g.DrawString(Strings.Right(Space(10) & "T " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myPen, StartX, StartY)
             Else
                 g.DrawString(NumLenZ(Lpres_tyouzairyou(IpresNo, 0, Ie), 8), myFont, myPen, StartX, StartY)
             End If
@@ -588,7 +588,7 @@ Jump2:
                         ' The hour comes from characters 12-13 of the prescription ID and the
                         ' minutes from its last two characters. This matches the 15-16 used for
                         ' the reception time only when the ID is 16 characters long.
-                        Sname = Mid(Scons_pres_ID(IpresNo), 12, 2) & "時" & Right(Scons_pres_ID(IpresNo), 2) & "分"
+                        Sname = Mid(Scons_pres_ID(IpresNo), 12, 2) & "時" & Strings.Right(Scons_pres_ID(IpresNo), 2) & "分"
                     Else
                         ' 20100220
                         i = i + AcquKasanPointInsu(stamp, CShort(Spres_zai(IpresNo, 5, Ie)))
@@ -598,7 +598,7 @@ Jump2:
 
                     C_drugMeiNx = C_drugMeiNx & " " & AcquKigouRese(AcquKasanSplitInsu(stamp, 2))
                     If AcquTyouMastRese(AcquKasanSplitInsu(stamp, 2), 10) = "5" Then
-                        Sname = Mid(Scons_pres_ID(IpresNo), 12, 2) & "時" & Right(Scons_pres_ID(IpresNo), 2) & "分"
+                        Sname = Mid(Scons_pres_ID(IpresNo), 12, 2) & "時" & Strings.Right(Scons_pres_ID(IpresNo), 2) & "分"
                     End If
                 End If
             Loop
@@ -684,7 +684,7 @@ Jump2:
                 If Not (acc_bas_addT(Ie) Is Nothing) Then
                     StartX = (addX + addX2) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(Left(acc_bas_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
+                    g.DrawString(Strings.Left(acc_bas_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
 
                     StartX = (addX + addX2 + 37) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
@@ -727,7 +727,7 @@ Jump2:
                 If Not (acc_co_addT(Ie) Is Nothing) Then
                     StartX = (addX + addX2) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(Left(acc_co_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
+                    g.DrawString(Strings.Left(acc_co_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
 
                     StartX = (addX + addX2 + 37) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
@@ -765,7 +765,7 @@ Jump5:
                 If Not (acc_dr_addT(Ie) Is Nothing) Then
                     StartX = (addX + addX2) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(Left(acc_dr_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
+                    g.DrawString(Strings.Left(acc_dr_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
 
                     StartX = (addX + addX2 + 37) * SIbairitu
                     StartY = (addY + addL) * SIbairitu

@@ -15,10 +15,10 @@ Partial Friend Class mainF
         P_state = True
 
         'プリンターセット（デフォ以外ならば）
-        If Igrade > 1 Then PrintB.SetPrinterPrint((Spr_name(3)))
+        If Igrade > 1 Then 調剤支援v12.PrintB.SetPrinterPrint((Spr_name(3)))
 
         '段上げ印刷の際紙指定下段
-        If Igrade = 4 Then PrintB.SetPaperSourcePrint((Ipr_PaperSource(3)))
+        If Igrade = 4 Then 調剤支援v12.PrintB.SetPaperSourcePrint((Ipr_PaperSource(3)))
 
 
         ' Ireceipt outside 1 to 5 leaves the paper size unchanged and SIratio at its previous
@@ -29,31 +29,31 @@ Partial Friend Class mainF
                 ' 830.
                 SIratio = 0.83F * SIpr_bairitu(3) / 100
                 If P_state And receRB0.Checked = True Then
-                    PrintB.PapersSizePrint((3), True)
+                    調剤支援v12.PrintB.PapersSizePrint((3), True)
                 Else
-                    PrintB.PapersSizePrint((3), False)
+                    調剤支援v12.PrintB.PapersSizePrint((3), False)
                 End If
 
             Case 2
                 SIratio = 1 * SIpr_bairitu(3) / 100
                 If P_state And receRB0.Checked = True Then
-                    PrintB.PapersSizePrint((2), True)
+                    調剤支援v12.PrintB.PapersSizePrint((2), True)
                 Else
-                    PrintB.PapersSizePrint((2), False)
+                    調剤支援v12.PrintB.PapersSizePrint((2), False)
                 End If
             Case 3
                 SIratio = 1.15F * SIpr_bairitu(3) / 100
                 If P_state And receRB0.Checked = True Then
-                    PrintB.PapersSizePrint((1), True)
+                    調剤支援v12.PrintB.PapersSizePrint((1), True)
                 Else
-                    PrintB.PapersSizePrint((1), False)
+                    調剤支援v12.PrintB.PapersSizePrint((1), False)
                 End If
             Case 4
                 SIratio = 0.83F * SIpr_bairitu(3) / 100
-                PrintB.PapersSizePrint((1), False)
+                調剤支援v12.PrintB.PapersSizePrint((1), False)
             Case 5
                 SIratio = 0.73F * SIpr_bairitu(3) / 100
-                PrintB.PapersSizePrint((2), False)
+                調剤支援v12.PrintB.PapersSizePrint((2), False)
         End Select
 
 

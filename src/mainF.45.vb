@@ -115,7 +115,7 @@ Partial Friend Class mainF
         ' "様", which is drawn at 112.
         FontLen = New PrintFontLen(MojiW, IniB.Spr_font(3), CInt(14 * SIbairitu), 55 * SIbairitu)
         Font1 = FontLen.ChSiseFont(e)
-        Px = PrintB.CenterX(e, MojiW, Font1, (57 + Xpos) * SIbairitu, (112 + Xpos) * SIbairitu)
+        Px = 調剤支援v12.PrintB.CenterX(e, MojiW, Font1, (57 + Xpos) * SIbairitu, (112 + Xpos) * SIbairitu)
         Py = (3.5F + Ypos) * SIbairitu
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -246,7 +246,7 @@ Partial Friend Class mainF
             ' Prices always show two decimals. The text is right-aligned against the price
             ' column's right edge.
             MojiW = Format(InsuDataB.SIdrug_pres_yakka(InsuDataB.IpresNo, i), "###,##0.00")
-            Px = PrintB.RightX(e, MojiW, Font1, (136.5F + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (136.5F + Xpos) * SIbairitu)
             Py = (now_line * (i + 1) + (Ypos + 3)) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -260,7 +260,7 @@ Partial Friend Class mainF
             ' written the same way Format renders it.
             MojiW = MojiW & Mid(Usefle.ChrCndK(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, i)), Len(Format(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, i)), "")) + 1, 2)
 
-            Px = PrintB.RightX(e, MojiW, Font1, (154.5F + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (154.5F + Xpos) * SIbairitu)
             Py = (now_line * (i + 1) + (Ypos + 3)) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -300,7 +300,7 @@ Partial Friend Class mainF
         ' With the "#" pattern, a zero value prints as an empty string, not "0". The receipt
         ' amounts below use "##0" so that zero does show.
         MojiW = Format(InsuB.AcquKasanPointInsu(InsuDataB.Spres_kihon(InsuDataB.IpresNo), 0), "##,###,###")
-        Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+        Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
         Py = (8 + Ypos) * SIbairitu
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -311,7 +311,7 @@ Partial Friend Class mainF
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
         MojiW = Format(Val(considerationT4.Text), "##,###,###")
-        Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+        Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
         Py = (12 + Ypos) * SIbairitu
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -321,7 +321,7 @@ Partial Friend Class mainF
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
         MojiW = Format(Val(considerationT3.Text), "##,###,###")
-        Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+        Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
         Py = (16 + Ypos) * SIbairitu
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -347,7 +347,7 @@ Partial Friend Class mainF
                     Font1 = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
 
                     MojiW = Format(Val(acc_bas_addT(i).Text), "##,###,###")
-                    Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+                    Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
                     Py = (Ypos + now_line) * SIbairitu
                     G.DrawString(MojiW, Font1, Brs, Px, Py)
                     now_line = now_line + 4
@@ -373,7 +373,7 @@ Partial Friend Class mainF
                     Font1 = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
 
                     MojiW = Format(Val(acc_co_addT(i).Text), "##,###,###")
-                    Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+                    Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
                     Py = (Ypos + now_line) * SIbairitu
                     G.DrawString(MojiW, Font1, Brs, Px, Py)
                     now_line = now_line + 4
@@ -396,7 +396,7 @@ Partial Friend Class mainF
                     Font1 = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
 
                     MojiW = Format(Val(acc_dr_addT(i).Text), "##,###,###")
-                    Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+                    Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
                     Py = (Ypos + now_line) * SIbairitu
                     G.DrawString(MojiW, Font1, Brs, Px, Py)
                     now_line = now_line + 4
@@ -414,7 +414,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(kouhiT5.Text), "##,###,###")
-            Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
             Py = (Ypos + now_line) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -428,7 +428,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(kouhi2T5.Text), "##,###,###")
-            Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
             Py = (Ypos + now_line) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -442,7 +442,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(kouhi3T5.Text), "##,###,###")
-            Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
             Py = (Ypos + now_line) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -458,7 +458,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(kouhi4T5.Text), "##,###,###")
-            Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
             Py = (Ypos + now_line) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
         End If
@@ -469,13 +469,13 @@ Partial Friend Class mainF
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
         MojiW = Format(Val(considerationT5.Text), "##,###,###")
-        Px = PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
+        Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (89 + Xpos) * SIbairitu)
         Py = (SIy + 227) * SIbairitu
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
         MojiW = "※厚生労働省が定める診療報酬や薬価等には、医療機関等が仕入れ時に負担する消費税が反映されています。"
         Font1 = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
-        Ypos = PrintB.PrintTextYmm(e, MojiW, Font1, Brs, Xpos * SIbairitu, (SIy + 234) * SIbairitu, (90 + Xpos) * SIbairitu, 0.8 * SIbairitu, 0, 300 * SIbairitu)
+        Ypos = 調剤支援v12.PrintB.PrintTextYmm(e, MojiW, Font1, Brs, Xpos * SIbairitu, (SIy + 234) * SIbairitu, (90 + Xpos) * SIbairitu, 0.8 * SIbairitu, 0, 300 * SIbairitu)
 
         '領収
         Xpos = SIx + 95
@@ -501,7 +501,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(considerationT6.Text), "##,###,##0")
-            Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
             Py = (1 + Ypos) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -511,7 +511,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(considerationT7.Text), "##,###,##0")
-            Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
             Py = (6 + Ypos) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -524,7 +524,7 @@ Partial Friend Class mainF
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
 
                 MojiW = Format(Val(enoughT.Text), "##,###,##0")
-                Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+                Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
                 Py = (10 + Ypos) * SIbairitu
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
             End If
@@ -540,7 +540,7 @@ Partial Friend Class mainF
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
 
                 MojiW = Format(Val(m_receT.Text) + Val(considerationT8.Text), "##,###,##0")
-                Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+                Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
                 Py = (15 + Ypos) * SIbairitu
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
             End If
@@ -554,7 +554,7 @@ Partial Friend Class mainF
             Font1 = New System.Drawing.Font(IniB.Spr_font(3), 12 * SIbairitu, System.Drawing.FontStyle.Bold)
 
             MojiW = Format(Val(considerationT8.Text), "##,###,##0") & " 円"
-            Px = PrintB.RightX(e, MojiW, Font1, (59 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (59 + Xpos) * SIbairitu)
             Py = (23 + Ypos) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -595,7 +595,7 @@ Partial Friend Class mainF
 
             ' The returned qrs is added to unscaled coordinates before scaling, so the caption
             ' sits to the right of and below the code.
-            qrs = PrintB.QRcood_pri(e, qd, (Xpos + 0) * SIbairitu, (17 + Ypos) * SIbairitu, SIbairitu)
+            qrs = 調剤支援v12.PrintB.QRcood_pri(e, qd, (Xpos + 0) * SIbairitu, (17 + Ypos) * SIbairitu, SIbairitu)
 
             Font1 = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
             MojiW = "お薬手帳データ"
@@ -619,7 +619,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(considerationT6.Text), "##,###,##0")
-            Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
             Py = (3 + Ypos) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -629,7 +629,7 @@ Partial Friend Class mainF
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
             MojiW = Format(Val(considerationT7.Text), "##,###,##0")
-            Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
             Py = (9 + Ypos) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 
@@ -640,7 +640,7 @@ Partial Friend Class mainF
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
 
                 MojiW = Format(Val(enoughT.Text), "##,###,##0")
-                Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+                Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
                 Py = (15 + Ypos) * SIbairitu
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
             End If
@@ -654,7 +654,7 @@ Partial Friend Class mainF
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
 
                 MojiW = Format(Val(m_receT.Text) + Val(considerationT8.Text), "##,###,##0")
-                Px = PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
+                Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (58 + Xpos) * SIbairitu)
                 Py = (24 + Ypos) * SIbairitu
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
             End If
@@ -668,7 +668,7 @@ Partial Friend Class mainF
             Font1 = New System.Drawing.Font(IniB.Spr_font(3), 12 * SIbairitu, System.Drawing.FontStyle.Bold)
 
             MojiW = Format(Val(considerationT8.Text), "##,###,##0") & " 円"
-            Px = PrintB.RightX(e, MojiW, Font1, (59 + Xpos) * SIbairitu)
+            Px = 調剤支援v12.PrintB.RightX(e, MojiW, Font1, (59 + Xpos) * SIbairitu)
             Py = (33 + Ypos) * SIbairitu
             G.DrawString(MojiW, Font1, Brs, Px, Py)
 

@@ -109,7 +109,7 @@ Partial Friend Class mainF
 			' 55 × SIbairitu is the width between x 57 and 112, where the name is centred.
 			print_item_class = New PrintFontLen(syohou_mei, IniB.Spr_font(3), 14 * SIbairitu, 55 * SIbairitu)
 			fontMINtyo = print_item_class.ChSiseFont(e)
-			FZS = PrintB.CenterX(e, syohou_mei, fontMINtyo, (57 + SIline_x) * SIbairitu, (112 + SIline_x) * SIbairitu)
+			FZS = 調剤支援v12.PrintB.CenterX(e, syohou_mei, fontMINtyo, (57 + SIline_x) * SIbairitu, (112 + SIline_x) * SIbairitu)
 			FZY = (3.5 + SIline_y) * SIbairitu
 			.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 			
@@ -255,7 +255,7 @@ Partial Friend Class mainF
 						
 						fontMINtyo = New Font(IniB.Spr_font(3), 9 * SIbairitu)
 						syohou_mei = Format(SIdrug_pres_yakka(IpresNo, J_0), "###,##0.0")
-						FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (75 + SIline_x) * SIbairitu)
+						FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (75 + SIline_x) * SIbairitu)
 						FZY = (SIline * (J_0 + 1) + (SIline_y + 3)) * SIbairitu
 						.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 						
@@ -267,7 +267,7 @@ Partial Friend Class mainF
 						' many characters as the number's digits. For "3", Len is 1, so characters
 						' 2 and 3 are taken.
 						syohou_mei = syohou_mei & Mid(ChrCndK(Spres_drug(IpresNo, 2, J_0)), Len(Format(Val(Spres_drug(IpresNo, 2, J_0)), "")) + 1, 2)
-						FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (94.5 + SIline_x) * SIbairitu)
+						FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (94.5 + SIline_x) * SIbairitu)
 						FZY = (SIline * (J_0 + 1) + (SIline_y + 3)) * SIbairitu
 						.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 						J = J_0
@@ -289,7 +289,7 @@ Partial Friend Class mainF
 				
 				fontMINtyo = New Font(IniB.Spr_font(3), 9 * SIbairitu)
 				syohou_mei = NumLenZ(Lpres_yakuzairyou(IpresNo, 0, i), 8)
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (140.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (140.5 + SIline_x) * SIbairitu)
 				FZY = (SIline * (J + 1) + (SIline_y + 3)) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
@@ -306,7 +306,7 @@ Partial Friend Class mainF
 					syohou_mei = NumLenZ(CStr(Lpres_tyouzairyou(IpresNo, 0, i)), 8)
 				End If
 				
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (154.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (154.5 + SIline_x) * SIbairitu)
 				FZY = (SIline * (J + 1) + (SIline_y + 3)) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
@@ -366,7 +366,7 @@ Partial Friend Class mainF
 			' Format with "########" gives an empty string for 0, so a zero value prints nothing
 			' and Val adds 0 to the sum.
 			sum_ten_add_TENSU = sum_ten_add_TENSU + CInt(Val(syohou_mei))
-			FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
+			FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
 			FZY = (SIline_y + SIline) * SIbairitu
 			.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 			SIline = SIline + 4
@@ -387,7 +387,7 @@ Partial Friend Class mainF
 						' and 13 is added to the subtotal.
 						syohou_mei = Format(Val(acc_bas_addT(i).Text), "########")
 						sum_ten_add_TENSU = sum_ten_add_TENSU + CInt(Val(syohou_mei))
-						FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
+						FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
 						FZY = (SIline_y + SIline) * SIbairitu
 						.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 						SIline = SIline + 4
@@ -401,7 +401,7 @@ Partial Friend Class mainF
 			syohou_mei = Format(Val(considerationT4.Text), "########")
 			sum_ten_add_TENSU = sum_ten_add_TENSU + CInt(Val(syohou_mei))
 			
-			FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
+			FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
 			FZY = (SIline_y + SIline) * SIbairitu
 			.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 			SIline = SIline + 4
@@ -422,7 +422,7 @@ Partial Friend Class mainF
 						fontMINtyo = New Font(IniB.Spr_font(3), 10 * SIbairitu)
 						syohou_mei = Format(Val(acc_dr_addT(i).Text), "########")
 						sum_ten_add_TENSU = sum_ten_add_TENSU + CInt(Val(syohou_mei))
-						FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
+						FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
 						FZY = (SIline_y + SIline) * SIbairitu
 						.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 						SIline = SIline + 4
@@ -435,12 +435,12 @@ Partial Friend Class mainF
 			If sum_ten_add_TENSU > 0 Then
 				SIline = SIline + 1
 				syohou_mei = "調剤技術料"
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(sum_ten_add_TENSU, "##,###,##0")
 				
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				SIline = SIline + 4
@@ -466,7 +466,7 @@ Partial Friend Class mainF
 						fontMINtyo = New Font(IniB.Spr_font(3), 10 * SIbairitu)
 						syohou_mei = Format(Val(acc_co_addT(i).Text), "########")
 						sum_ten_add_TENSU = sum_ten_add_TENSU + CInt(Val(syohou_mei))
-						FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
+						FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (77 + SIline_x) * SIbairitu)
 						FZY = (SIline_y + SIline) * SIbairitu
 						.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 						SIline = SIline + 4
@@ -477,11 +477,11 @@ Partial Friend Class mainF
 			If sum_ten_add_TENSU > 0 Then
 				SIline = SIline + 1
 				syohou_mei = "薬学管理料"
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(sum_ten_add_TENSU, "##,###,##0")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				SIline = SIline + 4
@@ -493,11 +493,11 @@ Partial Friend Class mainF
 			If Val(considerationT3.Text) > 0 Then
 				SIline = SIline + 1
 				syohou_mei = "薬剤料"
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(Val(considerationT3.Text), "##,###,##0")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				SIline = SIline + 4
@@ -507,11 +507,11 @@ Partial Friend Class mainF
 			If tokutei_jyou > 0 Then
 				SIline = SIline + 1
 				syohou_mei = "特定保険医療材料料"
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (76.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(tokutei_jyou, "##,###,##0")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				SIline = SIline + 4
@@ -528,7 +528,7 @@ Partial Friend Class mainF
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
 				syohou_mei = Format(Val(kouhi1T5.Text), "##,###,###")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				SIline = SIline + 4
@@ -540,7 +540,7 @@ Partial Friend Class mainF
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
 				syohou_mei = Format(Val(kouhi2T5.Text), "##,###,###")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				SIline = SIline + 4
@@ -552,7 +552,7 @@ Partial Friend Class mainF
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
 				syohou_mei = Format(Val(kouhi3T5.Text), "##,###,###")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				SIline = SIline + 4
@@ -565,7 +565,7 @@ Partial Friend Class mainF
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
 				syohou_mei = Format(Val(kouhi4T5.Text), "##,###,###")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 				FZY = (SIline_y + SIline) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 			End If
@@ -577,12 +577,12 @@ Partial Friend Class mainF
 			.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 			
 			syohou_mei = Format(Val(considerationT5.Text), "##,###,###")
-			FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
+			FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (92.5 + SIline_x) * SIbairitu)
 			FZY = (SIy + 227) * SIbairitu
 			.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 			syohou_mei = "※厚生労働省が定める診療報酬や薬価等には、医療機関等が仕入れ時に負担する消費税が反映されています。"
 			fontMINtyo = New Font(IniB.Spr_font(3), 9 * SIbairitu)
-			SIline_y = PrintB.PrintTextYmm(e, syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, SIline_x * SIbairitu, (SIy + 234) * SIbairitu, (90 + SIline_x) * SIbairitu, 0.8 * SIbairitu, 0, 300 * SIbairitu)
+			SIline_y = 調剤支援v12.PrintB.PrintTextYmm(e, syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, SIline_x * SIbairitu, (SIy + 234) * SIbairitu, (90 + SIline_x) * SIbairitu, 0.8 * SIbairitu, 0, 300 * SIbairitu)
 			SIline_x = SIx + 95
 			SIline_y = SIy + 141
 			' With the QR option and Igrade above 3, the payment box is 30 high and the pharmacy
@@ -602,7 +602,7 @@ Partial Friend Class mainF
 				FZY = (1 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(Val(considerationT6.Text), "##,###,##0")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 				FZY = (1 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
@@ -611,7 +611,7 @@ Partial Friend Class mainF
 				FZY = (6 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(Val(considerationT7.Text), "##,###,##0")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 				FZY = (6 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
@@ -623,7 +623,7 @@ Partial Friend Class mainF
 					FZY = (10 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 					syohou_mei = Format(Val(enoughT.Text), "##,###,##0")
-					FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+					FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 					FZY = (10 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				End If
@@ -638,7 +638,7 @@ Partial Friend Class mainF
 					FZY = (15 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 					syohou_mei = Format(Val(m_receT.Text) + Val(considerationT8.Text), "##,###,##0")
-					FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+					FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 					FZY = (15 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				End If
@@ -651,7 +651,7 @@ Partial Friend Class mainF
 				
 				fontMINtyo = New Font(IniB.Spr_font(3), 12 * SIbairitu, FontStyle.Bold)
 				syohou_mei = Format(Val(considerationT8.Text), "##,###,##0") & " 円"
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (59 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (59 + SIline_x) * SIbairitu)
 				FZY = (23 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
@@ -685,7 +685,7 @@ Partial Friend Class mainF
 				qr_data = FileOutB.JAHISTC_OUT(yr_rdpCON, dr_rdpCON, 2, 1)
 				' The label is offset by the value returned here, so it moves with the printed QR
 				' size.
-				qr_mag = PrintB.QRcood_pri(e, qr_data, (SIline_x + 0) * SIbairitu, (SIline_y + 17) * SIbairitu, SIbairitu)
+				qr_mag = 調剤支援v12.PrintB.QRcood_pri(e, qr_data, (SIline_x + 0) * SIbairitu, (SIline_y + 17) * SIbairitu, SIbairitu)
 				fontMINtyo = New Font(IniB.Spr_font(3), 9 * SIbairitu)
 				syohou_mei = "お薬手帳QR"
 				FZS = (SIline_x + 1 + qr_mag) * SIbairitu
@@ -705,7 +705,7 @@ Partial Friend Class mainF
 				FZY = (3 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(Val(considerationT6.Text), "##,###,##0")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 				FZY = (3 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
@@ -714,7 +714,7 @@ Partial Friend Class mainF
 				FZY = (9 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				syohou_mei = Format(Val(considerationT7.Text), "##,###,##0")
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 				FZY = (9 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				
@@ -724,7 +724,7 @@ Partial Friend Class mainF
 					FZY = (15 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 					syohou_mei = Format(Val(enoughT.Text), "##,###,##0")
-					FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+					FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 					FZY = (15 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				End If
@@ -737,7 +737,7 @@ Partial Friend Class mainF
 					FZY = (24 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 					syohou_mei = Format(Val(m_receT.Text) + Val(considerationT8.Text), "##,###,##0")
-					FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
+					FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (58 + SIline_x) * SIbairitu)
 					FZY = (24 + SIline_y) * SIbairitu
 					.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				End If
@@ -750,7 +750,7 @@ Partial Friend Class mainF
 				
 				fontMINtyo = New Font(IniB.Spr_font(3), 12 * SIbairitu, FontStyle.Bold)
 				syohou_mei = Format(Val(considerationT8.Text), "##,###,##0") & " 円"
-				FZS = PrintB.RightX(e, syohou_mei, fontMINtyo, (59 + SIline_x) * SIbairitu)
+				FZS = 調剤支援v12.PrintB.RightX(e, syohou_mei, fontMINtyo, (59 + SIline_x) * SIbairitu)
 				FZY = (33 + SIline_y) * SIbairitu
 				.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 				

@@ -38,7 +38,7 @@ Partial Class mainF
         str = "領　　　収　　　証"
         ' CenterX returns the x that centres str between the two bounds. Here the title is centred
         ' over 0–180.
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (180 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (180 + baseX) * SIbairitu)
         y = SIy * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
 
@@ -53,11 +53,11 @@ Partial Class mainF
         gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (5 + baseY) * SIbairitu, (113 + baseX) * SIbairitu, (5 + baseY) * SIbairitu)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "患者番号"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "氏　　　　名"
-        x = PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (113 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (113 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 13 * SIbairitu)
@@ -69,7 +69,7 @@ Partial Class mainF
         ' The 患者番号 cell shows custT1, while the name cell below shows what InsuB.AcquNameInsu
         ' returns for custT0.
         str = Trim(custT1.Text)
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
         y = (7 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = InsuB.AcquNameInsu(Trim(custT0.Text))
@@ -77,7 +77,7 @@ Partial Class mainF
         ' the text, a 13-point start size and a 60-unit width to choose the font.
         fontLen = New PrintFontLen(str, IniB.Spr_font(3), CInt(13 * SIbairitu), 60 * SIbairitu)
         prFont = fontLen.ChSiseFont(e)
-        x = PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (113 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (113 + baseX) * SIbairitu)
         y = (6.7F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
@@ -105,23 +105,23 @@ Partial Class mainF
         gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (5 + baseY) * SIbairitu, (172 + baseX) * SIbairitu, (5 + baseY) * SIbairitu)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "領収証 No"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "発　行　日"
-        x = PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "費　用　区　分"
-        x = PrintB.CenterX(e, str, prFont, (80 + baseX) * SIbairitu, (126 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (80 + baseX) * SIbairitu, (126 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "負 担 割 合"
-        x = PrintB.CenterX(e, str, prFont, (126 + baseX) * SIbairitu, (155 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (126 + baseX) * SIbairitu, (155 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "本・家"
-        x = PrintB.CenterX(e, str, prFont, (155 + baseX) * SIbairitu, (172 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (155 + baseX) * SIbairitu, (172 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
@@ -129,7 +129,7 @@ Partial Class mainF
         ' 6–7, 9–10 and 12–13, plus everything from 15 on. Characters 1–2, 5, 8, 11 and 14 are
         ' always dropped, whatever they contain. Example: "XX11-22-33-44-5" prints as "112233445".
         str = Mid(InsuDataB.Scons_pres_ID(InsuDataB.IpresNo), 3, 2) & Mid(InsuDataB.Scons_pres_ID(InsuDataB.IpresNo), 6, 2) & Mid(InsuDataB.Scons_pres_ID(InsuDataB.IpresNo), 9, 2) & Mid(InsuDataB.Scons_pres_ID(InsuDataB.IpresNo), 12, 2) & Mid(InsuDataB.Scons_pres_ID(InsuDataB.IpresNo), 15)
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
         y = (7 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         ' An unreadable date shows a message but does not stop printing. The issue date cell is
@@ -137,14 +137,14 @@ Partial Class mainF
         If IsDate(Trim(dateT.Text)) Then
             prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
             str = Usefle.DateJapan(CDate(dateT.Text), 1)
-            x = PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
+            x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
             y = (6.7F + baseY) * SIbairitu
             gr.DrawString(str, prFont, blackBrush, x, y)
         Else
             MsgBox("年月日が認識できません", MsgBoxStyle.OkOnly)
         End If
         str = ""
-        x = PrintB.CenterX(e, str, prFont, (80 + baseX) * SIbairitu, (126 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (80 + baseX) * SIbairitu, (126 + baseX) * SIbairitu)
         y = (6.7F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         ' The rate and 本・家 cells are filled only when Ipres_kubun is 0. For any other value both
@@ -172,11 +172,11 @@ Partial Class mainF
             If Val(considerationT5.Text) * Val(str) / 10 > Val(considerationT6.Text) + 10 Or Val(considerationT5.Text) * Val(str) / 10 < Val(considerationT6.Text) - 10 Then
                 str = ""
             End If
-            x = PrintB.CenterX(e, str, prFont, (126 + baseX) * SIbairitu, (155 + baseX) * SIbairitu)
+            x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (126 + baseX) * SIbairitu, (155 + baseX) * SIbairitu)
             y = (6.7F + baseY) * SIbairitu
             gr.DrawString(str, prFont, blackBrush, x, y)
             str = InsuB.ConvHonninKazokuInsu(InsuDataB.Scust_pres_kubun(InsuDataB.IpresNo))
-            x = PrintB.CenterX(e, str, prFont, (155 + baseX) * SIbairitu, (172 + baseX) * SIbairitu)
+            x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (155 + baseX) * SIbairitu, (172 + baseX) * SIbairitu)
             y = (6.7F + baseY) * SIbairitu
             gr.DrawString(str, prFont, blackBrush, x, y)
         End If
@@ -188,31 +188,31 @@ Partial Class mainF
         linePen.Width = 0.2F
         gr.DrawRectangle(linePen, baseX * SIbairitu, baseY * SIbairitu, 145 * SIbairitu, 13 * SIbairitu)
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (15 + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
-        gr.DrawLine(linePen, (47.5 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (47.5 + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (47.5F + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (47.5F + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
         gr.DrawLine(linePen, (80 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
-        gr.DrawLine(linePen, (112.5 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (112.5 + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (112.5F + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (112.5F + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
         linePen.Width = 0.1F
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (5 + baseY) * SIbairitu, (145 + baseX) * SIbairitu, (5 + baseY) * SIbairitu)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         str = "保　険"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
         y = (5.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "調剤技術料"
-        x = PrintB.CenterX(e, str, prFont, (15 + baseX) * SIbairitu, (47.5F + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (15 + baseX) * SIbairitu, (47.5F + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "薬学管理料"
-        x = PrintB.CenterX(e, str, prFont, (47.5F + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (47.5F + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "薬　剤　料"
-        x = PrintB.CenterX(e, str, prFont, (80 + baseX) * SIbairitu, (112.5F + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (80 + baseX) * SIbairitu, (112.5F + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "特定保険医療材料料"
-        x = PrintB.CenterX(e, str, prFont, (112.5F + baseX) * SIbairitu, (145 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (112.5F + baseX) * SIbairitu, (145 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "点"
@@ -237,20 +237,20 @@ Partial Class mainF
         str = Format(Val(considerationT0.Text) + Val(considerationT2.Text) + Val(considerationT4.Text), "##,###,##0")
         ' RightX returns the x at which str ends on the given right edge, so digits line up
         ' whatever their width.
-        x = PrintB.RightX(e, str, prFont, (41 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.RightX(e, str, prFont, (41 + baseX) * SIbairitu)
         y = (6.7F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = Format(Val(considerationT1.Text), "##,###,##0")
-        x = PrintB.RightX(e, str, prFont, (73.5F + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.RightX(e, str, prFont, (73.5F + baseX) * SIbairitu)
         y = (6.7F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         ' drugTotal is a Single, so Format rounds it to a whole number for printing.
         str = Format(drugTotal, "##,###,##0")
-        x = PrintB.RightX(e, str, prFont, (106 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.RightX(e, str, prFont, (106 + baseX) * SIbairitu)
         y = (6.7F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = Format(materialTotal, "##,###,##0")
-        x = PrintB.RightX(e, str, prFont, (138.5F + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.RightX(e, str, prFont, (138.5F + baseX) * SIbairitu)
         y = (6.7F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
 
@@ -261,29 +261,29 @@ Partial Class mainF
         linePen.Width = 0.2F
         gr.DrawRectangle(linePen, baseX * SIbairitu, baseY * SIbairitu, 80 * SIbairitu, 34 * SIbairitu)
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (15 + baseX) * SIbairitu, (34 + baseY) * SIbairitu)
-        gr.DrawLine(linePen, (47.5 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (47.5 + baseX) * SIbairitu, (34 + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (47.5F + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (47.5F + baseX) * SIbairitu, (34 + baseY) * SIbairitu)
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (17 + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (17 + baseY) * SIbairitu)
         linePen.Width = 0.1F
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (5 + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (5 + baseY) * SIbairitu)
-        gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (21.25 + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (21.25 + baseY) * SIbairitu)
-        gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (25.5 + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (25.5 + baseY) * SIbairitu)
-        gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (29.75 + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (29.75 + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (21.25F + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (21.25F + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (29.75F + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (29.75F + baseY) * SIbairitu)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         str = "保険外"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
         y = (13 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "負　担"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
         y = (17 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "保険外併用療養費"
-        x = PrintB.CenterX(e, str, prFont, (15 + baseX) * SIbairitu, (47.5F + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (15 + baseX) * SIbairitu, (47.5F + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "そ　の　他"
-        x = PrintB.CenterX(e, str, prFont, (47.5F + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (47.5F + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "(内訳)"
@@ -302,36 +302,36 @@ Partial Class mainF
         gr.DrawRectangle(linePen, baseX * SIbairitu, baseY * SIbairitu, 90 * SIbairitu, 34 * SIbairitu)
         gr.DrawLine(linePen, (24 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (24 + baseX) * SIbairitu, (34 + baseY) * SIbairitu)
         ' This divider stops at 25.5, so the 領収額 row below is one wide cell across 24–90.
-        gr.DrawLine(linePen, (57 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (57 + baseX) * SIbairitu, (25.5 + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (57 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (57 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu)
         linePen.Width = 0.1F
-        gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (8.5 + baseY) * SIbairitu, (90 + baseX) * SIbairitu, (8.5 + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (8.5F + baseY) * SIbairitu, (90 + baseX) * SIbairitu, (8.5F + baseY) * SIbairitu)
         gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (17 + baseY) * SIbairitu, (90 + baseX) * SIbairitu, (17 + baseY) * SIbairitu)
         linePen.Width = 0.2F
         ' The heavier line sets the received amount apart from the rows above.
-        gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (25.5 + baseY) * SIbairitu, (90 + baseX) * SIbairitu, (25.5 + baseY) * SIbairitu)
+        gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu, (90 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         str = "保  険"
-        x = PrintB.CenterX(e, str, prFont, (24 + baseX) * SIbairitu, (57 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (24 + baseX) * SIbairitu, (57 + baseX) * SIbairitu)
         y = (3 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "保険外負担"
-        x = PrintB.CenterX(e, str, prFont, (57 + baseX) * SIbairitu, (90 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (57 + baseX) * SIbairitu, (90 + baseX) * SIbairitu)
         y = (3 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "合　計"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
         y = (11 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "負担額"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
         y = (19.5F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "領収額"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
         y = (26 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "合　計"
-        x = PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
         y = (30 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
@@ -355,32 +355,32 @@ Partial Class mainF
         ' considerationT5 holds points and is multiplied by 10 for the yen total. Example: 1,234
         ' points prints as 12,340.
         str = Format(Val(considerationT5.Text) * 10, "###,###,##0")
-        x = PrintB.RightX(e, str, prFont, (50.5F + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.RightX(e, str, prFont, (50.5F + baseX) * SIbairitu)
         y = (11 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         ' The non-insured total is printed only when it is non-zero. The insured figures in the
         ' same rows always print, even when they are 0.
         If Val(considerationT7.Text) <> 0 Then
             str = Format(Val(considerationT7.Text), "###,###,##0")
-            x = PrintB.RightX(e, str, prFont, (83.5F + baseX) * SIbairitu)
+            x = 調剤支援v12.PrintB.RightX(e, str, prFont, (83.5F + baseX) * SIbairitu)
             y = (11 + baseY) * SIbairitu
             gr.DrawString(str, prFont, blackBrush, x, y)
         End If
         str = Format(Val(considerationT6.Text), "###,###,##0")
-        x = PrintB.RightX(e, str, prFont, (50.5F + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.RightX(e, str, prFont, (50.5F + baseX) * SIbairitu)
         y = (19.5F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         ' Like the non-insured total, this amount is printed only when it is non-zero.
         If Val(enoughT.Text) <> 0 Then
             str = Format(Val(enoughT.Text), "###,###,##0")
-            x = PrintB.RightX(e, str, prFont, (83.5F + baseX) * SIbairitu)
+            x = 調剤支援v12.PrintB.RightX(e, str, prFont, (83.5F + baseX) * SIbairitu)
             y = (19.5F + baseY) * SIbairitu
             gr.DrawString(str, prFont, blackBrush, x, y)
         End If
         ' The received amount is bold at 15 points and right-aligned at 82, left of the 円 at 85.5.
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 15 * SIbairitu, FontStyle.Bold)
         str = Format(Val(considerationT8.Text), "###,###,##0")
-        x = PrintB.RightX(e, str, prFont, (82 + baseX) * SIbairitu)
+        x = 調剤支援v12.PrintB.RightX(e, str, prFont, (82 + baseX) * SIbairitu)
         y = (27 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
 
@@ -388,7 +388,7 @@ Partial Class mainF
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         ' The pharmacy block below starts at SIx + 82, to the right of the 80 + SIx bound passed
         ' here for the note.
-        baseY = PrintB.PrintTextYmm(e, str, prFont, blackBrush, SIx * SIbairitu, (SIy + 97) * SIbairitu, (80 + SIx) * SIbairitu, 0.8 * SIbairitu, 0, 300 * SIbairitu)
+        baseY = 調剤支援v12.PrintB.PrintTextYmm(e, str, prFont, blackBrush, SIx * SIbairitu, (SIy + 97) * SIbairitu, (80 + SIx) * SIbairitu, 0.8 * SIbairitu, 0, 300 * SIbairitu)
 
         baseX = SIx + 82
         baseY = SIy + 97

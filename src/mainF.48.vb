@@ -118,7 +118,7 @@ Partial Friend Class mainF
                         ' psp holds the y value that PrintTextYmm returns. Each later heading is
                         ' placed at psp + 1.5 units and each body at psp + 7.5 units, so the
                         ' sections stack by the real height of the wrapped text.
-                        psp = PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, (Iname1 + 8) * SIbairitu, (Iname + 100) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, (Iname1 + 8) * SIbairitu, (Iname + 100) * SIbairitu, 0.6, 0, 300)
 
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 150) : SfontS = New Font(IniB.Spr_font(3), 12 * SIbairitu)
                         StringX = "主な栄養素" : SmojiX = (2 + Iname) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
@@ -126,7 +126,7 @@ Partial Friend Class mainF
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 0)
                         StringX = Usefle.ClearKaigyou(Usefle.StrCheck(reader("SO_eiyou")))
                         SfontS = New Font(IniB.Spr_font(3), 10 * SIbairitu)
-                        psp = PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 105) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 105) * SIbairitu, 0.6, 0, 300)
 
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 150) : SfontS = New Font(IniB.Spr_font(3), 12 * SIbairitu)
                         StringX = "主な効能" : SmojiX = (2 + Iname) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
@@ -134,7 +134,7 @@ Partial Friend Class mainF
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 0)
                         StringX = Usefle.ClearKaigyou(Usefle.StrCheck(reader("SO_kounou")))
                         SfontS = New Font(IniB.Spr_font(3), 10 * SIbairitu)
-                        psp = PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 105) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 105) * SIbairitu, 0.6, 0, 300)
 
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 150) : SfontS = New Font(IniB.Spr_font(3), 12 * SIbairitu)
                         StringX = Usefle.StrCheck(reader("SO_name")) & "は、こんなにすばらしい" : SmojiX = (2 + Iname) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
@@ -142,7 +142,7 @@ Partial Friend Class mainF
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 0)
                         StringX = Usefle.ClearKaigyou(Usefle.StrCheck(reader("SO_memo")))
                         SfontS = New Font(IniB.Spr_font(3), 10 * SIbairitu)
-                        psp = PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 170) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 170) * SIbairitu, 0.6, 0, 300)
 
                         ' Only the first row is ever printed, even if the ID matches more than one
                         ' row.

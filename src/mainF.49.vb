@@ -541,7 +541,7 @@ Err_L:
         ' "yyyy/MM/dd/HH/mm" stamp. The first ID not yet in considerations.CO_ID is kept. If all
         ' exist, the ID ends with the suffix for 99.
         For N = 0 To 99
-            Scons_pres_ID(IpresNo) = Left(Scons_pres_ID(IpresNo), 16) & FullStrLeft(Format(N, ""), "0", 2)
+            Scons_pres_ID(IpresNo) = Strings.Left(Scons_pres_ID(IpresNo), 16) & FullStrLeft(Format(N, ""), "0", 2)
             If SameData(CTS, "considerations", "CO_ID", Scons_pres_ID(IpresNo)) = False Then Exit For
         Next N
         cons_idT.Text = Scons_pres_ID(IpresNo)

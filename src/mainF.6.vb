@@ -466,7 +466,7 @@ skipcopy:
 
             '医薬品データベースファイル「drugDB.mdb」のオープン
             If FileIO.FileSystem.FileExists(SdrugDB_Sien) Then
-                drugConnect.ConnectionString = ReadConnectDbMain(SdrugDB_Sien, "DRUG_DB_PASSWORD")
+                drugConnect.ConnectionString = ReadConnectDbMain(SdrugDB_Sien, C_drug_pass)
                 drugConnect.Open()
             End If
             '処方データベースファイル「Youhou.mdb」のオープン

@@ -326,7 +326,7 @@ ErrorHandle:
         ' A two-digit suffix from 00 to 99 is appended, and the first one not yet in
         ' considerations.CO_ID is kept. If all are taken, the ID ends with 99.
         For I_i = 0 To 99
-            Scons_pres_ID(IpresNo) = Left(Scons_pres_ID(IpresNo), 16) & FullStrLeft(Format(I_i), "0", 2)
+            Scons_pres_ID(IpresNo) = Strings.Left(Scons_pres_ID(IpresNo), 16) & FullStrLeft(Format(I_i), "0", 2)
             If SameData(SelectCON, "considerations", "CO_ID", Scons_pres_ID(IpresNo)) = False Then
                 Exit For
             End If
@@ -341,7 +341,7 @@ ErrorHandle:
             If IpresNo <> I_i Then
                 If Scons_pres_ID(IpresNo) = Scons_pres_ID(I_i) Then
                     ' On a clash the suffix becomes the current seconds.
-                    Scons_pres_ID(IpresNo) = Left(Scons_pres_ID(IpresNo), 16) & Format(Now, "ss")
+                    Scons_pres_ID(IpresNo) = Strings.Left(Scons_pres_ID(IpresNo), 16) & Format(Now, "ss")
                 End If
             End If
         Next
