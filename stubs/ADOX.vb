@@ -65,7 +65,3 @@ Namespace Global.ADODB
     Public Class Placeholder
     End Class
 End Namespace
-Namespace Global.DotNetBarcode
-    Public Class DotNetBarcode
-    End Class
-End Namespace
