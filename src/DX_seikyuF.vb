@@ -1394,13 +1394,13 @@ er:
                         ' These diagonals strike out the 受付回数, 点数 and 一部負担金 cells of the ② total
                         ' row (row 18). makeB_Click writes only the 件数 cell of that row, (10, 18).
                         .DrawLine(shingu_Pen, (ix + 87.3F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row + Iy_rate) * SIbairitu, _
-                                              (ix + 119.5) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                                              (ix + 119.5F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
                         .DrawLine(shingu_Pen, (ix + 119.5F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row + Iy_rate) * SIbairitu, _
-                                              (ix + 151.7) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                                              (ix + 151.7F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
                         .DrawLine(shingu_Pen, (ix + 151.7F) * SIbairitu, (iy + 7.5F + Iy_rate * i_row + Iy_rate) * SIbairitu, _
-                                              (ix + 182) * SIbairitu, (iy + 7.5 + Iy_rate * i_row) * SIbairitu)
+                                              (ix + 182) * SIbairitu, (iy + 7.5F + Iy_rate * i_row) * SIbairitu)
 
 
                 End Select

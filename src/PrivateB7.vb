@@ -187,4 +187,31 @@ ErrorHandler:
 		BoolKaidokuCodePriv = False
 	End Function
 	
+	'=========================================================================================
+	'   関数名      : ShareFile
+	'   機能        : keep.dat / ttkeep.dat の内容を作る・読む
+	'                 Imode 1:空の入れ物  2:Svalueを格納  3:格納値を返す  4:シリアルを返す
+	'   備考        : 入れ物は "KEEP,値"。シリアルは初回起動時に格納した値
+	'=========================================================================================
+	Public Function ShareFile(ByVal Sdata As String, ByVal Svalue As String, ByVal Imode As Integer) As String
+		Select Case Imode
+			Case 1
+				ShareFile = "KEEP,"
+			Case 2
+				ShareFile = LeftStrS(Sdata, ",") & "," & Svalue
+			Case Else
+				ShareFile = RightStr(Sdata, ",")
+		End Select
+	End Function
+	
+	'=========================================================================================
+	'   関数名      : MAKE_8_PASS
+	'   機能        : シリアルから解除パスを作る
+	'   備考        : 代替品。解除パスの作り方はここにないので、どの pass.dat とも一致しない
+	'                 値（読み込んだ文字列には現れない単独サロゲート）を返して常に拒否する
+	'=========================================================================================
+	Public Function MAKE_8_PASS(ByVal Sserial As String) As String
+		MAKE_8_PASS = ChrW(&HD800)
+	End Function
+	
 End Module

@@ -1,0 +1,99 @@
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program once, on its own UI thread, the way its start does (My.Forms.mainF shown,
+''' so mainF_Load runs FormLoadTyou), under a fresh data root. Message boxes and other modal
+''' windows that the jobs open are answered by a timer on the UI thread.
+''' </summary>
+Public Module AppHost
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Button texts to press on the next message boxes, in order; empty = the first button.</summary>
+    Public ReadOnly Answers As New Queue(Of String)
+    ''' <summary>Called with each modal program window; return True when it was handled.</summary>
+    Public ModalHandler As Func(Of Form, Boolean)
+    Public ReadOnly Root As String = IO.Path.Combine(IO.Path.GetTempPath(), "v12test-" & Guid.NewGuid().ToString("N")) & "/"
+
+    Private uiThread As Thread
+    Private context As SynchronizationContext
+    Private main As mainF
+
+    Public Function Start() As mainF
+        SyncLock Messages
+            If main IsNot Nothing Then Return main
+            Dim ready As New ManualResetEvent(False)
+            uiThread = New Thread(Sub()
+                                      Application.EnableVisualStyles()
+                                      context = New WindowsFormsSynchronizationContext()
+                                      SynchronizationContext.SetSynchronizationContext(context)
+                                      Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+                                      AddHandler timer.Tick, AddressOf AnswerDialogs
+                                      timer.Start()
+                                      ready.Set()
+                                      Application.Run()
+                                  End Sub)
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+            ready.WaitOne()
+            Ui(Sub()
+                   IO.Directory.CreateDirectory(Root)
+                   mainB.sRoot = Root
+                   main = My.MyProject.Forms.mainF
+                   main.Show()
+               End Sub)
+            Return main
+        End SyncLock
+    End Function
+
+    ''' <summary>Runs a step of a job on the UI thread and waits for it.</summary>
+    Public Sub Ui(action As Action)
+        Dim failure As Exception = Nothing
+        context.Send(Sub()
+                         Try
+                             action()
+                         Catch ex As Exception
+                             failure = ex
+                         End Try
+                     End Sub, Nothing)
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public Function Ui(Of T)(fn As Func(Of T)) As T
+        Dim result As T
+        Ui(Sub() result = fn())
+        Return result
+    End Function
+
+    ''' <summary>Lets the UI thread handle pending events (timers, invalidations).</summary>
+    Public Sub Pump()
+        Ui(Sub() Application.DoEvents())
+    End Sub
+
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim buttons = f.Controls.OfType(Of Button).ToList()
+                Dim text = String.Join(" ", f.Controls.OfType(Of Control).Select(Function(c) c.Text)) & " " & MessageText(f)
+                Messages.Add(text)
+                Dim wanted = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+                Dim target = buttons.FirstOrDefault(Function(b) wanted IsNot Nothing AndAlso b.Text.Contains(wanted))
+                If target Is Nothing Then target = buttons.OrderBy(Function(b) b.Left).FirstOrDefault()
+                If target IsNot Nothing Then target.PerformClick() Else f.Close()
+            ElseIf f.Modal AndAlso f.GetType().Assembly Is GetType(mainF).Assembly Then
+                If ModalHandler Is Nothing OrElse Not ModalHandler(f) Then f.Close()
+            ElseIf f.Modal AndAlso TypeOf f.AcceptButton Is Button Then
+                ' VB's InputBox: the next answer, if any, is typed into it.
+                Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                If box IsNot Nothing AndAlso Answers.Count > 0 Then box.Text = Answers.Dequeue()
+                DirectCast(f.AcceptButton, Button).PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Function MessageText(f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(field Is Nothing, "", CStr(field.GetValue(f)))
+    End Function
+End Module
