@@ -21,7 +21,6 @@ Partial Module Usefle
 		Public Declare Function GetVersion Lib "Kernel" () As Integer
 		Public Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA"  (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
 		Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
-		Public Declare Function ImmGetContext Lib "imm32.dll" Alias "ImmGetContext" (ByVal hWnd As Integer) As Integer
 		Public Declare Function ImmReleaseContext Lib "imm32.dll" Alias "ImmReleaseContext" (ByVal hWnd As Integer, ByVal himc As Integer) As Integer
 		Public Declare Function ImmGetCompositionStringSize Lib "imm32.dll" Alias "ImmGetCompositionStringA" (ByVal himc As Integer, ByVal dw As Integer, ByVal lpv As Integer, ByVal dw2 As Integer) As Integer
 		Public Declare Function ImmGetCompositionString Lib "imm32.dll" Alias "ImmGetCompositionStringA" (ByVal himc As Integer, ByVal dw As Integer, ByVal lpv As String, ByVal dw2 As Integer) As Integer
@@ -51,11 +50,9 @@ Partial Module Usefle
         Public Const CB_SHOWDROPDOWN As Int32 = &H14F
 
 
-        Public Declare Sub SetWindowPos Lib "user32" Alias "SetWindowPos" (ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer)
 		Public Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA"  (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
 		Public Declare Function IsIconic Lib "user32.dll" Alias "IsIconic"  (ByVal hWnd As Integer) As Integer
 		Public Declare Function CloseWindow Lib "user32.dll" Alias "CloseWindow"  (ByVal hWnd As Integer) As Integer
-		Public Declare Function GetSystemMetrics Lib "user32.dll" Alias "GetSystemMetrics" (ByVal nIndex As Integer) As Integer
 		
 		Public Const SM_CMONITORS As Integer = 80
 		Public Const SM_CMOUSEBUTTONS As Integer = 43
@@ -130,7 +127,6 @@ Partial Module Usefle
 		Public Const SM_XVIRTUALSCREEN As Integer = 76
 		Public Const SM_YVIRTUALSCREEN As Integer = 77
 		
-		Public Declare Function SearchTreeForFile Lib "imagehlp.dll"  (ByVal RootPath As String, ByVal InputPathName As String, ByVal OutputPathBuffer As String) As Integer
 		
 		Public Const FO_MOVE As Integer = &H1S
 		Public Const FO_COPY As Integer = &H2S
@@ -154,11 +150,8 @@ Partial Module Usefle
 		
 		Public Declare Function SHFileOperation Lib "Shell32.dll" (ByRef lpFileOp As SHFILEOPSTRUCT) As Integer
 		
-		Public Declare Function SendMessage Lib "user32.dll"  Alias "SendMessageA" (ByVal hWnd As Integer, ByVal MSG As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-		Public Declare Function SetWindowPos Lib "user32"  (ByVal hWnd As Long, ByVal hWndInsertAfter As Long, ByVal X As Long, ByVal Y As Long, ByVal cx As Long, ByVal cy As Long, ByVal wFlags As Long) As Long
 		Public Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hWnd As Long, ByVal nIndex As Long) As Long
 		Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As Long, ByVal nIndex As Long, ByVal dwNewLong As Long) As Long
-		Public Declare Function GetSystemMetrics Lib "user32"  (ByVal nIndex As Long) As Long
 		
 		Private h1(120) As String
 		Private h2(120) As String
