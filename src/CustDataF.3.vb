@@ -143,9 +143,8 @@ EventExitSub:
             addB_Click(addB, New System.EventArgs())
         ElseIf IformProp = 11 Then
             Dim sBack As String
-            ' The name is copied before All_resetDI(1), so IN_CustText gets the value from before
-            ' the reset.
-            sBack = ScustCD_name
+            ' The patient to correct is the one the main window has in its patient combo.
+            sBack = mainF.cons_custCO0.Text
             All_resetDI(1)
             Dim CNTyouzai As OleDbConnection
             Dim CNDrug As OleDbConnection
@@ -305,6 +304,7 @@ Err_Renamed:
 
     Private Sub CustDataF_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         If Bmain_winsize = True Then Exit Sub
+        Static a, b As Integer
 
         ' a and b hold the last size seen, so a change of 2 pixels or less is ignored. For
         ' example, a = 800 ignores widths 798 to 802 and reacts to 803.

@@ -136,6 +136,7 @@ Partial Public Class CustDataF
 
         ScustCD_tel = ScustS_tel
         ScustCD_name = ScustS_name
+        Sin_memo = ScustS_memo
 
         cust_telT.Text = ScustCD_tel
         cust_nameT.Text = ScustCD_name
@@ -386,6 +387,7 @@ Partial Public Class CustDataF
         Call ClearCustInOut(3)
         ScustCD_tel = ""
         ScustCD_name = ""
+        Sin_memo = ""
         cust_telT.Text = ""
         cust_nameT.Text = ""
         cust_furiganaT.Text = ""

@@ -89,6 +89,14 @@ Partial Public Class CustDataF
 
     Private Bsize_flug As Boolean                ' リサイズが有効かフラグ
     ''' <summary>
+    ''' Indexes of DataHyouziB.indicateFont: ListBox, ComboBox and DataGridView.
+    ''' </summary>
+    Private Enum int_font
+        List = 0
+        Combo = 1
+        DG = 2
+    End Enum
+    ''' <summary>
     ''' The six resize fields and Bsize_flug all start at zero or False. Any layout code that scales
     ''' by the original size must run only after the original values have been recorded.
     ''' </summary>

@@ -38,7 +38,7 @@ Partial Public Class CustImportF
         If Bexcel = True Then
             ' GetPhonetic needs the Excel object, so without Excel the reading stays empty.
             ' StrConv with vbNarrow turns the result into half-width characters.
-            yomi = StrConv(objExcel.GetPhonetic(ReseB.Smedical_r), vbNarrow)
+            yomi = StrConv(objExcel.GetPhonetic(Sfind), vbNarrow)
         End If
 
         Dim odCo_i As New OleDbCommand()            'カスタマー登録結果

@@ -28,7 +28,7 @@ Partial Public Class CustImportF
     Dim receiptSR As System.IO.StreamReader        'ファイル読込用
     ''' <summary>
     ''' VB bounds are inclusive, so this holds 2 rows by 15 fields (0 to 14); field count must stay
-    ''' in step with Scust_data(14) and Iiti(1, 14).
+    ''' in step with Iiti(1, 14). Scust_data has one more slot (15) for the original layouts.
     ''' </summary>
     Dim Scust(1, 14) As String                        '取込みファイルのテキストサイズをセット/0=件番号/1=項目内容
     ''' <summary>
@@ -37,7 +37,7 @@ Partial Public Class CustImportF
     Dim Shosp(1, 6) As String                         '請求書/0=件番号/1=項目内容
     Dim Ititle_end As Integer                        'レセ種類別に変更
     Dim Ldhd_ID As Integer                             'DHD.IDn用
-    Dim Scust_data(14) As String                      '患者/薬剤データ配列
+    Dim Scust_data(15) As String                      '患者/薬剤データ配列
     Dim Shosp_data(6) As String                       '総括データ配列
     Dim Ish, Icz, Idr, Iki As Integer                'テーブルレイアウトテーブルのレコード/Result
     ''' <summary>

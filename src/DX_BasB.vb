@@ -1129,9 +1129,9 @@ Public Function ArraySeekKikimeDX(ByRef I_id As Integer, ByRef Sdata As String) 
 End Function
 
 ''' <summary>
-''' Loads the interaction and symptom tables from TaSougo.
+''' Loads the interaction and symptom tables from TaSougo. Returns False when a file cannot be read.
 ''' </summary>
-Public Sub ReadKinkiDrugDX()
+Public Function ReadKinkiDrugDX() As Boolean
     ' 2013-02-25
     Dim I As Integer
     Dim Itai As Short
@@ -1142,6 +1142,7 @@ Public Sub ReadKinkiDrugDX()
     Dim Sdummy As String
 
     Ipoint = 0
+    On Error GoTo ERROR_Renamed
 
     ' A first pass only counts lines, so Sinteraction can be sized once before it is filled.
     Lcode = FreeFile()
@@ -1189,13 +1190,14 @@ Public Sub ReadKinkiDrugDX()
     Loop
     FileClose(Lcode)
     Lsymp_suu = Ipoint
-    Exit Sub
+    ReadKinkiDrugDX = True
+    Exit Function
 
 ERROR_Renamed: 
     Itai = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
     Select Case Itai
         Case 3 '中止
-            Exit Sub
+            Exit Function
         Case 4
             Resume
             '再試行
@@ -1203,6 +1205,70 @@ ERROR_Renamed:
             Resume Next
             '無視
     End Select
+End Function
+
+''' <summary>
+''' Checks every pair of drugs of the current prescription against Sinteraction, whose rows are
+''' (0 ingredient code, the first 7 characters of a standard code, sorted; 1 partner code; 2 key of
+''' the symptom row in Ssymptom). Each hit adds a row of boxes to DX_sougoF. With no hit
+''' Bsougo_nasi is set, so printouts can state that interactions were checked. Nothing is done
+''' while the tables are not loaded.
+''' </summary>
+Public Sub KinkiDrugCheckDX(ByRef dr_kdcCON As OleDb.OleDbConnection)
+    Dim I, J As Integer
+    Dim Lrec, Lsym As Integer
+    Dim Scode(), Sname() As String
+    Dim Spair As String
+
+    Bsougo_nasi = False
+    Ihit_suu = 0
+    If Linter_suu < 1 Or Sinteraction Is Nothing Or Ssymptom Is Nothing Then Exit Sub
+
+    ReDim Scode(Idrug_array_suu(IpresNo)), Sname(Idrug_array_suu(IpresNo))
+    For I = 0 To Idrug_array_suu(IpresNo)
+        Scode(I) = Left(ConvDrugInsu(dr_kdcCON, Spres_drug(IpresNo, 1, I), 2), 7)
+        Sname(I) = ConvDrugInsu(dr_kdcCON, Spres_drug(IpresNo, 1, I), 1)
+    Next
+
+    If FormLoad("DX_sougoF") Then DX_sougoF.Close()
+    Spair = ""
+    For I = 0 To Idrug_array_suu(IpresNo)
+        If Len(Scode(I)) < 7 Then Continue For
+        Lrec = ArraySeekDX(Sinteraction, 0, Scode(I), 0, Linter_suu - 1)
+        If Lrec < 0 Then Continue For
+        ' 同じコードの先頭行から順に見る
+        Do While Lrec > 0 AndAlso Sinteraction(0, Lrec - 1) = Scode(I)
+            Lrec -= 1
+        Loop
+        Do While Lrec < Linter_suu AndAlso Sinteraction(0, Lrec) = Scode(I)
+            For J = 0 To Idrug_array_suu(IpresNo)
+                ' A pair already shown the other way round is not shown again.
+                If J <> I AndAlso Len(Scode(J)) = 7 AndAlso Left(Sinteraction(1, Lrec), 7) = Scode(J) _
+                        AndAlso InStr(Spair, "|" & Format(J, "") & "," & Format(I, "") & "|") = 0 Then
+                    Spair = Spair & "|" & Format(I, "") & "," & Format(J, "") & "|"
+                    If Ihit_suu = 0 Then DX_sougoF.Show()
+                    ReDim Preserve hitT_ctr(Ihit_suu), syouzyouT_ctr(Ihit_suu), sayouT_ctr(Ihit_suu)
+                    KinkiHitShowDX(Ihit_suu)
+                    hitT_ctr(Ihit_suu).Text = Sname(I) & vbCrLf & Sname(J)
+                    hitT_ctr(Ihit_suu).BackColor = ColorTranslator.FromOle(MakeColorDX(Ihit_suu))
+                    Lsym = ArraySeekDX(Ssymptom, 0, Sinteraction(2, Lrec), 0, Lsymp_suu - 1)
+                    If Lsym >= 0 Then
+                        syouzyouT_ctr(Ihit_suu).Text = Ssymptom(1, Lsym)
+                        sayouT_ctr(Ihit_suu).Text = Ssymptom(2, Lsym)
+                    End If
+                    Ihit_suu += 1
+                End If
+            Next
+            Lrec += 1
+        Loop
+    Next
+
+    If Ihit_suu = 0 Then
+        Bsougo_nasi = True
+    Else
+        ' The form folds itself to 2 pixels on load; it is opened to show every hit row.
+        DX_sougoF.Height = DX_sougoF.hitT0.Top + (DX_sougoF.hitT0.Height + 2) * Ihit_suu + (DX_sougoF.Height - DX_sougoF.ClientSize.Height) + 4
+    End If
 End Sub
 
 ''' <summary>

@@ -579,6 +579,9 @@ Err_Renamed:
             .ColumnHeadersVisible = True : .RowHeadersVisible = False
             .AutoGenerateColumns = False
             .AllowUserToResizeColumns = False : .AllowUserToResizeRows = False
+            ' Row 50 (① 合計) must be a row of its own, not the new-row line, whose cells Mono does
+            ' not fill.
+            .AllowUserToAddRows = False
             .Visible = False
 
             '**** 列数のＳＥＴ

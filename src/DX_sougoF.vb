@@ -91,4 +91,42 @@ Public Class DX_sougoF
         sayouT0.Text = Ssymptom(2, data.Value)
 
     End Sub
+
+    ''' <summary>
+    ''' Lists the interaction partners of the drug typed on mainF when the prescription is still
+    ''' empty. Rows of Sinteraction are (0 ingredient code, the first 7 characters of a standard
+    ''' code; 1 partner code; 2 key of the symptom row in Ssymptom). Each item is the partner's
+    ''' name with that Ssymptom row as its value.
+    ''' </summary>
+    Private Sub KINKI_ALL(ByRef dr_kaCON As OleDb.OleDbConnection)
+        Dim i, j As Integer
+        Dim Scode, Sname As String
+        Dim kaCMD As New OleDb.OleDbCommand
+        Dim kaREA As OleDb.OleDbDataReader
+
+        kinkiLI.Items.Clear()
+        kinkiLI.DisplayMember = "Key"
+        ' The tables are loaded only outside the demo (mainF reads them at start).
+        If Sinteraction Is Nothing Or Ssymptom Is Nothing Then Exit Sub
+        Scode = Strings.Left(Sdrug_pres_Data(IpresNo, 2, 0), 7)
+        kaCMD.Connection = dr_kaCON
+        kaCMD.CommandText = "SELECT D_name FROM DrugDatas WHERE D_kizyunCode LIKE ?"
+        For i = 0 To Linter_suu - 1
+            If Sinteraction(0, i) = Scode Then
+                For j = 0 To Lsymp_suu - 1
+                    If Ssymptom(0, j) = Sinteraction(2, i) Then
+                        Sname = Sinteraction(1, i)
+                        kaCMD.Parameters.Clear()
+                        kaCMD.Parameters.AddWithValue("@D_kizyunCode", Sinteraction(1, i) & "%")
+                        kaREA = kaCMD.ExecuteReader()
+                        If kaREA.Read() Then Sname = StrCheck(kaREA.Item("D_name"))
+                        kaREA.Close()
+                        kinkiLI.Items.Add(New System.Collections.DictionaryEntry(Sname, j))
+                        Exit For
+                    End If
+                Next j
+            End If
+        Next i
+        kaCMD.Dispose()
+    End Sub
 End Class

@@ -990,7 +990,7 @@ Public Class DX_touyohyouF
 
         ' 本日の日付を設定する
         Dim Dtoday As Date
-        Dtoday = mainB.TaTo
+        Dtoday = Today
 
         '処方の順番の判別をする
         If SyohouCheck() = False Then

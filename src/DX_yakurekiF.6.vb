@@ -164,7 +164,7 @@ Partial Public Class DX_yakurekiF
         End If
 
         mutex.Close()
-        Dim TaTo As String = mainB.TaTo
+        Dim TaTo As Boolean = mainB.TaTo
         Call Frm_Center(Me)
 
         ' The password is required only above grade 3 with electronic records on. A failed login

@@ -58,7 +58,7 @@ Partial Friend Class DX_yakutaiF
                 ' With no reading on file, the Japanese name with 様 is printed even on the English
                 ' sheet.
                 If Len(s1) > 0 Then
-                    yak_top(2) = "Dear " & Usefle.HiraRoma(s1)
+                    yak_top(2) = "Dear " & Usefle.HiraRoma(s1, "", 0)
                 Else
                     yak_top(2) = kihonT0.Text & "　様"
                 End If
@@ -86,7 +86,7 @@ Partial Friend Class DX_yakutaiF
                 s1 = UsefulDB.RefData(yr_hpCON, "hospitals", "HO_medical", kihonT3.Text, "HO_furigana")
                 s2 = StrConv(s1, VbStrConv.Wide, 1041)
                 s1 = StrConv(s2, VbStrConv.Hiragana, 1041)
-                yak_top(18) = "[" & Usefle.HiraRoma(s1) & "]"
+                yak_top(18) = "[" & Usefle.HiraRoma(s1, "", 0) & "]"
             End If
 
         Else

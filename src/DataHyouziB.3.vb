@@ -302,7 +302,7 @@ Jump:
     ''' Sdata is the search value, and Idata &gt; 0 keeps only customers with a consideration in the
     ''' last Idata months.
     ''' </summary>
-    Public Sub SetCustComboDaHy(ByVal obj As System.Windows.Forms.ComboBox, ByVal Bflug As Boolean, ByVal Bflug2 As Boolean, ByVal Bflug3 As Boolean, ByVal Iflug As Integer, ByVal Sdata As String, ByVal Idata As Integer)
+    Public Sub SetCustComboDaHy(ByVal obj As System.Windows.Forms.ComboBox, ByVal Bflug As Boolean, ByVal Bflug2 As Boolean, ByVal Bflug3 As Boolean, Optional ByVal Iflug As Integer = 1, Optional ByVal Sdata As String = "", Optional ByVal Idata As Integer = 0)
 
         'フラグセット　ORDER   保険証セット
         'Iflug = 1     番号

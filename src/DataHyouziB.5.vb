@@ -9,8 +9,8 @@ Partial Module DataHyouziB
     ''' Finally block always disposes the command and closes the drug connection.
     ''' </summary>
     Public Sub SetDrugComboDaHy(ByVal obj As ComboBox, ByVal Bflug As Boolean, ByVal Bflug2 As Boolean, _
-                                ByVal Bflug3 As Boolean, ByVal Bflug4 As Boolean, ByVal Iflug As Integer, ByVal Bflug5 As Boolean, _
-                                ByVal Bflug6 As Boolean, ByVal Bflug7 As Boolean, ByVal Sdata As String)
+                                ByVal Bflug3 As Boolean, ByVal Bflug4 As Boolean, Optional ByVal Iflug As Integer = 1, Optional ByVal Bflug5 As Boolean = False, _
+                                Optional ByVal Bflug6 As Boolean = False, Optional ByVal Bflug7 As Boolean = False, Optional ByVal Sdata As String = "")
         '　Bflug:漢字名表示 Bflug2:経過処方も表示 Bflug3:採用薬のみ表示 Bflug4:文字列を含む 
         '　Iflug　1:ALL 2:ID 3:一般名　4:漢字名 5:カナ 6:商品名  7:後発を含む 　8:商品名 i前　9:後発を含む i前 
         '　Bflug5:病院の時に在庫と経過を表示するか

@@ -221,7 +221,7 @@ Partial Module DataHyouziB
     ''' <summary>
     ''' Lists distinct ingredient names. Iflug 2 filters by Sdata, and any other value lists all.
     ''' </summary>
-    Public Sub SetDrugSeibunComboDaHy(ByVal obj As System.Windows.Forms.ComboBox, ByVal Bflug As Boolean, ByVal Iflug As Integer, ByVal Sdata As String)
+    Public Sub SetDrugSeibunComboDaHy(ByVal obj As System.Windows.Forms.ComboBox, ByVal Bflug As Boolean, ByVal Iflug As Integer, Optional ByVal Sdata As String = "")
 
         '　Bflug:部分一致検索
         '　Iflug:1=全件　2=成分

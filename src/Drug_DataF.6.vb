@@ -366,7 +366,7 @@ Partial Public Class Drug_DataF
                 drug_gaoCO.Parameters.AddWithValue("@G_haisiDate", Trim(generalT6.Text))
                 drug_gaoCO.Parameters.AddWithValue("@G_choiceDr", Trim(generalT7.Text))
                 ret = drug_gaoCO.ExecuteNonQuery()
-                generalCO.Items.Add(Trim(drugnameCO0.Text))
+                generalCO.Items.Add(Trim(generalT1.Text))
                 I_dd_continue = 0
             Else
                 MsgBox("入力不足箇所があります。")
@@ -488,7 +488,7 @@ Partial Public Class Drug_DataF
                 ' G_ID writes the new code. Any added column must keep this order.
                 drug_guoCO.Parameters.AddWithValue("@Sindex", Sindex)
                 ret = drug_guoCO.ExecuteNonQuery()
-                generalCO.Items.Add(Trim(drugnameCO0.Text))
+                generalCO.Items.Add(Trim(generalT1.Text))
                 I_dd_continue = 0
             Else
                 MsgBox("入力不足箇所があります。")
@@ -505,7 +505,7 @@ Partial Public Class Drug_DataF
         End Try
         GeUpdateOk = Bret
     End Function
-    Private Sub generalT_Enter(ByVal sender As System.Windows.Forms.TextBox, ByVal e As System.EventArgs)
+    Private Sub generalT_Enter(ByVal sender As System.Windows.Forms.TextBox, ByVal e As System.EventArgs) Handles generalT0.Enter, generalT1.Enter, generalT2.Enter, generalT3.Enter, generalT4.Enter, generalT5.Enter, generalT6.Enter, generalT7.Enter
         ' Mid from position 9 drops the eight-character "generalT" prefix, so "generalT0" gives 0
         ' and "generalT7" gives 7. Any box wired here must follow that pattern, or CShort throws.
         Dim Stxtxx As Short = CShort(Mid(sender.Name, 9))

@@ -464,4 +464,128 @@ ErrSYORI:
         End Select
     End Function
 
+    ''' <summary>
+    ''' Returns the current prescription (slot IpresNo) as JAHIS お薬手帳 data, the text that
+    ''' PrintB.QRcood_pri prints as the お薬手帳データ QR code. Each record is a CSV line ending
+    ''' in CRLF: the version, 1 patient, 5 dispensing date, 11 pharmacy, 15 pharmacist, then 51
+    ''' hospital and 55 doctor whenever the prescriber changes, and for each 剤 group (RP) its 201
+    ''' drug lines and one 301 usage line. Imode is the drug code kind of the 201 lines (2: the
+    ''' receipt code D_ID, any other value: no code). Iflug is the output kind and the record
+    ''' author (1: medical institution or pharmacy). An error gives "".
+    ''' </summary>
+    Public Function JAHISTC_OUT(ByRef yr_jaCON As OleDb.OleDbConnection, ByRef dr_jaCON As OleDb.OleDbConnection, ByVal Imode As Integer, ByVal Iflug As Integer) As String
+        Dim myOledbdR As OleDb.OleDbDataReader
+        Dim SSend As String
+        Dim Srp As String
+        Dim Sdhd As String = ""
+        Dim Sname, Stani, Szai, Sbirth As String
+        Dim Iz, Id As Integer
+        Dim Irp As Integer = 0
+        Dim Ssakusei As String = "," & Format(Iflug, "") & vbCrLf
+
+        On Error GoTo ErrSYORI
+        JAHISTC_OUT = ""
+
+        SSend = "JAHISTC02," & Format(Iflug, "") & vbCrLf
+        ' 1: name, sex (1 male, 2 female), birth date, six empty fields (postcode, address, phone,
+        ' emergency contact, blood type, weight), kana name.
+        Sbirth = ""
+        If IsDate(InsuDataB.Scust_pres_birth(IpresNo)) Then Sbirth = Format(CDate(InsuDataB.Scust_pres_birth(IpresNo)), "yyyyMMdd")
+        SSend = SSend & "1," & JahisField(InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(IpresNo))) & "," & If(InsuDataB.Scust_pres_disti(IpresNo) = "1", "1", "2") & "," & Sbirth & ",,,,,,," & JahisField(InsuDataB.Scust_pres_furigana(IpresNo)) & vbCrLf
+        SSend = SSend & "5," & Format(CDate(mainF.cons_co_dateT.Text), "yyyyMMdd") & Ssakusei
+        ' 11: name, prefecture number, score table 4 (調剤), pharmacy code, postcode, address, phone.
+        SSend = SSend & "11," & JahisField(PrivateB7.C_tenmei) & "," & PrivateB7.C_ken & ",4," & PrivateB7.C_code & ",," & JahisField(PrivateB7.C_addres) & "," & JahisField(PrivateB7.C_tel) & Ssakusei
+        ' 15: pharmacist name, contact.
+        If Len(IniB.S_yakuzai) > 0 Then SSend = SSend & "15," & JahisField(IniB.S_yakuzai) & "," & Ssakusei
+
+        Dim yr_oleCMD As New OleDb.OleDbCommand
+        yr_oleCMD.Connection = yr_jaCON
+        Dim dr_oleCMD As New OleDb.OleDbCommand
+        dr_oleCMD.Connection = dr_jaCON
+        For Iz = 0 To InsuDataB.Izai_array_suu(IpresNo)
+            ' 201: RP number, drug name, amount, unit, code kind, code.
+            Srp = ""
+            For Id = 0 To InsuDataB.Idrug_array_suu(IpresNo)
+                If Len(InsuDataB.Spres_drug(IpresNo, 1, Id)) > 0 And InsuDataB.Spres_drug(IpresNo, 0, Id) = InsuDataB.Spres_zai(IpresNo, 0, Iz) Then
+                    Sname = ""
+                    Stani = ""
+                    dr_oleCMD.CommandText = "SELECT D_name,D_tani FROM DrugDatas WHERE D_ID=?"
+                    dr_oleCMD.Parameters.Clear()
+                    dr_oleCMD.Parameters.AddWithValue("@D_ID", InsuDataB.Spres_drug(IpresNo, 1, Id))
+                    myOledbdR = dr_oleCMD.ExecuteReader
+                    Do While myOledbdR.Read
+                        Sname = StrCheck(myOledbdR.Item("D_name"))
+                        Stani = ReseB.ConvTaniRese(StrCheck(myOledbdR.Item("D_tani")))
+                    Loop
+                    myOledbdR.Close()
+                    Srp = Srp & "201," & Format(Irp + 1, "") & "," & JahisField(Sname) & "," & Format(Val(InsuDataB.Spres_drug(IpresNo, 2, Id)), "") & "," & JahisField(Stani) & "," & If(Imode = 2, "2," & InsuDataB.Spres_drug(IpresNo, 1, Id), "1,") & Ssakusei
+                End If
+            Next
+            If Len(Srp) > 0 Then
+                Irp = Irp + 1
+                If Irp = 1 Or Sdhd <> InsuDataB.Spres_zai(IpresNo, 2, Iz) Then
+                    Sdhd = InsuDataB.Spres_zai(IpresNo, 2, Iz)
+                    ' 51: hospital name, prefecture number, score table, hospital code.
+                    yr_oleCMD.CommandText = "SELECT HO_medical,HO_ken,HO_tensuu,HO_code FROM hospitals,DHDs WHERE HO_kID=HO_telID AND DHD_ID=?"
+                    yr_oleCMD.Parameters.Clear()
+                    yr_oleCMD.Parameters.AddWithValue("@DHD_ID", CInt(Val(Sdhd)))
+                    myOledbdR = yr_oleCMD.ExecuteReader
+                    Do While myOledbdR.Read
+                        SSend = SSend & "51," & JahisField(StrCheck(myOledbdR.Item("HO_medical"))) & "," & StrCheck(myOledbdR.Item("HO_ken")) & "," & StrCheck(myOledbdR.Item("HO_tensuu")) & "," & StrCheck(myOledbdR.Item("HO_code")) & Ssakusei
+                    Loop
+                    myOledbdR.Close()
+                    ' 55: doctor name, department.
+                    SSend = SSend & "55," & JahisField(InsuB.ConvDHDInsu(yr_jaCON, Sdhd, 0, False)) & "," & JahisField(InsuB.ConvDHDInsu(yr_jaCON, Sdhd, 2, False)) & Ssakusei
+                End If
+                ' 301: RP number, usage, quantity, its unit, form code, usage code kind 1 (none),
+                ' usage code. Days count for the forms that mainF.NotebookPriPrint prints as 日分.
+                Szai = InsuDataB.Spres_zai(IpresNo, 6, Iz)
+                SSend = SSend & Srp & "301," & Format(Irp, "") & "," & JahisField(RightStrS(InsuDataB.Spres_zai(IpresNo, 7, Iz), ",")) & "," & InsuDataB.Spres_zai(IpresNo, 5, Iz) & ","
+                Select Case Szai
+                    Case "内服", "内服_1", "一包", "湯", "内滴", "浸煎"
+                        SSend = SSend & "日分,"
+                    Case "屯服"
+                        SSend = SSend & "回分,"
+                    Case Else
+                        SSend = SSend & ","
+                End Select
+                Select Case Szai
+                    Case "内服", "内服_1", "一包"
+                        SSend = SSend & "1"
+                    Case "内滴"
+                        SSend = SSend & "2"
+                    Case "屯服"
+                        SSend = SSend & "3"
+                    Case "注射"
+                        SSend = SSend & "4"
+                    Case "外用"
+                        SSend = SSend & "5"
+                    Case "浸煎"
+                        SSend = SSend & "6"
+                    Case "湯"
+                        SSend = SSend & "7"
+                    Case "材料"
+                        SSend = SSend & "9"
+                    Case Else
+                        SSend = SSend & "10"
+                End Select
+                SSend = SSend & ",1," & Ssakusei
+            End If
+        Next
+        yr_oleCMD.Dispose()
+        dr_oleCMD.Dispose()
+
+        JAHISTC_OUT = SSend
+        Exit Function
+
+ErrSYORI:
+        MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
+    End Function
+
+    ' A JAHIS field holding a comma or a double quote is put in double quotes, its quotes doubled.
+    Private Function JahisField(ByVal Sdata As String) As String
+        If InStr(Sdata, ",") > 0 Or InStr(Sdata, """") > 0 Then Return """" & Replace(Sdata, """", """""") & """"
+        Return Sdata
+    End Function
+
 End Module

@@ -79,7 +79,7 @@ ERROR_OCCURED:
     End Sub
 
     '次への案内用
-    Public Sub GuideIndicateGu(ByVal Sdata As String, ByVal Iflug As Integer)
+    Public Sub GuideIndicateGu(ByVal Sdata As String, Optional ByVal Iflug As Integer = 1)
         '-----------------------------------------------
         'Guide集計
         'Sdata GuideID

@@ -547,7 +547,7 @@ TOP:
     ''' </summary>
     ''' <param name="Imode">0:SrcDrugCom,SrcDrugComD 1:SrcDrugComIkoF</param>
     Public Function ConvDrugComRetInsu(ByRef dr_cdcriCON As OleDbConnection, ByVal Sdata As String, _
-                                        ByRef Imode As Integer) As String
+                                        Optional ByRef Imode As Integer = 0) As String
         Dim Sreturn As String
         Dim Sbuff(2) As String
 
@@ -597,7 +597,7 @@ ELSE_111:
     ''' <param name="Imode">1:名前、2:キー配列名,3:剤形コード,4:単位コード
     ''' 5:製薬会社,6:投与数,0:薬ID　10:薬キーコード10から名前,11:画像名から名前</param>
     Public Function ConvDrugInsu(ByRef dr_cdiCON As OleDbConnection, ByVal Sdata As String, _
-                          ByVal Imode As Integer, ByVal Bflug As Boolean) As String
+                          ByVal Imode As Integer, Optional ByVal Bflug As Boolean = False) As String
         Dim Caverun As New OleDbCommand
         Dim Rdr As OleDbDataReader
         Dim Bflug1 As Boolean

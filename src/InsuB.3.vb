@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Data.OleDb
 
 Module InsuB
-    Public Function ConvGeneralInsu(ByRef dr_cgiCON As OleDbConnection, ByVal Sdata As String, ByVal Imode As Integer, ByVal Bflug As Boolean) As String
+    Public Function ConvGeneralInsu(ByRef dr_cgiCON As OleDbConnection, ByVal Sdata As String, ByVal Imode As Integer, Optional ByVal Bflug As Boolean = False) As String
         '*****************************************************************************************************
         '総称名から一般名を取得する（Imode = 0）外、総称名から一般名、成分、規格、薬価、処方医、区分を取得する（Imode >= 1）
         ' dr_cgiCON:データベースコンエクション

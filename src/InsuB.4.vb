@@ -14,7 +14,7 @@ Partial Module InsuB
     ''' <param name="Bflug">True:表示する、False:表示しない</param>
     ''' <returns></returns>
     Public Function ConvDHDInsu(ByRef yr_cdhdiCON As OleDbConnection,
-                                ByVal Sdata As String, ByVal Imode As Integer, ByVal Bflug As Boolean) As String
+                                ByVal Sdata As String, Optional ByVal Imode As Integer = 0, Optional ByVal Bflug As Boolean = False) As String
 
         Dim cmd As New OleDbCommand
         ' The caller owns the connection and must pass it already open. Only the command is

@@ -223,7 +223,7 @@ L0:
 
     End Sub
 
-    Private Sub det_custLI_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub det_custLI_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles det_custLI.KeyPress
 
         Dim KeyAscii As Integer = Asc(e.KeyChar)
 
@@ -252,7 +252,7 @@ L0:
 
     End Sub
 
-    Private Sub det_mediLI_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub det_mediLI_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles det_mediLI.KeyPress
 
         Dim KeyAscii As Integer = Asc(e.KeyChar)
 

@@ -75,7 +75,7 @@ Module MG_reseB7
     End Function
 
     ''' <summary>
-    ''' An era name outside the four listed leaves the era digit empty.
+    ''' An era name outside the five listed leaves the era digit empty.
     ''' </summary>
     Public Function ConvNengetuMG(ByRef Bkinou As Boolean, ByRef Sdate As String, ByRef Ikinou As Integer) As String
         '-----------------------------------------------------------------------------------------------------------------------------------------
@@ -109,6 +109,8 @@ Module MG_reseB7
                 S_henkan = "3"
             ElseIf S_gengou = "平成" Then
                 S_henkan = "4"
+            ElseIf S_gengou = "令和" Then
+                S_henkan = "5"
             End If
             If Ikinou = 1 Then
                 Retu_str = S_henkan & DateJapan(dat_tmp, 3) & DateJapan(dat_tmp, 4)
@@ -125,6 +127,8 @@ Module MG_reseB7
                 S_henkan = "昭和"
             ElseIf S_gengou = "4" Then
                 S_henkan = "平成"
+            ElseIf S_gengou = "5" Then
+                S_henkan = "令和"
             End If
             ' This converts only when the length is exactly 5 (month form) or 7 (day form).
             ' Otherwise "" is returned. For example, "30412" with 1 gives "昭和04年12月".

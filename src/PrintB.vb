@@ -2512,7 +2512,7 @@ ErrorHandler:
         ' the caller's units, or 0 after a runtime error.
         On Error GoTo ErrorHandler
 
-        Dim BarCode As System.DotNetBarcode
+        Dim BarCode As DotNetBarcode.DotNetBarcode
 
         Dim gMode As GraphicsUnit       '変換単位
         Dim SGdotKaunt As Long
@@ -2544,8 +2544,8 @@ ErrorHandler:
         ' and the previous unit is put back afterwards.
         G.PageUnit = GraphicsUnit.Pixel
 
-        BarCode = New System.DotNetBarcode
-        BarCode.Type = System.DotNetBarcode.Types.QRCode
+        BarCode = New DotNetBarcode.DotNetBarcode
+        BarCode.Type = DotNetBarcode.DotNetBarcode.Types.QRCode
         BarCode.QRQuitZone = 3
 
 

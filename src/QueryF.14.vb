@@ -272,7 +272,7 @@ Partial Public Class QueryF
                             If StrCheck(TORItr("CR_kata")) = "内服" Or StrCheck(TORItr("CR_kata")) = "一包" Or StrCheck(TORItr("CR_kata")) = "湯" Or StrCheck(TORItr("CR_kata")) = "浸煎" Or StrCheck(TORItr("CR_kata")) = "屯服" Or _
                             StrCheck(TORItr("CR_kata")) = "内服_1" Then
                                 If InStr(StrCheck(TORItr("DR_kosuu")), "S") > 0 Then
-                                    QTY = AcquTokusyuDrugSuuInsu(ValCheck(TORItr("DR_kosuu")))
+                                    QTY = AcquTokusyuDrugSuuInsu(StrCheck(TORItr("DR_kosuu")))
                                 Else
                                     QTY = ValCheck(TORItr("CR_duringday")) * ValCheck(TORItr("DR_kosuu"))
                                 End If

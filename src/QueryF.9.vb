@@ -149,10 +149,10 @@ Partial Public Class QueryF
                     Do While QuerySelreader.Read
                         ' For these oral forms, quantity is days × per-day count, e.g.
                         ' CR_duringday 14 and DR_kosuu 3 give 42. When DR_kosuu contains "S", the
-                        ' quantity is instead derived from CR_nomikata.
+                        ' quantity is instead derived from its split-dose text.
                         If Usefle.StrCheck(QuerySelreader("CR_kata")) = "内服" Or Usefle.StrCheck(QuerySelreader("CR_kata")) = "一包" Or Usefle.StrCheck(QuerySelreader("CR_kata")) = "湯" Or Usefle.StrCheck(QuerySelreader("CR_kata")) = "浸煎" Or Usefle.StrCheck(QuerySelreader("CR_kata")) = "屯服" Or Usefle.StrCheck(QuerySelreader("CR_kata")) = "内服_1" Then
                             If InStr(Usefle.StrCheck(QuerySelreader("DR_kosuu")), "S") > 0 Then 'ｿｳｻﾞｲ単位へ変更 2014/05/22
-                                suu = InsuB.AcquTokusyuDrugSuuInsu(Usefle.ValCheck(QuerySelreader("CR_nomikata")))
+                                suu = InsuB.AcquTokusyuDrugSuuInsu(Usefle.StrCheck(QuerySelreader("DR_kosuu")))
                             Else   'S 以外
                                 suu = Usefle.ValCheck(QuerySelreader("CR_duringday")) * Usefle.ValCheck(QuerySelreader("DR_kosuu"))
                             End If   'S  End

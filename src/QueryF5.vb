@@ -252,7 +252,7 @@ Partial Public Class QueryF
 
                                 'm/dと1dの使用量を考え保存してから、使用量を計算
                                 If InStr(StrCheck(objct2.Item("DR_kosuu")), "S") > 0 Then
-                                    ByouinIryouD = InsuB.AcquTokusyuDrugSuuInsu(ValCheck(objct2.Item("DR_kosuu")))
+                                    ByouinIryouD = InsuB.AcquTokusyuDrugSuuInsu(StrCheck(objct2.Item("DR_kosuu")))
                                 Else
                                     ByouinIryouD = (ValCheck(objct2.Item("CR_duringday")) * ValCheck(objct2.Item("DR_kosuu")))
                                 End If

@@ -155,8 +155,8 @@ Module ReseB
         ' Ssyokumu = {"1,職上", "2,下３", "3,通災"}
         If SeekStrRight(Sdata, ",", 7) <> "" Then
             For Iicnt = 0 To UBound(Ssyokumu)
-                If SeekStrRight(Sdata, ",", 7) = RightStr(Ssyokumu(Iicnt), 1) Then
-                    Sinsu_pres_syoku(IpresNo) = Left(Ssyokumu(Iicnt), ",")
+                If SeekStrRight(Sdata, ",", 7) = LeftStr(Ssyokumu(Iicnt), ",") Then
+                    Sinsu_pres_syoku(IpresNo) = LeftStr(Ssyokumu(Iicnt), ",")
                     Exit For
                 End If
             Next

@@ -226,7 +226,7 @@ Module SqlB
         ConsSQL = Scom
     End Function
     Function ConsRegiSQL(ByVal Sfilde As String, _
-            ByVal Sdata As String, ByVal SHquery As Integer) As String
+            ByVal Sdata As String, Optional ByVal SHquery As Integer = 1) As String
         Dim Scom As String
         Dim SpriStr As String
 

@@ -69,6 +69,14 @@ Partial Module mainB
                 .Columns.Append("D_engl_color", ADOX.DataTypeEnum.adVarWChar, 50)
                 .Columns.Append("D_engl_tani", ADOX.DataTypeEnum.adVarWChar, 40)
                 .Columns.Append("D_yobi", ADOX.DataTypeEnum.adVarWChar, 20)
+                ' D_text1-5 and D_double1-5 are written by the INSERTs of the import, the drug form and
+                ' the v11 copy; the update's INSERT leaves them out, so they are nullable.
+                For i = 1 To 5
+                    .Columns.Append("D_text" & i, ADOX.DataTypeEnum.adVarWChar, 50)
+                Next
+                For i = 1 To 5
+                    .Columns.Append("D_double" & i, ADOX.DataTypeEnum.adDouble)
+                Next
 
                 ' Column indexes are zero-based and follow Append order above. Index 3 is D_kana.
                 ' Inserting or reordering a column shifts which fields these loops make nullable.
@@ -84,7 +92,7 @@ Partial Module mainB
                 For i = 15 To 27
                     .Columns(i).Attributes = ADOX.ColumnAttributesEnum.adColNullable
                 Next
-                For i = 32 To 39
+                For i = 32 To 49
                     .Columns(i).Attributes = ADOX.ColumnAttributesEnum.adColNullable
                 Next
 

@@ -93,7 +93,7 @@ Partial Class mainF
                     Dim mr_cduCON As New OleDbConnection()
                     ' The heiyou conversion still reads through dr_cduCON, not through the mirror
                     ' connection.
-                    mr_cduCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "Prepare12.mdb")
+                    mr_cduCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "Prepare12.mdb", "")
                     mr_cduCON.Open()
                     If DBin_outB.UpdateCustInOut(mr_cduCON, Trim(custT1.Text), Trim(custT0.Text), "", Supdateda(0),
                         Format(DateValue(Trim(custT2.Text)), "yyyy/MM/dd"), Strings.Left(Trim(cust_kindCO.Text), 1), Supdateda(1), "",
@@ -180,7 +180,7 @@ Err_Renamed:
         Try
             '医者配列クリア()
             Dim iyr_dhdR As OleDbDataReader = Nothing
-            DBin_outB.AcquDHDsDataInOut(yr_hdhdCON, iyr_dhdR, InsuDataB.Ldhd_pres_ID(Ino), False, InsuDataB.Sdoct_pres_ID(Ino), InsuDataB.Shosp_pres_tel(Ino), InsuDataB.Idepa_pres_ID(Ino))
+            DBin_outB.AcquDHDsDataInOut(yr_hdhdCON, iyr_dhdR, InsuDataB.Ldhd_pres_ID(Ino), False, InsuDataB.Sdoct_pres_ID(Ino), InsuDataB.Shosp_pres_tel(Ino), InsuDataB.Idepa_pres_ID(Ino), 0, 1, 1)
             If iyr_dhdR IsNot Nothing Then If iyr_dhdR.IsClosed = False Then iyr_dhdR.Close()
 
             cons_doctT.Text = InsuDataB.Sdoct_pres_name(Ino) : cons_depaCO.Text = InsuDataB.Sdepa_pres_depart(Ino)

@@ -491,7 +491,7 @@ ERR_GoTo:
         End If
     End Sub
 
-    Private Sub dr_generalB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dr_generalB.Click
+    Private Sub dr_generalB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dr_generalB.Click, generalB.Click
         If dr_generalB.Text = "一般名" Then
             Idr_choice = 2
             dr_saiyouB.Enabled = False

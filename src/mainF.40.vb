@@ -111,8 +111,8 @@ Partial Friend Class mainF
             ' consecutive groups with the same value share one header.
             If Adata_s <> Spres_zai(IpresNo, 2, Z) Then
                 Adata_s = Spres_zai(IpresNo, 2, Z)
-                Bmaker = AcquNameInsu(ConvDHDInsu(con4main, Spres_zai(IpresNo, 2, Z), 0))
-                Privat4 = ConvDHDInsu(con4main, Spres_zai(IpresNo, 2, Z), 2)
+                Bmaker = AcquNameInsu(ConvDHDInsu(con4main, Spres_zai(IpresNo, 2, Z), 0, False))
+                Privat4 = ConvDHDInsu(con4main, Spres_zai(IpresNo, 2, Z), 2, False)
                 If Z > 0 Then
                     Pn_size.Width = 0.1
                     g.DrawLine(Pn_size, SIw * 1 * SIbairitu + SIx, Lin_mae, SIw * 20 * SIbairitu + SIx, Lin_mae)
@@ -202,11 +202,11 @@ Partial Friend Class mainF
                     ' 9-character code is printed with the 【処】 prefix.
                     If no_stGeneCH.Checked And Strings.Right(Spres_drug(IpresNo, 12, k), 3) = "ZZZ" Then
                         CSolid.Color = CbackL(8)
-                        outstr = ConvGeneralInsu(con3main, Spres_drug(IpresNo, 12, k), 2)
+                        outstr = ConvGeneralInsu(con3main, Spres_drug(IpresNo, 12, k), 2, False)
                         Lin_mae = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 20 * SIbairitu + SIx, Lin_mae + 0.4 * SIbairitu, SIw * Cpw(1) * SIbairitu + SIx, 0.1, 0, 300)
                     ElseIf no_stGeneCH.Checked = True AndAlso Len(Spres_drug(IpresNo, 12, k)) = 9 Then
                         CSolid.Color = CbackL(8)
-                        outstr = "【処】" + ConvDrugInsu(con3main, Spres_drug(IpresNo, 12, k), 1)
+                        outstr = "【処】" + ConvDrugInsu(con3main, Spres_drug(IpresNo, 12, k), 1, False)
                         Lin_mae = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 20 * SIbairitu + SIx, Lin_mae + 0.4 * SIbairitu, SIw * Cpw(1) * SIbairitu + SIx, 0.1, 0, 300)
                     End If
 

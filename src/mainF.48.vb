@@ -161,7 +161,7 @@ Partial Friend Class mainF
             End If
 
         End With
-        Exit Function
+        Return True
 
         '---------------------------------
 

@@ -32,7 +32,7 @@ Partial Friend Class mainF
         If yr_tcyREADER.IsClosed = False Then yr_tcyREADER.Close()
     End Function
 
-    Private Sub TaTo_ReadTI_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub TaTo_ReadTI_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TaToReadB.Click
         Dim BumcURepead As String = ""
 
         If My.Computer.FileSystem.DirectoryExists(TT_insu.SconnectName) = False Then

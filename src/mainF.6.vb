@@ -57,6 +57,13 @@ Partial Friend Class mainF
             FileIO.FileSystem.CreateDirectory(sRoot & "norvinex\レセプト\社保")
         End If
 
+        ' A first start puts the masters shipped in the application folder's TaData in place.
+        For Each Smaster As String In New String() {"tyou12.dat", "public.dat", "address.mdb", "guide.mdb"}
+            If FileIO.FileSystem.FileExists(SinfoDir & "\TaData\" & Smaster) = False And FileIO.FileSystem.FileExists(sApplication & "\TaData\" & Smaster) Then
+                FileIO.FileSystem.CopyFile(sApplication & "\TaData\" & Smaster, SinfoDir & "\TaData\" & Smaster)
+            End If
+        Next
+
         'インストールフォルダ内の設定ファイル、mainini.datアクセスルーチンを行う
         If ReseB.ReadTyouMasterRese() = False Then
             ' If the user answers No, startup carries on even though ReadTyouMasterRese
@@ -408,6 +415,9 @@ skipcopy:
         End If
         If Strings.Left(SyouhouDB, 2) <> "\\" And FileIO.FileSystem.FileExists(SyouhouDB) = False Then
             MakeYouhouDbMain()
+        End If
+        If Strings.Left(SdrugDB_Sien, 2) <> "\\" And FileIO.FileSystem.FileExists(SdrugDB_Sien) = False Then
+            MAKE_DRUGDATA()
         End If
         If Igrade > 1 Then
             'ファイル存在確認

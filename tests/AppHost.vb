@@ -7,7 +7,7 @@ Imports System.Threading
 ''' so mainF_Load runs FormLoadTyou), under a fresh data root. Message boxes and other modal
 ''' windows that the jobs open are answered by a timer on the UI thread.
 ''' </summary>
-Public Module AppHost
+Friend Module AppHost
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>Button texts to press on the next message boxes, in order; empty = the first button.</summary>
     Public ReadOnly Answers As New Queue(Of String)
@@ -40,7 +40,11 @@ Public Module AppHost
             Ui(Sub()
                    IO.Directory.CreateDirectory(Root)
                    mainB.sRoot = Root
-                   main = My.MyProject.Forms.mainF
+                   mainB.sApplication = IO.Path.GetDirectoryName(New Uri(GetType(mainF).Assembly.CodeBase).LocalPath)
+                   ' The default instance that the program's start makes its main form (My.Forms.mainF).
+                   Dim myProject = GetType(mainF).Assembly.GetType("調剤支援v12.My.MyProject")
+                   Dim forms = myProject.GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+                   main = DirectCast(forms.GetType().GetProperty("mainF").GetValue(forms), mainF)
                    main.Show()
                End Sub)
             Return main

@@ -1,0 +1,264 @@
+Imports System.Reflection
+
+''' <summary>
+''' The DX windows (medicine bags, dosing table, drug history, standing prescriptions, the helper
+''' windows and their settings) on a prescription of 2018/04/10 in the current slot: テスト錠 3錠
+''' 1日3回毎食後 14日分 and サンプル散 1ｇ 発熱時 5回分. Each window is opened through its button's
+''' handler; printouts go to a preview controller and are counted.
+''' </summary>
+Public Class DxWindowsTests
+    Private Shared Function F() As Global.調剤支援v12.My.MyProject.MyForms
+        Return Global.調剤支援v12.My.MyProject.Forms
+    End Function
+
+    ''' <summary>Runs a Private event handler of the form, as its button would.</summary>
+    Private Shared Sub Click(target As Object, handler As String, Optional sender As Object = Nothing)
+        Dim m = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        m.Invoke(target, New Object() {sender, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Field(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
+    End Function
+
+    Private Shared Sub Sql(con As Object, text As String, ParamArray values() As Object)
+        Dim cmd As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
+        cmd.Connection = con
+        cmd.CommandText = text
+        For Each v In values
+            cmd.Parameters.AddWithValue("?", v)
+        Next
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>Counts the pages the next prints draw, without a printer.</summary>
+    Private Shared Function PrintCounter() As Func(Of Integer)
+        Dim pages As Integer = 0
+        AppHost.Ui(Sub()
+                       mainB.PrinDocu.PrintController = New Drawing.Printing.PreviewPrintController()
+                       AddHandler mainB.PrinDocu.PrintPage, Sub(s, e) pages += 1
+                   End Sub)
+        Return Function() pages
+    End Function
+
+    Private Shared Sub AddDrug(con As Object, id As String, name As String, tani As String, kizyun As String, sayou As String)
+        Dim cols = "D_ID,D_kounou,D_name,D_kana,D_tani,D_yakka,D_tyusya,D_syouhinCode,D_oldYakka,D_company,I_name,D_henkouDate,D_haisiDate,D_kizyunCode,D_data,D_kouhyouNo,D_keikaDate,D_picture,D_youhou,I_cust_sayou,I_cust_tyuui,I_cust_sougo,D_color,D_flug,D_kikaku_tani,D_kihon_name,D_rese_code,D_division,D_touyo_suu,D_taiRevise,D_saiyou,DataFlug,D_engl_name,I_engl_name,I_engl_sayou,I_engl_tyuui,I_engl_sougo,D_engl_color,D_engl_tani,D_yobi"
+        Sql(con, "DELETE FROM DrugDatas WHERE D_ID=?", id)
+        Sql(con, "INSERT INTO DrugDatas (" & cols & ") VALUES (?,0,?,'ﾃｽﾄ',?,10,'','',0,'',?,'','',?,'','','','','',?,'','','','','','','','',0,0,0,1000,'','','','','','','','')", id, name, tani, name, kizyun, sayou)
+    End Sub
+
+    ''' <summary>
+    ''' Puts the prescription in the current slot as a stored one is loaded, and shows its drug
+    ''' information (薬情(F3)), which fills the rows the DX windows copy.
+    ''' </summary>
+    Private Shared Function LoadPrescription(Optional Szai0 As String = "内服") As mainF
+        Dim main = AppHost.Start()
+        AppHost.Ui(Sub()
+                       If FormLoad("DX_yakutaiF") Then F().DX_yakutaiF.Close()
+                       Dim con As Object = mainB.OpenNewDrugCON()
+                       AddDrug(con, "620000001", "テスト錠５ｍｇ", "錠", "1149019F1020", "熱を下げます")
+                       AddDrug(con, "620000002", "サンプル散", "ｇ", "1149019B1020", "痛みをおさえます")
+                       mainB.CloseNewDrugCON(con)
+                       Dim n = InsuDataB.IpresNo
+                       InsuDataB.ClearConsPresDataInDa(n)
+                       InsuDataB.Scust_pres_name(n) = "山田太郎"
+                       InsuDataB.Scons_pres_ID(n) = "2018/04/10/10/3000"
+                       InsuDataB.Scons_pres_date(n) = "2018/04/10"
+                       InsuDataB.Shosp_pres_name(n) = "テスト医院"
+                       InsuDataB.Izai_array_suu(n) = 1
+                       InsuDataB.Idrug_array_suu(n) = 1
+                       Dim zai = {New String() {"0", "", "1", "2018/04/10", "2018/04/10", "14", Szai0, "1日3回毎食後", "3"},
+                                  New String() {"1", "", "1", "2018/04/10", "2018/04/10", "5", "屯服", "発熱時", "1"}}
+                       For z = 0 To 1
+                           For k = 0 To 8
+                               InsuDataB.Spres_zai(n, k, z) = zai(z)(k)
+                           Next
+                       Next
+                       InsuDataB.Spres_drug(n, 0, 0) = "0" : InsuDataB.Spres_drug(n, 1, 0) = "620000001" : InsuDataB.Spres_drug(n, 2, 0) = "3錠"
+                       InsuDataB.Spres_drug(n, 0, 1) = "1" : InsuDataB.Spres_drug(n, 1, 1) = "620000002" : InsuDataB.Spres_drug(n, 2, 1) = "1ｇ"
+                       Click(main, "pre_jyouB_Click", main.pre_jyouB)
+                   End Sub)
+        Return main
+    End Function
+
+    Private Shared Function OpenBags() As DX_yakutaiF
+        Dim main = LoadPrescription()
+        AppHost.Ui(Sub() Click(main, "yakutaiB_Click", main.yakutaiB))
+        Return AppHost.Ui(Function() DX_yakutaiF.FormInstance)
+    End Function
+
+    Private Shared Function Rows(bag As DX_yakutaiF, name As String, i As Integer) As String
+        Return AppHost.Ui(Function() CType(Field(bag, name), TextBox())(i).Text)
+    End Function
+
+    <Fact>
+    Public Sub BagWindowShowsOneRowPerDrugWithItsBag()
+        Dim bag = OpenBags()
+        Assert.Equal("山田太郎", AppHost.Ui(Function() bag.kihonT0.Text))
+        Assert.Equal("2018/04/10", AppHost.Ui(Function() bag.kihonT1.Text))
+        Assert.Equal("テスト医院", AppHost.Ui(Function() bag.kihonT3.Text))
+        Assert.Equal({"内服", "1日3回毎食後", "14", "日分", "テスト錠５ｍｇ", "1"},
+                     {Rows(bag, "y_zaiT", 0), Rows(bag, "y_youhouT", 0), Rows(bag, "y_suuT", 0), Rows(bag, "y_taniT", 0), Rows(bag, "y_drugT", 0), Rows(bag, "y_asaT", 0)})
+        Assert.Equal({"屯服", "発熱時", "5", "回分", "サンプル散"},
+                     {Rows(bag, "y_zaiT", 1), Rows(bag, "y_youhouT", 1), Rows(bag, "y_suuT", 1), Rows(bag, "y_taniT", 1), Rows(bag, "y_drugT", 1)})
+        ' 42 tablets fill 4 volume units, the smallest bag by the default table.
+        Assert.Equal("5", Rows(bag, "y_sizeT", 0))
+    End Sub
+
+    <Fact>
+    Public Sub BagPrintAndAllBagPrintDrawOneBagEach()
+        Dim bag = OpenBags()
+        Dim pages = PrintCounter()
+        AppHost.Ui(Sub() Click(bag, "printB_Click", bag.printB))
+        Assert.Equal(1, pages())
+        Dim auto = AppHost.Ui(Function() CType(Field(bag, "y_autoCH"), CheckBox()).Take(2).Count(Function(c) c.Checked))
+        AppHost.Ui(Sub() bag.print_allB_Click(bag.print_allB, EventArgs.Empty))
+        Assert.Equal(1 + auto, pages())
+    End Sub
+
+    <Fact>
+    Public Sub TimeSplitAddsARowForEachTimeOfTheDay()
+        Dim bag = OpenBags()
+        AppHost.Ui(Sub() Click(bag, "this_pointB_Click", bag.this_pointB))
+        Assert.Equal({"朝食後", "昼食後", "夕食後"}, {Rows(bag, "y_youhouT", 2), Rows(bag, "y_youhouT", 3), Rows(bag, "y_youhouT", 4)})
+        Assert.Equal("内服", Rows(bag, "y_zaiT", 2))
+        Dim pages = PrintCounter()
+        AppHost.Ui(Sub()
+                       CType(Field(bag, "printRB"), RadioButton())(3).Checked = True
+                       Click(bag, "printB_Click", bag.printB)
+                   End Sub)
+        Assert.Equal(1, pages())
+    End Sub
+
+    <Fact>
+    Public Sub OnePackUpdateAddsThePackRowAndReleaseUnticksIt()
+        Dim main = LoadPrescription("一包")
+        AppHost.Ui(Sub() Click(main, "yakutaiB_Click", main.yakutaiB))
+        Dim bag = AppHost.Ui(Function() DX_yakutaiF.FormInstance)
+        Assert.True(AppHost.Ui(Function() bag.houGB.Visible))
+        AppHost.Ui(Sub()
+                       bag.houCH1.Checked = True
+                       Click(bag, "updateB_Click", bag.updateB)
+                   End Sub)
+        Assert.Equal({"包", "朝食後", "14"}, {Rows(bag, "y_zaiT", 2), Rows(bag, "y_youhouT", 2), Rows(bag, "y_suuT", 2)})
+        AppHost.Ui(Sub() Click(bag, "hou_kaiB_Click", bag.hou_kaiC))
+        Assert.False(AppHost.Ui(Function() CType(Field(bag, "t_CH"), CheckBox())(0).Checked))
+    End Sub
+
+    <Fact>
+    Public Sub LabelPrintPrintsOneLabelForEachTickedRow()
+        Dim bag = OpenBags()
+        AppHost.Ui(Sub()
+                       bag.l_youyouCH(0).Checked = True
+                       bag.l_bunhouCH(1).Checked = True
+                       Click(bag, "labelB_Click", bag.labelB)
+                   End Sub)
+        Dim pages = PrintCounter()
+        AppHost.Ui(Sub() Click(F().labelF, "printB_Click"))
+        Assert.Equal(2, pages())
+    End Sub
+
+    <Fact>
+    Public Sub DosingTableShowsTheDaysFromTheStartDate()
+        Dim main = LoadPrescription()
+        AppHost.ModalHandler = Function(frm)
+                                   If frm.Name <> "DX_calendarF" Then Return False
+                                   Dim cal = CType(frm, DX_calendarF)
+                                   cal.calendarDTP.Value = #4/10/2018#
+                                   cal.okB.PerformClick()
+                                   Return True
+                               End Function
+        AppHost.Ui(Sub() Click(main, "calendarB_Click", main.calendarB))
+        AppHost.ModalHandler = Nothing
+        AppHost.Ui(Sub() Click(main, "yakutaiB_Click", main.yakutaiB))
+        Dim bag = AppHost.Ui(Function() DX_yakutaiF.FormInstance)
+        AppHost.Ui(Sub() Click(bag, "touyo_gridB_Click", bag.touyo_gridB))
+        Dim table = AppHost.Ui(Function() F().DX_touyohyouF)
+        Assert.True(AppHost.Ui(Function() table.touyoDGV.ColumnCount >= 14))
+        Dim pages = PrintCounter()
+        AppHost.Ui(Sub() Click(table, "printB_Click", table.printB))
+        Assert.Equal(1, pages())
+    End Sub
+
+    <Fact>
+    Public Sub DrugHistoryEntryIsSavedAndReadBack()
+        Dim main = LoadPrescription()
+        AppHost.Ui(Sub()
+                       InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 1
+                       main.considerationT5.Text = "1000"
+                       Click(main, "yakurekiB_Click", main.yakurekiB)
+                   End Sub)
+        Dim reki = AppHost.Ui(Function() F().DX_yakurekiF)
+        Assert.Equal("2018/04/10/10/3000", AppHost.Ui(Function() reki.yakuT(0).Text))
+        Assert.Equal("山田太郎", AppHost.Ui(Function() reki.yakuT(1).Text))
+        Dim pages = PrintCounter()
+        AppHost.Ui(Sub() Click(reki, "printB_Click"))
+        Assert.Equal(1, pages())
+        AppHost.Ui(Sub()
+                       reki.sidouT(3).Text = "眠気に注意"
+                       Click(reki, "save_clearB_Click")
+                       reki.Close()
+                   End Sub)
+        ' Opened again, the entry comes from yakuDB.mdb as a stored record.
+        AppHost.Ui(Sub() Click(main, "yakurekiB_Click", main.yakurekiB))
+        reki = AppHost.Ui(Function() F().DX_yakurekiF)
+        Assert.Equal("眠気に注意", AppHost.Ui(Function() reki.sidouT(3).Text))
+        Assert.Equal("閲覧画面", AppHost.Ui(Function() reki.Text))
+        AppHost.Ui(Sub() reki.Close())
+    End Sub
+
+    <Fact>
+    Public Sub StandingPrescriptionIsRegisteredAndCalledBack()
+        AppHost.Start()
+        Dim yakusoku = AppHost.Ui(Function()
+                                      F().DX_yakusokuF.Show()
+                                      Return F().DX_yakusokuF
+                                  End Function)
+        AppHost.Ui(Sub()
+                       Click(yakusoku, "addB_Click")
+                       yakusoku.yakunameCO.Text = "かぜ薬セット"
+                       yakusoku.zaigataCO.Text = "内服"
+                       yakusoku.yakuT0.Text = "1日3回毎食後"
+                       yakusoku.yakuT1.Text = "3"
+                       yakusoku.yakusokuDGV.Item(0, 0).Value = "テスト錠５ｍｇ"
+                       yakusoku.yakusokuDGV.Item(1, 0).Value = "3"
+                       Click(yakusoku, "okB_Click")
+                       yakusoku.Close()
+                   End Sub)
+        yakusoku = AppHost.Ui(Function()
+                                  F().DX_yakusokuF.Show()
+                                  F().DX_yakusokuF.yakunameCO.Text = "かぜ薬セット"
+                                  Return F().DX_yakusokuF
+                              End Function)
+        Assert.Equal("テスト錠５ｍｇ", AppHost.Ui(Function() CStr(yakusoku.yakusokuDGV.Item(0, 0).Value)))
+        Assert.Equal("1日3回毎食後", AppHost.Ui(Function() yakusoku.yakuT0.Text))
+        AppHost.Ui(Sub() yakusoku.Close())
+    End Sub
+
+    <Fact>
+    Public Sub InputHelperShowsTheDrugsEffects()
+        Dim main = LoadPrescription()
+        AppHost.Ui(Sub() Click(main, "no_assistantB_Click", main.no_assistantB))
+        Assert.Contains("熱を下げます", AppHost.Ui(Function() F().DX_zyouhouF.sayouRT.Text))
+        AppHost.Ui(Sub() F().DX_zyouhouF.Close())
+    End Sub
+
+    <Fact>
+    Public Sub BagAndDxSettingsAreWrittenToTheirFiles()
+        AppHost.Start()
+        AppHost.Ui(Sub()
+                       F().DX_taisetF.Show()
+                       F().DX_taisetF.t_noT0.Text = "4"
+                       Click(F().DX_taisetF, "t_owariC_Click")
+                   End Sub)
+        Assert.Equal("4", IniB.Syakuseki(0))
+        Assert.Contains("4,", IO.File.ReadAllText(AppHost.Root & "norvinex/tyouV12/TaData/Initial/DX_tai.dat", Text.Encoding.GetEncoding("shift_jis")))
+        AppHost.Ui(Sub()
+                       F().DX_iniF.Show()
+                       F().DX_iniF.yakuzaisiT0.Text = "Taro"
+                       Click(F().DX_iniF, "set_closeC_Click")
+                   End Sub)
+        Assert.Equal("Taro", IniB.Szaisi_name(0))
+        Assert.Contains("Taro", IO.File.ReadAllText(AppHost.Root & "norvinex/tyouV12/TaData/Initial/DXInit.dat", Text.Encoding.GetEncoding("shift_jis")))
+    End Sub
+End Class

@@ -1,0 +1,41 @@
+Public Class MainLayoutTests
+    ''' <summary>
+    ''' The 用法 option buttons bring forward the 飲み方 list of the same number, a pick in a list
+    ''' writes the usage, and the account panel finds its point boxes in pointGB: all by Name.
+    ''' </summary>
+    <Fact>
+    Public Sub UsageListsAndPointBoxesAreFoundByTheirNames()
+        Dim main = AppHost.Start()
+        AppHost.Ui(Sub()
+                       Dim con = mainB.OpenNewYouhouCON()
+                       ' The program's own OleDb types share their names with System.Data's.
+                       Dim cmd As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
+                       cmd.Connection = con
+                       cmd.CommandText = "INSERT INTO naifukus (NA_naiyou, NA_sort) VALUES (?, ?)"
+                       cmd.Parameters.AddWithValue("?", "１日３回毎食後")
+                       cmd.Parameters.AddWithValue("?", 1)
+                       cmd.ExecuteNonQuery()
+                       mainB.CloseNewYouhouCON(con)
+                       main.NOMIKATA_UPDET()
+                   End Sub)
+        ' The entry goes to the 調剤データの入力 window, not the 処方箋入力 one.
+        Dim style = IniB.Binput_style
+        IniB.Binput_style = False
+        Try
+            AppHost.Ui(Sub() main.cons_nyuB.PerformClick())
+            AppHost.Ui(Sub()
+                           main.youhouOP3.Checked = True
+                           Assert.Equal(0, main.prep_drugPA.Controls.GetChildIndex(main.cons_nomikataLI3))
+                           main.youhouOP0.Checked = True
+                           Assert.Equal(0, main.prep_drugPA.Controls.GetChildIndex(main.cons_nomikataLI0))
+                           main.cons_nomikataLI0.SelectedIndex = main.cons_nomikataLI0.FindStringExact("１日３回毎食後")
+                           Assert.Equal("１日３回毎食後", main.cons_dr_youhouT.Text)
+                           main.AccountTensuuClear()
+                           Assert.NotNull(main.pointGB.Controls("pointT0"))
+                       End Sub)
+        Finally
+            AppHost.Ui(Sub() main.cancelB.PerformClick())
+            IniB.Binput_style = style
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,301 @@
+Imports System.Reflection
+
+''' <summary>
+''' The main window's dispensing jobs, run through its own handlers as a user would: 処方　テスト
+''' (協会けんぽ 01130012, 本人, 3割) at 処方テスト医院 with 処方　医師, テスト錠Ａ (10 yen a tablet, 11
+''' in the demo) 3 tablets a day, dispensed on 2018/04/10.
+''' </summary>
+Public Class PrescriptionTests
+    Private Const Patient As String = "処方　テスト"
+    Private Const Tel As String = "0399990001"
+    Private Const Drug As String = "テスト錠Ａ"
+
+    Private Shared Sub Click(target As Object, handler As String, Optional sender As Object = Nothing)
+        Dim m = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        m.Invoke(target, New Object() {sender, EventArgs.Empty})
+    End Sub
+
+    Private Shared Sub Key(target As Object, handler As String, sender As Object, k As Char)
+        Dim m = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        m.Invoke(target, New Object() {sender, New KeyPressEventArgs(k)})
+    End Sub
+
+    Private Shared Function Field(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
+    End Function
+
+    Private Shared Function Cmd(con As Object, text As String, values() As Object) As Object
+        Dim c As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
+        c.Connection = con
+        c.CommandText = text
+        For Each v In values
+            c.Parameters.AddWithValue("?", v)
+        Next
+        Return c
+    End Function
+
+    Private Shared Sub Sql(con As Object, text As String, ParamArray values() As Object)
+        Cmd(con, text, values).ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>The rows of a query on Prepare12.mdb, each as its columns joined by "|".</summary>
+    Private Shared Function Rows(text As String, ParamArray values() As Object) As List(Of String)
+        Return AppHost.Ui(Function()
+                              Dim con = mainB.OpenNewTyouzaiCON()
+                              Dim list As New List(Of String)
+                              Dim names = Split(Mid(text, 8, InStr(text, " FROM ") - 8), ",")
+                              Dim r As Object = Cmd(con, text, values).ExecuteReader()
+                              While r.Read()
+                                  list.Add(String.Join("|", names.Select(Function(n) Usefle.StrCheck(r(Trim(n))))))
+                              End While
+                              r.Close()
+                              mainB.CloseNewTyouzaiCON(con)
+                              Return list
+                          End Function)
+    End Function
+
+    Private Shared Prepared As Boolean
+
+    ''' <summary>Starts the program and registers the patient, the doctor and the drug once.</summary>
+    Private Shared Function Main() As mainF
+        Dim m = AppHost.Start()
+        If Prepared Then Return m
+        AppHost.Ui(Sub()
+                       Dim dcon As Object = mainB.OpenNewDrugCON()
+                       Dim cols = "D_ID,D_kounou,D_name,D_kana,D_tani,D_yakka,D_tyusya,D_syouhinCode,D_oldYakka,D_company,I_name,D_henkouDate,D_haisiDate,D_kizyunCode,D_data,D_kouhyouNo,D_keikaDate,D_picture,D_youhou,I_cust_sayou,I_cust_tyuui,I_cust_sougo,D_color,D_flug,D_kikaku_tani,D_kihon_name,D_rese_code,D_division,D_touyo_suu,D_taiRevise,D_saiyou,DataFlug,D_engl_name,I_engl_name,I_engl_sayou,I_engl_tyuui,I_engl_sougo,D_engl_color,D_engl_tani,D_yobi"
+                       Sql(dcon, "DELETE FROM DrugDatas WHERE D_ID=?", "620009901")
+                       Sql(dcon, "INSERT INTO DrugDatas (" & cols & ") VALUES (?,0,?,'ﾃｽﾄｼﾞｮｳｴｰ',?,10,'','',0,'',?,'','',?,'','','','','',?,'','','','','','','','',0,0,0,1000,'','','','','','','','')", "620009901", Drug, "033", "テスト", "1149019F9020", "熱を下げます")
+                       mainB.CloseNewDrugCON(dcon)
+                       Dim con As Object = mainB.OpenNewTyouzaiCON()
+                       Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_address,HO_ken,HO_tensuu,HO_code,HO_division,HO_flugs,HO_reserve) VALUES ('0399998888','処方テスト医院','ｼｮﾎｳﾃｽﾄｲｲﾝ','東京都千代田区２','13','1','7654321','',0,'')")
+                       Sql(con, "INSERT INTO doctors (DO_doctID,DO_name,DO_furigana,DO_flugs,DO_reserve) VALUES ('D991','処方　医師','ｼｮﾎｳ ｲｼ',0,'')")
+                       Sql(con, "INSERT INTO departments (DE_ID,DE_name,DE_furigana,DE_reserve) VALUES (991,'処方テスト科','ｼｮﾎｳﾃｽﾄｶ','')")
+                       Sql(con, "INSERT INTO DHDs (DO_kID,HO_kID,DE_kID,DHD_flugs) VALUES ('D991','0399998888',991,0)")
+                       Sql(con, "INSERT INTO insurances (IN_insurance,IN_kigou,IN_bangou,IN_rate,IN_syokumu,IN_koufu_date,IN_yuukou_date,IN_recerve) VALUES ('01130012','1234','568',30,'','','','')")
+                       Dim r As Object = Cmd(con, "SELECT MAX(IN_ID) AS M FROM insurances", {}).ExecuteReader()
+                       r.Read() : Dim inId = CInt(r("M")) : r.Close()
+                       Sql(con, "INSERT INTO insu_custs (IC_custTelID,IC_customer,IC_furigana,IC_distinction,IC_birthdate,IC_kind,IC_kubun,IN_ID,PU_1ID,PU_2ID,PU_3ID,PU_4ID,LO_ID,IC_mode,IC_flugs) VALUES (?,?,'ｼｮﾎｳ ﾃｽﾄ','1','1960/05/10','2','0',?,0,0,0,0,0,'0000000000',0)", Tel, Patient, inId)
+                       mainB.CloseNewTyouzaiCON(con)
+                       ' A drug registered after the start is listed again, as the drug maintenance does.
+                       DataHyouziB.SetDrugComboDaHy(m.cons_drugCO0, False, False, True, InsuB.Bitti_combo, 1, False, False, False, "")
+                   End Sub)
+        Prepared = True
+        Return m
+    End Function
+
+    ''' <summary>
+    ''' F1 開始, the dates, the patient and the doctor, then Enter in 処方日 opens the drug panel.
+    ''' An earlier prescription at this hospital is not taken over.
+    ''' </summary>
+    Private Shared Sub Start(m As mainF, day As String)
+        AppHost.Ui(Sub()
+                       If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
+                       AppHost.Answers.Clear()
+                       ' The main window's own entry, not the prescription-form style.
+                       IniB.Binput_style = False
+                       Click(m, "cons_nyuB_Click", m.cons_nyuB)
+                       ' 夜間・休日等加算 is offered by the clock; it is left out.
+                       For i = 0 To m.bas_addLI.Items.Count - 1
+                           If CStr(CType(m.bas_addLI.Items(i), DictionaryEntry).Value) = "450000870" Then m.bas_addLI.SetSelected(i, False)
+                       Next
+                       m.cons_co_dateT.Text = day
+                       Key(m, "cons_co_dateT_KeyPress", m.cons_co_dateT, ChrW(13))
+                       m.cons_pr_dateT.Text = day
+                       m.cons_custCO0.Text = Patient
+                       Key(m, "cons_custCO_KeyPress", m.cons_custCO0, ChrW(13))
+                       AppHost.Answers.Enqueue("No")
+                       m.cons_doctCO0.Text = "処方　医師"
+                       Key(m, "cons_doctCO_KeyPress", m.cons_doctCO0, ChrW(13))
+                       AppHost.Answers.Clear()
+                       m.cons_pr_dateT_KeyPress(m.cons_pr_dateT, New KeyPressEventArgs(ChrW(13)))
+                   End Sub)
+    End Sub
+
+    ''' <summary>One drug line in the drug panel, committed with Enter in 1日量.</summary>
+    Private Shared Sub DrugLine(m As mainF, days As String, amount As String)
+        AppHost.Ui(Sub()
+                       m.cons_drugCO0.Text = Drug
+                       m.cons_drugCO_SelectionChangeCommitted(m.cons_drugCO0, EventArgs.Empty)
+                       m.cons_dr_zaiCO.Text = "内服"
+                       m.cons_dr_suuT.Text = days
+                       m.cons_dr_youhouT.Text = "1日3回毎食後"
+                       m.cons_dr_bunT.Text = "3"
+                       m.cons_dr_ryouT.Text = amount
+                       m.cons_dr_ryouT_KeyPress(m.cons_dr_ryouT, New KeyPressEventArgs(ChrW(13)))
+                   End Sub)
+    End Sub
+
+    ''' <summary>F5 入力終了; the boxes considerationT0 to T8, joined by ",".</summary>
+    Private Shared Function Calculate(m As mainF) As String
+        Return AppHost.Ui(Function()
+                              Click(m, "cons_dr_syuB_Click", m.cons_dr_syuB)
+                              Return String.Join(",", Enumerable.Range(0, 9).Select(Function(i) m.preparePA.Controls("considerationT" & i).Text))
+                          End Function)
+    End Function
+
+    ''' <summary>Enter in 保険外, then F10 処理終了; returns the CO_ID stored.</summary>
+    Private Shared Function Save(m As mainF) As String
+        Return AppHost.Ui(Function()
+                              Dim id = m.cons_idT.Text
+                              Key(m, "considerationT7_KeyPress", m.considerationT7, ChrW(13))
+                              Click(m, "cons_syuB_Click", m.cons_syuB)
+                              Return id
+                          End Function)
+    End Function
+
+    ''' <summary>A prescription of the given days entered, calculated and saved.</summary>
+    Private Shared Function Saved(m As mainF, day As String, days As String) As String
+        Start(m, day)
+        DrugLine(m, days, "3")
+        Calculate(m)
+        Return Save(m)
+    End Function
+
+    Private Shared Function Continuing(m As mainF) As Integer
+        Return CType(Field(m, "I_ii_continue"), Integer())(InsuDataB.IpresNo)
+    End Function
+
+    ''' <summary>
+    ''' The patient's history (歴 with no entry open, Do with one) and a click on the date cell of
+    ''' the record, answered Yes.
+    ''' </summary>
+    Private Shared Sub History(m As mainF, coId As String)
+        AppHost.Ui(Sub()
+                       If Continuing(m) = 0 Then
+                           m.cons_custCO0.Text = Patient
+                           Key(m, "cons_custCO_KeyPress", m.cons_custCO0, ChrW(13))
+                       End If
+                       Click(m, "doB_Click", m.doB)
+                       For r = 0 To m.historyDGV.RowCount - 1
+                           If Usefle.StrCheck(m.historyDGV(0, r).Value) = coId Then m.historyDGV.CurrentCell = m.historyDGV(0, r) : Exit For
+                       Next
+                       AppHost.Answers.Enqueue("Yes")
+                       Click(m, "historyDGV_Click", m.historyDGV)
+                   End Sub)
+    End Sub
+
+    Private Shared Function Grid(m As mainF) As List(Of String)
+        Return AppHost.Ui(Function()
+                              Dim list As New List(Of String)
+                              For r = 0 To m.prepareDGV.RowCount - 1
+                                  list.Add(String.Join("|", Enumerable.Range(0, m.prepareDGV.ColumnCount).Select(Function(c) Usefle.StrCheck(m.prepareDGV(c, r).Value))))
+                              Next
+                              Return list
+                          End Function)
+    End Function
+
+    Private Shared Sub Log(ParamArray parts() As Object)
+        IO.File.AppendAllText("/tmp/h3/log.txt", String.Join(vbLf, parts.Select(Function(p) If(TypeOf p Is IEnumerable(Of String), String.Join(vbLf, CType(p, IEnumerable(Of String))), CStr(p)))) & vbLf & "---- " & String.Join(vbLf & "== ", AppHost.Messages) & vbLf)
+    End Sub
+
+    <Fact>
+    Public Sub F1StartsAPrescriptionAndADrugLineAppearsInTheGrid()
+        Dim m = Main()
+        Start(m, "2018/04/01")
+        Assert.Equal(2, AppHost.Ui(Function() InsuDataB.IpresINstate(InsuDataB.IpresNo)))
+        DrugLine(m, "14", "3")
+        Dim g = Grid(m)
+        Log("F1", g)
+        Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
+        Assert.Equal("1|処方　医師|1日3回毎食後|3回|14日分|||", g(2))
+    End Sub
+
+    <Fact>
+    Public Sub F5CalculatesThePointsAndTheShare()
+        Dim m = Main()
+        Start(m, "2018/04/02")
+        DrugLine(m, "14", "3")
+        ' 基本料41, 薬剤料 3点×14日, 調剤料63; 146点の3割 440円.
+        Assert.Equal("41,0,0,42,63,146,440,0,440", Calculate(m))
+    End Sub
+
+    <Fact>
+    Public Sub F10SavesThePrescriptionWithItsDrugRows()
+        Dim m = Main()
+        Dim id = Saved(m, "2018/04/03", "14")
+        Log("F10", id)
+        Assert.Equal({"146|440|440|2018/04/03"}, Rows("SELECT CO_point,CO_hutan_wari,CO_bear,CO_consdate FROM considerations WHERE CO_ID=?", id).ToArray())
+        Assert.Equal({"14|内服|1日3回毎食後|63|42"}, Rows("SELECT CR_duringday,CR_kata,CR_nomikata,CR_C_charge,CR_D_charge FROM cons_regis WHERE CO_ID=?", id).ToArray())
+        Assert.Equal({"620009901|3"}, Rows("SELECT D_ID,DR_kosuu FROM drug_regis WHERE CR_ID IN (SELECT CR_ID FROM cons_regis WHERE CO_ID=?)", id).ToArray())
+        Assert.True(AppHost.Ui(Function() m.cons_nyuB.Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub DoListsTheHistoryAndAClickLoadsThePrescriptionBack()
+        Dim m = Main()
+        Dim id = Saved(m, "2018/04/04", "21")
+        Start(m, "2018/04/05")
+        History(m, id)
+        Dim g = Grid(m)
+        Log("Do", id, g)
+        Assert.Equal("1|処方　医師|1日3回毎食後|3回|21日分|||", g(2))
+        Assert.Equal(2, AppHost.Ui(Function() Continuing(m)))
+    End Sub
+
+    <Fact>
+    Public Sub F2CorrectsAStoredPrescriptionAndSavesItAgain()
+        Dim m = Main()
+        Dim id = Saved(m, "2018/04/06", "14")
+        History(m, id)
+        AppHost.Ui(Sub()
+                       Click(m, "teiseiB_Click", m.teiseiB)
+                       m.cons_pr_dateT_KeyPress(m.cons_pr_dateT, New KeyPressEventArgs(ChrW(13)))
+                       ' The days of the group are changed in the grid (its usage row, 日数).
+                       m.prepareDGV.CurrentCell = m.prepareDGV(4, 2)
+                       AppHost.Answers.Enqueue("7")
+                       m.GetType().GetMethod("CLICK_prepareDGV", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {mainB.OpenNewTyouzaiCON(), mainB.OpenNewDrugCON(), Nothing})
+                   End Sub)
+        Calculate(m)
+        Save(m)
+        Log("F2", id, Grid(m))
+        Assert.Equal({"7"}, Rows("SELECT CR_duringday FROM cons_regis WHERE CO_ID=?", id).ToArray())
+        Assert.Equal(1, Rows("SELECT CO_ID FROM considerations WHERE CO_ID=?", id).Count)
+    End Sub
+
+    <Fact>
+    Public Sub F3DeletesAStoredPrescriptionWithItsDrugRows()
+        Dim m = Main()
+        Dim id = Saved(m, "2018/04/07", "14")
+        Dim cr = Rows("SELECT CR_ID FROM cons_regis WHERE CO_ID=?", id)(0)
+        History(m, id)
+        AppHost.Ui(Sub() Click(m, "cons_deleteB_Click", m.cons_deleteB))
+        Log("F3", id)
+        Assert.Empty(Rows("SELECT CO_ID FROM considerations WHERE CO_ID=?", id))
+        Assert.Empty(Rows("SELECT CR_ID FROM cons_regis WHERE CO_ID=?", id))
+        Assert.Empty(Rows("SELECT DR_ID FROM drug_regis WHERE CR_ID=?", CInt(cr)))
+    End Sub
+
+    <Fact>
+    Public Sub F4AbandonsTheEntry()
+        Dim m = Main()
+        Start(m, "2018/04/08")
+        DrugLine(m, "14", "3")
+        Dim id = AppHost.Ui(Function() m.cons_idT.Text)
+        AppHost.Ui(Sub()
+                       AppHost.Answers.Enqueue("Yes")
+                       Click(m, "cancelB_Click", m.cancelB)
+                   End Sub)
+        Assert.Equal("", AppHost.Ui(Function() InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0)))
+        Assert.Equal(0, AppHost.Ui(Function() Continuing(m)))
+        Assert.Empty(Rows("SELECT CO_ID FROM considerations WHERE CO_ID=?", id))
+    End Sub
+    <Fact>
+    Public Sub DoctorChoiceOffersTheLastPrescriptionThere()
+        Dim m = Main()
+        Saved(m, "2018/04/09", "28")
+        AppHost.Ui(Sub()
+                       Click(m, "cons_nyuB_Click", m.cons_nyuB)
+                       m.cons_co_dateT.Text = "2018/04/11"
+                       Key(m, "cons_co_dateT_KeyPress", m.cons_co_dateT, ChrW(13))
+                       m.cons_pr_dateT.Text = "2018/04/11"
+                       m.cons_custCO0.Text = Patient
+                       Key(m, "cons_custCO_KeyPress", m.cons_custCO0, ChrW(13))
+                       AppHost.Answers.Enqueue("Yes")
+                       m.cons_doctCO0.Text = "処方　医師"
+                       Key(m, "cons_doctCO_KeyPress", m.cons_doctCO0, ChrW(13))
+                   End Sub)
+        Dim g = Grid(m)
+        Log("DoSyhou", g)
+        Assert.Equal("1|処方　医師|1日3回毎食後|3回|28日分|||", g(2))
+    End Sub
+End Class
