@@ -117,7 +117,7 @@ Partial Public Class Drug_DataF
                 generalCO.Text = "該当一般名なし"
                 generalCO.Focus()
             ElseIf generalCO.Items.Count = 1 Then
-                ClickGeneralCO(generalCO.Items(generalCO.SelectedIndex))
+                ClickGeneralCO(generalCO.Items(0))
             ElseIf generalCO.Items.Count > 1 Then
                 generalCO.Text = ""
                 generalCO.BringToFront()

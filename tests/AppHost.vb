@@ -15,6 +15,7 @@ Friend Module AppHost
     Public ModalHandler As Func(Of Form, Boolean)
     Public ReadOnly Root As String = IO.Path.Combine(IO.Path.GetTempPath(), "v12test-" & Guid.NewGuid().ToString("N")) & "/"
 
+    Private exiting As Boolean
     Private uiThread As Thread
     Private context As SynchronizationContext
     Private main As mainF
@@ -33,6 +34,8 @@ Friend Module AppHost
                                       ready.Set()
                                       Application.Run()
                                   End Sub)
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() exiting = True
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() exiting = True
             uiThread.SetApartmentState(ApartmentState.STA)
             uiThread.IsBackground = True
             uiThread.Start()
@@ -83,15 +86,22 @@ Friend Module AppHost
                 Messages.Add(text)
                 Dim wanted = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
                 Dim target = buttons.FirstOrDefault(Function(b) wanted IsNot Nothing AndAlso b.Text.Contains(wanted))
+                ' When the test host ends, the program asks whether to quit: No, so that its End
+                ' does not run inside the ending host.
+                If exiting Then target = buttons.FirstOrDefault(Function(b) b.DialogResult = DialogResult.No OrElse b.DialogResult = DialogResult.Cancel)
                 If target Is Nothing Then target = buttons.OrderBy(Function(b) b.Left).FirstOrDefault()
                 If target IsNot Nothing Then target.PerformClick() Else f.Close()
-            ElseIf f.Modal AndAlso f.GetType().Assembly Is GetType(mainF).Assembly Then
-                If ModalHandler Is Nothing OrElse Not ModalHandler(f) Then f.Close()
-            ElseIf f.Modal AndAlso TypeOf f.AcceptButton Is Button Then
-                ' VB's InputBox: the next answer, if any, is typed into it.
-                Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
-                If box IsNot Nothing AndAlso Answers.Count > 0 Then box.Text = Answers.Dequeue()
-                DirectCast(f.AcceptButton, Button).PerformClick()
+            ElseIf f.Modal Then
+                If ModalHandler IsNot Nothing AndAlso ModalHandler(f) Then Continue For
+                If f.GetType().Assembly IsNot GetType(mainF).Assembly AndAlso TypeOf f.AcceptButton Is Button Then
+                    ' VB's InputBox: the next answer, if any, is typed into it.
+                    Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                    If box IsNot Nothing AndAlso Answers.Count > 0 Then box.Text = Answers.Dequeue()
+                    DirectCast(f.AcceptButton, Button).PerformClick()
+                Else
+                    ' The program's own dialogs and print previews are closed.
+                    f.Close()
+                End If
             End If
         Next
     End Sub

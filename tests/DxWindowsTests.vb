@@ -174,9 +174,11 @@ Public Class DxWindowsTests
         Dim bag = AppHost.Ui(Function() DX_yakutaiF.FormInstance)
         AppHost.Ui(Sub() Click(bag, "touyo_gridB_Click", bag.touyo_gridB))
         Dim table = AppHost.Ui(Function() F().DX_touyohyouF)
-        Assert.True(AppHost.Ui(Function() table.touyoDGV.ColumnCount >= 14))
+        ' 14 days from the start date, one tablet each morning.
+        Dim mornings = AppHost.Ui(Function() table.touyoDGV.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value) = "朝").Sum(Function(r) r.Cells.Cast(Of DataGridViewCell).Count(Function(c) CStr(c.Value) = "1")))
+        Assert.Equal(14, mornings)
         Dim pages = PrintCounter()
-        AppHost.Ui(Sub() Click(table, "printB_Click", table.printB))
+        AppHost.Ui(Sub() Click(table, "printC_Click", table.printB))
         Assert.Equal(1, pages())
     End Sub
 
@@ -208,8 +210,39 @@ Public Class DxWindowsTests
     End Sub
 
     <Fact>
+    Public Sub ElectronicDrugHistoryLogsThePharmacistInAndOut()
+        Dim main = LoadPrescription()
+        AppHost.ModalHandler = Function(frm)
+                                   If frm.Name <> "PassWordF" Then Return False
+                                   Dim login = CType(frm, PassWordF)
+                                   login.nameCO.SelectedIndex = 0
+                                   login.passT.Text = "pw"
+                                   login.okB.PerformClick()
+                                   Return True
+                               End Function
+        Try
+            IniB.Breki_electron = True
+            IniB.Sreki_entry_n = {"薬剤師A"}
+            IniB.Sreki_entry_p = {"pw"}
+            AppHost.Ui(Sub()
+                           InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 0
+                           Click(main, "yakurekiB_Click", main.yakurekiB)
+                       End Sub)
+            Assert.True(VDbasB.Breki_open)
+            Assert.Equal("薬剤師A", AppHost.Ui(Function() F().DX_yakurekiF.yakuzaisiCO.Text))
+            AppHost.Ui(Sub() F().DX_yakurekiF.Close())
+            Dim log = IO.File.ReadAllText(VDbasB.RekiLogFilename(), Text.Encoding.GetEncoding("shift_jis"))
+            Assert.Contains("ログイン,薬剤師A", log)
+            Assert.Contains("ログアウト,薬剤師A", log)
+        Finally
+            IniB.Breki_electron = False
+            AppHost.ModalHandler = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub StandingPrescriptionIsRegisteredAndCalledBack()
-        AppHost.Start()
+        LoadPrescription()
         Dim yakusoku = AppHost.Ui(Function()
                                       F().DX_yakusokuF.Show()
                                       Return F().DX_yakusokuF
