@@ -106,6 +106,7 @@ Public Class ClaimsTests
         AppHost.Ui(Sub() main.rece_meisaiM_Click(main.rece_meisaiM, EventArgs.Empty))
         Dim ins = AppHost.Ui(Function() F().InsuranceF)
         AppHost.Ui(Sub()
+                       Click(ins, "cancelB_Click", ins.cancelB)
                        ins.yearCO.Text = "2018"
                        ins.monthCO.Text = "03"
                        Click(ins, "matomeB_Click", ins.matomeB)
@@ -209,7 +210,6 @@ Public Class ClaimsTests
         IO.Directory.CreateDirectory(dir)
         IO.File.WriteAllLines(dir & "/RECEIPTY.HEN", lines)
         AppHost.Ui(Sub()
-                       Click(ins, "cancelB_Click", ins.cancelB)
                        ins.henRB0.Checked = True
                        ins.fileOpenOFD.InitialDirectory = dir
                        Click(ins, "henFileImportB_Click", ins.henFileImportB)

@@ -75,10 +75,10 @@ Public Class DataFormsTests
     Public Sub RegistersTwoPatientsWithInsuranceAndPublicExpense()
         Dim main = AppHost.Start()
         Dim f = Opened(Of CustDataF)(main.data_custM)
-        EnterPatient(f, "0312340001", "山田　太郎", "ﾔﾏﾀﾞ ﾀﾛｳ", "1960/05/10", "06130017", "21130018", "1234566")
+        EnterPatient(f, "0312340001", "前田　太郎", "ﾏｴﾀﾞ ﾀﾛｳ", "1960/05/10", "06130017", "21130018", "1234566")
         EnterPatient(f, "0312340002", "佐藤　花子", "ｻﾄｳ ﾊﾅｺ", "1972/11/03", "01130012", "15130016", "7654320")
 
-        Assert.True(LoadPatient("山田　太郎"))
+        Assert.True(LoadPatient("前田　太郎"))
         Assert.Equal({"0312340001", "06130017", "21130018", "1234566"}, {DBin_outB.ScustS_tel, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu})
         Assert.True(LoadPatient("佐藤　花子"))
         Assert.Equal({"0312340002", "01130012", "15130016", "7654320"}, {DBin_outB.ScustS_tel, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu})
@@ -126,11 +126,11 @@ Public Class DataFormsTests
     Public Sub ChangesAndDeletesAPatient()
         Dim main = AppHost.Start()
         Dim f = Opened(Of CustDataF)(main.data_custM)
-        EnterPatient(f, "0312340003", "鈴木　一郎", "ｽｽﾞｷ ｲﾁﾛｳ", "1958/02/20", "06130017", "21130018", "1234566")
+        EnterPatient(f, "0312340003", "石井　一郎", "ｲｼｲ ｲﾁﾛｳ", "1958/02/20", "06130017", "21130018", "1234566")
 
         ' 修正: find the patient, change the address and save.
         AppHost.Ui(Sub()
-                       f.cust_nameCO0.Text = "鈴木"
+                       f.cust_nameCO0.Text = "石井"
                        Key(f.cust_nameCO0, ChrW(13))
                        f.updateB.PerformClick()
                        f.data_custT0.Text = "東京都千代田区丸の内1-1"
@@ -140,12 +140,12 @@ Public Class DataFormsTests
         Next
         AppHost.Ui(Sub() f.okB.PerformClick())
         AppHost.Answers.Clear()
-        Assert.True(LoadPatient("鈴木　一郎"))
+        Assert.True(LoadPatient("石井　一郎"))
         Assert.Equal("東京都千代田区丸の内1-1", DBin_outB.ScustS_address)
 
         ' 削除: find the patient again and delete it, answering both confirmations.
         AppHost.Ui(Sub()
-                       f.cust_nameCO0.Text = "鈴木"
+                       f.cust_nameCO0.Text = "石井"
                        Key(f.cust_nameCO0, ChrW(13))
                        f.deleteB.PerformClick()
                    End Sub)
@@ -153,7 +153,7 @@ Public Class DataFormsTests
         AppHost.Answers.Enqueue("Yes")
         AppHost.Ui(Sub() f.okB.PerformClick())
         AppHost.Answers.Clear()
-        Assert.False(Exists("insu_custs", "IC_customer", "鈴木　一郎"))
+        Assert.False(Exists("insu_custs", "IC_customer", "石井　一郎"))
     End Sub
 
     <Fact>

@@ -1,34 +1,37 @@
 ''' <summary>
-''' Starts the drug server stand-in (stubs/drugserver) on port 80 when nothing answers there yet;
-''' the vendor's host names reach it through the hosts file.
+''' Starts the drug server stand-in (stubs/drugserver) on port 80 when nothing serves the drug files
+''' there yet; the vendor's host names reach it through the hosts file.
 ''' </summary>
 Public Class DrugServerFixture
     Implements IDisposable
     Private ReadOnly server As Diagnostics.Process
 
     Public Sub New()
-        If Listening() Then Return
-        Dim dir = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until dir Is Nothing OrElse IO.Directory.Exists(IO.Path.Combine(dir.FullName, "stubs", "drugserver"))
-            dir = dir.Parent
-        Loop
-        If dir Is Nothing Then Return
-        Dim project = IO.Path.Combine(dir.FullName, "stubs", "drugserver")
+        If Serving() Then Return
+        ' The repository is found from this file's path: the test binaries may be built elsewhere
+        ' (dotnet test --artifacts-path).
+        Dim project = IO.Path.Combine(IO.Path.GetDirectoryName(IO.Path.GetDirectoryName(SourceFile())), "stubs", "drugserver")
         Dim exe = IO.Path.Combine(project, "bin", "Debug", "net48", "DrugServer.exe")
         If Not IO.File.Exists(exe) Then Diagnostics.Process.Start("dotnet", "build """ & project & """").WaitForExit()
         server = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
         For i = 1 To 100
-            If Listening() Then Exit For
+            If Serving() Then Return
             Threading.Thread.Sleep(100)
         Next
+        Throw New InvalidOperationException("The drug server stand-in does not serve http://drugdata.example/: is port 80 held by another program, or the hosts line missing?")
     End Sub
 
-    Private Shared Function Listening() As Boolean
+    Private Shared Function SourceFile(<Runtime.CompilerServices.CallerFilePath> Optional path As String = "") As String
+        Return path
+    End Function
+
+    ''' <summary>True when the host the program downloads from answers with a drug file.</summary>
+    Private Shared Function Serving() As Boolean
         Try
-            Using client As New Net.Sockets.TcpClient("127.0.0.1", 80)
-                Return True
+            Using client As New Net.WebClient
+                Return client.DownloadString("http://drugdata.example/cgi-bin/ReseDown/drug/drug1.txt").Contains("TADR")
             End Using
-        Catch ex As Net.Sockets.SocketException
+        Catch ex As Net.WebException
             Return False
         End Try
     End Function

@@ -2,11 +2,27 @@ Imports System.Reflection
 
 ''' <summary>
 ''' The DX windows (medicine bags, dosing table, drug history, standing prescriptions, the helper
-''' windows and their settings) on a prescription of 2018/04/10 in the current slot: テスト錠 3錠
-''' 1日3回毎食後 14日分 and サンプル散 1ｇ 発熱時 5回分. Each window is opened through its button's
+''' windows and their settings) on a prescription of 2018/04/10 in the current slot: 袋テスト錠 3錠
+''' 1日3回毎食後 14日分 and 袋サンプル散 1ｇ 発熱時 5回分. Each window is opened through its button's
 ''' handler; printouts go to a preview controller and are counted.
 ''' </summary>
 Public Class DxWindowsTests
+    Implements IDisposable
+
+    ''' <summary>The printer before the job's first count, and the counters: put back after each job.</summary>
+    Private printer As Drawing.Printing.PrintController
+    Private ReadOnly counters As New List(Of Drawing.Printing.PrintPageEventHandler)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If printer Is Nothing Then Return
+        AppHost.Ui(Sub()
+                       mainB.PrinDocu.PrintController = printer
+                       For Each counter In counters
+                           RemoveHandler mainB.PrinDocu.PrintPage, counter
+                       Next
+                   End Sub)
+    End Sub
+
     Private Shared Function F() As Global.調剤支援v12.My.MyProject.MyForms
         Return Global.調剤支援v12.My.MyProject.Forms
     End Function
@@ -32,11 +48,14 @@ Public Class DxWindowsTests
     End Sub
 
     ''' <summary>Counts the pages the next prints draw, without a printer.</summary>
-    Private Shared Function PrintCounter() As Func(Of Integer)
+    Private Function PrintCounter() As Func(Of Integer)
         Dim pages As Integer = 0
+        Dim counter As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
+        counters.Add(counter)
         AppHost.Ui(Sub()
+                       If printer Is Nothing Then printer = mainB.PrinDocu.PrintController
                        mainB.PrinDocu.PrintController = New Drawing.Printing.PreviewPrintController()
-                       AddHandler mainB.PrinDocu.PrintPage, Sub(s, e) pages += 1
+                       AddHandler mainB.PrinDocu.PrintPage, counter
                    End Sub)
         Return Function() pages
     End Function
@@ -56,8 +75,8 @@ Public Class DxWindowsTests
         AppHost.Ui(Sub()
                        If FormLoad("DX_yakutaiF") Then F().DX_yakutaiF.Close()
                        Dim con As Object = mainB.OpenNewDrugCON()
-                       AddDrug(con, "620000001", "テスト錠５ｍｇ", "錠", "1149019F1020", "熱を下げます")
-                       AddDrug(con, "620000002", "サンプル散", "ｇ", "1149019B1020", "痛みをおさえます")
+                       AddDrug(con, "620000021", "袋テスト錠５ｍｇ", "錠", "1149019F1020", "熱を下げます")
+                       AddDrug(con, "620000022", "袋サンプル散", "ｇ", "1149019B1020", "痛みをおさえます")
                        mainB.CloseNewDrugCON(con)
                        Dim n = InsuDataB.IpresNo
                        InsuDataB.ClearConsPresDataInDa(n)
@@ -74,8 +93,8 @@ Public Class DxWindowsTests
                                InsuDataB.Spres_zai(n, k, z) = zai(z)(k)
                            Next
                        Next
-                       InsuDataB.Spres_drug(n, 0, 0) = "0" : InsuDataB.Spres_drug(n, 1, 0) = "620000001" : InsuDataB.Spres_drug(n, 2, 0) = "3錠"
-                       InsuDataB.Spres_drug(n, 0, 1) = "1" : InsuDataB.Spres_drug(n, 1, 1) = "620000002" : InsuDataB.Spres_drug(n, 2, 1) = "1ｇ"
+                       InsuDataB.Spres_drug(n, 0, 0) = "0" : InsuDataB.Spres_drug(n, 1, 0) = "620000021" : InsuDataB.Spres_drug(n, 2, 0) = "3錠"
+                       InsuDataB.Spres_drug(n, 0, 1) = "1" : InsuDataB.Spres_drug(n, 1, 1) = "620000022" : InsuDataB.Spres_drug(n, 2, 1) = "1ｇ"
                        Click(main, "pre_jyouB_Click", main.pre_jyouB)
                    End Sub)
         Return main
@@ -97,9 +116,9 @@ Public Class DxWindowsTests
         Assert.Equal("山田太郎", AppHost.Ui(Function() bag.kihonT0.Text))
         Assert.Equal("2018/04/10", AppHost.Ui(Function() bag.kihonT1.Text))
         Assert.Equal("テスト医院", AppHost.Ui(Function() bag.kihonT3.Text))
-        Assert.Equal({"内服", "1日3回毎食後", "14", "日分", "テスト錠５ｍｇ", "1"},
+        Assert.Equal({"内服", "1日3回毎食後", "14", "日分", "袋テスト錠５ｍｇ", "1"},
                      {Rows(bag, "y_zaiT", 0), Rows(bag, "y_youhouT", 0), Rows(bag, "y_suuT", 0), Rows(bag, "y_taniT", 0), Rows(bag, "y_drugT", 0), Rows(bag, "y_asaT", 0)})
-        Assert.Equal({"屯服", "発熱時", "5", "回分", "サンプル散"},
+        Assert.Equal({"屯服", "発熱時", "5", "回分", "袋サンプル散"},
                      {Rows(bag, "y_zaiT", 1), Rows(bag, "y_youhouT", 1), Rows(bag, "y_suuT", 1), Rows(bag, "y_taniT", 1), Rows(bag, "y_drugT", 1)})
         ' 42 tablets fill 4 volume units, the smallest bag by the default table.
         Assert.Equal("5", Rows(bag, "y_sizeT", 0))
@@ -220,6 +239,7 @@ Public Class DxWindowsTests
                                    login.okB.PerformClick()
                                    Return True
                                End Function
+        Dim electron = IniB.Breki_electron, names = IniB.Sreki_entry_n, words = IniB.Sreki_entry_p
         Try
             IniB.Breki_electron = True
             IniB.Sreki_entry_n = {"薬剤師A"}
@@ -235,7 +255,9 @@ Public Class DxWindowsTests
             Assert.Contains("ログイン,薬剤師A", log)
             Assert.Contains("ログアウト,薬剤師A", log)
         Finally
-            IniB.Breki_electron = False
+            IniB.Breki_electron = electron
+            IniB.Sreki_entry_n = names
+            IniB.Sreki_entry_p = words
             AppHost.ModalHandler = Nothing
         End Try
     End Sub
@@ -253,7 +275,7 @@ Public Class DxWindowsTests
                        yakusoku.zaigataCO.Text = "内服"
                        yakusoku.yakuT0.Text = "1日3回毎食後"
                        yakusoku.yakuT1.Text = "3"
-                       yakusoku.yakusokuDGV.Item(0, 0).Value = "テスト錠５ｍｇ"
+                       yakusoku.yakusokuDGV.Item(0, 0).Value = "袋テスト錠５ｍｇ"
                        yakusoku.yakusokuDGV.Item(1, 0).Value = "3"
                        Click(yakusoku, "okB_Click")
                        yakusoku.Close()
@@ -263,7 +285,7 @@ Public Class DxWindowsTests
                                   F().DX_yakusokuF.yakunameCO.Text = "かぜ薬セット"
                                   Return F().DX_yakusokuF
                               End Function)
-        Assert.Equal("テスト錠５ｍｇ", AppHost.Ui(Function() CStr(yakusoku.yakusokuDGV.Item(0, 0).Value)))
+        Assert.Equal("袋テスト錠５ｍｇ", AppHost.Ui(Function() CStr(yakusoku.yakusokuDGV.Item(0, 0).Value)))
         Assert.Equal("1日3回毎食後", AppHost.Ui(Function() yakusoku.yakuT0.Text))
         AppHost.Ui(Sub() yakusoku.Close())
     End Sub
@@ -279,19 +301,31 @@ Public Class DxWindowsTests
     <Fact>
     Public Sub BagAndDxSettingsAreWrittenToTheirFiles()
         AppHost.Start()
-        AppHost.Ui(Sub()
-                       F().DX_taisetF.Show()
-                       F().DX_taisetF.t_noT0.Text = "4"
-                       Click(F().DX_taisetF, "t_owariC_Click")
-                   End Sub)
-        Assert.Equal("4", IniB.Syakuseki(0))
-        Assert.Contains("4,", IO.File.ReadAllText(AppHost.Root & "norvinex/tyouV12/TaData/Initial/DX_tai.dat", Text.Encoding.GetEncoding("shift_jis")))
-        AppHost.Ui(Sub()
-                       F().DX_iniF.Show()
-                       F().DX_iniF.yakuzaisiT0.Text = "Taro"
-                       Click(F().DX_iniF, "set_closeC_Click")
-                   End Sub)
-        Assert.Equal("Taro", IniB.Szaisi_name(0))
-        Assert.Contains("Taro", IO.File.ReadAllText(AppHost.Root & "norvinex/tyouV12/TaData/Initial/DXInit.dat", Text.Encoding.GetEncoding("shift_jis")))
+        ' The settings and their files are put back after, for the other jobs.
+        Dim files = {"DX_tai.dat", "DXInit.dat"}.Select(Function(n) AppHost.Root & "norvinex/tyouV12/TaData/Initial/" & n).ToArray()
+        Dim saved = files.Select(Function(p) If(IO.File.Exists(p), IO.File.ReadAllBytes(p), Nothing)).ToArray()
+        Dim size = IniB.Syakuseki(0), name = IniB.Szaisi_name(0)
+        Try
+            AppHost.Ui(Sub()
+                           F().DX_taisetF.Show()
+                           F().DX_taisetF.t_noT0.Text = "4"
+                           Click(F().DX_taisetF, "t_owariC_Click")
+                       End Sub)
+            Assert.Equal("4", IniB.Syakuseki(0))
+            Assert.Contains("4,", IO.File.ReadAllText(files(0), Text.Encoding.GetEncoding("shift_jis")))
+            AppHost.Ui(Sub()
+                           F().DX_iniF.Show()
+                           F().DX_iniF.yakuzaisiT0.Text = "Taro"
+                           Click(F().DX_iniF, "set_closeC_Click")
+                       End Sub)
+            Assert.Equal("Taro", IniB.Szaisi_name(0))
+            Assert.Contains("Taro", IO.File.ReadAllText(files(1), Text.Encoding.GetEncoding("shift_jis")))
+        Finally
+            IniB.Syakuseki(0) = size
+            IniB.Szaisi_name(0) = name
+            For i = 0 To 1
+                If saved(i) Is Nothing Then IO.File.Delete(files(i)) Else IO.File.WriteAllBytes(files(i), saved(i))
+            Next
+        End Try
     End Sub
 End Class

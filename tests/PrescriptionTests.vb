@@ -9,6 +9,7 @@ Public Class PrescriptionTests
     Private Const Patient As String = "処方　テスト"
     Private Const Tel As String = "0399990001"
     Private Const Drug As String = "テスト錠Ａ"
+    Private Const Drug2 As String = "テスト錠Ｂ"
 
     Private Shared Sub Click(target As Object, handler As String, Optional sender As Object = Nothing)
         Dim m = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
@@ -63,8 +64,10 @@ Public Class PrescriptionTests
         AppHost.Ui(Sub()
                        Dim dcon As Object = mainB.OpenNewDrugCON()
                        Dim cols = "D_ID,D_kounou,D_name,D_kana,D_tani,D_yakka,D_tyusya,D_syouhinCode,D_oldYakka,D_company,I_name,D_henkouDate,D_haisiDate,D_kizyunCode,D_data,D_kouhyouNo,D_keikaDate,D_picture,D_youhou,I_cust_sayou,I_cust_tyuui,I_cust_sougo,D_color,D_flug,D_kikaku_tani,D_kihon_name,D_rese_code,D_division,D_touyo_suu,D_taiRevise,D_saiyou,DataFlug,D_engl_name,I_engl_name,I_engl_sayou,I_engl_tyuui,I_engl_sougo,D_engl_color,D_engl_tani,D_yobi"
-                       Sql(dcon, "DELETE FROM DrugDatas WHERE D_ID=?", "620009901")
-                       Sql(dcon, "INSERT INTO DrugDatas (" & cols & ") VALUES (?,0,?,'ﾃｽﾄｼﾞｮｳｴｰ',?,10,'','',0,'',?,'','',?,'','','','','',?,'','','','','','','','',0,0,0,1000,'','','','','','','','')", "620009901", Drug, "033", "テスト", "1149019F9020", "熱を下げます")
+                       For Each d In {New String() {"620009901", Drug, "1149019F9020"}, New String() {"620009902", Drug2, "2149001F9020"}}
+                           Sql(dcon, "DELETE FROM DrugDatas WHERE D_ID=?", d(0))
+                           Sql(dcon, "INSERT INTO DrugDatas (" & cols & ") VALUES (?,0,?,'ﾃｽﾄ',?,10,'','',0,'',?,'','',?,'','','','','',?,'','','','','','','','',0,0,0,1000,'','','','','','','','')", d(0), d(1), "033", "テスト", d(2), "熱を下げます")
+                       Next
                        mainB.CloseNewDrugCON(dcon)
                        Dim con As Object = mainB.OpenNewTyouzaiCON()
                        Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_address,HO_ken,HO_tensuu,HO_code,HO_division,HO_flugs,HO_reserve) VALUES ('0399998888','処方テスト医院','ｼｮﾎｳﾃｽﾄｲｲﾝ','東京都千代田区２','13','1','7654321','',0,'')")
@@ -88,6 +91,7 @@ Public Class PrescriptionTests
     ''' An earlier prescription at this hospital is not taken over.
     ''' </summary>
     Private Shared Sub Start(m As mainF, day As String)
+        Log("Start " & day)
         AppHost.Ui(Sub()
                        If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
                        AppHost.Answers.Clear()
@@ -112,10 +116,13 @@ Public Class PrescriptionTests
     End Sub
 
     ''' <summary>One drug line in the drug panel, committed with Enter in 1日量.</summary>
-    Private Shared Sub DrugLine(m As mainF, days As String, amount As String)
+    Private Shared Sub DrugLine(m As mainF, days As String, amount As String, Optional name As String = Drug, Optional addOn As String = "")
         AppHost.Ui(Sub()
-                       m.cons_drugCO0.Text = Drug
+                       m.cons_drugCO0.Text = name
                        m.cons_drugCO_SelectionChangeCommitted(m.cons_drugCO0, EventArgs.Empty)
+                       For i = 0 To m.dr_addLI.Items.Count - 1
+                           If CStr(CType(m.dr_addLI.Items(i), DictionaryEntry).Value) = addOn Then m.dr_addLI.SetSelected(i, True)
+                       Next
                        m.cons_dr_zaiCO.Text = "内服"
                        m.cons_dr_suuT.Text = days
                        m.cons_dr_youhouT.Text = "1日3回毎食後"
@@ -178,7 +185,8 @@ Public Class PrescriptionTests
         Return AppHost.Ui(Function()
                               Dim list As New List(Of String)
                               For r = 0 To m.prepareDGV.RowCount - 1
-                                  list.Add(String.Join("|", Enumerable.Range(0, m.prepareDGV.ColumnCount).Select(Function(c) Usefle.StrCheck(m.prepareDGV(c, r).Value))))
+                                  Dim row = r
+                                  list.Add(String.Join("|", Enumerable.Range(0, m.prepareDGV.ColumnCount).Select(Function(c) Usefle.StrCheck(m.prepareDGV(c, row).Value))))
                               Next
                               Return list
                           End Function)
@@ -304,5 +312,94 @@ Public Class PrescriptionTests
         Dim g = Grid(m)
         Log("DoSyhou", g)
         Assert.Equal("1|処方　医師|1日3回毎食後|3回|28日分|||", g(2))
+    End Sub
+    <Fact>
+    Public Sub QrTextReadInThePrescriptionFormBringsTheDrugsToTheMainWindow()
+        Dim m = Main()
+        Dim qr = String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,処方 テスト,ｼｮﾎｳ ﾃｽﾄ", "12,1", "13,19600510",
+                                     "22,01130012", "23,1234,568,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"})
+        AppHost.Ui(Sub()
+                       If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
+                       IniB.Binput_style = False
+                       Click(m, "QRcodeM_Click", m.QRcodeM)
+                       Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+                       f.qrT.Text = qr
+                       Click(f, "qrReadB_Click", f.qrReadB)
+                       Log("QRread", f.custNameCO.Text, f.doctNameCO.Text, f.hospNameCO.Text, f.datePresT.Text, f.dateConsT.Text, InsuDataB.IpresNo, InsuDataB.Spres_drug(3, 1, 0), f.drugCO.Text, f.drSuuT.Text, f.drYouhouT.Text, f.drRyouT.Text)
+                       f.dateConsT.Text = "2018年4月12日"
+                       Click(f, "inputSyuB_Click", f.inputSyuB)
+                   End Sub)
+        Dim g = Grid(m)
+        Log("QR", g)
+        Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
+    End Sub
+    <Fact>
+    Public Sub F3OnAClickedGridLineDeletesThatLineOnly()
+        Dim m = Main()
+        Start(m, "2018/04/13")
+        DrugLine(m, "14", "3")
+        DrugLine(m, "7", "2")
+        AppHost.Ui(Sub()
+                       ' Row 3 is the drug of the second group (row 0 heads the grid).
+                       m.prepareDGV.CurrentCell = m.prepareDGV(0, 3)
+                       m.GetType().GetMethod("prepareDGV_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.prepareDGV, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                   End Sub)
+        AppHost.Ui(Sub() Click(m, "cons_deleteB_Click", m.cons_deleteB))
+        Dim g = Grid(m)
+        Assert.Equal(4, g.Count)
+        Assert.Equal("1|処方　医師|1日3回毎食後|3回|14日分|||", g(2))
+    End Sub
+
+    <Fact>
+    Public Sub SaveOfATakenIdFailsAndLeavesNoPartOfThePrescription()
+        Dim m = Main()
+        Start(m, "2018/04/14")
+        DrugLine(m, "14", "3")
+        Calculate(m)
+        Dim id = AppHost.Ui(Function() m.cons_idT.Text)
+        AppHost.Ui(Sub()
+                       Dim con = mainB.OpenNewTyouzaiCON()
+                       Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun) VALUES (?,?,'0399998888','2018/04/14',0)", id, Tel)
+                       mainB.CloseNewTyouzaiCON(con)
+                       AppHost.Messages.Clear()
+                   End Sub)
+        Save(m)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("データベースの処理に失敗しました"))
+        Assert.Empty(Rows("SELECT CR_ID FROM cons_regis WHERE CO_ID=?", id))
+        Assert.True(AppHost.Ui(Function() m.cons_syuB.Enabled = False And m.cons_nyuB.Enabled = False))
+    End Sub
+
+    <Fact>
+    Public Sub DrugAddOnsArePricedAndAddedToTheDrugAddOnPoints()
+        Dim m = Main()
+        Start(m, "2018/04/15")
+        ' 一包化加算 (42日分以下), chosen in the drug add-on list: 32点 per started 7 days.
+        DrugLine(m, "14", "3", Drug, "430004770")
+        Assert.Equal("41,0,64,42,63,210,630,0,630", Calculate(m))
+        Assert.Equal("1x430004770y64,", AppHost.Ui(Function() InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, 0)))
+    End Sub
+
+    <Fact>
+    Public Sub InteractingDrugsAreShownAfterTheCalculation()
+        Dim m = Main()
+        Start(m, "2018/04/12")
+        DrugLine(m, "14", "3")
+        DrugLine(m, "14", "1", Drug2)
+        AppHost.Ui(Sub()
+                       ' interaction.TAB and symptom.TAB as ReadKinkiDrugDX loads them, sorted by code.
+                       DX_BasB.Sinteraction = New String(,) {{"1149019", "2149001", "9999999"}, {"2149001", "1149019", "0000000"}, {"S02", "S02", "S01"}}
+                       DX_BasB.Linter_suu = 3
+                       DX_BasB.Ssymptom = New String(,) {{"S01", "S02", "S03"}, {"", "眠気が強まる", ""}, {"", "作用が重なる", ""}}
+                       DX_BasB.Lsymp_suu = 3
+                   End Sub)
+        Calculate(m)
+        Dim shown = AppHost.Ui(Function()
+                                   Dim r = {String.Join(",", DX_BasB.hitT_ctr.Select(Function(t) t.Text)), DX_BasB.syouzyouT_ctr(0).Text, CStr(DX_BasB.Ihit_suu), CStr(FormLoad("DX_sougoF"))}
+                                   DX_BasB.Sinteraction = Nothing : DX_BasB.Ssymptom = Nothing : DX_BasB.Linter_suu = 0 : DX_BasB.Lsymp_suu = 0
+                                   ' 閉じる gives the main window back.
+                                   Click(Global.調剤支援v12.My.MyProject.Forms.DX_sougoF, "endC_Click")
+                                   Return r
+                               End Function)
+        Assert.Equal({Drug & vbCrLf & Drug2, "眠気が強まる", "1", "True"}, shown)
     End Sub
 End Class

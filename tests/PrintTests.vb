@@ -4,7 +4,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' The five documents the main window prints from the current prescription: 山田　太郎's two
-''' drugs of 2018/04/10 at プリント医院 (テスト錠５ｍｇ 3錠 1日3回毎食後 14日分, サンプル散 1ｇ 発熱時
+''' drugs of 2018/04/10 at プリント医院 (印刷錠５ｍｇ 3錠 1日3回毎食後 14日分, 印刷散 1ｇ 発熱時
 ''' 5回分). Each job prints through its handler into pages drawn at 300 dpi, as a printer's
 ''' preview draws them.
 ''' </summary>
@@ -41,6 +41,8 @@ Public Class PrintTests
     End Sub
 
     Private Shared Dhd As Integer
+    ''' <summary>The messages shown before the current job.</summary>
+    Private Shared Seen As Integer
 
     ''' <summary>Puts the prescription in the current slot, as a stored one is loaded.</summary>
     Private Shared Function Prescription() As mainF
@@ -48,8 +50,8 @@ Public Class PrintTests
         AppHost.Ui(Sub()
                        If Dhd = 0 Then
                            Dim con As Object = mainB.OpenNewDrugCON()
-                           AddDrug(con, "620000011", "テスト錠５ｍｇ", "033")
-                           AddDrug(con, "620000012", "サンプル散", "013")
+                           AddDrug(con, "620000011", "印刷錠５ｍｇ", "033")
+                           AddDrug(con, "620000012", "印刷散", "013")
                            mainB.CloseNewDrugCON(con)
                            con = mainB.OpenNewTyouzaiCON()
                            Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_address,HO_ken,HO_tensuu,HO_code,HO_division,HO_flugs,HO_reserve) VALUES ('0322223333','プリント医院','ﾌﾟﾘﾝﾄｲｲﾝ','','13','1','7654321','',0,'')")
@@ -89,7 +91,7 @@ Public Class PrintTests
                        main.considerationT5.Text = "440"
                        main.considerationT6.Text = "440"
                    End Sub)
-        AppHost.Messages.Clear()
+        Seen = AppHost.Messages.Count
         Return main
     End Function
 
@@ -97,12 +99,17 @@ Public Class PrintTests
         target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
     End Sub
 
-    ''' <summary>Runs a print job and returns the pages it drew.</summary>
+    ''' <summary>Runs a print job and returns the pages it drew; the printer is put back after.</summary>
     Private Shared Function Print(job As Action) As List(Of Bitmap)
         Dim pages As New PageController
         AppHost.Ui(Sub()
+                       Dim printer = mainB.PrinDocu.PrintController
                        mainB.PrinDocu.PrintController = pages
-                       job()
+                       Try
+                           job()
+                       Finally
+                           mainB.PrinDocu.PrintController = printer
+                       End Try
                    End Sub)
         Return pages.Pages
     End Function
@@ -121,7 +128,7 @@ Public Class PrintTests
     Private Shared Sub AssertPrinted(pages As List(Of Bitmap))
         Assert.NotEmpty(pages)
         Assert.True(Ink(pages(0)) > 50, "the page stayed blank")
-        Assert.DoesNotContain(AppHost.Messages, Function(m) m.Contains("失敗") OrElse m.Contains("エラー"))
+        Assert.DoesNotContain(AppHost.Messages.Skip(Seen), Function(m) m.Contains("失敗") OrElse m.Contains("エラー"))
     End Sub
 
     <Fact>
@@ -149,7 +156,11 @@ Public Class PrintTests
     Public Sub PlainReceiptPrintsWithoutAFailureMessage()
         Dim main = Prescription()
         AppHost.Ui(Sub() main.receRB0.Checked = True)
-        AssertPrinted(Print(Sub() Run(main, "medi_receiveB_Click", main.medi_receiveB, EventArgs.Empty)))
+        Try
+            AssertPrinted(Print(Sub() Run(main, "medi_receiveB_Click", main.medi_receiveB, EventArgs.Empty)))
+        Finally
+            AppHost.Ui(Sub() main.receRB1.Checked = True)
+        End Try
     End Sub
 
     <Fact>
@@ -162,12 +173,17 @@ Public Class PrintTests
     <Fact>
     Public Sub StatementQrCodeHoldsThePrescriptionAsJahisText()
         Dim main = Prescription()
+        Dim qr = IniB.Brece_qr
         AppHost.Ui(Sub()
                        main.receRB1.Checked = True
                        IniB.Brece_qr = True
                    End Sub)
-        Dim pages = Print(Sub() Run(main, "medi_receiveB_Click", main.medi_receiveB, EventArgs.Empty))
-        AppHost.Ui(Sub() IniB.Brece_qr = False)
+        Dim pages As List(Of Bitmap)
+        Try
+            pages = Print(Sub() Run(main, "medi_receiveB_Click", main.medi_receiveB, EventArgs.Empty))
+        Finally
+            IniB.Brece_qr = qr
+        End Try
         AssertPrinted(pages)
         Dim reader As New ZXing.BarcodeReader
         reader.Options.CharacterSet = "Shift_JIS"
@@ -191,9 +207,9 @@ Public Class PrintTests
         ' One prescriber for both RPs: the hospital and doctor come once, before the drugs.
         Assert.Equal({"51,プリント医院,13,1,7654321,1",
                       "55,印刷　一郎,内科,1",
-                      "201,1,テスト錠５ｍｇ,3,錠,2,620000011,1",
+                      "201,1,印刷錠５ｍｇ,3,錠,2,620000011,1",
                       "301,1,1日3回毎食後,14,日分,1,1,,1",
-                      "201,2,サンプル散,1,ｇ,2,620000012,1",
+                      "201,2,印刷散,1,ｇ,2,620000012,1",
                       "301,2,発熱時,5,回分,3,1,,1",
                       ""}, lines.Skip(lines.Length - 7).ToArray())
     End Sub
