@@ -55,7 +55,6 @@ Partial Module DataHyouziB
                 .ColumnCount = 8
                 .RowCount = Izai_suu + Idrug_suu + 4
                 For i = 0 To .ColumnCount - 1
-                    .Columns(i).ReadOnly = True
                     .Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
                 Next
                 ' 幅はグリッド幅の120分率
@@ -165,6 +164,12 @@ Partial Module DataHyouziB
 
                 ' データ行の後に空行を1行残す(クリックすると表全体の削除になる)
                 .RowCount = Irow + 1
+                ' 編集は入力ボックスで行う。セル単位で読取専用にして、後発品選択のコンボセルだけ編集できるようにする
+                For Each Orow As DataGridViewRow In .Rows
+                    For Each Ocell As DataGridViewCell In Orow.Cells
+                        Ocell.ReadOnly = True
+                    Next
+                Next
                 .ClearSelection()
                 If Bmain_winsize = False Then
                     .AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells

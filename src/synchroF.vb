@@ -170,21 +170,21 @@ Public Class synchroF
 		Select Case InsuDataB.IsynchroFlug
 			Case 1      '薬剤情報シンクロ
 				If MsgBox("データをインポートする医薬品は ( " & Usefle.SeekStrLeft(synchroLI.Text, "|", 1) & " ) で宜しいですか?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-					InsuDataB.SsynchroID = Usefle.SeekStrRight(synchroLI.Text, "|", 2)
+					InsuDataB.SsynchroID = Trim(Usefle.SeekStrRight(synchroLI.Text, "|", 2))
 				Else
 					InsuDataB.SsynchroID = ""
 					Exit Sub
 				End If
 			Case 2      '在庫シンクロ
 				If MsgBox("処理する医薬品は ( " & Usefle.SeekStrLeft(synchroLI.Text, "|", 1) & " ) で宜しいですか?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-					InsuDataB.SsynchroID = Usefle.SeekStrRight(synchroLI.Text, "|", 2)
+					InsuDataB.SsynchroID = Trim(Usefle.SeekStrRight(synchroLI.Text, "|", 2))
 				Else
 					InsuDataB.SsynchroID = ""
 					Exit Sub
 				End If
 			Case 3      'do処方シンクロ
 				If MsgBox("処方された医薬品は ( " & Usefle.SeekStrLeft(synchroLI.Text, "|", 1) & " ) で宜しいですか?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-					InsuDataB.SsynchroID = Usefle.SeekStrRight(synchroLI.Text, "|", 2)
+					InsuDataB.SsynchroID = Trim(Usefle.SeekStrRight(synchroLI.Text, "|", 2))
 				Else
 					InsuDataB.SsynchroID = ""
 					Exit Sub

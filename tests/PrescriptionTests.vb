@@ -64,9 +64,11 @@ Public Class PrescriptionTests
         AppHost.Ui(Sub()
                        Dim dcon As Object = mainB.OpenNewDrugCON()
                        Dim cols = "D_ID,D_kounou,D_name,D_kana,D_tani,D_yakka,D_tyusya,D_syouhinCode,D_oldYakka,D_company,I_name,D_henkouDate,D_haisiDate,D_kizyunCode,D_data,D_kouhyouNo,D_keikaDate,D_picture,D_youhou,I_cust_sayou,I_cust_tyuui,I_cust_sougo,D_color,D_flug,D_kikaku_tani,D_kihon_name,D_rese_code,D_division,D_touyo_suu,D_taiRevise,D_saiyou,DataFlug,D_engl_name,I_engl_name,I_engl_sayou,I_engl_tyuui,I_engl_sougo,D_engl_color,D_engl_tani,D_yobi"
-                       For Each d In {New String() {"620009901", Drug, "1149019F9020"}, New String() {"620009902", Drug2, "2149001F9020"}}
+                       ' テスト錠Ｄ has a generic of the same standard, テスト錠Ｅ (6th D_data character 1).
+                       For Each d In {New String() {"620009901", Drug, "1149019F9020", ""}, New String() {"620009902", Drug2, "2149001F9020", ""},
+                                      New String() {"620009903", "テスト錠Ｄ", "3149001F1020", ""}, New String() {"620009904", "テスト錠Ｅ", "3149001F1030", "000001"}}
                            Sql(dcon, "DELETE FROM DrugDatas WHERE D_ID=?", d(0))
-                           Sql(dcon, "INSERT INTO DrugDatas (" & cols & ") VALUES (?,0,?,'ﾃｽﾄ',?,10,'','',0,'',?,'','',?,'','','','','',?,'','','','','','','','',0,0,0,1000,'','','','','','','','')", d(0), d(1), "033", "テスト", d(2), "熱を下げます")
+                           Sql(dcon, "INSERT INTO DrugDatas (" & cols & ") VALUES (?,0,?,'ﾃｽﾄ',?,10,'','',0,'',?,'','',?,?,'','','','',?,'','','','','','','','',0,0,0,1000,'','','','','','','','')", d(0), d(1), "033", "テスト", d(2), d(3), "熱を下げます")
                        Next
                        mainB.CloseNewDrugCON(dcon)
                        Dim con As Object = mainB.OpenNewTyouzaiCON()
@@ -91,7 +93,6 @@ Public Class PrescriptionTests
     ''' An earlier prescription at this hospital is not taken over.
     ''' </summary>
     Private Shared Sub Start(m As mainF, day As String)
-        Log("Start " & day)
         AppHost.Ui(Sub()
                        If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
                        AppHost.Answers.Clear()
@@ -181,6 +182,12 @@ Public Class PrescriptionTests
                    End Sub)
     End Sub
 
+    ''' <summary>A left click on a cell of the dispensing grid.</summary>
+    Private Shared Sub ClickGrid(m As mainF, col As Integer, row As Integer)
+        m.prepareDGV.CurrentCell = m.prepareDGV(col, row)
+        m.GetType().GetMethod("prepareDGV_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.prepareDGV, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+    End Sub
+
     Private Shared Function Grid(m As mainF) As List(Of String)
         Return AppHost.Ui(Function()
                               Dim list As New List(Of String)
@@ -192,10 +199,6 @@ Public Class PrescriptionTests
                           End Function)
     End Function
 
-    Private Shared Sub Log(ParamArray parts() As Object)
-        IO.File.AppendAllText("/tmp/h3/log.txt", String.Join(vbLf, parts.Select(Function(p) If(TypeOf p Is IEnumerable(Of String), String.Join(vbLf, CType(p, IEnumerable(Of String))), CStr(p)))) & vbLf & "---- " & String.Join(vbLf & "== ", AppHost.Messages) & vbLf)
-    End Sub
-
     <Fact>
     Public Sub F1StartsAPrescriptionAndADrugLineAppearsInTheGrid()
         Dim m = Main()
@@ -203,7 +206,6 @@ Public Class PrescriptionTests
         Assert.Equal(2, AppHost.Ui(Function() InsuDataB.IpresINstate(InsuDataB.IpresNo)))
         DrugLine(m, "14", "3")
         Dim g = Grid(m)
-        Log("F1", g)
         Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
         Assert.Equal("1|処方　医師|1日3回毎食後|3回|14日分|||", g(2))
     End Sub
@@ -221,7 +223,6 @@ Public Class PrescriptionTests
     Public Sub F10SavesThePrescriptionWithItsDrugRows()
         Dim m = Main()
         Dim id = Saved(m, "2018/04/03", "14")
-        Log("F10", id)
         Assert.Equal({"146|440|440|2018/04/03"}, Rows("SELECT CO_point,CO_hutan_wari,CO_bear,CO_consdate FROM considerations WHERE CO_ID=?", id).ToArray())
         Assert.Equal({"14|内服|1日3回毎食後|63|42"}, Rows("SELECT CR_duringday,CR_kata,CR_nomikata,CR_C_charge,CR_D_charge FROM cons_regis WHERE CO_ID=?", id).ToArray())
         Assert.Equal({"620009901|3"}, Rows("SELECT D_ID,DR_kosuu FROM drug_regis WHERE CR_ID IN (SELECT CR_ID FROM cons_regis WHERE CO_ID=?)", id).ToArray())
@@ -235,7 +236,6 @@ Public Class PrescriptionTests
         Start(m, "2018/04/05")
         History(m, id)
         Dim g = Grid(m)
-        Log("Do", id, g)
         Assert.Equal("1|処方　医師|1日3回毎食後|3回|21日分|||", g(2))
         Assert.Equal(2, AppHost.Ui(Function() Continuing(m)))
     End Sub
@@ -248,14 +248,12 @@ Public Class PrescriptionTests
         AppHost.Ui(Sub()
                        Click(m, "teiseiB_Click", m.teiseiB)
                        m.cons_pr_dateT_KeyPress(m.cons_pr_dateT, New KeyPressEventArgs(ChrW(13)))
-                       ' The days of the group are changed in the grid (its usage row, 日数).
-                       m.prepareDGV.CurrentCell = m.prepareDGV(4, 2)
+                       ' The days of the group are changed in the grid (日数 of its usage row).
                        AppHost.Answers.Enqueue("7")
-                       m.GetType().GetMethod("CLICK_prepareDGV", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {mainB.OpenNewTyouzaiCON(), mainB.OpenNewDrugCON(), Nothing})
+                       ClickGrid(m, 4, 2)
                    End Sub)
         Calculate(m)
         Save(m)
-        Log("F2", id, Grid(m))
         Assert.Equal({"7"}, Rows("SELECT CR_duringday FROM cons_regis WHERE CO_ID=?", id).ToArray())
         Assert.Equal(1, Rows("SELECT CO_ID FROM considerations WHERE CO_ID=?", id).Count)
     End Sub
@@ -266,15 +264,7 @@ Public Class PrescriptionTests
         Dim id = Saved(m, "2018/04/07", "14")
         Dim cr = Rows("SELECT CR_ID FROM cons_regis WHERE CO_ID=?", id)(0)
         History(m, id)
-        Dim sw = Diagnostics.Stopwatch.StartNew()
-        AppHost.Ui(Sub()
-                       Dim con = mainB.OpenNewTyouzaiCON()
-                       Sql(con, "UPDATE hospitals SET HO_flugs=HO_flugs WHERE HO_telID='none'")
-                       mainB.CloseNewTyouzaiCON(con)
-                   End Sub)
-        Log("F3 write took " & sw.ElapsedMilliseconds)
         AppHost.Ui(Sub() Click(m, "cons_deleteB_Click", m.cons_deleteB))
-        Log("F3", id)
         Assert.Empty(Rows("SELECT CO_ID FROM considerations WHERE CO_ID=?", id))
         Assert.Empty(Rows("SELECT CR_ID FROM cons_regis WHERE CO_ID=?", id))
         Assert.Empty(Rows("SELECT DR_ID FROM drug_regis WHERE CR_ID=?", CInt(cr)))
@@ -294,6 +284,7 @@ Public Class PrescriptionTests
         Assert.Equal(0, AppHost.Ui(Function() Continuing(m)))
         Assert.Empty(Rows("SELECT CO_ID FROM considerations WHERE CO_ID=?", id))
     End Sub
+
     <Fact>
     Public Sub DoctorChoiceOffersTheLastPrescriptionThere()
         Dim m = Main()
@@ -310,9 +301,9 @@ Public Class PrescriptionTests
                        Key(m, "cons_doctCO_KeyPress", m.cons_doctCO0, ChrW(13))
                    End Sub)
         Dim g = Grid(m)
-        Log("DoSyhou", g)
         Assert.Equal("1|処方　医師|1日3回毎食後|3回|28日分|||", g(2))
     End Sub
+
     <Fact>
     Public Sub QrTextReadInThePrescriptionFormBringsTheDrugsToTheMainWindow()
         Dim m = Main()
@@ -325,14 +316,13 @@ Public Class PrescriptionTests
                        Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
                        f.qrT.Text = qr
                        Click(f, "qrReadB_Click", f.qrReadB)
-                       Log("QRread", f.custNameCO.Text, f.doctNameCO.Text, f.hospNameCO.Text, f.datePresT.Text, f.dateConsT.Text, InsuDataB.IpresNo, InsuDataB.Spres_drug(3, 1, 0), f.drugCO.Text, f.drSuuT.Text, f.drYouhouT.Text, f.drRyouT.Text)
                        f.dateConsT.Text = "2018年4月12日"
                        Click(f, "inputSyuB_Click", f.inputSyuB)
                    End Sub)
         Dim g = Grid(m)
-        Log("QR", g)
         Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
     End Sub
+
     <Fact>
     Public Sub F3OnAClickedGridLineDeletesThatLineOnly()
         Dim m = Main()
@@ -341,8 +331,7 @@ Public Class PrescriptionTests
         DrugLine(m, "7", "2")
         AppHost.Ui(Sub()
                        ' Row 3 is the drug of the second group (row 0 heads the grid).
-                       m.prepareDGV.CurrentCell = m.prepareDGV(0, 3)
-                       m.GetType().GetMethod("prepareDGV_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.prepareDGV, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                       ClickGrid(m, 0, 3)
                    End Sub)
         AppHost.Ui(Sub() Click(m, "cons_deleteB_Click", m.cons_deleteB))
         Dim g = Grid(m)
@@ -401,5 +390,23 @@ Public Class PrescriptionTests
                                    Return r
                                End Function)
         Assert.Equal({Drug & vbCrLf & Drug2, "眠気が強まる", "1", "True"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub RightClickOnABrandWithAGenericOffersItInThePickerCell()
+        Dim m = Main()
+        Start(m, "2018/04/10")
+        DrugLine(m, "14", "3", "テスト錠Ｄ")
+        AppHost.Ui(Sub()
+                       Assert.Equal(Drawing.Color.FromArgb(255, 255, 255, 200), m.prepareDGV(2, 1).Style.BackColor)
+                       m.GetType().GetMethod("prepareDGV_CellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.prepareDGV, New DataGridViewCellMouseEventArgs(2, 1, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))})
+                       m.prepareDGV.CurrentCell = m.prepareDGV(2, 1)
+                       m.prepareDGV.BeginEdit(True)
+                       Dim picker = CType(m.prepareDGV.EditingControl, ComboBox)
+                       picker.SelectedIndex = picker.Items.IndexOf("テスト錠Ｅ")
+                   End Sub)
+        AppHost.Pump()
+        Assert.Equal("620009904", AppHost.Ui(Function() InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0)))
+        Assert.Equal("1|処方　医師|内服|テスト錠Ｅ|3錠|||1|", Grid(m)(1))
     End Sub
 End Class

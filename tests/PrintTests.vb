@@ -54,7 +54,7 @@ Public Class PrintTests
                            AddDrug(con, "620000012", "印刷散", "013")
                            mainB.CloseNewDrugCON(con)
                            con = mainB.OpenNewTyouzaiCON()
-                           Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_address,HO_ken,HO_tensuu,HO_code,HO_division,HO_flugs,HO_reserve) VALUES ('0322223333','プリント医院','ﾌﾟﾘﾝﾄｲｲﾝ','','13','1','7654321','',0,'')")
+                           Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_address,HO_ken,HO_tensuu,HO_code,HO_division,HO_flugs,HO_reserve) VALUES ('0322223333','プリント医院','ﾌﾟﾘﾝﾄｲｲﾝ','','13','1','7650001','',0,'')")
                            Sql(con, "INSERT INTO doctors (DO_doctID,DO_name,DO_furigana,DO_flugs,DO_reserve) VALUES ('P001','印刷　一郎','ｲﾝｻﾂ ｲﾁﾛｳ',0,'')")
                            Sql(con, "INSERT INTO DHDs (DO_kID,HO_kID,DE_kID,DHD_flugs) VALUES ('P001','0322223333',10,0)")
                            Dim c As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
@@ -205,7 +205,7 @@ Public Class PrintTests
         Assert.Equal("1,山田　太郎,1,19600510,,,,,,,ﾔﾏﾀﾞ ﾀﾛｳ", lines(1))
         Assert.Equal("5,20180410,1", lines(2))
         ' One prescriber for both RPs: the hospital and doctor come once, before the drugs.
-        Assert.Equal({"51,プリント医院,13,1,7654321,1",
+        Assert.Equal({"51,プリント医院,13,1,7650001,1",
                       "55,印刷　一郎,内科,1",
                       "201,1,印刷錠５ｍｇ,3,錠,2,620000011,1",
                       "301,1,1日3回毎食後,14,日分,1,1,,1",

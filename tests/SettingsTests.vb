@@ -39,13 +39,6 @@ Public Class SettingsTests
         Return name
     End Function
 
-    Private Shared Sub Dump()
-        For Each m In AppHost.Messages
-            Console.WriteLine("MSG " & m)
-        Next
-        AppHost.Messages.Clear()
-    End Sub
-
     <Fact>
     Public Sub InitialSettingsAreKeptOverARestart()
         Dim main = AppHost.Start()
@@ -82,7 +75,6 @@ Public Class SettingsTests
                        IniB.BalwaysOpen = False
                        IniB.INI_NET_READ()
                    End Sub)
-        Dump()
         Assert.True(IniB.BalwaysOpen)
         Assert.EndsWith("Prepare12.mdb", IniB.StyouDB_Sien)
         AppHost.Ui(Sub()
@@ -103,7 +95,6 @@ Public Class SettingsTests
                        f.JcommentT.Text = "Keep out of reach of children." & vbCrLf & "Ask us anything."
                        f.closeB.PerformClick()
                    End Sub)
-        Dump()
         Assert.Equal("Midori Pharmacy", AppHost.Ui(Function() InsuB.ConvPrivEngInsu("NAME", False)))
         Assert.Equal("Hanako Settei", AppHost.Ui(Function() InsuB.ConvPrivEngInsu("設定　花子", False)))
         Assert.Equal("Keep out of reach of children." & vbCrLf & "Ask us anything." & vbCrLf, AppHost.Ui(Function() InsuB.ConvPrivEngInsu("COM", False)))
@@ -134,7 +125,6 @@ Public Class SettingsTests
                        Enter(f, "reki_passT_KeyPress", f.reki_passT)
                        f.set_closeC.PerformClick()
                    End Sub)
-        Dump()
         AppHost.Ui(Sub()
                        IniB.Bmirror = False : IniB.Smirror_folder = "" : IniB.Sreki_db_p = "" : Erase IniB.Sreki_entry_n
                        IniB.INI_VD_READ()
@@ -184,7 +174,6 @@ Public Class SettingsTests
                        f.hyouziRB0.Checked = True
                        f.okB.PerformClick()
                    End Sub)
-        Dump()
         Assert.Contains("51_  特疾_  9", AppHost.Ui(Function() f.pubLI.Items.Cast(Of String).ToList()))
         AppHost.Ui(Sub() f.syuryouB.PerformClick())
         Assert.Equal("特定疾患治療研究事業", AppHost.Ui(Function() InsuB.AcquKouhiDataInsu("51136018", 2)))
@@ -192,13 +181,18 @@ Public Class SettingsTests
         IO.File.WriteAllBytes(file, original)
         AppHost.Ui(Sub() ReseB.ReadLocalMasterRese())
     End Sub
+
     <Fact>
     Public Sub BackupBringsTheOldPatientBack()
         Dim main = AppHost.Start()
         Dim backup = AppHost.Root & "backup"
         IO.Directory.CreateDirectory(backup)
+        ' The backup folder is set in the 初期設定 window.
+        AppHost.Ui(Sub() main.set_initialM.PerformClick())
+        Dim f = Opened(Of InitialF)()
         AppHost.Ui(Sub()
-                       IniB.Sback_dir = backup
+                       f.backup_dirT.Text = backup
+                       f.set_closeC.PerformClick()
                        Dim con = mainB.OpenNewTyouzaiCON()
                        Sql(con, "INSERT INTO insu_custs (IC_custTelID,IC_customer,IC_furigana) VALUES (?,?,?)", "BK0001", "復帰　太郎", "ﾌｯｷ ﾀﾛｳ")
                        mainB.CloseNewTyouzaiCON(con)
@@ -211,11 +205,12 @@ Public Class SettingsTests
                    End Sub)
         Assert.Equal("変更　太郎", AppHost.Ui(Function() PatientName("BK0001")))
         Assert.True(IO.File.Exists(backup & "/Prepare12.mdb"))
-        AppHost.Messages.Clear()
         AppHost.Ui(Sub() main.mainte_rollbackM.PerformClick())
-        Dump()
         Assert.Equal("復帰　太郎", AppHost.Ui(Function() PatientName("BK0001")))
-        AppHost.Ui(Sub() IniB.Sback_dir = "")
+        AppHost.Ui(Sub()
+                       IniB.Sback_dir = ""
+                       IniB.INI_I_WRITE()
+                   End Sub)
     End Sub
 
     <Fact>
@@ -234,7 +229,6 @@ Public Class SettingsTests
                        IniB.INI_DX_READ()
                        IniB.INI_TAI_READ()
                    End Sub)
-        Dump()
         Assert.Equal(PrivateB7.C_yakuzai, IniB.S_yakuzai)
         Assert.Equal(PrivateB7.C_yakuzai, IniB.Szaisi_name(0))
         Assert.Equal(2, CInt(IniB.Itai_blank))
@@ -247,6 +241,7 @@ Public Class SettingsTests
                        IniB.INI_TAI_READ()
                    End Sub)
     End Sub
+
     <Fact>
     Public Sub UsageListsAndFeeOrderAreEdited()
         Dim main = AppHost.Start()
@@ -267,13 +262,13 @@ Public Class SettingsTests
                        f.okC.PerformClick()
                        f.owariC.PerformClick()
                    End Sub)
-        Dump()
         Assert.Contains("散歩の後", AppHost.Ui(Function() main.cons_nomikataLI5.Items.Cast(Of DictionaryEntry).Select(Function(d) CStr(d.Key)).ToList()))
         Assert.EndsWith(",3,", IO.File.ReadAllLines(AppHost.Root & "norvinex/tyouV12/TaData/tyou12.dat").First(Function(l) l.Contains(",430004770,")))
         ' The other fees are written back as they were shipped.
         Dim shipped = IO.File.ReadAllLines(IO.Path.Combine(mainB.sApplication, "TaData/tyou12.dat"))
         Assert.Equal(shipped.First(Function(l) l.Contains(",420000110,")), IO.File.ReadAllLines(AppHost.Root & "norvinex/tyouV12/TaData/tyou12.dat").First(Function(l) l.Contains(",420000110,")))
     End Sub
+
     <Fact>
     Public Sub GuideShowsTopicsSearchesAndStaysOnTop()
         AppHost.Start()
@@ -297,6 +292,7 @@ Public Class SettingsTests
         AppHost.Ui(Sub() g.zorderCH.CheckState = CheckState.Checked)
         Assert.True(AppHost.Ui(Function() g.TopMost))
     End Sub
+
     <Fact>
     Public Sub SynchroPickerCopiesTheSuccessorsDrugInformation()
         AppHost.Start()
@@ -304,8 +300,10 @@ Public Class SettingsTests
         AppHost.ModalHandler = Function(form)
                                    Dim s = TryCast(form, synchroF)
                                    If s Is Nothing Then Return False
+                                   If picked.Count > 0 Then Return True
                                    picked.AddRange(s.synchroLI.Items.Cast(Of String))
-                                   s.synchroLI.SelectedIndex = 0
+                                   ' Picked once the picker runs its own loop, which answers the question it asks.
+                                   s.BeginInvoke(Sub() s.synchroLI.SelectedIndex = 0)
                                    Return True
                                End Function
         Try
@@ -320,7 +318,6 @@ Public Class SettingsTests
         Finally
             AppHost.ModalHandler = Nothing
         End Try
-        Dump()
         Assert.Single(picked)
         Assert.StartsWith("アセトアミノフェン錠２００ｍｇ「新」", picked(0))
         Assert.Equal("熱を下げ、痛みを和らげます。", AppHost.Ui(Function()
@@ -329,5 +326,37 @@ Public Class SettingsTests
                                                     mainB.CloseNewDrugCON(con)
                                                     Return text
                                                 End Function))
+    End Sub
+
+    <Fact>
+    Public Sub DepartmentListDropsDownForADoctorInTwoDepartments()
+        Dim m = AppHost.Start()
+        AppHost.Ui(Sub()
+                       Dim con = mainB.OpenNewTyouzaiCON()
+                       Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_address,HO_ken,HO_tensuu,HO_code,HO_division,HO_flugs,HO_reserve) VALUES ('0355554444','二科医院','ﾆｶｲｲﾝ','','13','1','7654322','',0,'')")
+                       Sql(con, "INSERT INTO doctors (DO_doctID,DO_name,DO_furigana,DO_flugs,DO_reserve) VALUES ('D881','二科　医師','ﾆｶ ｲｼ',0,'')")
+                       Sql(con, "INSERT INTO departments (DE_ID,DE_name,DE_furigana,DE_reserve) VALUES (881,'二科内科','ﾆｶﾅｲｶ','')")
+                       Sql(con, "INSERT INTO departments (DE_ID,DE_name,DE_furigana,DE_reserve) VALUES (882,'二科外科','ﾆｶｹﾞｶ','')")
+                       Sql(con, "INSERT INTO DHDs (DO_kID,HO_kID,DE_kID,DHD_flugs) VALUES ('D881','0355554444',881,0)")
+                       Sql(con, "INSERT INTO DHDs (DO_kID,HO_kID,DE_kID,DHD_flugs) VALUES ('D881','0355554444',882,0)")
+                       mainB.CloseNewTyouzaiCON(con)
+                       If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Run(m, "cancelB_Click", m.cancelB, EventArgs.Empty)
+                       AppHost.Answers.Clear()
+                       IniB.Binput_style = False
+                       Run(m, "cons_nyuB_Click", m.cons_nyuB, EventArgs.Empty)
+                       m.cons_doctCO0.Text = "二科　医師"
+                       Enter(m, "cons_doctCO_KeyPress", m.cons_doctCO0)
+                   End Sub)
+        Try
+            Assert.Equal(2, AppHost.Ui(Function() m.cons_depaCO.Items.Count))
+            Assert.True(AppHost.Ui(Function() m.cons_depaCO.DroppedDown))
+        Finally
+            AppHost.Ui(Sub()
+                           m.cons_depaCO.DroppedDown = False
+                           AppHost.Answers.Enqueue("Yes")
+                           Run(m, "cancelB_Click", m.cancelB, EventArgs.Empty)
+                           AppHost.Answers.Clear()
+                       End Sub)
+        End Try
     End Sub
 End Class
