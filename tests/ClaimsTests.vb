@@ -353,7 +353,9 @@ Public Class ClaimsTests
         Assert.Contains("||||||   合    計|2|56|236||710||||", Run(q, "detailsRB_Click", "deCustRB"))
         Assert.Contains("||   合    計|2|56|236||710||||", Run(q, "detailsRB_Click", "deHospRB"))
         Assert.Contains(Run(q, "detailsRB_Click", "deDrugRB"), Function(r) r.StartsWith("1|テスト錠５ｍｇ|") And r.Contains("|56|"))
-        Assert.Equal(2, Run(q, "masterRB_Click", "maCustRB").Count)
+        Dim customers = Run(q, "masterRB_Click", "maCustRB")
+        Assert.Contains(customers, Function(r) r.Contains("山田　太郎"))
+        Assert.Contains(customers, Function(r) r.Contains("鈴木　花子"))
         Assert.Equal({"1|1|D001|0311112222|901"}, Run(q, "masterRB_Click", "maJoinRB").ToArray())
     End Sub
 

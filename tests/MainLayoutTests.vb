@@ -7,6 +7,10 @@ Public Class MainLayoutTests
     Public Sub UsageListsAndPointBoxesAreFoundByTheirNames()
         Dim main = AppHost.Start()
         AppHost.Ui(Sub()
+                       ' The entry is offered while no other job's window is open.
+                       For Each open In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot main AndAlso o.Name <> "GuideF").ToList()
+                           open.Close()
+                       Next
                        Dim con = mainB.OpenNewYouhouCON()
                        ' The program's own OleDb types share their names with System.Data's.
                        Dim cmd As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
