@@ -4,8 +4,10 @@
 ''' </summary>
 Public Class DataFormsTests
 
-    ' Each job starts on a freshly opened window: one left open by another job is closed first.
+    ' Each job starts on a freshly opened window: one left open by another job is closed first, and
+    ' answers another job left unused are dropped.
     Private Shared Function Opened(Of T As Form)(menu As ToolStripMenuItem) As T
+        AppHost.Answers.Clear()
         AppHost.Ui(Sub()
                        For Each old In Application.OpenForms.OfType(Of T)().ToList()
                            old.Close()
@@ -361,6 +363,9 @@ Public Class DataFormsTests
                        For Each open In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot main AndAlso o.Name <> "GuideF").ToList()
                            open.Close()
                        Next
+                       ' The menu is offered while no entry is open.
+                       AppHost.Answers.Clear()
+                       If main.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : main.cancelB.PerformClick()
                    End Sub)
         AppHost.Answers.Enqueue("Yes")
         AppHost.Ui(Sub()

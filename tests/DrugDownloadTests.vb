@@ -45,6 +45,7 @@ Public Class DrugDownloadTests
     Implements IClassFixture(Of DrugServerFixture)
 
     Private Shared Function Import(main As mainF) As String
+        AppHost.Answers.Clear()
         Return AppHost.Ui(Function()
                               main.mainte_drug_newM.PerformClick()
                               Dim form = Application.OpenForms.OfType(Of DrugImportF)().Single()

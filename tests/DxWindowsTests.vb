@@ -72,6 +72,7 @@ Public Class DxWindowsTests
     ''' </summary>
     Private Shared Function LoadPrescription(Optional Szai0 As String = "内服") As mainF
         Dim main = AppHost.Start()
+        AppHost.Answers.Clear()
         AppHost.Ui(Sub()
                        If FormLoad("DX_yakutaiF") Then F().DX_yakutaiF.Close()
                        Dim con As Object = mainB.OpenNewDrugCON()

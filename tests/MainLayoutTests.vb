@@ -6,11 +6,13 @@ Public Class MainLayoutTests
     <Fact>
     Public Sub UsageListsAndPointBoxesAreFoundByTheirNames()
         Dim main = AppHost.Start()
+        AppHost.Answers.Clear()
         AppHost.Ui(Sub()
-                       ' The entry is offered while no other job's window is open.
+                       ' The entry is offered while no other job's window or entry is open.
                        For Each open In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot main AndAlso o.Name <> "GuideF").ToList()
                            open.Close()
                        Next
+                       If main.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : main.cancelB.PerformClick()
                        Dim con = mainB.OpenNewYouhouCON()
                        ' The program's own OleDb types share their names with System.Data's.
                        Dim cmd As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))

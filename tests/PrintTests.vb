@@ -47,6 +47,7 @@ Public Class PrintTests
     ''' <summary>Puts the prescription in the current slot, as a stored one is loaded.</summary>
     Private Shared Function Prescription() As mainF
         Dim main = AppHost.Start()
+        AppHost.Answers.Clear()
         AppHost.Ui(Sub()
                        If Dhd = 0 Then
                            Dim con As Object = mainB.OpenNewDrugCON()
