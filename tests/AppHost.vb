@@ -110,4 +110,40 @@ Friend Module AppHost
         Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Return If(field Is Nothing, "", CStr(field.GetValue(f)))
     End Function
+
+    Public Function Field(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(target)
+    End Function
+
+    ''' <summary>A command of the program's database layer (its OleDb types can't be named here).</summary>
+    Public Function Cmd(con As Object, text As String, values() As Object) As Object
+        Dim c As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
+        c.Connection = con
+        c.CommandText = text
+        For Each v In values
+            c.Parameters.AddWithValue("?", v)
+        Next
+        Return c
+    End Function
+
+    Public Sub Sql(con As Object, text As String, ParamArray values() As Object)
+        Cmd(con, text, values).ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>The rows of a query on Prepare12.mdb, each as its columns joined by "|".</summary>
+    Public Function Rows(text As String, ParamArray values() As Object) As List(Of String)
+        Return Ui(Function()
+                      Dim con = mainB.OpenNewTyouzaiCON()
+                      Dim list As New List(Of String)
+                      ' The columns are the names listed between SELECT and FROM.
+                      Dim names = Split(Mid(text, 8, InStr(text, " FROM ") - 8), ",")
+                      Dim r As Object = Cmd(con, text, values).ExecuteReader()
+                      While r.Read()
+                          list.Add(String.Join("|", names.Select(Function(n) Usefle.StrCheck(r(Trim(n))))))
+                      End While
+                      r.Close()
+                      mainB.CloseNewTyouzaiCON(con)
+                      Return list
+                  End Function)
+    End Function
 End Module

@@ -16,40 +16,6 @@ Public Class ClaimsTests
         m.Invoke(target, New Object() {sender, EventArgs.Empty})
     End Sub
 
-    Private Shared Function Field(target As Object, name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
-    End Function
-
-    Private Shared Function Cmd(con As Object, text As String, values() As Object) As Object
-        Dim c As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        c.Connection = con
-        c.CommandText = text
-        For Each v In values
-            c.Parameters.AddWithValue("?", v)
-        Next
-        Return c
-    End Function
-
-    Private Shared Sub Sql(con As Object, text As String, ParamArray values() As Object)
-        Cmd(con, text, values).ExecuteNonQuery()
-    End Sub
-
-    Private Shared Function Rows(text As String, ParamArray values() As Object) As List(Of String)
-        Return AppHost.Ui(Function()
-                              Dim con = mainB.OpenNewTyouzaiCON()
-                              Dim list As New List(Of String)
-                              ' The columns are the names listed between SELECT and FROM.
-                              Dim names = Split(Mid(text, 8, InStr(text, " FROM ") - 8), ",")
-                              Dim r As Object = Cmd(con, text, values).ExecuteReader()
-                              While r.Read()
-                                  list.Add(String.Join("|", names.Select(Function(n) Usefle.StrCheck(r(Trim(n))))))
-                              End While
-                              r.Close()
-                              mainB.CloseNewTyouzaiCON(con)
-                              Return list
-                          End Function)
-    End Function
-
     Private Shared Function PrintCounter() As Func(Of Integer)
         Dim pages As Integer = 0
         AppHost.Ui(Sub()

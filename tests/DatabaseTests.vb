@@ -6,20 +6,6 @@
 ''' </summary>
 Public Class DatabaseTests
     ' The program's own OleDb types share their names with System.Data's.
-    Private Shared Function Cmd(con As Object, text As String, values() As Object) As Object
-        Dim c As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        c.Connection = con
-        c.CommandText = text
-        For Each v In values
-            c.Parameters.AddWithValue("?", v)
-        Next
-        Return c
-    End Function
-
-    Private Shared Sub Sql(con As Object, text As String, ParamArray values() As Object)
-        Cmd(con, text, values).ExecuteNonQuery()
-    End Sub
-
     ''' <summary>The column V of the first row, or Nothing.</summary>
     Private Shared Function Value(con As Object, text As String, ParamArray values() As Object) As Object
         Dim r As Object = Cmd(con, text, values).ExecuteReader()

@@ -33,20 +33,6 @@ Public Class DxWindowsTests
         m.Invoke(target, New Object() {sender, EventArgs.Empty})
     End Sub
 
-    Private Shared Function Field(target As Object, name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
-    End Function
-
-    Private Shared Sub Sql(con As Object, text As String, ParamArray values() As Object)
-        Dim cmd As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        cmd.Connection = con
-        cmd.CommandText = text
-        For Each v In values
-            cmd.Parameters.AddWithValue("?", v)
-        Next
-        cmd.ExecuteNonQuery()
-    End Sub
-
     ''' <summary>Counts the pages the next prints draw, without a printer.</summary>
     Private Function PrintCounter() As Func(Of Integer)
         Dim pages As Integer = 0

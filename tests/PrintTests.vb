@@ -24,16 +24,6 @@ Public Class PrintTests
         End Function
     End Class
 
-    Private Shared Sub Sql(con As Object, text As String, ParamArray values() As Object)
-        Dim c As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        c.Connection = con
-        c.CommandText = text
-        For Each v In values
-            c.Parameters.AddWithValue("?", v)
-        Next
-        c.ExecuteNonQuery()
-    End Sub
-
     Private Shared Sub AddDrug(con As Object, id As String, name As String, tani As String)
         Sql(con, "DELETE FROM DrugDatas WHERE D_ID=?", id)
         Dim cols = "D_ID,D_kounou,D_name,D_kana,D_tani,D_yakka,D_tyusya,D_syouhinCode,D_oldYakka,D_company,I_name,D_henkouDate,D_haisiDate,D_kizyunCode,D_data,D_kouhyouNo,D_keikaDate,D_picture,D_youhou,I_cust_sayou,I_cust_tyuui,I_cust_sougo,D_color,D_flug,D_kikaku_tani,D_kihon_name,D_rese_code,D_division,D_touyo_suu,D_taiRevise,D_saiyou,DataFlug,D_engl_name,I_engl_name,I_engl_sayou,I_engl_tyuui,I_engl_sougo,D_engl_color,D_engl_tani,D_yobi"

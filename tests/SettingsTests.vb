@@ -22,16 +22,6 @@ Public Class SettingsTests
         Run(form, handler, box, New KeyPressEventArgs(ChrW(13)))
     End Sub
 
-    Private Shared Sub Sql(con As Object, text As String, ParamArray values() As Object)
-        Dim c As Object = Activator.CreateInstance(GetType(mainF).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        c.Connection = con
-        c.CommandText = text
-        For Each v In values
-            c.Parameters.AddWithValue("?", v)
-        Next
-        c.ExecuteNonQuery()
-    End Sub
-
     Private Shared Function PatientName(tel As String) As String
         Dim con = mainB.OpenNewTyouzaiCON()
         Dim name = UsefulDB.RefData(con, "insu_custs", "IC_custTelID", tel, "IC_customer")
