@@ -44,14 +44,14 @@ Partial Public Class DX_yakurekiF
                 .Columns(ia).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Next
             ' Widths are percentages of the grid width. For a 1000-pixel grid the columns are 100,
-            ' 110, 300, 180, 180 and 90. Column 6 holds YA_ID and is 0 wide, so it stays hidden.
+            ' 110, 300, 180, 180 and 90. Column 6 holds YA_ID at the least width a column takes.
             .Columns(0).Width = .Width * 10 / 100
             .Columns(1).Width = .Width * 11 / 100
             .Columns(2).Width = .Width * 30 / 100
             .Columns(3).Width = .Width * 18 / 100
             .Columns(4).Width = .Width * 18 / 100
             .Columns(5).Width = .Width * 9 / 100
-            .Columns(6).Width = .Width * 0 / 100
+            .Columns(6).Width = .Columns(6).MinimumWidth
 
             .Columns(0).HeaderText = "項目"
             .Columns(1).HeaderText = "調剤日"
@@ -156,15 +156,15 @@ Partial Public Class DX_yakurekiF
             For ia = 0 To 4
                 .Columns(ia).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Next
-            ' Column 0 takes 8% and columns 1 to 5 take 18% each, 98% in all. Column 6 carries the
-            ' hidden YA_ID.
+            ' Column 0 takes 8% and columns 1 to 5 take 18% each, 98% in all. Column 6 carries
+            ' YA_ID at the least width a column takes.
             .Columns(0).Width = .Width * 8 / 100
             .Columns(1).Width = .Width * 18 / 100
             .Columns(2).Width = .Width * 18 / 100
             .Columns(3).Width = .Width * 18 / 100
             .Columns(4).Width = .Width * 18 / 100
             .Columns(5).Width = .Width * 18 / 100
-            .Columns(6).Width = 0
+            .Columns(6).Width = .Columns(6).MinimumWidth
             .Columns(0).HeaderText = "移動"
             .Columns(1).HeaderText = "記録日時"
             .Columns(2).HeaderText = "患者からの情報"

@@ -65,7 +65,7 @@ Friend Class DrugOutF
                 drug_outCO0.Text = "該当医薬品なし"
                 drug_outCO0.Focus()
             ElseIf drug_outCO1.Items.Count = 1 Then
-                drug_outCO0.Text = drug_outCO1.Items.Item(0)
+                drug_outCO1.SelectedIndex = 0
                 drug_outCO_SelectionChangeCommitted(drug_outCO1, New System.EventArgs())
             ElseIf drug_outCO1.Items.Count > 1 Then
                 drug_outCO0.Text = ""

@@ -30,6 +30,7 @@ Partial Public Class PrescriptionF
         ' is empty, so a doctor already shown is kept.
         If Len(doctNameCO.Text) = 0 And Len(doctFuriT.Text) = 0 Then '医師名称、ふりがなが表示されていない場合
             If objcounno = 1 And Len(SdoctS_name) = 0 Then  '医師テーブル検索数が1件で医師がDAからのデータでない場合
+                daread.Read()
                 doctNameCO.Text = daread("DO_name")    '医師名称表示
                 ClickPresDoctCO(yr_cphcCON, doctNameCO.Text, 1) '顧客選択医師コンボボックスのクリック時処理
             Else

@@ -410,6 +410,7 @@ Partial Friend Class mainF
                 Me.j_suuT(Ti).Text = ""
                 Me.j_drugT(Ti).Text = ""
                 Me.j_seibunT(Ti).Text = ""
+                Me.j_seibunT(Ti).ForeColor = Me.j_seibunT0.ForeColor
                 Me.j_kikimeT(Ti).Text = ""
                 Me.j_okiT(Ti).Text = ""
                 Me.j_okiT(Ti).BackColor = Color.FromArgb(255, 230, 255, 255)

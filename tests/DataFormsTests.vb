@@ -352,6 +352,24 @@ Public Class DataFormsTests
         Next
     End Sub
 
+    ' 医薬品 for the allergy field: a search with one hit lands in the field as a pick does.
+    <Fact>
+    Public Sub AOneHitDrugSearchLandsInTheAllergyField()
+        Dim main = AppHost.Start()
+        EnterDrug(Opened(Of Drug_DataF)(main.data_drugM), "620990401", "ヒトツテスト錠1mg", "ﾋﾄﾂﾃｽﾄ", "5.0", "4149901F1010")
+        Dim f = Opened(Of CustDataF)(main.data_custM)
+        Dim allergy = AppHost.Ui(Function()
+                                     f.addB.PerformClick()
+                                     GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.data_custT3, {EventArgs.Empty})
+                                     Dim picker = Global.調剤支援v12.My.MyProject.Forms.DrugOutF
+                                     picker.drug_outCO0.Text = "ﾋﾄﾂﾃｽﾄ"
+                                     Key(picker.drug_outCO0, ChrW(13))
+                                     picker.unloadC.PerformClick()
+                                     Return f.data_custT3.Text
+                                 End Function)
+        Assert.Equal("ヒトツテスト錠1mg" & vbCrLf, allergy)
+    End Sub
+
     <Fact>
     Public Sub ImportsASmallPatientFile()
         Dim main = AppHost.Start()

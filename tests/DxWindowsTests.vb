@@ -87,6 +87,30 @@ Public Class DxWindowsTests
         Return main
     End Function
 
+    <Fact>
+    Public Sub WarningRedGoesWithTheWarnedDrugOnly()
+        AppHost.Start()
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewDrugCON()
+                       Sql(con, "INSERT INTO Warnings (W_outline,W_contents,W_yobi) VALUES ('袋注意','','')")
+                       Sql(con, "INSERT INTO WarnIngres (WI_wID,WI_ingredient,WI_zai,WI_yobi) SELECT MAX(W_ID),'袋サンプル散','内用薬','' FROM Warnings")
+                       mainB.CloseNewDrugCON(con)
+                   End Sub)
+        Dim main = LoadPrescription()
+        ' The next prescription has the warned drug in the first row and the other in the second.
+        Dim colours = AppHost.Ui(Function()
+                                     Dim shown = {main.j_seibunT(1).ForeColor.ToArgb(), 0, 0}
+                                     InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0) = "620000022" : InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 1) = "620000021"
+                                     Click(main, "pre_jyouB_Click", main.pre_jyouB)
+                                     shown(1) = main.j_seibunT(0).ForeColor.ToArgb() : shown(2) = main.j_seibunT(1).ForeColor.ToArgb()
+                                     Dim con As Object = mainB.OpenNewDrugCON()
+                                     Sql(con, "DELETE FROM WarnIngres WHERE WI_ingredient='袋サンプル散'")
+                                     mainB.CloseNewDrugCON(con)
+                                     Return shown
+                                 End Function)
+        Assert.Equal({Drawing.Color.Red.ToArgb(), Drawing.Color.Red.ToArgb(), Drawing.SystemColors.WindowText.ToArgb()}, colours)
+    End Sub
+
     Private Shared Function OpenBags() As DX_yakutaiF
         Dim main = LoadPrescription()
         AppHost.Ui(Sub() Click(main, "yakutaiB_Click", main.yakutaiB))
@@ -213,6 +237,39 @@ Public Class DxWindowsTests
         Assert.Equal("眠気に注意", AppHost.Ui(Function() reki.sidouT(3).Text))
         Assert.Equal("閲覧画面", AppHost.Ui(Function() reki.Text))
         AppHost.Ui(Sub() reki.Close())
+    End Sub
+
+    <Fact>
+    Public Sub DrugHistoryListShowsThePatientsEntries()
+        AppHost.Start()
+        Dim reki = AppHost.Ui(Function()
+                                  Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                  Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_flugs) VALUES ('0388887777','履歴テスト医院','ﾘﾚｷ',0)")
+                                  Sql(con, "INSERT INTO insu_custs (IC_custTelID,IC_customer,IC_furigana) VALUES ('0388880001','履歴　花子','ﾘﾚｷ ﾊﾅｺ')")
+                                  Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun) VALUES ('2018/04/02/10/0000','0388880001','0388887777','2018/04/02',0)")
+                                  mainB.CloseNewTyouzaiCON(con)
+                                  con = mainB.OpenNewRekiCON()
+                                  Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes) VALUES ('2018/04/02/10/0000','0388880001','薬剤師A','2018/04/02 10:00','相談','新規')")
+                                  Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes) VALUES ('2018/04/02/10/0000_1','0388880001','薬剤師A','2018/04/03 09:00','相談','変更')")
+                                  mainB.CloseNewRekiCON(con)
+                                  InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 0
+                                  Click(AppHost.Start(), "yakurekiB_Click")
+                                  Return F().DX_yakurekiF
+                              End Function)
+        ' 履歴画面(F10), the patient by name, 薬歴履歴表示; a click on the entry lists its two versions.
+        Dim row = AppHost.Ui(Function()
+                                 Click(reki, "recordB_Click")
+                                 reki.insp_cust_nameCO0.Text = "履歴"
+                                 GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(reki.insp_cust_nameCO0, {New KeyPressEventArgs(ChrW(13))})
+                                 Click(reki, "insp_showB_Click")
+                                 Dim shown = Enumerable.Range(0, 4).Select(Function(c) CStr(reki.insp_recordDGV(c, 0).Value)).ToList()
+                                 reki.insp_recordDGV.CurrentCell = reki.insp_recordDGV(0, 0)
+                                 Click(reki, "insp_recordDGV_Click")
+                                 shown.Add(CStr(reki.insp_logDGV.RowCount))
+                                 Return shown.ToArray()
+                             End Function)
+        AppHost.Ui(Sub() reki.Close())
+        Assert.Equal({"相談", "2018/04/02", "履歴テスト医院", "薬剤師A", "2"}, row)
     End Sub
 
     <Fact>

@@ -290,6 +290,25 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub HospitalSearchInThePrescriptionFormFillsInItsOneDoctor()
+        Dim m = Main()
+        Dim style = IniB.Binput_style
+        Dim doctor = AppHost.Ui(Function()
+                                    If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
+                                    IniB.Binput_style = True
+                                    Click(m, "cons_nyuB_Click", m.cons_nyuB)
+                                    Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+                                    f.hospNameCO.Text = "処方テスト医院"
+                                    Click(f, "hospSeekB_Click", f.hospSeekB)
+                                    Dim name = f.doctNameCO.Text
+                                    f.Close()
+                                    IniB.Binput_style = style
+                                    Return name
+                                End Function)
+        Assert.Equal("処方　医師", doctor)
+    End Sub
+
+    <Fact>
     Public Sub F3OnAClickedGridLineDeletesThatLineOnly()
         Dim m = Main()
         Start(m, "2018/04/13")
