@@ -186,7 +186,9 @@ Friend Class AddressF
 		'　備考   
 		'　作成日　2008/2/1
 		'******************************************************
-		If Me Is Nothing = False Then Me.Close()
+		' Under Mono the close itself takes the focus away (DestroyWindow sends WM_KILLFOCUS), so a
+		' form already being disposed is not closed again.
+		If Me Is Nothing = False And Me.Disposing = False Then Me.Close()
 	End Sub
 	
 	Private Sub Address7_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint

@@ -224,8 +224,9 @@ Public Class DX_touyohyouF
         ReDim Preserve DAdate(Inissuu - 1)
         For Ictr = 0 To Inissuu - 1
             ' DateSerial lets the day overflow into the next month, so the 30th plus 3 in a 31-day
-            ' month gives the 2nd of the next month.
-            DAdate(Ictr) = DateSerial(Format(Dtouyo_start_d, "yyyy"), Format(Dtouyo_start_d, "MM"), Format(Dtouyo_start_d, "dd") + Ictr)
+            ' month gives the 2nd of the next month. j_kaisibiT holds "M月 d日" only, which reads
+            ' as this year, so the year is that of the start date picked in DX_calendarF.
+            DAdate(Ictr) = DateSerial(Format(DX_BasB.Dcalendar(InsuDataB.IpresNo), "yyyy"), Format(Dtouyo_start_d, "MM"), Format(Dtouyo_start_d, "dd") + Ictr)
         Next
 
         '表示すべき日付を読み込む

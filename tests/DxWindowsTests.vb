@@ -183,6 +183,9 @@ Public Class DxWindowsTests
         ' 14 days from the start date, one tablet each morning.
         Dim mornings = AppHost.Ui(Function() table.touyoDGV.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(0).Value) = "朝").Sum(Function(r) r.Cells.Cast(Of DataGridViewCell).Count(Function(c) CStr(c.Value) = "1")))
         Assert.Equal(14, mornings)
+        ' 2018/04/10 is a Tuesday: the calendar starts on Sunday 4/8, the first dose two columns on.
+        Assert.Equal("4月" & vbCrLf & "8" & vbCrLf & "日", AppHost.Ui(Function() CStr(table.touyoDGV.Item(1, 0).Value)))
+        Assert.Equal("1", AppHost.Ui(Function() CStr(table.touyoDGV.Item(3, 2).Value)))
         Dim pages = PrintCounter()
         AppHost.Ui(Sub() Click(table, "printC_Click", table.printB))
         Assert.Equal(1, pages())

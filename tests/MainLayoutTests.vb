@@ -44,4 +44,31 @@ Public Class MainLayoutTests
             IniB.Binput_style = style
         End Try
     End Sub
+
+    ''' <summary>The patient pop-up, counting its losses of focus; only the first reaches its handler.</summary>
+    Private Class CountedPopUp
+        Inherits AddressF
+        Public Losses As Integer
+
+        Protected Overrides Sub OnLostFocus(e As EventArgs)
+            Losses += 1
+            ' A loss of focus from a close started again inside the first would recur without end.
+            If Losses = 1 Then MyBase.OnLostFocus(e)
+        End Sub
+    End Class
+
+    ''' <summary>Delete in the patient pop-up closes it, and the close's own loss of focus closes nothing again.</summary>
+    <Fact>
+    Public Sub PatientPopUpClosesOnceOnDelete()
+        AppHost.Start()
+        Dim pop = AppHost.Ui(Function() New CountedPopUp())
+        AppHost.Ui(Sub()
+                       pop.Show()
+                       pop.Focus()
+                       Dim onKeyDown = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       onKeyDown.Invoke(pop, {New KeyEventArgs(Keys.Delete)})
+                   End Sub)
+        Assert.True(pop.IsDisposed)
+        Assert.Equal(1, pop.Losses)
+    End Sub
 End Class
