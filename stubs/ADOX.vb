@@ -1,9 +1,10 @@
 ' Stand-in for ADOX (ADO Extensions for DDL), the COM library the program builds its Access
 ' databases with; there is no COM or Jet here. Catalog.Create makes an empty database file under
 ' the .mdb name it is given (SQLite data, opened by the OleDb stand-in in OleDb.vb), and
-' Tables.Append creates a table there with its columns, keys, indexes and foreign keys. Only the
-' members the program calls are here. The collections are not named Tables/Columns/Keys/Indexes,
-' because files that import ADOX also use System.Windows.Forms.Keys.
+' Tables.Append creates a table there with its columns (text ones in OleDb.vb's collation JET),
+' keys, indexes and foreign keys. Only the members the program calls are here. The collections are
+' not named Tables/Columns/Keys/Indexes, because files that import ADOX also use
+' System.Windows.Forms.Keys.
 ' ADODB is only imported by the program, so it holds one placeholder type.
 Imports System.Text
 Imports Mono.Data.Sqlite
@@ -77,8 +78,8 @@ Namespace Global.ADOX
                         Case DataTypeEnum.adInteger : def = c.Name & " INT"
                         Case DataTypeEnum.adSingle : def = c.Name & " REAL"
                         Case DataTypeEnum.adDouble : def = c.Name & " FLOAT"
-                        Case DataTypeEnum.adLongVarWChar : def = c.Name & " LONGVARCHAR"
-                        Case Else : def = c.Name & " VARCHAR(" & If(c.DefinedSize > 0, c.DefinedSize, 255) & ")"
+                        Case DataTypeEnum.adLongVarWChar : def = c.Name & " LONGVARCHAR COLLATE JET"
+                        Case Else : def = c.Name & " VARCHAR(" & If(c.DefinedSize > 0, c.DefinedSize, 255) & ") COLLATE JET"
                     End Select
                 End If
                 If Not nullable Then def &= " NOT NULL"

@@ -2,9 +2,10 @@
 ' OleDb throws NotImplementedException, and there is no Jet or COM). The .mdb files keep the names
 ' and paths the program uses, but hold SQLite data reached through Mono.Data.Sqlite. Only the
 ' members the program calls are here. The Jet SQL the program sends is rewritten for SQLite
-' (JetSql.Translate), every connection enforces foreign keys with their cascades, a reader is read
-' in full when the command runs so that no open reader holds a lock, and OleDbDataAdapter.Fill
-' answers the TRANSFORM ... PIVOT crosstabs.
+' (JetSql.Translate), every connection enforces foreign keys with their cascades, text compares as
+' in Jet's Japanese sort order (the collation JET, InStr and LIKE), a reader is read in full when
+' the command runs so that no open reader holds a lock, and OleDbDataAdapter.Fill answers the
+' TRANSFORM ... PIVOT crosstabs.
 Imports System.Globalization
 Imports System.IO
 Imports System.Text
@@ -334,7 +335,7 @@ Namespace Global.System.Data.OleDb
 
         Shared Sub New()
             For Each t In {GetType(JetLeft), GetType(JetRight), GetType(JetVal), GetType(JetInt), GetType(JetIsNull),
-                           GetType(JetDateAdd), GetType(JetFormat), GetType(JetDatePart)}
+                           GetType(JetDateAdd), GetType(JetFormat), GetType(JetDatePart), GetType(JetInStr), GetType(JetLike), GetType(JetText)}
                 SqliteFunction.RegisterFunction(t)
             Next
         End Sub
@@ -368,6 +369,8 @@ Namespace Global.System.Data.OleDb
             Return db
         End Function
 
+        ' The last two give the left/right/mid results, and the text columns of the program's own
+        ' CREATE and ALTER TABLE, the collation JET.
         Private Shared ReadOnly Rewrites As String(,) = {
             {"\bDELETE\s+\*\s*FROM\b", "DELETE FROM"},
             {"\bDISTINCTROW\b", "DISTINCT"},
@@ -378,7 +381,9 @@ Namespace Global.System.Data.OleDb
             {"/", "*1.0/"},
             {"\bmid\s*\(", "substr("},
             {"\blen\s*\(", "length("},
-            {"\b(left|right|val|int|isnull|dateadd|format|datepart)\s*\(", "J_$1("}}
+            {"\b(left|right|val|int|isnull|dateadd|format|datepart|instr)\s*\(", "J_$1("},
+            {"\b(substr|J_left|J_right)\(\s*([\w.]+|\?)\s*,", "$1($2 COLLATE JET,"},
+            {"\b(n?varchar\s*\(\s*\d+\s*\)|longvarchar\b)", "$1 COLLATE JET"}}
 
         ' Rewrites the text outside quoted literals, turns "..." and #date# literals into '...',
         ' and numbers the ? markers @p0, @p1, ... in order.
@@ -429,6 +434,14 @@ Namespace Global.System.Data.OleDb
             End While
             markers = count
             Return result.ToString()
+        End Function
+
+        ' Text as Jet's Japanese sort order compares it: full-width letters, digits, signs and space
+        ' as half-width ones, half-width katakana as full-width, lower case as upper and hiragana as
+        ' katakana.
+        Friend Shared Function Fold(text As String) As String
+            text = Regex.Replace(text, "[\u3000\uFF01-\uFF5E\uFF61-\uFF9F]+", Function(m) m.Value.Normalize(NormalizationForm.FormKC)).ToUpperInvariant()
+            Return Regex.Replace(text, "[\u3041-\u3096]", Function(m) ChrW(AscW(m.Value) + &H60))
         End Function
 
         ' Jet's text dates, 'yyyy/MM/dd' and the like, read in the current culture.
@@ -507,6 +520,44 @@ Namespace Global.System.Data.OleDb
         Public Overrides Function Invoke(args() As Object) As Object
             If IsDBNull(args(1)) Then Return args(1)
             Return CStr(DateAndTime.DatePart(CStr(args(0)), JetSql.ToDate(args(1))))
+        End Function
+    End Class
+
+    ' The collation JET of the text columns and of the left/right/mid results: text compared, sorted
+    ' and grouped as Jet does.
+    <SqliteFunction(Name:="JET", FuncType:=FunctionType.Collation)>
+    Friend NotInheritable Class JetText
+        Inherits SqliteFunction
+        Public Overrides Function Compare(param1 As String, param2 As String) As Integer
+            Return String.CompareOrdinal(JetSql.Fold(param1), JetSql.Fold(param2))
+        End Function
+    End Class
+
+    ' InStr(a, b) compared as the collation compares, giving the position in a itself also where
+    ' folding has joined a half-width kana and its sound mark into one character.
+    <SqliteFunction(Name:="J_INSTR", Arguments:=2, FuncType:=FunctionType.Scalar)>
+    Friend NotInheritable Class JetInStr
+        Inherits SqliteFunction
+        Public Overrides Function Invoke(args() As Object) As Object
+            If IsDBNull(args(0)) OrElse IsDBNull(args(1)) Then Return DBNull.Value
+            Dim a = CStr(args(0))
+            Dim i = JetSql.Fold(a).IndexOf(JetSql.Fold(CStr(args(1))), StringComparison.Ordinal)
+            Dim k = i
+            Do While i >= 0 AndAlso i < a.Length AndAlso JetSql.Fold(a.Substring(0, i + 1)).Length <= k
+                i += 1
+            Loop
+            Return i + 1
+        End Function
+    End Class
+
+    ' x LIKE pattern, which SQLite hands over as like(pattern, x), with the % and _ wildcards.
+    <SqliteFunction(Name:="LIKE", Arguments:=2, FuncType:=FunctionType.Scalar)>
+    Friend NotInheritable Class JetLike
+        Inherits SqliteFunction
+        Public Overrides Function Invoke(args() As Object) As Object
+            If IsDBNull(args(0)) OrElse IsDBNull(args(1)) Then Return DBNull.Value
+            Dim pattern = Regex.Replace(CStr(args(0)), "%|_|[^%_]+", Function(m) If(m.Value = "%", ".*", If(m.Value = "_", ".", Regex.Escape(JetSql.Fold(m.Value)))))
+            Return If(Regex.IsMatch(JetSql.Fold(CStr(args(1))), "^" & pattern & "\z", RegexOptions.Singleline), 1, 0)
         End Function
     End Class
 

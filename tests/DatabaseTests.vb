@@ -1,8 +1,8 @@
 ''' <summary>
 ''' What the jobs ask of the databases, through the program's own routines: the files a first start
 ''' builds, the patient's share summed in SQL, a doctor's new ID carried into the rows that point at
-''' it, a reader left open while another connection writes, and the 来局予定表 found with Jet's date
-''' functions.
+''' it, a reader left open while another connection writes, the 来局予定表 found with Jet's date
+''' functions, and names compared as Jet's Japanese sort order compares them.
 ''' </summary>
 Public Class DatabaseTests
     ' The program's own OleDb types share their names with System.Data's.
@@ -95,6 +95,21 @@ Public Class DatabaseTests
                        r.Close()
                        mainB.CloseNewTyouzaiCON(reading)
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NameFoundAnywhereIgnoresWidthCaseAndKanaKind()
+        AppHost.Start()
+        Dim found = AppHost.Ui(Function()
+                                   Dim con = mainB.OpenNewTyouzaiCON()
+                                   Seed(con, "DB04", "ＡＢＣ　たろう", "2017/10/07", 7, 50, 30)
+                                   mainB.CloseNewTyouzaiCON(con)
+                                   ' The search anywhere in the name (Bitti_combo) runs instr(IC_customer,?).
+                                   Dim combo As New ComboBox
+                                   DataHyouziB.SetCustComboDaHy(combo, False, True, True, 5, "bc タロウ")
+                                   Return combo.Items.Cast(Of String).ToList()
+                               End Function)
+        Assert.Equal({"ＡＢＣ　たろう"}, found)
     End Sub
 
     <Fact>

@@ -58,7 +58,7 @@ Public Class PrescriptionTests
     ''' F1 開始, the dates, the patient and the doctor, then Enter in 処方日 opens the drug panel.
     ''' An earlier prescription at this hospital is not taken over.
     ''' </summary>
-    Private Shared Sub Start(m As mainF, day As String)
+    Private Shared Sub Start(m As mainF, day As String, Optional typed As String = Patient)
         AppHost.Ui(Sub()
                        If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
                        AppHost.Answers.Clear()
@@ -72,7 +72,7 @@ Public Class PrescriptionTests
                        m.cons_co_dateT.Text = day
                        Key(m, "cons_co_dateT_KeyPress", m.cons_co_dateT, ChrW(13))
                        m.cons_pr_dateT.Text = day
-                       m.cons_custCO0.Text = Patient
+                       m.cons_custCO0.Text = typed
                        Key(m, "cons_custCO_KeyPress", m.cons_custCO0, ChrW(13))
                        AppHost.Answers.Enqueue("No")
                        m.cons_doctCO0.Text = "処方　医師"
@@ -174,6 +174,33 @@ Public Class PrescriptionTests
         Dim g = Grid(m)
         Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
         Assert.Equal("1|処方　医師|1日3回毎食後|3回|14日分|||", g(2))
+    End Sub
+
+    <Fact>
+    Public Sub PatientTypedWithAHalfWidthSpaceIsFound()
+        Dim m = Main()
+        ' The stored name keeps its full-width space; ChrCndA makes the typed one half-width.
+        Start(m, "2018/04/02", "処方 テスト")
+        Assert.Equal(Patient, AppHost.Ui(Function() m.cons_custCO0.Text))
+    End Sub
+
+    <Fact>
+    Public Sub DrugTypedInFullIsFoundInThePrescriptionForm()
+        Dim m = Main()
+        Dim found = AppHost.Ui(Function()
+                                   If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
+                                   IniB.Binput_style = True
+                                   Click(m, "cons_nyuB_Click", m.cons_nyuB)
+                                   IniB.Binput_style = False
+                                   Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+                                   ' ChrCndA makes the typed Ａ half-width; the stored name keeps its full-width one.
+                                   f.drugCO.Text = Drug
+                                   Key(f, "drugCO_KeyPress", f.drugCO, ChrW(13))
+                                   Dim text = f.drugCO.Text
+                                   f.Close()
+                                   Return text
+                               End Function)
+        Assert.Equal(Drug, found)
     End Sub
 
     <Fact>
