@@ -4,10 +4,12 @@ set -euo pipefail
 export DEBIAN_FRONTEND=noninteractive
 
 apt-get update -qq
-apt-get install -y -qq mono-complete libmono-sqlite4.0-cil libsqlite3-0 xvfb xauth \
+apt-get install -y -qq mono-complete libmono-sqlite4.0-cil libsqlite3-0 xvfb xauth openbox \
     fonts-ipafont-gothic fonts-ipafont-mincho locales kakasi cups printer-driver-cups-pdf > /dev/null
 sed -i 's/^# *\(ja_JP.UTF-8 UTF-8\)/\1/' /etc/locale.gen
 locale-gen > /dev/null
+# The code page the program was written for (Shift_JIS): Mono's default encoding under LANG=ja_JP.SJIS.
+localedef -c --no-warnings=ascii -i ja_JP -f SHIFT_JIS ja_JP.SJIS
 
 # Debian's libgdiplus draws text through Pango, which ignores Graphics.PageUnit, so every
 # printout (drawn in millimetres) puts its text in the wrong place. The same Debian source built

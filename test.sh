@@ -3,7 +3,7 @@
 # with an X server for the forms. Each class starts the program afresh, on a data root of its own.
 set -uo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all LANG=ja_JP.UTF-8 DOTNET_CLI_UI_LANGUAGE=en
+export MONO_IOMAP=all LANG=ja_JP.SJIS DOTNET_CLI_UI_LANGUAGE=en
 dotnet build tests/v12.Tests.vbproj -v q -nologo || exit 1
 passed=0; failed=0; status=0
 for file in tests/*Tests.vb; do

@@ -142,7 +142,8 @@ Public Class ClaimsTests
     <Fact>
     Public Sub ReceiptyFileIsWrittenAndReadBackByReseB()
         Dim file = WriteReceipty(Claims())
-        Dim lines = IO.File.ReadAllLines(file.Replace("\", "/"))
+        ' The claim file is in Shift_JIS.
+        Dim lines = IO.File.ReadAllLines(file.Replace("\", "/"), Text.Encoding.GetEncoding("shift_jis"))
         Assert.StartsWith("YK,1,", lines(0))
         Assert.Equal("GO,2,236,99", lines.Last())
         ' The first claim is 鈴木　花子's (sorted by kana): read back as ReseB reads a returned file.
@@ -168,13 +169,13 @@ Public Class ClaimsTests
     <Fact>
     Public Sub ReturnedFileIsReadAndItsReasonsShown()
         Dim ins = Claims()
-        Dim lines = IO.File.ReadAllLines(WriteReceipty(ins).Replace("\", "/")).Where(Function(l) l.StartsWith("YK,") = False And l.StartsWith("GO,") = False).ToList()
+        Dim lines = IO.File.ReadAllLines(WriteReceipty(ins).Replace("\", "/"), Text.Encoding.GetEncoding("shift_jis")).Where(Function(l) l.StartsWith("YK,") = False And l.StartsWith("GO,") = False).ToList()
         ' The 審査支払機関 returns 鈴木　花子's claim with its reason after the RE record.
         lines.Insert(1, "HR,1,,,A1,保険者番号不備")
         lines.Insert(0, "HY,1,43003,9876543")
         Dim dir = AppHost.Root & "henrei"
         IO.Directory.CreateDirectory(dir)
-        IO.File.WriteAllLines(dir & "/RECEIPTY.HEN", lines)
+        IO.File.WriteAllLines(dir & "/RECEIPTY.HEN", lines, Text.Encoding.GetEncoding("shift_jis"))
         AppHost.Ui(Sub()
                        ins.henRB0.Checked = True
                        ins.fileOpenOFD.InitialDirectory = dir
@@ -306,7 +307,7 @@ Public Class ClaimsTests
         Dim csv = AppHost.Root & "QUERY.csv"
         IO.File.Delete(csv)
         AppHost.Ui(Sub() Click(q, "csvB_Click", q.csvB))
-        Assert.Contains("146,90", IO.File.ReadAllLines(csv).Last())
+        Assert.Contains("146,90", IO.File.ReadAllLines(csv, Text.Encoding.Default).Last())
     End Sub
 
     <Fact>

@@ -302,11 +302,11 @@ Public Class DxWindowsTests
             Assert.Contains("4,", IO.File.ReadAllText(files(0), Text.Encoding.GetEncoding("shift_jis")))
             AppHost.Ui(Sub()
                            F().DX_iniF.Show()
-                           F().DX_iniF.yakuzaisiT0.Text = "Taro"
+                           F().DX_iniF.yakuzaisiT0.Text = "設定　次郎"
                            Click(F().DX_iniF, "set_closeC_Click")
                        End Sub)
-            Assert.Equal("Taro", IniB.Szaisi_name(0))
-            Assert.Contains("Taro", IO.File.ReadAllText(files(1), Text.Encoding.GetEncoding("shift_jis")))
+            Assert.Equal("設定　次郎", IniB.Szaisi_name(0))
+            Assert.Contains("設定　次郎", IO.File.ReadAllText(files(1), Text.Encoding.GetEncoding("shift_jis")))
         Finally
             IniB.Syakuseki(0) = size
             IniB.Szaisi_name(0) = name

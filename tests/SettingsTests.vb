@@ -210,7 +210,7 @@ Public Class SettingsTests
         AppHost.Ui(Sub()
                        IniB.S_yakuzai = "変更" : IniB.INI_I_WRITE()
                        IniB.Itai_blank = 9 : IniB.INI_TAI_WRITE()
-                       IO.File.WriteAllText(Initial("DXInit.dat"), "YA,変更,,,,,," & vbCrLf)
+                       IO.File.WriteAllText(Initial("DXInit.dat"), "YA,変更,,,,,," & vbCrLf, Text.Encoding.GetEncoding("shift_jis"))
                        main.mainte_ini_M.PerformClick()
                        main.mainte_ini_dxM.PerformClick()
                        main.mainte_ini_taiM.PerformClick()
@@ -253,10 +253,10 @@ Public Class SettingsTests
                        f.owariC.PerformClick()
                    End Sub)
         Assert.Contains("散歩の後", AppHost.Ui(Function() main.cons_nomikataLI5.Items.Cast(Of DictionaryEntry).Select(Function(d) CStr(d.Key)).ToList()))
-        Assert.EndsWith(",3,", IO.File.ReadAllLines(AppHost.Root & "norvinex/tyouV12/TaData/tyou12.dat").First(Function(l) l.Contains(",430004770,")))
+        Assert.EndsWith(",3,", IO.File.ReadAllLines(AppHost.Root & "norvinex/tyouV12/TaData/tyou12.dat", Text.Encoding.Default).First(Function(l) l.Contains(",430004770,")))
         ' The other fees are written back as they were shipped.
-        Dim shipped = IO.File.ReadAllLines(IO.Path.Combine(mainB.sApplication, "TaData/tyou12.dat"))
-        Assert.Equal(shipped.First(Function(l) l.Contains(",420000110,")), IO.File.ReadAllLines(AppHost.Root & "norvinex/tyouV12/TaData/tyou12.dat").First(Function(l) l.Contains(",420000110,")))
+        Dim shipped = IO.File.ReadAllLines(IO.Path.Combine(mainB.sApplication, "TaData/tyou12.dat"), Text.Encoding.Default)
+        Assert.Equal(shipped.First(Function(l) l.Contains(",420000110,")), IO.File.ReadAllLines(AppHost.Root & "norvinex/tyouV12/TaData/tyou12.dat", Text.Encoding.Default).First(Function(l) l.Contains(",420000110,")))
     End Sub
 
     <Fact>
