@@ -3,12 +3,12 @@
 # with an X server for the forms. Each class starts the program afresh, on a data root of its own.
 set -uo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all LANG=ja_JP.SJIS DOTNET_CLI_UI_LANGUAGE=en
+export MONO_IOMAP=all DOTNET_CLI_UI_LANGUAGE=en
 dotnet build tests/v12.Tests.vbproj -v q -nologo || exit 1
 passed=0; failed=0; status=0
 for file in tests/*Tests.vb; do
     class=$(basename "$file" .vb)
-    xvfb-run -a dotnet test tests/v12.Tests.vbproj --no-build --filter "FullyQualifiedName~.$class." \
+    LANG=ja_JP.SJIS xvfb-run -a dotnet test tests/v12.Tests.vbproj --no-build --filter "FullyQualifiedName~.$class." \
         --logger "console;verbosity=normal" 2>&1 | tee /tmp/v12-test.log
     [ "${PIPESTATUS[0]}" -eq 0 ] || status=1
     summary=$(grep -E '^ +(Passed|Failed): +[0-9]+' /tmp/v12-test.log)
