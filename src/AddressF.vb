@@ -186,9 +186,10 @@ Friend Class AddressF
 		'　備考   
 		'　作成日　2008/2/1
 		'******************************************************
-		' Under Mono the close itself takes the focus away (DestroyWindow sends WM_KILLFOCUS), so a
-		' form already being disposed is not closed again.
-		If Me Is Nothing = False And Me.Disposing = False Then Me.Close()
+		' Under Mono a loss of focus also comes while the focus stays here: when the desktop moves
+		' its focus from the main window to this one as it opens, and when the close itself destroys
+		' the window. Only a loss that takes the focus out of the form closes it, and only once.
+		If Me Is Nothing = False And Me.Disposing = False And Me.ContainsFocus = False Then Me.Close()
 	End Sub
 	
 	Private Sub Address7_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint

@@ -71,4 +71,24 @@ Public Class MainLayoutTests
         Assert.True(pop.IsDisposed)
         Assert.Equal(1, pop.Losses)
     End Sub
+
+    ''' <summary>
+    ''' The WM_KILLFOCUS (&H8) Mono sends the pop-up while it keeps the focus (the main window
+    ''' losing the desktop's focus to it) leaves it open; the focus moving to the main window
+    ''' closes it.
+    ''' </summary>
+    <Fact>
+    Public Sub PatientPopUpClosesWhenTheFocusLeavesIt()
+        Dim main = AppHost.Start()
+        Dim pop = AppHost.Ui(Function() New AddressF())
+        AppHost.Ui(Sub()
+                       pop.Show()
+                       pop.Focus()
+                       Dim wndProc = GetType(Form).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       wndProc.Invoke(pop, {Message.Create(pop.Handle, &H8, IntPtr.Zero, IntPtr.Zero)})
+                   End Sub)
+        Assert.False(pop.IsDisposed)
+        AppHost.Ui(Sub() main.Focus())
+        Assert.True(pop.IsDisposed)
+    End Sub
 End Class
