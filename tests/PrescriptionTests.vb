@@ -21,6 +21,15 @@ Public Class PrescriptionTests
         m.Invoke(target, New Object() {sender, New KeyPressEventArgs(k)})
     End Sub
 
+    ''' <summary>開始 in the prescription-form style (初期設定's 入力スタイル) opens 処方箋様入力; the main-window style is set again.</summary>
+    Private Shared Function PrescriptionForm(m As mainF) As PrescriptionF
+        If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
+        IniB.Binput_style = True
+        Click(m, "cons_nyuB_Click", m.cons_nyuB)
+        IniB.Binput_style = False
+        Return Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+    End Function
+
     Private Shared Prepared As Boolean
 
     ''' <summary>Starts the program and registers the patient, the doctor and the drug once.</summary>
@@ -188,11 +197,7 @@ Public Class PrescriptionTests
     Public Sub DrugTypedInFullIsFoundInThePrescriptionForm()
         Dim m = Main()
         Dim found = AppHost.Ui(Function()
-                                   If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
-                                   IniB.Binput_style = True
-                                   Click(m, "cons_nyuB_Click", m.cons_nyuB)
-                                   IniB.Binput_style = False
-                                   Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+                                   Dim f = PrescriptionForm(m)
                                    ' ChrCndA makes the typed Ａ half-width; the stored name keeps its full-width one.
                                    f.drugCO.Text = Drug
                                    Key(f, "drugCO_KeyPress", f.drugCO, ChrW(13))
@@ -319,17 +324,12 @@ Public Class PrescriptionTests
     <Fact>
     Public Sub HospitalSearchInThePrescriptionFormFillsInItsOneDoctor()
         Dim m = Main()
-        Dim style = IniB.Binput_style
         Dim doctor = AppHost.Ui(Function()
-                                    If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
-                                    IniB.Binput_style = True
-                                    Click(m, "cons_nyuB_Click", m.cons_nyuB)
-                                    Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+                                    Dim f = PrescriptionForm(m)
                                     f.hospNameCO.Text = "処方テスト医院"
                                     Click(f, "hospSeekB_Click", f.hospSeekB)
                                     Dim name = f.doctNameCO.Text
                                     f.Close()
-                                    IniB.Binput_style = style
                                     Return name
                                 End Function)
         Assert.Equal("処方　医師", doctor)
