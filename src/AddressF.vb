@@ -73,7 +73,7 @@ Friend Class AddressF
                     addressL2.Text = InsuB.ConvTelInsu(Mst_dtr("IC_custTelID"))
                     addressL3.Text = Usefle.StrCheck(Mst_dtr("IC_address"))
                     addressL4.Text = Format(n_nenrei, "") '年齢
-                    addressL5.Text = Usefle.DateJapan(Mst_dtr("IC_birthdate"), 1) '生年月日(和暦)
+                    If IsDate(Mst_dtr("IC_birthdate")) Then addressL5.Text = Usefle.DateJapan(Mst_dtr("IC_birthdate"), 1) '生年月日(和暦)
                 End While
 
                 If Mst_dtr.IsClosed = False Then
@@ -82,7 +82,8 @@ Friend Class AddressF
 
             End With
         Catch ex As Exception
-
+            MsgBox("患者データの読込みに失敗しました。" & vbCrLf & ex.Message)
+            If Me.IsDisposed = False Then Me.Close()
         Finally
             ' Runs even when the query throws, so the command and connection are always released.
             If Mst_cmm IsNot Nothing Then
