@@ -325,7 +325,7 @@ Handles cust_distiT.Leave, cust_kubunT.Leave
                     ' is rejected even though IsDate accepts it.
                     If (IsDate(Sdate) = False) Or (Len(Sdate) <> 10) Then
                         MsgBox("日付を「西暦/月(2桁)/日(2桁)」の形式で入力してください。")
-                        Exit Sub
+                        Exit While
                     End If
                     Sdate = Format(CDate(Sdate), "yyyy/MM/dd")
                     I_num = MsgBox((Sdate & "以降、調剤されていない患者名を表示するようにする=「はい」" & vbCrLf & _
@@ -411,7 +411,7 @@ Handles cust_distiT.Leave, cust_kubunT.Leave
                 ' Typing does not raise SelectionChangeCommitted, so the handler is called
                 ' directly after the typed number is converted.
                 cust_kindCO.Text = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), Val(cust_kindCO.Text))
-                Call cust_kindCO_SelectionChangeCommitted(cust_kindCO, New System.EventArgs())
+                If cust_kindCO.SelectedIndex > -1 Then Call cust_kindCO_SelectionChangeCommitted(cust_kindCO, New System.EventArgs())
             End If
         ElseIf keyascii = 9 Then
             keyascii = 0
@@ -599,6 +599,8 @@ ClickCustNameCO_Error:
 
             Case MsgBoxResult.Abort '操作の中止
 
+                CloseNewTyouzaiCON(sql_con1)
+                CloseNewDrugCON(sql_con2)
                 Cursor.Current = Cursors.Default
                 GoTo ClickCustNameCO_Exit
 
@@ -709,7 +711,7 @@ TextBoxT_Leave_Error:
 
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
-            insu_koufuT.Focus()
+            obj.Focus()
         Else
             MsgBox(ErrorToString(Err.Number))
         End If
