@@ -93,6 +93,10 @@ EventExitSub:
                 kakari_yaCO.Focus()
             End If
         End If
+        e.KeyChar = Chr(i_syori)
+        If i_syori = 0 Then
+            e.Handled = True
+        End If
     End Sub
 
     Private Sub data_custT_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles yakkyokuT.Leave, data_custT0.Leave, data_custT1.Leave, data_custT2.Leave, data_custT3.Leave, data_custT4.Leave, data_custT5.Leave, data_custT6.Leave, data_custT7.Leave
@@ -188,6 +192,7 @@ EventExitSub:
                 Bform_key = True
                 Focus_Main_DA()
         End Select
+        If KeyCode = 0 Then e.Handled = True
     End Sub
 
     Private Sub CustDataF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -200,9 +205,10 @@ EventExitSub:
         If m.WaitOne(0, False) = False Then
             MsgBox("二重起動はできません。", MsgBoxStyle.OkOnly)
             GuideB7.FormZolder()
-            ' Application.Exit does not end this method; execution continues to m.Close and the
-            ' rest of Load.
+            ' Application.Exit does not end this method, so Load is left here.
             Application.Exit()
+            m.Close()
+            Exit Sub
         End If
         m.Close()
 
@@ -294,6 +300,7 @@ Err_Renamed:
         Select Case ret
             Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                CloseNewTyouzaiCON(CNTyouzai)
                 Exit Sub
             Case MsgBoxResult.Retry
                 Resume
@@ -322,10 +329,8 @@ Err_Renamed:
     End Sub
     Private Sub CustDataF_ResizeEnd(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         If Bmain_winsize = True Then Exit Sub
-        ' This fires only when the width shrank by more than 2 or the height grew by more than 2
-        ' since the last handled size. The other direction of either dimension does not trigger a
-        ' rescale here.
-        If Ix_change_form > Me.Width + 2 Or Iy_change_form < Me.Height - 2 Or Ix_change_form > Me.Width + 2 Or Iy_change_form < Me.Height - 2 Then
+        ' This fires when either dimension changed by more than 2 since the last handled size.
+        If Ix_change_form > Me.Width + 2 Or Ix_change_form < Me.Width - 2 Or Iy_change_form > Me.Height + 2 Or Iy_change_form < Me.Height - 2 Then
             Ix_change_form = Me.Width
             Iy_change_form = Me.Height
             ControlResize()
@@ -418,6 +423,10 @@ Err_Renamed:
         Ires = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case Ires
             Case MsgBoxResult.Abort
+                If My.Forms.m_progressF IsNot Nothing Then
+                    progressF.Close()
+                End If
+                Me.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 Resume
