@@ -193,7 +193,8 @@ Partial Public Class CustDataF
                 End If
             End If
         Catch ex As Exception
-            ' Any failure, including printer setup, ends with only its message shown.
+            ' Any failure, including printer setup, detaches the page handler and shows its message.
+            RemoveHandler mainB.PrinDocu.PrintPage, AddressOf RekiHyousiPrint
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -224,6 +225,7 @@ Partial Public Class CustDataF
         Dim Pfont As Font
         Dim SI_xx, SI_yy As Single
         Dim printFontC As PrintFontLen = New PrintFontLen()
+        Dim ownFonts As New List(Of Font)
 
         Dim Spt(3) As String '1,3の番号 2,4の受給者
         'ｶﾗｰﾃﾞｰﾀ
@@ -234,7 +236,7 @@ Partial Public Class CustDataF
         B_color(4) = Color.FromArgb(255, 100, 0, 80)
         sb = New SolidBrush(B_color(0))
         '日付表示
-        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu) : ownFonts.Add(Pfont)
         e.Graphics.DrawString(SprDateMozi, Pfont, sb, (130 + SIx) * SIbairitu, (5 + SIy) * SIbairitu)
         '個人情報表示
         Dim x As Integer = SIx
@@ -251,18 +253,18 @@ Partial Public Class CustDataF
             sb.Color = B_color(0)
         End If
         '上段：ふりがな
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Trim(cust_furiganaT.Text)
         SI_xx = PrintB.CenterX(e, Stext, Pfont, (10 + x) * SIbairitu, (90 + x) * SIbairitu)
         SI_yy = (1 + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
         '名称表示(上段)
-        Pfont = New Font(IniB.Spr_font(4), 18 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 18 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Trim(InsuB.AcquNameInsu(cust_nameT.Text))
         SI_xx = PrintB.CenterX(e, Stext, Pfont, (10 + x) * SIbairitu, (90 + x) * SIbairitu)
         SI_yy = (9 + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
-        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu) : ownFonts.Add(Pfont)
         '性別
         If distiRB0.Checked Then
             Stext = "男"
@@ -296,7 +298,7 @@ Partial Public Class CustDataF
         SI_yy = (20.5F + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
         '電話
-        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = InsuB.ConvTelInsu(Trim(cust_telT.Text))
         SI_xx = (30 + x) * SIbairitu
         SI_yy = (27 + y) * SIbairitu
@@ -315,7 +317,7 @@ Partial Public Class CustDataF
             sb.Color = B_color(0)
         End If
 
-        Pfont = New Font(IniB.Spr_font(4), 16 * SIbairitu, FontStyle.Bold)
+        Pfont = New Font(IniB.Spr_font(4), 16 * SIbairitu, FontStyle.Bold) : ownFonts.Add(Pfont)
         Dim w As Single = 8.125
         Sbangou = Trim(insu_noCO.Text)
         Ilen = Len(Sbangou)
@@ -337,7 +339,7 @@ Partial Public Class CustDataF
             Next cI
         End If
         '証
-        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Trim(insu_kigouCO.Text) & "・" & Trim(insu_bangouT.Text)
         SI_xx = PrintB.CenterX(e, Stext, Pfont, (10 + x) * SIbairitu, (75 + x) * SIbairitu)
         SI_yy = (42 + y) * SIbairitu
@@ -346,7 +348,7 @@ Partial Public Class CustDataF
         '公費 0:法別+番号 1:受給者番号 2:法別+番号 3:受給者番号
         Spt(0) = Trim(pub1_NoCO.Text) : Spt(1) = Trim(pub1_zyukyuT.Text)
         Spt(2) = Trim(pub2_NoCO.Text) : Spt(3) = Trim(pub2_zyukyuT.Text)
-        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu) : ownFonts.Add(Pfont)
         ' w must be reset here because the insurance-number loop above used 8.125 mm spacing.
         w = 5.125 : Ilen = Len(Spt(0))
         If Ilen > 0 Then
@@ -420,7 +422,7 @@ Partial Public Class CustDataF
                 Next cI
             End If
         End If
-        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 14 * SIbairitu) : ownFonts.Add(Pfont)
         ' Return values 1, 3 and 5 print 国保; any other value prints 社保.
         If InsuB.AcquHokenInsu(Trim(insu_noCO.Text)) = 1 Or InsuB.AcquHokenInsu(Trim(insu_noCO.Text)) = 3 Or InsuB.AcquHokenInsu(Trim(insu_noCO.Text)) = 5 Then
             Stext = "国保"
@@ -436,7 +438,7 @@ Partial Public Class CustDataF
         SI_yy = (50 + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
 
-        Pfont = New Font(IniB.Spr_font(4), 16 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 16 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Trim(insu_futanT.Text) & "  %"
         SI_xx = PrintB.CenterX(e, Stext, Pfont, (86 + x) * SIbairitu, (117 + x) * SIbairitu)
         SI_yy = (50 + y) * SIbairitu
@@ -470,53 +472,53 @@ Partial Public Class CustDataF
         ' Back to black so the insurance colours do not carry into the history sections.
         sb.Color = B_color(0)
         '項目
-        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold)
+        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold) : ownFonts.Add(Pfont)
         Stext = Trim(INdata1CO0.Text)
         SI_xx = (45 + x) * SIbairitu
         SI_yy = ((Ipositi__y(0) + 2) + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
         'ｶＴは印刷終わりのY座標を返す
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         ' Each section starts at its fixed row from Ipositi__y plus 7 mm, not at the position
         ' PrintTextYmm returns.
         rtn_sngT = PrintB.PrintTextYmm(e, Trim(data_custT1.Text), Pfont, sb, (2 + x) * SIbairitu, ((Ipositi__y(0) + 7) + y) * SIbairitu, (173 + x) * SIbairitu, 0.4, 0, 300)
 
         '項目
-        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold)
+        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold) : ownFonts.Add(Pfont)
         Stext = Trim(INdata1CO1.Text)
         SI_xx = (45 + x) * SIbairitu
         SI_yy = ((Ipositi__y(1) + 2) + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         rtn_sngT = PrintB.PrintTextYmm(e, Trim(data_custT2.Text), Pfont, sb, (2 + x) * SIbairitu, ((Ipositi__y(1) + 7) + y) * SIbairitu, (173 + x) * SIbairitu, 0.4, 0, 300)
 
         '既往歴
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         ' Line breaks become "・" so a multi-line entry prints as one run of text.
         Stext = Usefle.StrChangeAll(Trim(data_custT3.Text), vbCrLf, "・")
         rtn_sngT = PrintB.PrintTextYmm(e, Stext, Pfont, sb, (2 + x) * SIbairitu, ((Ipositi__y(2) + 7) + y) * SIbairitu, (173 + x) * SIbairitu, 0.4, 0, 300)
         '内服歴
-        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold)
+        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold) : ownFonts.Add(Pfont)
         Stext = Trim(INdata1CO2.Text)
         SI_xx = (45 + x) * SIbairitu
         SI_yy = ((Ipositi__y(3) + 2) + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Usefle.StrChangeAll(Trim(data_custT4.Text), vbCrLf, "・")
         rtn_sngT = PrintB.PrintTextYmm(e, Stext, Pfont, sb, (10 + x) * SIbairitu, ((Ipositi__y(3) + 7) + y) * SIbairitu, (170 + x) * SIbairitu, 0.4, 0, 300)
         '外用歴
-        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold)
+        Pfont = New Font(IniB.Spr_font(4), 11 * SIbairitu, FontStyle.Bold) : ownFonts.Add(Pfont)
         Stext = Trim(INdata1CO3.Text)
         SI_xx = (45 + x) * SIbairitu
         SI_yy = ((Ipositi__y(4) + 2) + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Usefle.StrChangeAll(Trim(data_custT5.Text), vbCrLf, "・")
         rtn_sngT = PrintB.PrintTextYmm(e, Stext, Pfont, sb, (10 + x) * SIbairitu, ((Ipositi__y(4) + 7) + y) * SIbairitu, (170 + x) * SIbairitu, 0.4, 0, 300)
         '用法食習慣
         rtn_sngT = PrintB.PrintTextYmm(e, Trim(data_custT6.Text), Pfont, sb, (2 + x) * SIbairitu, ((Ipositi__y(5) + 7) + y) * SIbairitu, (173 + x) * SIbairitu, 0.4, 0, 300)
         '身長体重BMI
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Trim(INdata1CO4.Text)
         SI_xx = (58 + x) * SIbairitu
         SI_yy = ((Ipositi__y(6) + 2) + y) * SIbairitu
@@ -562,7 +564,7 @@ Partial Public Class CustDataF
         SI_yy = ((Ipositi__y(6) + 12) + y) * SIbairitu
         e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
         '備考
-        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu)
+        Pfont = New Font(IniB.Spr_font(4), 10 * SIbairitu) : ownFonts.Add(Pfont)
         Stext = Usefle.StrChangeAll(Trim(data_custT7.Text), vbCrLf, "・")
         rtn_sngT = PrintB.PrintTextYmm(e, Stext, Pfont, sb, (2 + x) * SIbairitu, ((Ipositi__y(8) + 7) + y) * SIbairitu, (173 + x) * SIbairitu, 0.4, 0, 300)
 
@@ -570,11 +572,15 @@ Partial Public Class CustDataF
         If mainB.NoPrivate Then
             ' The sample mark uses a fixed 25 pt font at 70, 100 mm, unscaled and not offset by
             ' the origin.
-            Pfont = New Font(IniB.Spr_font(4), 25)
+            Pfont = New Font(IniB.Spr_font(4), 25) : ownFonts.Add(Pfont)
             Stext = "見本です"
             SI_xx = 70 : SI_yy = 100
             e.Graphics.DrawString(Stext, Pfont, sb, SI_xx, SI_yy)
         End If
+        For Each f As Font In ownFonts
+            f.Dispose()
+        Next f
+        sb.Dispose()
     End Sub
 
     Private Sub GENMEN_Change()
