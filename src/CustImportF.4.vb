@@ -196,6 +196,7 @@ ERROR_HANDLER:
         Next
         ' Only the first line of the file is parsed to check the mapping.
         fastData = System.IO.File.ReadAllLines(SimportDB, System.Text.Encoding.GetEncoding("shift_jis"))
+        If fastData.Length = 0 Then Exit Sub
         DATA_YOMI(fastData(0), Iseparate)
         dataT.Text = DATA_HYOUZI()
     End Sub
@@ -245,6 +246,8 @@ ERROR_HANDLER:
 
     Private Sub tyou_dbL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tyou_dbL.Click
         On Error GoTo ERROR_HANDLER
+        Dim VdcCON As OleDbConnection = Nothing
+        Dim Vcommand As OleDbCommand = Nothing, VdcREAD As OleDbDataReader = Nothing
         With fileOFD
             .Title = "「調剤支援」データベースファイル(Prepare12.mdb)"
             .Filter = "すべてのファイル (*.*)|*.*|データベース ファイル (*.mdb)|*.mdb"
@@ -264,15 +267,14 @@ ERROR_HANDLER:
                 Exit Sub
             End If
             tyou_dbL.Text = StyouDB
-            Dim VdcCON As OleDbConnection
             VdcCON = mainB.OpenNewTyouzaiCON
-            Dim Vcommand As OleDbCommand, VdcREAD As OleDbDataReader
             Vcommand = New OleDbCommand
             Vcommand.Connection = VdcCON
             Vcommand.CommandText = "SELECT * FROM departments"
             VdcREAD = Vcommand.ExecuteReader()
             ' An empty departments table gets one row with ID 0 and blank text fields.
             If VdcREAD.HasRows = False Then
+                VdcREAD.Close()
                 Vcommand.CommandText = "INSERT INTO departments VALUES (" & CStr(0) & ",'','','')"
                 Dim Iins As Integer = Vcommand.ExecuteNonQuery
             End If
@@ -289,6 +291,9 @@ ERROR_HANDLER:
         If Err.Number <> &H7FF3 Then
             MsgBox("Error " & Err.Number & ": " & ErrorToString)
         End If
+        If VdcREAD IsNot Nothing AndAlso VdcREAD.IsClosed = False Then VdcREAD.Close()
+        If Vcommand IsNot Nothing Then Vcommand.Dispose()
+        If VdcCON IsNot Nothing Then mainB.CloseNewTyouzaiCON(VdcCON)
     End Sub
 
     ''' <summary>
