@@ -47,9 +47,9 @@ Partial Public Class CustImportF
         Scust_data(0) = ChrCndA(Scust_data(0))
         Scust_data(5) = ChrCndA(Scust_data(5))
         Scust_data(10) = ChrCndA(Scust_data(10))
-        Scust_data(10) = ChrCndA(Scust_data(10))
         Scust_data(11) = ChrCndA(Scust_data(11))
         Scust_data(12) = ChrCndA(Scust_data(12))
+        Scust_data(13) = ChrCndA(Scust_data(13))
 
         If InStr(Scust_data(0), "-") > 0 Then
             ' An ID containing "-" gets "01" added, so the suffix loop below has two trailing
@@ -69,7 +69,7 @@ Partial Public Class CustImportF
             Icount += 1
             If Icount > 98 Then
                 Serr_mozi = Serr_mozi & Scust_data(1) & " 様と同じIDがすでに登録されています。データベースに保存されませんでした。" & vbCrLf
-                Exit Do
+                Exit Sub
             End If
             ' This steps the last two digits of the ID, e.g. "123401" becomes "123402". After "99"
             ' it wraps to "00", because only the right two digits are kept.
@@ -81,7 +81,7 @@ Partial Public Class CustImportF
             Icount += 1
             If Icount > 10 Then
                 Serr_mozi = Serr_mozi & Scust_data(1) & " 様と同じ名前がすでに登録されています。データベースに保存されませんでした。" & vbCrLf
-                Exit Do
+                Exit Sub
             End If
             ' A duplicate name gets "_" plus the last Icount characters of the ID, e.g. the second
             ' clash adds two characters. The text before any earlier "_" is kept, so suffixes do
@@ -330,6 +330,9 @@ DATA_ADD_CAST_Err:
             Serr_mozi = Serr_mozi & Scust_data(1) & "　様の生年月日が認識されませんでした。" & vbCrLf
             Resume Next
         End If
+        If SrdID Is Nothing = False AndAlso SrdID.IsClosed = False Then SrdID.Close()
+        If SrdW Is Nothing = False AndAlso SrdW.IsClosed = False Then SrdW.Close()
+        If SrdWC Is Nothing = False AndAlso SrdWC.IsClosed = False Then SrdWC.Close()
         ' Other errors show a message box only while d is False, so one is shown per run of d.
         If d = False Then
             MsgBox("Error " & Err.Number & ": " & ErrorToString())           '//エラーメッセージの表示
@@ -482,8 +485,12 @@ DATA_YOMI_ORIGINAL_Err:
         Scust_data(2) = ChrCnd(Sid)
         '性別
         Sid = Trim(SeekStrRight(Sdata, ",", 4))
-        ' CBool makes any nonzero number or "True" male.
-        If CBool(Sid) = True Then
+        ' CBool makes any nonzero number or "True" male. Other text is kept, and DATA_ADD_CAST
+        ' matches it against distiniT as for the other layouts.
+        Dim Bsex As Boolean
+        If Not IsNumeric(Sid) And Not Boolean.TryParse(Sid, Bsex) Then
+            Scust_data(3) = Sid
+        ElseIf CBool(Sid) = True Then
             Scust_data(3) = "男"
         Else
             Scust_data(3) = "女"
