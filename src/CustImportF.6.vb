@@ -195,7 +195,7 @@ ErrorHandler:
         byte2L0.Visible = True
         byte2T0.Visible = True
         titleL0.Text = ""
-        byte1L0.Text = ""
+        byte0L0.Text = ""
         byte1T0.Text = ""
         byte1L0.Text = ""
         byte2T0.Text = ""
@@ -438,9 +438,8 @@ ErrorHandler:
 
         ReseB.Bmayaku_r = False
 
-        ' From here on, a failing line is skipped silently, and the function reaches Return with
-        ' True whatever the lines held.
-        On Error Resume Next
+        ' From here on, a failing line ends parsing, and the function returns False.
+        On Error GoTo ErrorHandler
 
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -511,6 +510,10 @@ ErrorHandler:
 
         Return Bflag
 
+ErrorHandler:
+        Cursor.Current = System.Windows.Forms.Cursors.Default
+        Return False
+
     End Function
 
     Private Sub ImpAllRece(ByRef yr_iarCON As System.Data.OleDb.OleDbConnection, ByRef dr_iarCON As System.Data.OleDb.OleDbConnection)
@@ -572,7 +575,7 @@ ErrorHandler:
         If Iarray_m + 1 >= 1 Then
             copyPB.Maximum = Iarray_m + 1
         End If
-        For i = 0 To Iarray_m
+        For i = 0 To Iarray - 1
 
             If ImpReadRese(dr_iarCON, Sreseput(i)) = True Then
                 'レセプトの読み込み成功の処理をする
