@@ -137,6 +137,8 @@ Partial Module DBin_outB
 			
 			' Any exception is caught and dropped above, so the caller sees False and no message.
 			' The commands are disposed on both paths.
+			If Not (RsKoh Is Nothing) AndAlso Not RsKoh.IsClosed Then RsKoh.Close()
+			If Not (Rs Is Nothing) AndAlso Not Rs.IsClosed Then Rs.Close()
 			If Not (myCmd Is Nothing) Then myCmd.Dispose()
 			If Not (myCmdKoh Is Nothing) Then myCmdKoh.Dispose()
 		End Try
@@ -154,6 +156,7 @@ Partial Module DBin_outB
 		Dim Rs As OleDbDataReader
 		Dim RsGen As OleDbDataReader
 		Dim DtData(1) As String
+		Try
 		myCmd.Connection = yr_diCON
 		myCmd.CommandText = SqlB.InsuranceSQL("*", Format(L_ID), 1)
 		Rs = myCmd.ExecuteReader
@@ -181,9 +184,12 @@ Partial Module DBin_outB
 			If Not RsGen.IsClosed Then RsGen.Close()
 			
 		Loop 
-		If Not Rs.IsClosed Then Rs.Close()
+		Finally
+		If Not (RsGen Is Nothing) AndAlso Not RsGen.IsClosed Then RsGen.Close()
+		If Not (Rs Is Nothing) AndAlso Not Rs.IsClosed Then Rs.Close()
 		If Not (myCmd Is Nothing) Then myCmd.Dispose()
 		If Not (myCmdGen Is Nothing) Then myCmdGen.Dispose()
+		End Try
 		
 	End Sub
 	
@@ -195,6 +201,7 @@ Partial Module DBin_outB
 		Dim myCmd As OleDbCommand = New OleDbCommand
 		Dim Rs As OleDbDataReader
 		
+		Try
 		myCmd.Connection = yr_dp1CON
 		myCmd.CommandText = SqlB.PublicSQL("*", Format(L_ID), 1)
 		Rs = myCmd.ExecuteReader
@@ -207,7 +214,10 @@ Partial Module DBin_outB
             LpubS1_zyou = ValCheck(Rs!PU_itibu)
             
         Loop 
-        If Not Rs.IsClosed Then Rs.Close()
+		Finally
+        If Not (Rs Is Nothing) AndAlso Not Rs.IsClosed Then Rs.Close()
+		If Not (myCmd Is Nothing) Then myCmd.Dispose()
+		End Try
 
     End Sub
 	
@@ -215,6 +225,7 @@ Partial Module DBin_outB
 		Dim myCmd As OleDbCommand = New OleDbCommand
 		Dim Rs As OleDbDataReader
 		
+		Try
 		myCmd.Connection = yr_dp2CON
         myCmd.CommandText = SqlB.PublicSQL("*", Format(L_ID), 1)
 		Rs = myCmd.ExecuteReader
@@ -225,7 +236,10 @@ Partial Module DBin_outB
 			SpubS2_nini = StrCheck(Rs!PU_nini)
 			LpubS2_zyou = ValCheck(Rs!PU_itibu)
         Loop 
-        If Not Rs.IsClosed Then Rs.Close()
+		Finally
+        If Not (Rs Is Nothing) AndAlso Not Rs.IsClosed Then Rs.Close()
+		If Not (myCmd Is Nothing) Then myCmd.Dispose()
+		End Try
 
     End Sub
 	
@@ -233,6 +247,7 @@ Partial Module DBin_outB
 		Dim myCmd As OleDbCommand = New OleDbCommand
 		Dim Rs As OleDbDataReader
 		
+		Try
 		myCmd.Connection = yr_dp3CON
         myCmd.CommandText = SqlB.PublicSQL("*", Format(L_ID), 1)
 		Rs = myCmd.ExecuteReader
@@ -243,7 +258,10 @@ Partial Module DBin_outB
 			SpubS3_nini = StrCheck(Rs!PU_nini)
 			LpubS3_zyou = ValCheck(Rs!PU_itibu)
         Loop 
-        If Not Rs.IsClosed Then Rs.Close()
+		Finally
+        If Not (Rs Is Nothing) AndAlso Not Rs.IsClosed Then Rs.Close()
+		If Not (myCmd Is Nothing) Then myCmd.Dispose()
+		End Try
 
     End Sub
 	
@@ -251,6 +269,7 @@ Partial Module DBin_outB
 		Dim myCmd As OleDbCommand = New OleDbCommand
 		Dim Rs As OleDbDataReader
 		
+		Try
 		myCmd.Connection = yr_dp4CON
         myCmd.CommandText = SqlB.PublicSQL("*", Format(L_ID), 1)
 		Rs = myCmd.ExecuteReader
@@ -261,7 +280,10 @@ Partial Module DBin_outB
 			SpubS4_nini = StrCheck(Rs!PU_nini)
 			LpubS4_zyou = ValCheck(Rs!PU_itibu)
         Loop 
-        If Not Rs.IsClosed Then Rs.Close()
+		Finally
+        If Not (Rs Is Nothing) AndAlso Not Rs.IsClosed Then Rs.Close()
+		If Not (myCmd Is Nothing) Then myCmd.Dispose()
+		End Try
 
     End Sub
 	
