@@ -172,6 +172,12 @@ Err_DataTyouzaiInOut:
 
         Select Case Ire
             Case MsgBoxResult.Abort
+                If dataREA IsNot Nothing AndAlso dataREA.IsClosed = False Then
+                    dataREA.Close()   'データリーダーを閉じる
+                End If
+                If yr_dtREA IsNot Nothing AndAlso yr_dtREA.IsClosed = False Then
+                    yr_dtREA.Close()   'データリーダーを閉じる
+                End If
                 If yr_dtCOM IsNot Nothing Then
                     yr_dtCOM.Dispose()   'データコマンドを閉じる
                 End If
@@ -281,6 +287,12 @@ Err_DataTyouzaiInOut:
         Catch ex As Exception
         Finally
             'データベースクローズ
+            If drugREA IsNot Nothing AndAlso drugREA.IsClosed = False Then
+                drugREA.Close()   'データリーダーを閉じる
+            End If
+            If yr_dsREA IsNot Nothing AndAlso yr_dsREA.IsClosed = False Then
+                yr_dsREA.Close()   'データリーダーを閉じる
+            End If
             If dataCMD IsNot Nothing Then
                 dataCMD.Dispose()   'データコマンドを閉じる
             End If
@@ -334,7 +346,7 @@ Err_DataTyouzaiInOut:
         adtable = ""
         adSQLS = ""
         SdataSQL = ""
-        ' Stays 0 when no criteria are built, or when an exception is swallowed before any row is
+        ' Stays 0 when no criteria are built, or when an exception occurs before any row is
         ' counted.
         AcquDHDsDataInOut = 0
 
@@ -433,9 +445,8 @@ Err_DataTyouzaiInOut:
                     End If
                 Case 4
                     If Len(Ssele(3)) > 0 Then
-                        ' adSQLS is not prepended here. The four tables are joined only when
-                        ' Ssele(3) carries the join terms, which happens only with Iflug = 2.
-                        addioCMD.CommandText = "SELECT * FROM " & adtable & " WHERE " & Ssele(3)
+                        ' adSQLS is prepended so the four tables are always joined.
+                        addioCMD.CommandText = "SELECT * FROM " & adtable & " WHERE " & adSQLS & "AND " & Ssele(3)
                         yr_addioREA = addioCMD.ExecuteReader
                         Do While yr_addioREA.Read = True
                             '医師表示
@@ -516,8 +527,12 @@ Err_DataTyouzaiInOut:
                 End Select
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             'データベースクローズ
+            If yr_addioREA IsNot Nothing AndAlso yr_addioREA.IsClosed = False Then
+                yr_addioREA.Close()
+            End If
             If addioCMD IsNot Nothing Then
                 addioCMD.Dispose()
             End If
