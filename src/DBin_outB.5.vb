@@ -67,22 +67,22 @@ Partial Module DBin_outB
                 Exit Function
             End If
 
-            If Len(Scust_allergy) >= 49 Then
+            If Len(Scust_allergy) > 50 Then
                 MsgBox("アレルギーの項目を50文字以下にしてください。")
                 Exit Function
             End If
 
-            If Len(Scust_heiyou) >= 99 Then
+            If Len(Scust_heiyou) > 100 Then
                 MsgBox("併用薬の項目を100文字以下にしてください。")
                 Exit Function
             End If
 
-            If Len(Scust_otc_heiyou) >= 49 Then
+            If Len(Scust_otc_heiyou) > 50 Then
                 MsgBox("OTC併用薬の項目を50文字以下にしてください。")
                 Exit Function
             End If
 
-            If Len(Scust_address) >= 49 Then
+            If Len(Scust_address) > 50 Then
                 MsgBox("住所の項目を50文字以下にしてください。")
                 Exit Function
             End If
@@ -96,7 +96,7 @@ Partial Module DBin_outB
                 If UsefulDB.SameData(yr_acioCON, "insu_custs", "IC_custTelID", Scust_tel) = False Then
                     Exit For
                 Else
-                    Scust_tel = Left(Scust_tel, Len(Scust_tel) - 2) & Format(Val(Right(Scust_tel, 2)) + Lcount)
+                    Scust_tel = Left(Scust_tel, Math.Max(Len(Scust_tel) - 2, 0)) & Format(Val(Right(Scust_tel, 2)) + Lcount)
                     If Lcount = 99 Then
                         MsgBox("同じ患者IDの人がすでに登録されています。患者IDを変更してください。")
                         If InsuDataB.Bprescrip_show = False Then
@@ -172,12 +172,12 @@ Partial Module DBin_outB
                 If YR_DR.IsClosed = False Then YR_DR.Close()
                 yr_COM.Parameters.Clear()
 
-                ' The insurance row already exists, so a reduction row is added only if no genmens
-                ' row has the same number, first kubun character, ratio and amount. That lookup
-                ' does not filter on IN_ID.
+                ' The insurance row already exists, so a reduction row is added only if none of its
+                ' genmens rows has the same number, first kubun character, ratio and amount.
                 If Lins_idS > 0 Then
                     If Sgen_kubun <> "" Then
-                        yr_COM.CommandText = "SELECT * FROM genmens WHERE GE_bangou=? AND GE_kubun=? AND GE_wariai=" & Val(Sgen_wari) & " AND GE_kingaku=" & Val(Sgen_kin)
+                        yr_COM.CommandText = "SELECT * FROM genmens WHERE IN_ID=? AND GE_bangou=? AND GE_kubun=? AND GE_wariai=" & Val(Sgen_wari) & " AND GE_kingaku=" & Val(Sgen_kin)
+                        AddSqlParam(yr_COM, Lins_idS)
                         AddSqlParam(yr_COM, Sgen_No)
                         ' Only the first character of the reduction kind is stored and compared.
                         AddSqlParam(yr_COM, Left(Sgen_kubun, 1))
@@ -409,7 +409,7 @@ Partial Module DBin_outB
                 If UsefulDB.SameData(yr_adioCON, "doctors", "DO_name", Sdoct_name) = True Then
                     MsgBox("同姓同名の医師がすでに登録されています。(○○　太郎_1丁目)等、(_)の後ろに地区などの区別できる文字を入れてください。")
                 Else
-                    Dim yr_COM As OleDbCommand
+                    Dim yr_COM As OleDbCommand = Nothing
 
                     Try
                         yr_COM = New OleDbCommand
@@ -425,6 +425,10 @@ Partial Module DBin_outB
                         End If
                         AddDoctInOut = True
                     Catch e As Exception
+                        MessageBox.Show(e.ToString)
+                        If yr_COM IsNot Nothing Then
+                            yr_COM.Dispose()
+                        End If
                     End Try
                 End If
             End If
