@@ -43,7 +43,7 @@ Partial Module DBin_outB
         Dim dbRd As OleDbDataReader
         Dim Ival As Integer
 
-        ' Any exception returns whatever rtn held at that point, 0 if no ID was reached yet.
+        ' Any exception is passed on to the caller.
         Try
             ' An empty number returns 0 with no query run.
             If Spub_No <> "" Then
@@ -79,6 +79,7 @@ Partial Module DBin_outB
                 End If
             End If
         Catch ex As Exception
+            Throw
         Finally
 
         End Try
@@ -128,6 +129,7 @@ Partial Module DBin_outB
                 End If
             End If
         Catch ex As Exception
+            Throw
         Finally
 
         End Try
