@@ -20,7 +20,13 @@ Partial Module DBin_outB
         yr_udioCMD.CommandText = "UPDATE departments SET DE_ID=" & Idepa_id & ",DE_name=?,DE_furigana=? WHERE DE_ID=" & Ide_ID
         yr_udioCMD.Parameters.AddWithValue("@DE_name", Sdepa_name)
         yr_udioCMD.Parameters.AddWithValue("@DE_furigana", Sdepa_furigana)
-        Irec_cnt = yr_udioCMD.ExecuteNonQuery()
+        Try
+            Irec_cnt = yr_udioCMD.ExecuteNonQuery()
+        Catch ex As Exception
+            yr_udioCMD.Dispose()
+            Windows.Forms.MessageBox.Show(ex.ToString())
+            Exit Function
+        End Try
 
         If Not yr_udioCMD Is Nothing Then
 
@@ -250,7 +256,7 @@ Partial Module DBin_outB
 
                                 If dREA.HasRows Then
                                     While dREA.Read()
-                                        If (Len(StrCheck(dbREA.Item("I_cust_sayou"))) > 0 Or Len(StrCheck(dbREA.Item("I_cust_tyuui"))) > 0) Or (Bpicture = True And _
+                                        If (Len(StrCheck(dREA.Item("I_cust_sayou"))) > 0 Or Len(StrCheck(dREA.Item("I_cust_tyuui"))) > 0) Or (Bpicture = True And _
                                             My.Computer.FileSystem.FileExists(Spic_dir & StrCheck(dREA.Item("D_picture")) & ".jpg") = True) Then
                                             Select Case MsgBox("旧医薬品の薬剤情報データを新医薬品にコピーしますか?", MsgBoxStyle.YesNo)
 
@@ -319,7 +325,29 @@ Partial Module DBin_outB
             End If
 
         Catch ex As Exception
-            ' Any exception ends the sub without a message.
+            ' Any exception closes the readers and commands, shows the error and ends the sub.
+            If Not dREA Is Nothing AndAlso Not dREA.IsClosed Then
+                dREA.Close()
+            End If
+            If Not dbREA Is Nothing AndAlso Not dbREA.IsClosed Then
+                dbREA.Close()
+            End If
+            If Not yCMD Is Nothing Then
+                yCMD.Dispose()
+            End If
+            If Not uCMD Is Nothing Then
+                uCMD.Dispose()
+            End If
+            If Not dCMD1 Is Nothing Then
+                dCMD1.Dispose()
+            End If
+            If Not dCMD Is Nothing Then
+                dCMD.Dispose()
+            End If
+            If Not dCMD2 Is Nothing Then
+                dCMD2.Dispose()
+            End If
+            Windows.Forms.MessageBox.Show(ex.ToString())
             Exit Sub
         End Try
 
