@@ -45,10 +45,10 @@ Partial Module DBin_outB
                     ' considerations is deleted without any prompt.
                     If bch = False Then
                         ' Answering No returns False before the commit.
-                        If MsgBox("このデータを削除すると、過去の「" & S_id & "」様のデータがすべて削除されます。よろしいですか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Function
+                        If MsgBox("このデータを削除すると、過去の「" & S_id & "」様のデータがすべて削除されます。よろしいですか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then oydtr.Close() : oytrn.Rollback() : Return False
                         bch = True
                         If Bmsgbox Then
-                            If MsgBox("データを削除します。", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Function
+                            If MsgBox("データを削除します。", MsgBoxStyle.YesNo) = MsgBoxResult.No Then oydtr.Close() : oytrn.Rollback() : Return False
                         End If
                     End If
                     ' Breki True deletes the medication history without asking. Bstock False
@@ -87,20 +87,6 @@ Partial Module DBin_outB
                     ret = oycm.ExecuteNonQuery
                 End If
             End If
-            ' Each of the four public-subsidy slots is checked separately. A False result only
-            ' shows a message and does not prevent the commit.
-            If DeletePublicInOut(yr_dcioCON, L_id(1)) = False Then
-                MsgBox("公費データを削除できませんでした。")
-            End If
-            If DeletePublicInOut(yr_dcioCON, L_id(2)) = False Then
-                MsgBox("公費データを削除できませんでした。")
-            End If
-            If DeletePublicInOut(yr_dcioCON, L_id(3)) = False Then
-                MsgBox("公費データを削除できませんでした。")
-            End If
-            If DeletePublicInOut(yr_dcioCON, L_id(4)) = False Then
-                MsgBox("公費データを削除できませんでした。")
-            End If
             If L_id(5) > 0 Then
                 Dim bch As Boolean = False
                 Dim bcs As Boolean = False
@@ -123,9 +109,23 @@ Partial Module DBin_outB
             End If
             oytrn.Commit()
             bRet = True
+            ' Each of the four public-subsidy slots is checked separately, after the commit. A
+            ' False result only shows a message.
+            If DeletePublicInOut(yr_dcioCON, L_id(1)) = False Then
+                MsgBox("公費データを削除できませんでした。")
+            End If
+            If DeletePublicInOut(yr_dcioCON, L_id(2)) = False Then
+                MsgBox("公費データを削除できませんでした。")
+            End If
+            If DeletePublicInOut(yr_dcioCON, L_id(3)) = False Then
+                MsgBox("公費データを削除できませんでした。")
+            End If
+            If DeletePublicInOut(yr_dcioCON, L_id(4)) = False Then
+                MsgBox("公費データを削除できませんでした。")
+            End If
         Catch ex As Exception
             ' Rollback only while the transaction still holds its connection.
-            If oytrn.Connection IsNot Nothing Then
+            If oytrn IsNot Nothing AndAlso oytrn.Connection IsNot Nothing Then
                 oytrn.Rollback()
             End If
             MessageBox.Show(ex.ToString())
@@ -202,6 +202,12 @@ Partial Module DBin_outB
         Dim oyret As Integer
         Dim tKoyousuu As Double
         Dim dblTanka As Double
+        Dim aycm2 As OleDbCommand = Nothing
+        Dim ooydtr As OleDbDataReader = Nothing
+        Dim oydtr2 As OleDbDataReader = Nothing
+        Dim ayrcm As OleDbCommand = Nothing
+        Dim axrcm As OleDbCommand = Nothing
+        Dim Ayrcon As OleDbConnection = Nothing
         ' A failure while returning stock jumps to L0. The record deletion below still runs.
         On Error GoTo L0
         DeleteConsInOut = ""
@@ -210,10 +216,8 @@ Partial Module DBin_outB
         oycm.Connection = yr_dcioCON
         oycm.Transaction = yr_dcioTRN
         If BdbStock And Bstock Then
-            Dim aycm2 As New OleDbCommand
             Dim bf1 As Boolean
-            Dim ooydtr As OleDbDataReader
-            Dim oydtr2 As OleDbDataReader
+            aycm2 = New OleDbCommand
             aycm2.Connection = st_dcioCON
             bf1 = False
             oycm.CommandText = SqlB.DrugConsSQL(S_ID)
@@ -249,6 +253,9 @@ L0:
         On Error GoTo 0
 
         On Error GoTo L1
+        If oydtr2 IsNot Nothing AndAlso oydtr2.IsClosed = False Then oydtr2.Close()
+        If ooydtr IsNot Nothing AndAlso ooydtr.IsClosed = False Then ooydtr.Close()
+        If aycm2 IsNot Nothing Then aycm2.Dispose()
         ' This one parameter serves all seven deletes. considerations goes last, after the tables
         ' keyed by the same CO_ID.
         oycm.Parameters.AddWithValue("CO_ID", If(S_ID, ""))
@@ -269,9 +276,7 @@ L0:
         ' History lives on its own connection, opened and closed here. These deletes are not part
         ' of yr_dcioTRN.
         If Igrade > 1 Then
-            Dim ayrcm As OleDbCommand
-            Dim axrcm As OleDbCommand
-            Dim Ayrcon As OleDbConnection = OpenNewRekiCON()
+            Ayrcon = OpenNewRekiCON()
             axrcm = New OleDbCommand
             ayrcm = New OleDbCommand
             axrcm.Connection = Ayrcon
@@ -280,7 +285,6 @@ L0:
             '2009.2.13修正
             axrcm.CommandText = SqlB.YakurekiSQL("*", S_ID, 1)
             If Breki Then
-                Dim oydtr2 As OleDbDataReader
                 oydtr2 = axrcm.ExecuteReader
                 While oydtr2.Read
                     ayrcm.CommandText = "DELETE * FROM yakurekis WHERE YA_ID= ?"
@@ -288,7 +292,6 @@ L0:
                 End While
                 If oydtr2.IsClosed = False Then oydtr2.Close()
             Else '薬歴を削除しない
-                Dim oydtr2 As OleDbDataReader
                 oydtr2 = axrcm.ExecuteReader
                 While oydtr2.Read
                     ' In correction mode nothing is deleted and the return value stays "".
@@ -316,6 +319,11 @@ L0:
         ' Skips the failure message at L1.
         Exit Function
 L1:
+        If oydtr2 IsNot Nothing AndAlso oydtr2.IsClosed = False Then oydtr2.Close()
+        If axrcm IsNot Nothing Then axrcm.Dispose()
+        If ayrcm IsNot Nothing Then ayrcm.Dispose()
+        If Ayrcon IsNot Nothing Then CloseNewRekiCON(Ayrcon)
+        If oycm IsNot Nothing Then oycm.Dispose()
         MsgBox("データの削除に失敗しました。")
     End Function
 End Module
