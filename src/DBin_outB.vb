@@ -316,10 +316,10 @@ Partial Module DBin_outB
             End If
         ElseIf SHflug = 3 Then
             If Len(whereText) > 0 Then
-                ' Without an EN_co_ID filter, the query is built from the filter text alone, with
-                ' neither the drug ID nor the END_gross>0 condition.
+                ' Without an EN_co_ID filter, the query adds the filter text to the drug ID and the
+                ' END_gross>0 condition.
                 If Len(whereText) > 0 And Len(conds(0)) = 0 Then
-                    cmd.CommandText = SqlB.StockEnterSQL("END_ID,END_gross", whereText, 3)
+                    cmd.CommandText = SqlB.StockEnterSQL("END_ID,END_gross", CStr(Idr_ID) & " AND END_gross>0 AND" & whereText, 1)
                 ElseIf Len(whereText) > 0 Then
                     cmd.CommandText = SqlB.StockEnterEnDrSQL("END_ID,END_gross", CStr(Idr_ID) & " AND END_gross>0 AND" & whereText, 1)
                 Else
