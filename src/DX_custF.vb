@@ -93,7 +93,8 @@ Friend Class DX_custF
             If MyReader.HasRows Then
                 Do While MyReader.Read
                     If mainF.PRES_DATA(MytyouzaiCONadd, MydrugCONadd, MystockCONadd, Srow_ID(ObjG.CurrentCell.RowIndex), "", StrCheck(MyReader("CO_add")), Format(DateValue(mainF.cons_pr_dateT.Text), "yyyy/MM/dd"), Format(DateValue(mainF.cons_co_dateT.Text), "yyyy/MM/dd"), mainF.cons_doctT.Text, False, 1) = False Then
-                        Exit Sub
+                        MyReader.Close()
+                        GoTo Skip_return
                     End If
                 Loop
             End If
@@ -115,7 +116,8 @@ Friend Class DX_custF
                     If MyReader.HasRows Then
                         Do While MyReader.Read
                             If mainF.PRES_DATA(MytyouzaiCONadd, MydrugCONadd, MystockCONadd, Srow_ID(Iselect_row), "", StrCheck(MyReader("CO_add")), Format(DateValue(mainF.cons_pr_dateT.Text), "yyyy/MM/dd"), Format(DateValue(mainF.cons_co_dateT.Text), "yyyy/MM/dd"), mainF.cons_doctT.Text, False, 1) = False Then
-                                Exit Sub
+                                MyReader.Close()
+                                GoTo Skip_return
                             End If
                         Loop
                     End If
@@ -224,13 +226,14 @@ ErrHandle:
         Select Case Err.Number
             Case 13
                 MsgBox("生年月日が認識できません。")
+                Resume Skip_return
             Case Else
                 Dim Ireturn As Short
                 Ireturn = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
                 Select Case Ireturn
                     Case vbAbort
                         System.Windows.Forms.Cursor.Current = Cursors.Default
-                        Exit Sub
+                        Resume Skip_return
                     Case vbRetry
                         Resume
                     Case vbIgnore
@@ -544,6 +547,10 @@ ErrHandle:
             Bro1.Color = Mycolor(0)
 
         End With
+
+        Myfont.Dispose()
+        Bro1.Dispose()
+        Pen1.Dispose()
 
         ' The larger of the two column ends is used so the next record clears whichever column is
         ' longer.
