@@ -62,6 +62,8 @@ Public Class DX_expectF
             MsgBox("二重起動はできません。")
             Cursor.Current = Cursors.Default
             Close()
+            hMutex.Close()
+            Exit Sub
         End If
         hMutex.Close()
 
@@ -129,6 +131,9 @@ Form_Load_Err:
         Select Case Lyobi_rtn
             Case vbAbort
                 Cursor.Current = Cursors.Default
+                If Not Lp_Connection Is Nothing AndAlso Lp_Connection.State <> System.Data.ConnectionState.Closed Then
+                    Call mainB.CloseNewTyouzaiCON(Lp_Connection)
+                End If
             Case vbRetry
                 Resume
             Case vbIgnore
@@ -567,6 +572,7 @@ KeyPress_End:
         Dim Socd(,) As String
         Dim Sodays(,) As Single
         Dim Hikaku1 As String
+        Dim Zused() As Boolean
         Dim WkStoc(,) As String = {{""}, {""}}
         Dim WkDays(,) As Single = {{0}, {0}}
         Dim Lrec_count As Integer = 0
@@ -611,7 +617,7 @@ KeyPress_End:
 
             ' Walks every patient slot of the selected day, skipping empty slots.
             If Len(SplanData(0, Zselect, Llp_i)) > 0 Then
-                Lconsider_cmd.CommandText = "SELECT DISTINCT CR_duringday,CR_kata,CR_kaisuu,D_ID,DR_yakka,DR_kosuu FROM cons_regis" & _
+                Lconsider_cmd.CommandText = "SELECT CR_duringday,CR_kata,CR_kaisuu,D_ID,DR_yakka,DR_kosuu FROM cons_regis" & _
                     " INNER JOIN drug_regis ON drug_regis.CR_ID=cons_regis.CR_ID" & _
                     " WHERE CO_ID=?"
                 Lconsider_cmd.Parameters.Clear()
@@ -714,23 +720,29 @@ KeyPress_End:
             consDGV.RowCount = 1
 
             consDGV.ClearSelection()
+            If Not Lconsider_cmd Is Nothing Then Lconsider_cmd.Dispose()
+            If Not Lp_Drug_cmd Is Nothing Then Lp_Drug_cmd.Dispose()
+            Call mainB.CloseNewTyouzaiCON(Lconsider_conn)
+            Call mainB.CloseNewDrugCON(Lp_Drug_conn)
             Cursor.Current = Cursors.Default
             Exit Sub
         Else
 
             ReDim Socd(3, Lrec_count - 1)
             ReDim Sodays(1, Lrec_count - 1)
+            ReDim Zused(Lrec_count - 1)
         End If
 
 
         ''用法 dmに 与える  WkStoc(3, Llp_i)  //yakkaに与える WkStoc(1, Llp_i)
 
         For Ldate_i = 0 To UBound(Socd, 2)
-            ' Selection sort by kana. Each pass takes the lowest remaining kana, then clears it so
-            ' the next pass finds the following one.
+            ' Selection sort by kana. Each pass takes the lowest remaining kana, then marks it used
+            ' so the next pass finds the following one.
             Hikaku1 = "ﾝﾝﾝﾝﾝ"
+            ZMIN = -1
             For Llp_i = 0 To UBound(Socd, 2)
-                If Len(WkStoc(2, Llp_i)) > 0 And Hikaku1 > WkStoc(2, Llp_i) Then
+                If Zused(Llp_i) = False AndAlso (ZMIN < 0 OrElse Hikaku1 > WkStoc(2, Llp_i)) Then
 
                     Hikaku1 = WkStoc(2, Llp_i)
 
@@ -746,6 +758,7 @@ KeyPress_End:
             Sodays(1, Ldate_i) = WkDays(1, ZMIN)
 
             WkStoc(2, ZMIN) = ""
+            Zused(ZMIN) = True
 
         Next
 
@@ -775,6 +788,14 @@ Form_Click_Err:
         Select Case intBtn
             Case vbAbort
                 Cursor.Current = Cursors.Default
+                If Not Lconsider_cmd Is Nothing Then Lconsider_cmd.Dispose()
+                If Not Lp_Drug_cmd Is Nothing Then Lp_Drug_cmd.Dispose()
+                If Not Lconsider_conn Is Nothing AndAlso Lconsider_conn.State <> System.Data.ConnectionState.Closed Then
+                    Call mainB.CloseNewTyouzaiCON(Lconsider_conn)
+                End If
+                If Not Lp_Drug_conn Is Nothing AndAlso Lp_Drug_conn.State <> System.Data.ConnectionState.Closed Then
+                    Call mainB.CloseNewDrugCON(Lp_Drug_conn)
+                End If
             Case vbRetry
                 Resume
             Case vbIgnore
