@@ -322,6 +322,9 @@ Err_Renamed:
         ' progressF is already closed in both cases.
         Select Case MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
             Case MsgBoxResult.Abort
+                FileClose()
+                If SQLCmd1 IsNot Nothing Then SQLCmd1.Dispose()
+                If Ccon IsNot Nothing Then mainB.CloseNewTyouzaiCON(Ccon)
                 Cursor.Current = Cursors.Default
                 Exit Sub
 
@@ -348,10 +351,11 @@ Err_Renamed:
             ' Left attached, later print jobs would also run this handler.
             AddHandler mainB.PrinDocu.PrintPage, New Printing.PrintPageEventHandler(AddressOf SeikyuSparePrint)
             mainB.PrinDocu.Print()
-            RemoveHandler mainB.PrinDocu.PrintPage, New Printing.PrintPageEventHandler(AddressOf SeikyuSparePrint)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            RemoveHandler mainB.PrinDocu.PrintPage, New Printing.PrintPageEventHandler(AddressOf SeikyuSparePrint)
         End Try
 
     End Sub
