@@ -393,6 +393,8 @@ Partial Class DX_taisetF
 			MsgBox("二重起動はできません。")
             Call FormZolder()
 			System.Windows.Forms.Application.Exit()
+			mt.Close()
+			Exit Sub
 		End If
 		mt.Close()
 
