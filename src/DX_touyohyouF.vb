@@ -968,6 +968,7 @@ Public Class DX_touyohyouF
                 KeyCode = 0
                 If cancelB.Enabled = True Then cancelC_Click(cancelB, New System.EventArgs())
         End Select
+        If KeyCode = 0 Then e.Handled = True
     End Sub
 
     ''' <summary>
@@ -1013,7 +1014,10 @@ Public Class DX_touyohyouF
         TOUYO_ControleLoad(0, Itouyo_zai_suu)
 
         ' データを読み出す
-        TO_DATA_HYOUZI()
+        If TO_DATA_HYOUZI() = False Then
+            FormLoad("DX_touyohyouF")
+            Exit Sub
+        End If
 
         ' 投与日付を読み込む
         TO_DateYomi()
@@ -1135,9 +1139,11 @@ err_exit: '//エラー時の処理
                 Else
                     AddHandler mainB.PrinDocu.PrintPage, AddressOf TouyoSparePrint
 
-                    mainB.PrinDocu.Print()
-
-                    RemoveHandler mainB.PrinDocu.PrintPage, AddressOf TouyoSparePrint
+                    Try
+                        mainB.PrinDocu.Print()
+                    Finally
+                        RemoveHandler mainB.PrinDocu.PrintPage, AddressOf TouyoSparePrint
+                    End Try
                 End If
             End If
 
@@ -1155,9 +1161,8 @@ err_exit: '//エラー時の処理
         '印字単位をｍｍにする
         e.Graphics.PageUnit = GraphicsUnit.Millimeter
 
-        ' TOUYO_PRINT takes Integer positions, so the scaled origin is rounded. With 1.2, 9 × 1.2
-        ' = 10.8 becomes 11 and 27 × 1.2 = 32.4 becomes 32.
-        If TOUYO_PRINT(e, 9 * Ibairitu, 27 * Ibairitu, Ibairitu) = False Then
+        ' TOUYO_PRINT applies the scale to the origin itself, so the origin is passed unscaled.
+        If TOUYO_PRINT(e, 9, 27, Ibairitu) = False Then
             MsgBox("投与表の印刷に失敗しました。")
         End If
 
@@ -1188,6 +1193,8 @@ err_exit: '//エラー時の処理
 
         ' 処理を行うデータがあるかどうか調べる
         If touyoDGV.ColumnCount < 5 Or touyoDGV.RowCount < 5 Then
+            Ishizi.Dispose()
+            PrintPen.Dispose()
             Exit Function
         End If
         Dim Soutaisa_x As Single
@@ -1310,6 +1317,7 @@ err_exit: '//エラー時の処理
                                 Else
                                     Ishizi.Color = Icolor(0)
                                 End If
+                                If Sfont IsNot Nothing Then Sfont.Dispose()
                                 Sfont = New System.Drawing.Font(Sfont_name, Ixhanni(0), System.Drawing.FontStyle.Bold)
 
                                 ' 行数を数える
@@ -1358,6 +1366,7 @@ err_exit: '//エラー時の処理
                                 End If
                             Else
                                 Ishizi.Color = Icolor(3)
+                                If Sfont IsNot Nothing Then Sfont.Dispose()
                                 Sfont = New System.Drawing.Font(Sfont_name, Ixhanni(1), System.Drawing.FontStyle.Bold)
 
                                 middle = 調剤支援v12.PrintB.CenterX(e, Sdata, Sfont, CShort(Ix_kankaku(Ctr)), CShort(Ix_kankaku(Ctr + 1)))
@@ -1375,6 +1384,7 @@ err_exit: '//エラー時の処理
                 ' Written three times at fixed, unscaled millimetre positions, in whatever colour
                 ' the brush last held.
                 Sdata = "見本です"
+                If Sfont IsNot Nothing Then Sfont.Dispose()
                 Sfont = New System.Drawing.Font(Sfont_name, 30, System.Drawing.FontStyle.Bold)
                 middle = 10 : upper = 20
                 .DrawString(Sdata, Sfont, Ishizi, middle, upper)
@@ -1386,6 +1396,9 @@ err_exit: '//エラー時の処理
         End With
 
         ' Always one page, so four 14-day bands must fit on it.
+        If Sfont IsNot Nothing Then Sfont.Dispose()
+        Ishizi.Dispose()
+        PrintPen.Dispose()
         e.HasMorePages = False
         TOUYO_PRINT = True
 
