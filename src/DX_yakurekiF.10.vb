@@ -97,6 +97,7 @@ Partial Public Class DX_yakurekiF
                     ' the same record.
                     yr_hcyrCOM.CommandText = "SELECT CO_consdate,HO_medical FROM considerations,hospitals WHERE " & _
                     "considerations.HO_telID=hospitals.HO_telID AND CO_ID='" & Replace(LeftStrS(StrCheck(re_hcyrREC.Item("YA_ID")), "_"), "'", "''") & "'"
+                    Kasan = .RowCount
                     yr_hcyrREC = yr_hcyrCOM.ExecuteReader
                     If yr_hcyrREC.HasRows = True Then
                         While yr_hcyrREC.Read = True
@@ -112,8 +113,10 @@ Partial Public Class DX_yakurekiF
                     ' visible columns.
                     If Iinspe_hyouzi = 1 Then
                         If StrCheck(re_hcyrREC.Item("YA_changes")) = "再入力" Then
-                            For ia = 0 To 4
-                                .Item(ia, .RowCount - 1).Style.BackColor = Color.FromArgb(255, 220, 255, 220)
+                            For Ir As Integer = Kasan To .RowCount - 1
+                                For ia = 0 To 4
+                                    .Item(ia, Ir).Style.BackColor = Color.FromArgb(255, 220, 255, 220)
+                                Next
                             Next
                         End If
                     End If
@@ -411,9 +414,9 @@ Partial Public Class DX_yakurekiF
     ''' </summary>
     Private Sub inspectB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles inspectB.Click
         Dim ISUU As Integer
-        Dim rsyakuCOM As OleDbCommand
-        Dim tuiCON As OleDbConnection
-        Dim yakureks_reader As OleDbDataReader
+        Dim rsyakuCOM As OleDbCommand = Nothing
+        Dim tuiCON As OleDbConnection = Nothing
+        Dim yakureks_reader As OleDbDataReader = Nothing
         Dim I_old_kazu As Integer
         Dim ERROR_TOK As Short 'エラートラップ⇒
 
@@ -513,10 +516,11 @@ Partial Public Class DX_yakurekiF
                 YakurekiHandlerPrint(MainB.PrinDocu, True, False)
             End If
             '終了処理
-            If rsyakuCOM IsNot Nothing Then rsyakuCOM.Dispose()
-            If tuiCON IsNot Nothing Then tuiCON.Close()
         Catch ex As Exception
         Finally
+            If yakureks_reader IsNot Nothing AndAlso yakureks_reader.IsClosed = False Then yakureks_reader.Close()
+            If rsyakuCOM IsNot Nothing Then rsyakuCOM.Dispose()
+            If tuiCON IsNot Nothing Then tuiCON.Close()
 
             Bchange_pri = False
 
