@@ -9,14 +9,16 @@ Partial Public Class DX_yakurekiF
         Dim Slin As Integer
         Dim Irec_count As Integer = 0
         Dim Ireki_Cust_No As Integer
+        Dim Scon As OleDbConnection = Nothing
+        Dim Scom As OleDbCommand = Nothing
+        Dim rs As OleDbDataReader = Nothing
         Try
 
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
-            Dim Scon As OleDbConnection = mainB.OpenNewRekiCON
-            Dim Scom As New OleDbCommand
+            Scon = mainB.OpenNewRekiCON
+            Scom = New OleDbCommand
             Scom.Connection = Scon
 
-            Dim rs As OleDbDataReader
             '保存したstringを配列として消去する
             '印刷全体を左右する部分　どこから行とか、ページをといとったもの
             Iinspe_iti = Nothing                '現在の書き込み行位置を抑制
@@ -78,11 +80,12 @@ Partial Public Class DX_yakurekiF
 
                 YakurekiHandlerPrint(mainB.PrinDocu, True, False)
             End If
-            If Not Scom Is Nothing Then Scom.Dispose()
-
-            If Not Scon Is Nothing Then Scon.Close()
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
+            If Not rs Is Nothing AndAlso rs.IsClosed = False Then rs.Close()
+            If Not Scom Is Nothing Then Scom.Dispose()
+            If Not Scon Is Nothing Then Scon.Close()
             Bchange_pri = False
             recordPA.BringToFront()
             ByakurekiPanel = False
@@ -96,13 +99,15 @@ Partial Public Class DX_yakurekiF
         Dim Irec_count As Integer = 0
         Dim Ireki_Cust_No As Integer
         Dim Scur_nen_custY As Short
+        Dim Scon As OleDbConnection = Nothing
+        Dim Scom As OleDbCommand = Nothing
+        Dim rs As OleDbDataReader = Nothing
         Try
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
-            Dim Scon As OleDbConnection = mainB.OpenNewRekiCON
-            Dim Scom As New OleDbCommand
+            Scon = mainB.OpenNewRekiCON
+            Scom = New OleDbCommand
             Scom.Connection = Scon
 
-            Dim rs As OleDbDataReader
             '保存したstringを配列として消去する
             '印刷全体を左右する部分　どこから行とか、ページをといとったもの
             Iinspe_iti = Nothing                '現在の書き込み行位置を抑制
@@ -179,11 +184,12 @@ Partial Public Class DX_yakurekiF
                 If mainB.Igrade = 4 Then 調剤支援v12.PrintB.SetPaperSourcePrint(IniB.Ipr_PaperSource(4))
                 YakurekiHandlerPrint(mainB.PrinDocu, False, False)
             End If
-            If Not Scom Is Nothing Then Scom.Dispose()
-
-            If Not Scon Is Nothing Then Scon.Close()
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
+            If Not rs Is Nothing AndAlso rs.IsClosed = False Then rs.Close()
+            If Not Scom Is Nothing Then Scom.Dispose()
+            If Not Scon Is Nothing Then Scon.Close()
             Bchange_pri = False
             recordPA.BringToFront()
             ByakurekiPanel = False
