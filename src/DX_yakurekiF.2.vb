@@ -165,7 +165,7 @@ catcherror:
                 If Bpreview Then
                     'プレビュー
                     '--------------------------------------------------------------------------------------
-                    Dim PPV_PrintPreviewDialog1 As New PrintPreviewDialog
+                    Using PPV_PrintPreviewDialog1 As New PrintPreviewDialog
                     With PPV_PrintPreviewDialog1
                         If Bflug Then
                             ' The handler is attached just before use and removed afterwards.
@@ -197,6 +197,7 @@ catcherror:
                             RemoveHandler mainB.PrinDocu.PrintPage, AddressOf InspectSparePrint
                         End If
                     End With
+                    End Using
                 Else
                     'そのまま印刷
                     '-----------------------------------------------------------------------
@@ -208,12 +209,15 @@ catcherror:
                     End If
                     ' Print returns only after the pages have been sent, so the handler can be
                     ' detached right after.
-                    mainB.PrinDocu.Print()
-                    If Bflug Then
-                        RemoveHandler mainB.PrinDocu.PrintPage, AddressOf YakurekiSparePrint
-                    Else
-                        RemoveHandler mainB.PrinDocu.PrintPage, AddressOf InspectSparePrint
-                    End If
+                    Try
+                        mainB.PrinDocu.Print()
+                    Finally
+                        If Bflug Then
+                            RemoveHandler mainB.PrinDocu.PrintPage, AddressOf YakurekiSparePrint
+                        Else
+                            RemoveHandler mainB.PrinDocu.PrintPage, AddressOf InspectSparePrint
+                        End If
+                    End Try
                 End If
             End If
         Catch ex As Exception
