@@ -53,6 +53,8 @@ Partial Public Class DX_yakurekiF
 
         ' Nothing is drawn when either array is missing, and 0 is returned.
         If Szai_data Is Nothing Or Sdrug_data Is Nothing Then
+            TKB.Dispose()
+            PKP.Dispose()
             Return (Sdrug)
         End If
 
@@ -98,6 +100,7 @@ Partial Public Class DX_yakurekiF
                         .DrawLine(PKP, CSng(SIx - 15.0 * SIbairitu), CSng(SXX2 + SIy), SIx, CSng(SXX2 + SIy))
                     End If
 
+                    If TKF IsNot Nothing Then TKF.Dispose()
                     TKF = New System.Drawing.Font(TKS1, CSng(9.0 * SIbairitu))
 
                     TKB.Color = BRI(2)
@@ -123,6 +126,7 @@ Partial Public Class DX_yakurekiF
 
                 End If
 
+                If TKF IsNot Nothing Then TKF.Dispose()
                 TKF = New System.Drawing.Font(TKS1, CSng(8.0 * SIbairitu))
 
                 Dim S6begin As Boolean = False
@@ -318,6 +322,9 @@ Partial Public Class DX_yakurekiF
         End With
 
 Ret_exit:
+        If TKF IsNot Nothing Then TKF.Dispose()
+        TKB.Dispose()
+        PKP.Dispose()
         Return Sdrug
 Err_exit:
         ' Error 9 (subscript out of range) ends drawing and returns Sdrug. That is 0 unless the
@@ -372,6 +379,8 @@ Err_exit:
         On Error GoTo Err_exit
 
         If Szai_data Is Nothing Or Sdrug_data Is Nothing Then
+            TKB.Dispose()
+            PKP.Dispose()
             Return (Sdrug)
         End If
 
@@ -411,6 +420,7 @@ Err_exit:
                         .DrawLine(PKP, CSng(SIx - 15.0 * SIbairitu), CSng(SXX2 + SIy), SIx, CSng(SXX2 + SIy))
                     End If
 
+                    If TKF IsNot Nothing Then TKF.Dispose()
                     TKF = New System.Drawing.Font(TKS1, CSng(9.0 * SIbairitu))
 
                     TKB.Color = BRI(2)
@@ -433,6 +443,7 @@ Err_exit:
 
                 End If
 
+                If TKF IsNot Nothing Then TKF.Dispose()
                 TKF = New System.Drawing.Font(TKS1, CSng(8.0 * SIbairitu))
 
                 Dim S6begin As Boolean = False
@@ -608,6 +619,9 @@ Err_exit:
         End With
 
 Ret_exit:
+        If TKF IsNot Nothing Then TKF.Dispose()
+        TKB.Dispose()
+        PKP.Dispose()
         Return Sdrug
 Err_exit:
         If Err.Number = 9 Then Resume Ret_exit
