@@ -95,6 +95,7 @@ Partial Public Class DX_yakurekiF
                 .DrawLine(Pn, 49 * SIbairitu + m, 15 * SIbairitu, 49 * SIbairitu + m, 250 * SIbairitu + o)
                 .DrawLine(Pn, 120 * SIbairitu + m, 15 * SIbairitu, 120 * SIbairitu + m, 250 * SIbairitu + o)
 
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(8 * SIbairitu))
                 '文字横位置'
                 For g = 0 To 50
@@ -112,6 +113,7 @@ Partial Public Class DX_yakurekiF
                 .DrawLine(Pn, m, o, 180 * SIbairitu + m, o)
 
                 Sb.Color = Ct(3)
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(10 * SIbairitu))
 
                 temp_mozi = Scust_data(1, Icust_No, 26)
@@ -125,12 +127,14 @@ Partial Public Class DX_yakurekiF
                 temp_mozi = yakuT(1).Text & "　様"
                 cf = New PrintFontLen(temp_mozi, Fontnm, CShort(12 * SIbairitu), CShort(50 * SIbairitu))
 
+                Fo.Dispose()
                 Fo = cf.ChSiseFont(e)
 
                 ss = 20 * SIbairitu
                 tt = 10 * SIbairitu
                 .DrawString(temp_mozi, Fo, Sb, ss, tt)
 
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(11 * SIbairitu))
 
                 temp_mozi = "生年月日 " & DateJapan(Scust_data(1, Icust_No, 27), 0)
@@ -139,6 +143,7 @@ Partial Public Class DX_yakurekiF
                 tt = 10 * SIbairitu
                 .DrawString(temp_mozi, Fo, Sb, ss, tt)
 
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(8 * SIbairitu))
 
                 ' The heading colour Ct(1) matches the dispensing date drawn in each row.
@@ -208,6 +213,7 @@ Partial Public Class DX_yakurekiF
 
                 ' This layout is used when field 33 is "調剤" or empty. Any other value takes the
                 ' free-text layout in the Else branch.
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(9 * SIbairitu))
                 Sb.Color = Ct(1)
                 temp_mozi = VB.Right(yakuT(3).Text, 8)
@@ -259,6 +265,7 @@ Partial Public Class DX_yakurekiF
 
                 End Select
 
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(7 * SIbairitu))
 
                 temp_mozi = yakuT(5).Text
@@ -267,6 +274,7 @@ Partial Public Class DX_yakurekiF
                 tt = rcnt + 0.5 * SIbairitu
                 .DrawString(temp_mozi, Fo, Sb, ss, tt)
 
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(8 * SIbairitu))
                 temp_mozi = "【総点数】"
 
@@ -309,6 +317,7 @@ Partial Public Class DX_yakurekiF
 
                 'フリーテキスト
 
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(9 * SIbairitu))
                 Sb.Color = Ct(1)
                 temp_mozi = Me.headCO.Text
@@ -324,6 +333,7 @@ Partial Public Class DX_yakurekiF
                 tt = Iy_iti + o + 4 * SIbairitu
                 .DrawString(temp_mozi, Fo, Sb, ss, tt)
 
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(8 * SIbairitu))
 
                 ' With no drug list in this layout, the status block starts at the row top, and
@@ -706,6 +716,7 @@ Partial Public Class DX_yakurekiF
 
             ' The watermark is drawn on every call at a fixed spot that ignores Iy_iti.
             If NoPrivate = True Then
+                Fo.Dispose()
                 Fo = New Font(Fontnm, CShort(25 * SIbairitu))
 
                 temp_mozi = "見本です"
@@ -714,6 +725,10 @@ Partial Public Class DX_yakurekiF
                 .DrawString(temp_mozi, Fo, Sb, ss, tt)
             End If
         End With
+
+        Fo.Dispose()
+        Sb.Dispose()
+        Pn.Dispose()
 
 
         ' The result is the largest of the three column bottoms, so the caller gets the lowest y
