@@ -65,7 +65,7 @@ Partial Public Class DX_yakurekiF
         With e.Graphics
             pena.Width = 0.1
             '
-            WAfont = New System.Drawing.Font(sFonts_name, CShort(10 * SIbairitu))
+            WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(10 * SIbairitu)))
             SNOWValuePos2Y = 4 * SIbairitu
             '
             If Iy_iti = 0 Then
@@ -79,7 +79,7 @@ Partial Public Class DX_yakurekiF
                 .DrawLine(pena, 120 * SIbairitu + WY2, 15 * SIbairitu, 120 * SIbairitu + WY2, 250 * SIbairitu + WX1)
                 '
                 '行印刷
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu)))
                 ' 51 ticks, numbered 0 to 50 with the same row index that Iy_iti uses, drawn along
                 ' the right edge between 180 and 185.
                 For g = 0 To 50
@@ -95,7 +95,7 @@ Partial Public Class DX_yakurekiF
                 '
                 '2012.4.16
                 brusha.Color = Scolor(3)
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(10 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(10 * SIbairitu)))
                 shot_name = Scust_data(1, Icust_No, 26)
                 SNOWValuePosY = 20 * SIbairitu
                 SNOWValuePosX = 6 * SIbairitu
@@ -104,19 +104,19 @@ Partial Public Class DX_yakurekiF
                 ''024 2019.01.29
                 shot_name = yakuT(1).Text & "　様"
                 PFL = New PrintFontLen(shot_name, sFonts_name, CShort(12 * SIbairitu), CShort(50 * SIbairitu))
-                WAfont = PFL.ChSiseFontPic(e)
+                WAfont = SwapPrintFontPic(WAfont, PFL.ChSiseFontPic(e))
                 SNOWValuePosY = 20 * SIbairitu          'Y座標
                 SNOWValuePosX = 10 * SIbairitu          'X座標
                 .DrawString(shot_name, WAfont, brusha, SNOWValuePosY, SNOWValuePosX)
                 '
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(11 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(11 * SIbairitu)))
                 '生年月日
                 shot_name = "生年月日 " & Usefle.DateJapan(Scust_data(1, Icust_No, 27), 0)
                 SNOWValuePosY = 70 * SIbairitu          'Y座標
                 SNOWValuePosX = 10 * SIbairitu          'X座標
                 .DrawString(shot_name, WAfont, brusha, SNOWValuePosY, SNOWValuePosX)
                 '
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu)))
                 brusha.Color = Scolor(1)
                 shot_name = "調剤年月日"
                 SNOWValuePosY = WY2 + (0.5 * SIbairitu)
@@ -163,7 +163,7 @@ Partial Public Class DX_yakurekiF
             .DrawLine(pena, WY2, Iy_iti + WX1, 180 * SIbairitu + WY2, Iy_iti + WX1)
             '
             If Scust_data(1, Icust_No, 33) = ("調剤") Or Len(Scust_data(1, Icust_No, 33)) < 1 Then
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(9 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(9 * SIbairitu)))
                 brusha.Color = Scolor(1)
                 ' Last eight characters of yakuT(3).
                 shot_name = Microsoft.VisualBasic.Right(yakuT(3).Text, 8)
@@ -211,13 +211,13 @@ Partial Public Class DX_yakurekiF
 
                 End Select
                 '
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(7 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(7 * SIbairitu)))
                 shot_name = yakuT(5).Text
                 SNOWValuePosY = WY2 + (16 * SIbairitu)
                 SNOWValuePosX = (0.5 * SIbairitu) + shot_hot
                 .DrawString(shot_name, WAfont, brusha, SNOWValuePosY, SNOWValuePosX)
                 '点数等
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu)))
                 shot_name = "【総点数】"
                 SNOWValuePosY = WY2 + (16 * SIbairitu)
                 SNOWValuePosX = (4.5 * SIbairitu) + shot_hot
@@ -249,7 +249,7 @@ Partial Public Class DX_yakurekiF
                 SY(0) = PrintTextYmmPic(e, shot_name, WAfont, brusha, WY2 + (18 * SIbairitu), (21.3 * SIbairitu) + shot_hot, WY2 + (39 * SIbairitu), 0.4 * SIbairitu, 0, 300 * SIbairitu)
 
             Else
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(9 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(9 * SIbairitu)))
                 brusha.Color = Scolor(1)
                 shot_name = headCO.Text
                 SNOWValuePosY = WY2 + (1 * SIbairitu)
@@ -262,7 +262,7 @@ Partial Public Class DX_yakurekiF
                 SNOWValuePosX = Iy_iti + WX1 + (4 * SIbairitu)
                 .DrawString(shot_name, WAfont, brusha, SNOWValuePosY, SNOWValuePosX)
 
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(8 * SIbairitu)))
                 ' Records that are not dispensing have no fee block. The intake block therefore
                 ' starts on the record's top line, and that line counts as this part's lowest
                 ' point.
@@ -573,13 +573,16 @@ Partial Public Class DX_yakurekiF
             If NoPrivate = True Then
                 ' The mark is drawn at a fixed page position on every call, so it is repeated for
                 ' each record on the page.
-                WAfont = New System.Drawing.Font(sFonts_name, CShort(25 * SIbairitu))
+                WAfont = SwapPrintFontPic(WAfont, New System.Drawing.Font(sFonts_name, CShort(25 * SIbairitu)))
                 shot_name = "見本です"                              '2009.04.19
                 SNOWValuePosY = 70 * SIbairitu
                 SNOWValuePosX = 100 * SIbairitu
                 .DrawString(shot_name, WAfont, brusha, SNOWValuePosY, SNOWValuePosX)
             End If
         End With
+        If WAfont IsNot Nothing Then WAfont.Dispose()
+        pena.Dispose()
+        brusha.Dispose()
 
         '
         YAKUREKI_PRINT_Pic = 0
@@ -596,6 +599,11 @@ Partial Public Class DX_yakurekiF
     '
 
     '
+    Private Function SwapPrintFontPic(ByVal oldFont As System.Drawing.Font, ByVal newFont As System.Drawing.Font) As System.Drawing.Font
+        If oldFont IsNot Nothing AndAlso oldFont IsNot newFont Then oldFont.Dispose()
+        Return newFont
+    End Function
+
     Private Sub INSPECT_PRINT_Pic(ByRef yr_ippiCON As OleDbConnection, ByRef dr_ippiCON As OleDbConnection, ByRef re_ippiCON As OleDbConnection, ByRef e As System.Windows.Forms.PaintEventArgs)
 
         '
@@ -637,7 +645,7 @@ Partial Public Class DX_yakurekiF
             If Iinspe_count <= Iinspe_iti.GetUpperBound(Iinspe_iti.Rank - 1) Then
                 ' Converts the end position back to a row below the top margin, with a one-unit
                 ' gap. At scale 1 an end of 103 gives (103 − 25 + 1) / 5 = 15.8, stored as 16.
-                Iinspe_iti(Iinspe_count) = (SIend_iti - (25 * IniB.SIpr_bairitu(4) / 100) + 1) / 5
+                Iinspe_iti(Iinspe_count) = (SIend_iti - (25 * IniB.SIpr_bairitu(4) / 100) + 1) / (5 * IniB.SIpr_bairitu(4) / 100)
             End If
             '
             If Iinspe_count > Sinspe_ID.GetUpperBound(Sinspe_ID.Rank - 1) OrElse _
