@@ -147,6 +147,7 @@ Partial Public Class DX_yakurekiF
                     End If
                 End If
         End Select
+        If KeyCode = Keys.None Then e.Handled = True
 
     End Sub
     Private Sub DX_yakurekiF_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -488,7 +489,6 @@ ErrorHandler:
         Imsg = CShort(MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
 
         Select Case Imsg
-            Case 3 : Exit Sub
             Case 4 : Resume
             Case 5 : Resume Next
             ' Abort and any other answer besides Retry or Ignore still close the progress window
