@@ -155,8 +155,8 @@ L1:     Return True
     End Function
     ''' <summary>
     ''' Reads the yakurekis row whose YA_ID equals slot 0 of tab Ino into slots 11-25 and 29-36.
-    ''' Returns True when at least one row was read. No row, or any error, returns False, and the
-    ''' caller then treats the tab as a new record.
+    ''' Returns True when at least one row was read. No row returns False, and the caller then
+    ''' treats the tab as a new record. An error is passed on to the caller.
     ''' </summary>
     Private Function FU_DB_YOMIKOMI(ByRef re_fdyCON As OleDbConnection, ByRef Ino As Integer) As Boolean
         On Error GoTo L0
@@ -212,7 +212,11 @@ L1:     Return True
         End If
         If Not DereCMD Is Nothing Then DereCMD.Dispose()
         Exit Function
-L0:     Return False
+L0:
+        Dim ex As Exception = Err.GetException()
+        If Not dereread Is Nothing AndAlso dereread.IsClosed = False Then dereread.Close()
+        If Not DereCMD Is Nothing Then DereCMD.Dispose()
+        Throw ex
     End Function
 #End Region
     ''' <summary>
