@@ -194,7 +194,7 @@ Partial Public Class DX_yakurekiF
             Call CloseNewRekiCON(A)
         End If
 
-        For i As Integer = 0 To My.Application.OpenForms.Count - 1
+        For i As Integer = My.Application.OpenForms.Count - 1 To 0 Step -1
             System.Windows.Forms.Application.DoEvents()
             If My.Application.OpenForms(i).Name = "DX_zyouhouF" Then
                 My.Application.OpenForms(i).Close()
