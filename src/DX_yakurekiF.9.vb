@@ -260,7 +260,8 @@ Partial Public Class DX_yakurekiF
                 Dim Zy_ClickCON As OleDb.OleDbConnection = OpenNewTyouzaiCON()
                 Dim Re_ClickCON As OleDb.OleDbConnection = OpenNewRekiCON()
                 insp_cust_nameCO0.Text = insp_cust_nameCO1.Items(0)
-                ClickCustRekiNameCO(Zy_ClickCON, Re_ClickCON, insp_cust_nameCO0)
+                insp_cust_nameCO1.SelectedIndex = 0
+                ClickCustRekiNameCO(Zy_ClickCON, Re_ClickCON, insp_cust_nameCO1)
                 CloseNewTyouzaiCON(Zy_ClickCON)
                 CloseNewRekiCON(Re_ClickCON)
             ElseIf insp_cust_nameCO1.Items.Count > 1 Then
