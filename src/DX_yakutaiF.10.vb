@@ -82,8 +82,10 @@ Partial Friend Class DX_yakutaiF
 		Next 
 		
 		' The CO line goes only to the output last written to.
-		mozi_hidari = "CO," & VB.Format(InsuDataB.Lpres_siharai(InsuDataB.IpresNoTai), "") & ","
-		Sout_mozi(handle_No) = Sout_mozi(handle_No) & mozi_hidari & vbCrLf
+		If output_flag Then
+			mozi_hidari = "CO," & VB.Format(InsuDataB.Lpres_siharai(InsuDataB.IpresNoTai), "") & ","
+			Sout_mozi(handle_No) = Sout_mozi(handle_No) & mozi_hidari & vbCrLf
+		End If
 		
 	End Sub
 	
