@@ -78,11 +78,15 @@ Partial Friend Class DX_yakutaiF
                     P_dlg.Document = PrinDocu
 
                     Me.BringToFront()
-                    P_dlg.ShowDialog()
-                    ' The handler is added on every call, so it must be removed here; otherwise
-                    ' each later preview or print would draw the bag once more per leftover
-                    ' handler.
-                    RemoveHandler PrinDocu.PrintPage, AddressOf TaiSparePrint
+                    Try
+                        P_dlg.ShowDialog()
+                    Finally
+                        ' The handler is added on every call, so it must be removed here; otherwise
+                        ' each later preview or print would draw the bag once more per leftover
+                        ' handler.
+                        RemoveHandler PrinDocu.PrintPage, AddressOf TaiSparePrint
+                        P_dlg.Dispose()
+                    End Try
 
                 Else
                     Call SetPrinterPrint(Spr_name_ta(CShort(y_sizeT(Iprint_ID).Text) - 1))
@@ -101,10 +105,13 @@ Partial Friend Class DX_yakutaiF
                     ' ******************************************************
 
                     AddHandler PrinDocu.PrintPage, AddressOf TaiSparePrint
-                    PrinDocu.Print()
-                    ' Removed for the same reason as after the preview, so handlers do not pile up
-                    ' on the shared PrinDocu.
-                    RemoveHandler PrinDocu.PrintPage, AddressOf TaiSparePrint
+                    Try
+                        PrinDocu.Print()
+                    Finally
+                        ' Removed for the same reason as after the preview, so handlers do not pile up
+                        ' on the shared PrinDocu.
+                        RemoveHandler PrinDocu.PrintPage, AddressOf TaiSparePrint
+                    End Try
                 End If
 
             End If
