@@ -261,7 +261,7 @@ Partial Friend Class DX_yakutaiF
             ' If the usage text runs below the quantity line, Iy_iti is pushed down by the
             ' overflow. Everything after this point then moves down with it. Iy_iti is ByVal, so
             ' the caller's value is unchanged.
-            If SizeE > (Iy_iti + 78 * Yheight) * SIbairitu Then Iy_iti = CShort(Iy_iti + SizeE - (Iy_iti + 78 * Yheight) * SIbairitu)
+            If SizeE > (Iy_iti + 78 * Yheight) * SIbairitu Then Iy_iti = CShort(Iy_iti + (SizeE - (Iy_iti + 78 * Yheight) * SIbairitu) / SIbairitu)
 
             jBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_gai(2))
             f = New Font(Tdrugfont, CShort(30 * SIbairitu * fnsize), FontStyle.Bold)
@@ -343,6 +343,7 @@ Partial Friend Class DX_yakutaiF
                                 Dim myrectSrc As New RectangleF(IniB.SIimg_iti(2), IniB.SIimg_iti(3), IniB.SIimg_iti(4), IniB.SIimg_iti(5))
 
                                 .DrawImage(myimage, myrectDest, myrectSrc, GraphicsUnit.Pixel)
+                                myimage.Dispose()
                             Else
                                 straa = ""
                                 If Len(InsuDataB.Sdrug_pres_Data(IpresNoTai, 6, iji)) > 0 Then straa = InsuDataB.Sdrug_pres_Data(IpresNoTai, 6, iji)
@@ -564,7 +565,9 @@ Partial Friend Class DX_yakutaiF
             ' code. The QR code is printed only at grade 4 and only when the prescription's
             ' patient matches kihonT0.
             If IniB.Itai_blank = 2 And My.Computer.FileSystem.FileExists(IniB.Simg_gai) Then
-                .DrawImage(Image.FromFile(IniB.Simg_gai), (Ix_iti + 10 * (1 / Yheight)) * SIbairitu, (Iy_iti + 185 + 45 * (1 - Yheight)) * SIbairitu, 60 * SIbairitu * Yheight, 50 * SIbairitu * Yheight)
+                Dim gaiImage As Image = Image.FromFile(IniB.Simg_gai)
+                .DrawImage(gaiImage, (Ix_iti + 10 * (1 / Yheight)) * SIbairitu, (Iy_iti + 185 + 45 * (1 - Yheight)) * SIbairitu, 60 * SIbairitu * Yheight, 50 * SIbairitu * Yheight)
+                gaiImage.Dispose()
 
             ElseIf IniB.Itai_blank = 3 And Len(IniB.Simg_blank) > 0 Then
                 Sstr_ = IniB.Simg_blank
@@ -603,7 +606,7 @@ Partial Friend Class DX_yakutaiF
             SizeE = 調剤支援v12.PrintB.PrintTextYmm(e, SYmitu(15), f, jBrush, X2 * SIbairitu, Y2height * SIbairitu, (X2 + 95) * SIbairitu, 1, 0, 300)
             ' An address that wraps past its line pushes the phone, shop name and pharmacist lines
             ' down.
-            If SizeE > (Y2height + 7 * fnsize) * SIbairitu Then Y2height = Y2height + (SizeE - (Y2height + 7 * fnsize) * SIbairitu)
+            If SizeE > (Y2height + 7 * fnsize) * SIbairitu Then Y2height = Y2height + (SizeE - (Y2height + 7 * fnsize) * SIbairitu) / SIbairitu
 
             Zenex = (X2 + 10) * SIbairitu
             zeney = (Y2height + 7 * fnsize) * SIbairitu
