@@ -28,6 +28,8 @@ Partial Friend Class DX_yakutaiF
 		Dim CLF_ret, zaikei, Ibunkatu As Integer
 		Dim Siname_arr(26) As String
 		Dim Gr As System.Drawing.Graphics
+		Dim dbcom As OleDbCommand
+		Dim dbread As OleDbDataReader
 
 		Aw_font_type = IniB.Spr_font(6)
 
@@ -299,7 +301,7 @@ Partial Friend Class DX_yakutaiF
 		' If the usage text wrapped below row 78, Iy_iti is moved down by the overflow. All rows
 		' drawn after this shift with it.
 		If rct_eri > (Iy_iti + 78 * syosai_tyuuiM) * SIbairitu Then
-			Iy_iti = CShort(Iy_iti + rct_eri - (Iy_iti + 78 * syosai_tyuuiM) * SIbairitu)
+			Iy_iti = CShort(Iy_iti + (rct_eri - (Iy_iti + 78 * syosai_tyuuiM) * SIbairitu) / SIbairitu)
 		End If
 		'数量
 		SIfn_color.Color = System.Drawing.ColorTranslator.FromOle(Lcolor_nai(2))
@@ -470,6 +472,7 @@ Partial Friend Class DX_yakutaiF
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
 							Sifont = New System.Drawing.Font(Aw_font_type, 14 * Scom_width * SIbairitu)
 						End If
+						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
@@ -497,6 +500,7 @@ Partial Friend Class DX_yakutaiF
 									CInt(IniB.SIimg_iti(1) * (Scom_space / 20) * SIbairitu))
 							Dim srcRect As New RectangleF(IniB.SIimg_iti(2), IniB.SIimg_iti(3), IniB.SIimg_iti(4), IniB.SIimg_iti(5))
 							Gr.DrawImage(Siimage, destRect, srcRect, GraphicsUnit.Pixel)
+							Siimage.Dispose()
 						Else
 							SIprint_str = ""
 							If Len(Sdrug_pres_Data(IpresNoTai, 6, c)) > 0 Then
@@ -686,8 +690,6 @@ Partial Friend Class DX_yakutaiF
 								CSng((ct_top + raku_ct(6)) * SIbairitu), _
 								CSng((raku_SItop + 15.3 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
 
-							Dim dbcom As OleDbCommand
-							Dim dbread As OleDbDataReader
 							dbcom = New OleDbCommand
 							dbcom.Connection = dr_npCON
 							If Benglish(IpresNo) = True Then
@@ -882,7 +884,9 @@ Partial Friend Class DX_yakutaiF
 		End If
 		'定型文
 		If Itai_blank = 2 And My.Computer.FileSystem.FileExists(IniB.Simg_nai) = True Then
-			Gr.DrawImage(Image.FromFile(IniB.Simg_nai), CSng((Ix_iti + 10 * (1 / syosai_tyuuiM)) * SIbairitu), CSng(Iy_iti + 185 + 45 * (1 - syosai_tyuuiM)) * SIbairitu, CSng(60) * SIbairitu * syosai_tyuuiM, (CSng(50) * SIbairitu) * syosai_tyuuiM)
+			Siimage = Image.FromFile(IniB.Simg_nai)
+			Gr.DrawImage(Siimage, CSng((Ix_iti + 10 * (1 / syosai_tyuuiM)) * SIbairitu), CSng(Iy_iti + 185 + 45 * (1 - syosai_tyuuiM)) * SIbairitu, CSng(60) * SIbairitu * syosai_tyuuiM, (CSng(50) * SIbairitu) * syosai_tyuuiM)
+			Siimage.Dispose()
 		ElseIf Itai_blank = 3 And Len(IniB.Simg_blank) > 0 Then
 			'定型文章
 			SIprint_str = IniB.Simg_blank
@@ -922,7 +926,7 @@ Partial Friend Class DX_yakutaiF
 		rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, Siname_arr(22), Sifont, SIfn_color, ct_top * SIbairitu, raku_SItop * SIbairitu, (ct_top + 95) * SIbairitu, 1, 0, 300)
 		'住所が３行以上あればTELを段落させる
 		If rct_eri > (raku_SItop + 7 * zaikei_rate) * SIbairitu Then
-			raku_SItop = raku_SItop + rct_eri - (raku_SItop + 7 * zaikei_rate) * SIbairitu
+			raku_SItop = raku_SItop + (rct_eri - (raku_SItop + 7 * zaikei_rate) * SIbairitu) / SIbairitu
 		End If
 		ct_left = (ct_top + 10) * SIbairitu
 		SIct_top = (raku_SItop + 7 * zaikei_rate) * SIbairitu
@@ -967,6 +971,12 @@ ERR_:
 		' again. Ignore continues, which can leave a partly drawn slip.
 		CLF_ret = CShort(MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
 		If CLF_ret = MsgBoxResult.Abort Then
+			If dbread IsNot Nothing AndAlso Not dbread.IsClosed Then
+				dbread.Close()
+			End If
+			If dbcom IsNot Nothing Then
+				dbcom.Dispose()
+			End If
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 			Exit Function
 		ElseIf CLF_ret = MsgBoxResult.Retry Then
