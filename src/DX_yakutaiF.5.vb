@@ -243,7 +243,7 @@ Partial Friend Class DX_yakutaiF
             yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * Pitch) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
             ' If the wrapped dosage ends below the days line, Iy_iti moves down by the overflow so
             ' everything after it follows. Iy_iti is ByVal, so the shift stays inside this call.
-            If yj1 > (Iy_iti + 78 * Pitch) * SIbairitu Then Iy_iti = CShort(Iy_iti + yj1 - ((Iy_iti + 78 * Pitch) * SIbairitu)) '20130813
+            If yj1 > (Iy_iti + 78 * Pitch) * SIbairitu Then Iy_iti = CShort(Iy_iti + (yj1 - ((Iy_iti + 78 * Pitch) * SIbairitu)) / SIbairitu) '20130813
 
             sBrush.Color = ColorTranslator.FromOle(Lcolor_nai(2))
             myFont = New Font(Sfont, CShort(30 * SIbairitu * Sj1), FontStyle.Bold) '太字フラグ
@@ -262,8 +262,8 @@ Partial Friend Class DX_yakutaiF
                     ' Cleared for every row so unlisted rows add nothing to Cur_y.
                     St_j1 = 0
                     If h(j) Then
-                        For Each st As String In yakuzai_sayou
-                            st = ""
+                        For st As Integer = 0 To UBound(yakuzai_sayou)
+                            yakuzai_sayou(st) = ""
                         Next
                         Dim cmd As New OleDb.OleDbCommand
                         Dim myReader As OleDb.OleDbDataReader
@@ -595,6 +595,7 @@ Partial Friend Class DX_yakutaiF
                         Else
                             Sjisyou = Trim(y_drugT(j).Text)
                             TestPrintLen = New PrintFontLen(Sjisyou, Sfont, CShort(20 * Sj3 * SIbairitu), CShort((St_x + 115) * SIbairitu) - (St_x + 0) * SIbairitu)
+                            myFont = TestPrintLen.ChSiseFont(e)
                             J_x = CShort((St_x + 1) * SIbairitu)
                             J_y = (Cur_y + 9.5 * Sj3 + (Sj2 * tate)) * SIbairitu
                             .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
@@ -714,7 +715,9 @@ Partial Friend Class DX_yakutaiF
             ' Itai_blank picks the lower-left block: 2 is an image file if it exists, 3 is free
             ' text, 4 is a QR code.
             If Itai_blank = 2 And My.Computer.FileSystem.FileExists(Simg_nai) Then
-                .DrawImage(Image.FromFile(Simg_nai), (Ix_iti + 10 * (1 / Pitch)) * SIbairitu, (Iy_iti + 185 + 45 * (1 - Pitch)) * SIbairitu, 60 * SIbairitu * Pitch, 50 * SIbairitu * Pitch)
+                Dim img As Image = Image.FromFile(Simg_nai)
+                .DrawImage(img, (Ix_iti + 10 * (1 / Pitch)) * SIbairitu, (Iy_iti + 185 + 45 * (1 - Pitch)) * SIbairitu, 60 * SIbairitu * Pitch, 50 * SIbairitu * Pitch)
+                img.Dispose()
             ElseIf Itai_blank = 3 And Len(Simg_blank) > 0 Then
                 Sjisyou = Simg_blank
                 myFont = New Font(Sfont, CShort(18 * SIbairitu * Sj1))
@@ -750,7 +753,7 @@ Partial Friend Class DX_yakutaiF
             yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, yak_top(14), myFont, sBrush, St_x * SIbairitu, Cur_y * SIbairitu, (St_x + 95) * SIbairitu, 1, 0, 300)
             ' A wrapped address pushes the telephone, pharmacy name and pharmacist lines down by
             ' the overflow.
-            If yj1 > (Cur_y + (7 * Sj1)) * SIbairitu Then Cur_y = Cur_y + yj1 - ((Cur_y + (7 * Sj1)) * SIbairitu)
+            If yj1 > (Cur_y + (7 * Sj1)) * SIbairitu Then Cur_y = Cur_y + (yj1 - ((Cur_y + (7 * Sj1)) * SIbairitu)) / SIbairitu
             J_x = (St_x + 10) * SIbairitu
             J_y = (Cur_y + (7 * Sj1)) * SIbairitu
             .DrawString(yak_top(15), myFont, sBrush, J_x, J_y)
