@@ -236,7 +236,7 @@ Partial Friend Class DX_yakutaiF
             ' quantity and everything after it move down. Iy_iti is ByVal, so the caller's value
             ' is untouched.
             If y_ten > ((Iy_iti + (78 * Fsize3)) * SIbairitu) Then
-                Iy_iti = CShort(Iy_iti + y_ten - (Iy_iti + (78 * Fsize3)) * SIbairitu)
+                Iy_iti = CShort(Iy_iti + (y_ten - (Iy_iti + (78 * Fsize3)) * SIbairitu) / SIbairitu)
             End If
             myBrush.Color = ColorTranslator.FromOle(IniB.Lcolor_ton(2))
             myFont = New Font(Sfont, CShort(30 * SIbairitu * Fsize2), FontStyle.Bold)
@@ -326,6 +326,7 @@ Partial Friend Class DX_yakutaiF
                                 Dim rect As New Rectangle((ix_taisyou + 0.5) * SIbairitu, (iy_taisyou + (8.5 * FsizeTai) + 0.5 + (Itai_takasa * Ietu)) * SIbairitu, IniB.SIimg_iti(0) * (Itai_takasa / 20) * SIbairitu, IniB.SIimg_iti(1) * (Itai_takasa / 20) * SIbairitu)
                                 Dim rectImg As New RectangleF(IniB.SIimg_iti(2), IniB.SIimg_iti(3), IniB.SIimg_iti(4), IniB.SIimg_iti(5))
                                 .DrawImage(TImg, rect, rectImg, System.Drawing.GraphicsUnit.Pixel)
+                                TImg.Dispose()
                             Else
                                 T_naiyou = ""
                                 If Len(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNoTai, 6, Ido)) > 0 Then
@@ -543,7 +544,9 @@ Partial Friend Class DX_yakutaiF
             ' medication-record QR code. The QR code prints only at grade 4 and when AcquNameInsu
             ' of Scust_pres_name equals kihonT0.
             If IniB.Itai_blank = 2 And My.Computer.FileSystem.FileExists(IniB.Simg_ton) Then
-                .DrawImage(Image.FromFile(IniB.Simg_ton), (Ix_iti + (10 * (1 / Fsize3))) * SIbairitu, (Iy_iti + 185 + (45 * (1 - Fsize3))) * SIbairitu, 60 * SIbairitu * Fsize3, 50 * SIbairitu * Fsize3)
+                TImg = Image.FromFile(IniB.Simg_ton)
+                .DrawImage(TImg, (Ix_iti + (10 * (1 / Fsize3))) * SIbairitu, (Iy_iti + 185 + (45 * (1 - Fsize3))) * SIbairitu, 60 * SIbairitu * Fsize3, 50 * SIbairitu * Fsize3)
+                TImg.Dispose()
             ElseIf IniB.Itai_blank = 3 And Len(IniB.Simg_blank) > 0 Then
                 T_naiyou = IniB.Simg_blank
                 myFont = New Font(Sfont, CShort(18 * SIbairitu * Fsize2))
@@ -576,7 +579,7 @@ Partial Friend Class DX_yakutaiF
             ' Same shift for a wrapped address: telephone, pharmacy name and pharmacist move down
             ' by the overrun.
             If y_ten > ((iy_taisyou + (7 * Fsize2)) * SIbairitu) Then
-                iy_taisyou = iy_taisyou + y_ten - ((iy_taisyou + (7 * Fsize2)) * SIbairitu)
+                iy_taisyou = iy_taisyou + (y_ten - ((iy_taisyou + (7 * Fsize2)) * SIbairitu)) / SIbairitu
             End If
             ix_pos = (ix_taisyou + 10) * SIbairitu
             iy_pos = (iy_taisyou + (7 * Fsize2)) * SIbairitu
