@@ -177,7 +177,9 @@ Partial Class DX_yakutaiF
         ''支払い方法選択によって追加
         Sstr = "CO," & Format(InsuDataB.Lpres_siharai(InsuDataB.IpresNoTai)) & ","
         ' The payment line goes only into the block last written to, not into every directory.
-        Sout_mozi(ISyoriKeiroku_i) = Sout_mozi(ISyoriKeiroku_i) & Sstr & vbCrLf
+        If Sout_mozi IsNot Nothing Then
+            Sout_mozi(ISyoriKeiroku_i) = Sout_mozi(ISyoriKeiroku_i) & Sstr & vbCrLf
+        End If
 
 
     End Sub
