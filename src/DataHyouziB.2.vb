@@ -16,6 +16,7 @@ Partial Module DataHyouziB
         , ByVal Shosp As String)
         Dim MySelect(), Sitem As String
         Dim Dami2, Leng, Rnum As Integer
+        Dim Bupd As Boolean = False
         Dim MyCommand As OleDb.OleDbCommand
 
         Dim yr_sdobjCON As OleDb.OleDbConnection = Nothing    'コンボ用Doct-Hosp
@@ -121,8 +122,9 @@ Partial Module DataHyouziB
                             " DO_name ORDER BY COUNT(CR_dhdID) DESC"
                         Else
                             ' With Bflug2 set, MySelect(1) holds only a DO_flugs test or nothing,
-                            ' so doctors is queried without the DHDs join.
-                            If Bflug2 Then  '旧のみ
+                            ' so doctors is queried without the DHDs join, except for Iflug 6 and
+                            ' 7, whose hospital test reads DHD_ID.
+                            If Bflug2 AndAlso Iflug <> 6 AndAlso Iflug <> 7 Then  '旧のみ
                                 MySelect(3) = " WHERE"
                             Else
                                 MySelect(3) = _
@@ -163,6 +165,7 @@ Partial Module DataHyouziB
                 Sitem = obj.Text
                 obj.Items.Clear()
                 obj.BeginUpdate()
+                Bupd = True
                 obj.Text = Sitem
                 ' For Iflug 2 and 3 no CommandText is built here. The rows come from the reader
                 ' AcquDHDsDataInOut handed back in dhdREA, and MyCommand is executed only while
@@ -179,6 +182,10 @@ Partial Module DataHyouziB
             End With
 
         Catch ex As Exception
+            If Bupd Then
+                obj.EndUpdate()
+                obj.Visible = True
+            End If
             ' 13 is the VB type-mismatch error number and gets the date message. Every other error
             ' is shown with its standard text.
             If Err.Number = 13 Then
@@ -295,6 +302,8 @@ Partial Module DataHyouziB
             End With
 
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
             If Err.Number = 13 Then
                 MsgBox("年月日が認識できません。", MsgBoxStyle.OkOnly)
                 Exit Sub
@@ -406,6 +415,8 @@ Partial Module DataHyouziB
             End With
 
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
             If Err.Number = 13 Then
                 MsgBox("年月日が認識できません。", MsgBoxStyle.OkOnly)
                 Exit Sub
@@ -503,6 +514,8 @@ Partial Module DataHyouziB
             End With
 
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
             ' Unlike the other fillers, this one shows the full exception text.
             MessageBox.Show(ex.ToString)
             Exit Sub
@@ -594,6 +607,7 @@ Partial Module DataHyouziB
         Dim Sitem As String
 
         Dim yr_sdyhoCON As OleDb.OleDbConnection
+        Dim Bupd As Boolean = False
         ' This list reads from a separate database, so it is opened and closed with the Youhou
         ' pair, not the Tyouzai one.
         yr_sdyhoCON = mainB.OpenNewYouhouCON()     '薬歴DBへOPEN
@@ -610,6 +624,7 @@ Partial Module DataHyouziB
                 obj.Items.Clear()
                 Dim ite As DictionaryEntry
                 obj.BeginUpdate()
+                Bupd = True
                 ' Each item is a DictionaryEntry. Key is the shown text and Value carries HO_ID,
                 ' so the row ID travels with each displayed entry.
                 obj.DisplayMember = "Key"
@@ -638,6 +653,11 @@ Partial Module DataHyouziB
             End With
 
         Catch ex As Exception
+            If Bupd Then
+                obj.EndUpdate()
+                obj.Visible = True
+            End If
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If MyCommand IsNot Nothing Then MyCommand.Dispose()
 
