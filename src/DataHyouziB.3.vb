@@ -317,6 +317,7 @@ Jump:
         Dim J As Integer
         Dim Sdata0 As String
         Dim Comboki As String
+        Dim Updating As Boolean = False
         Dim COMs(2) As String
         Dim COM As OleDb.OleDbCommand
         Dim CON As OleDb.OleDbConnection = OpenNewTyouzaiCON()
@@ -346,11 +347,11 @@ Jump:
                     ' Bflug3 matches Sdata anywhere in the field. Otherwise it must match the
                     ' start of the field.
                     If Bflug3 Then
-                        COMs(2) = " instr(IC_custTelID,?)>0"
+                        COMs(2) = " instr(insu_custs.IC_custTelID,?)>0"
                     Else
                         ' An empty Sdata gives left(...,0)='', which matches every row.
                         J = Len(Sdata)
-                        COMs(2) = " left(IC_custTelID," & J & ")=?"
+                        COMs(2) = " left(insu_custs.IC_custTelID," & J & ")=?"
                     End If
 
                 Case 3
@@ -412,6 +413,7 @@ Jump:
             Comboki = obj.Text
             obj.Items.Clear()
             obj.BeginUpdate()
+            Updating = True
             obj.Text = Comboki
 
             dbdata = COM.ExecuteReader
@@ -425,9 +427,15 @@ Jump:
             End If
 
             obj.EndUpdate()
+            Updating = False
             obj.Visible = True
 
         Catch ex As Exception
+
+            If Updating Then
+                obj.EndUpdate()
+                obj.Visible = True
+            End If
 
             If Err.Number = 13 Then
                 MsgBox("年月日が認識できません。")
