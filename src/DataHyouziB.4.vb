@@ -61,8 +61,8 @@ Partial Module DataHyouziB
         mainF.allergyT.Text = Scust_pres_allergy(Ino)
         ' The last visit date is shown only above grade 3 and when the stored value parses as a
         ' date. Otherwise the label is blanked so an earlier date does not stay on screen.
-        If Igrade > 3 AndAlso IsDate(Scust_pres_raikyoku(IpresNo)) = True Then
-            mainF.raikyokuL.Text = "前回来局日　" & Scust_pres_raikyoku(IpresNo)
+        If Igrade > 3 AndAlso IsDate(Scust_pres_raikyoku(Ino)) = True Then
+            mainF.raikyokuL.Text = "前回来局日　" & Scust_pres_raikyoku(Ino)
         Else
             mainF.raikyokuL.Text = ""
         End If
