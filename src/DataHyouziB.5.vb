@@ -22,6 +22,7 @@ Partial Module DataHyouziB
         Dim OraDR As System.Data.OleDb.OleDbDataReader
         Dim OraCom As New System.Data.OleDb.OleDbCommand
         Dim Ilen As Integer
+        Dim bUpd As Boolean = False
         Try
             OraCom.Connection = OraDB
 
@@ -140,6 +141,7 @@ Partial Module DataHyouziB
             obj.Items.Clear()
             obj.Text = ""
             obj.BeginUpdate()
+            bUpd = True
             ' DisplayMember and ValueMember must be set before any DictionaryEntry item is added.
             ' With Bflug7 False, the items are plain strings.
             If Bflug7 Then
@@ -193,10 +195,11 @@ Partial Module DataHyouziB
                                 ' A separate stock connection is opened for every drug row and
                                 ' closed after that row's records are read.
                                 Dim OraDB2 As System.Data.OleDb.OleDbConnection = OpenNewStockCON()
-                                Dim OraDR2 As System.Data.OleDb.OleDbDataReader
+                                Dim OraDR2 As System.Data.OleDb.OleDbDataReader = Nothing
                                 Dim OraCom2 As New System.Data.OleDb.OleDbCommand
-                                Dim OraDR3 As System.Data.OleDb.OleDbDataReader
-                                Dim OraCom3 As System.Data.OleDb.OleDbCommand
+                                Dim OraDR3 As System.Data.OleDb.OleDbDataReader = Nothing
+                                Dim OraCom3 As System.Data.OleDb.OleDbCommand = Nothing
+                                Try
                                 OraCom2.Connection = OraDB2
                                 OraCom2.CommandText = StockDrugSQL("DR_ID,DR_keikaDate", "DR_resecode='" & StrCheck(OraDR("D_ID")) & "'", 3)
                                 OraDR2 = OraCom2.ExecuteReader()
@@ -221,9 +224,13 @@ Partial Module DataHyouziB
                                         DBKEy = DBKEy & "_経" & Microsoft.VisualBasic.Right(StrCheck(OraDR("D_keikaDate")), 4)
                                     End If
                                 End While
-                                If Not OraDR2.IsClosed Then OraDR2.Close()
-                                If Not OraCom2 Is Nothing Then OraCom2.Dispose()
-                                CloseNewStockCON(OraDB2)
+                                Finally
+                                    If Not OraDR3 Is Nothing AndAlso Not OraDR3.IsClosed Then OraDR3.Close()
+                                    If Not OraCom3 Is Nothing Then OraCom3.Dispose()
+                                    If Not OraDR2 Is Nothing AndAlso Not OraDR2.IsClosed Then OraDR2.Close()
+                                    If Not OraCom2 Is Nothing Then OraCom2.Dispose()
+                                    CloseNewStockCON(OraDB2)
+                                End Try
 
                             Else
                                 ' Without the stock database, only the drug's own transition date
@@ -275,9 +282,12 @@ Partial Module DataHyouziB
             If Not OraDR.IsClosed Then OraDR.Close()
 
             obj.EndUpdate()
+            bUpd = False
             obj.Visible = True
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
+            If bUpd Then obj.EndUpdate()
+            obj.Visible = True
         Finally
             If Not OraCom Is Nothing Then OraCom.Dispose()
             CloseNewDrugCON(OraDB)
@@ -338,7 +348,7 @@ Partial Module DataHyouziB
                     myBrush.Color = System.Drawing.Color.FromArgb(255, 100, 200, 0)
             End Select
         Else
-            myBrush = New System.Drawing.SolidBrush(e.ForeColor)
+            myBrush.Color = e.ForeColor
         End If
 
         ' This centres the text vertically. A 20-pixel item with 14-pixel text gives an offset of
@@ -370,6 +380,7 @@ Partial Module DataHyouziB
         Dim OraDR As System.Data.OleDb.OleDbDataReader
         Dim OraCom As New System.Data.OleDb.OleDbCommand
         Dim Ilen As Integer
+        Dim bUpd As Boolean = False
         Try
             OraCom.Connection = OraDB
 
@@ -459,6 +470,7 @@ Partial Module DataHyouziB
             obj.Items.Clear()
             obj.Text = ""
             obj.BeginUpdate()
+            bUpd = True
             ' In this list version, Bflug6 does the job that Bflug7 does in the combo version.
             If Bflug6 Then
                 obj.DisplayMember = "Key"
@@ -505,10 +517,11 @@ Partial Module DataHyouziB
                         If Igrade > 3 Then
                             If BdbStock Then
                                 Dim OraDB2 As System.Data.OleDb.OleDbConnection = OpenNewStockCON()
-                                Dim OraDR2 As System.Data.OleDb.OleDbDataReader
+                                Dim OraDR2 As System.Data.OleDb.OleDbDataReader = Nothing
                                 Dim OraCom2 As New System.Data.OleDb.OleDbCommand
-                                Dim OraDR3 As System.Data.OleDb.OleDbDataReader
-                                Dim OraCom3 As System.Data.OleDb.OleDbCommand
+                                Dim OraDR3 As System.Data.OleDb.OleDbDataReader = Nothing
+                                Dim OraCom3 As System.Data.OleDb.OleDbCommand = Nothing
+                                Try
                                 OraCom2.Connection = OraDB2
                                 OraCom2.CommandText = StockDrugSQL("DR_ID,DR_keikaDate", "DR_resecode='" & StrCheck(OraDR("D_ID")) & "'", 3)
                                 OraDR2 = OraCom2.ExecuteReader()
@@ -529,9 +542,13 @@ Partial Module DataHyouziB
                                         DBKEy = DBKEy & "_経" & Microsoft.VisualBasic.Right(StrCheck(OraDR("D_keikaDate")), 4)
                                     End If
                                 End While
-                                If Not OraDR2.IsClosed Then OraDR2.Close()
-                                If Not OraCom2 Is Nothing Then OraCom2.Dispose()
-                                CloseNewStockCON(OraDB2)
+                                Finally
+                                    If Not OraDR3 Is Nothing AndAlso Not OraDR3.IsClosed Then OraDR3.Close()
+                                    If Not OraCom3 Is Nothing Then OraCom3.Dispose()
+                                    If Not OraDR2 Is Nothing AndAlso Not OraDR2.IsClosed Then OraDR2.Close()
+                                    If Not OraCom2 Is Nothing Then OraCom2.Dispose()
+                                    CloseNewStockCON(OraDB2)
+                                End Try
 
                             Else
                                 If Val(StrCheck(OraDR("D_keikaDate"))) > 20000000 Then
@@ -550,9 +567,12 @@ Partial Module DataHyouziB
             End While
 
             obj.EndUpdate()
+            bUpd = False
             obj.Visible = True
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
+            If bUpd Then obj.EndUpdate()
+            obj.Visible = True
         Finally
             If Not OraCom Is Nothing Then OraCom.Dispose()
             CloseNewDrugCON(OraDB)
