@@ -113,9 +113,9 @@ Partial Module DataHyouziB
             If Len(WC(3) & WC(2) & WC(1)) > 0 Then
                 cma.CommandText = "SELECT D_ID,D_name,D_yakka,D_company,D_data,D_keikaDate FROM DrugDatas WHERE" & WC(3) & WC(2) & WC(1) & WC(0)
             Else
-                ' Only D_name is read in this branch, so the stock lookup, which needs D_ID, is
-                ' switched off.
-                cma.CommandText = "SELECT D_name FROM DrugDatas " & WC(0)
+                ' Only D_ID and D_name are read in this branch, and the stock lookup is switched
+                ' off.
+                cma.CommandText = "SELECT D_ID,D_name FROM DrugDatas " & WC(0)
                 Bflug5 = False
             End If
 
@@ -262,6 +262,7 @@ Partial Module DataHyouziB
             End If
             obj.EndUpdate()
         Catch ex As Exception
+            obj.EndUpdate()
             Exit Sub
         Finally
             If cma IsNot Nothing Then cma.Dispose()
@@ -322,6 +323,7 @@ Partial Module DataHyouziB
 			End If
 			obj.EndUpdate()
 		Catch ex As Exception
+			obj.EndUpdate()
 			Exit Sub
 		Finally
 			If cma IsNot Nothing Then cma.Dispose()
@@ -364,7 +366,7 @@ Partial Module DataHyouziB
             If Len(WC(1)) > 0 Then
                 cma.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name,D_yakka,D_company,D_data,D_keikaDate FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? AND" & WC(1) & WC(0)
             Else
-                cma.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? " & WC(0)
+                cma.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name,D_yakka FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? " & WC(0)
             End If
             ' Nothing is sent as an empty string so the placeholder always has a value.
             cma.Parameters.AddWithValue("@Sdata", If(Sdata, ""))
@@ -440,6 +442,8 @@ Partial Module DataHyouziB
             obj.Visible = True
             Application.DoEvents()
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
             Exit Sub
         Finally
             If cma IsNot Nothing Then cma.Dispose()
@@ -481,7 +485,7 @@ Partial Module DataHyouziB
             If Len(WC(1)) > 0 Then
                 cma.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name,D_yakka,D_company,D_data,D_keikaDate FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? AND" & WC(1) & WC(0)
             Else
-                cma.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? " & WC(0)
+                cma.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name,D_yakka FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? " & WC(0)
             End If
             ' Nothing is sent as an empty string so the placeholder always has a value.
             cma.Parameters.AddWithValue("@Sdata", If(Sdata, ""))
