@@ -10,6 +10,11 @@ Partial Module DataHyouziB
     Public Sub SetDrugTouKouhatuListDaHy(ByRef drugCON As OleDbConnection, ByRef StockCON As OleDbConnection, ByVal obj As ListBox, ByVal Bflug As Boolean, ByVal Bflug2 As Boolean, ByVal Bflug3 As Boolean, ByVal Bflug4 As Boolean, ByVal Istock_mozi As Integer, ByVal Iflug As Integer, ByVal Sdata As String)
         Dim cmd As New OleDbCommand
         Dim Sname As String
+        Dim reader As OleDbDataReader = Nothing
+        Dim s_cmd As OleDbCommand = Nothing
+        Dim s_reader As OleDbDataReader = Nothing
+        Dim cmd_num As OleDbCommand = Nothing
+        Dim reader_num As OleDbDataReader = Nothing
         Dim tmp(2) As String
 
         Try
@@ -35,7 +40,7 @@ Partial Module DataHyouziB
                 ' "... AND NOT (...) ORDER BY ...".
                 cmd.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name,D_yakka,D_company,D_data,D_keikaDate FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? AND" + tmp(1) + tmp(0)
             Else
-                cmd.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? " + tmp(0)
+                cmd.CommandText = "SELECT SK_ID,SK_kNo,D_ID,D_name,D_yakka FROM DrugDatas,SKs WHERE SK_kID=D_ID AND SK_sID=? " + tmp(0)
             End If
             ' OleDb binds parameters by position to the single ?, so the name is not used. A
             ' Nothing group id is sent as "", which returns no rows rather than all rows.
@@ -53,7 +58,7 @@ Partial Module DataHyouziB
                 obj.DisplayMember = "Key"
                 obj.ValueMember = "Value"
             End If
-            Dim reader As OleDbDataReader = cmd.ExecuteReader()
+            reader = cmd.ExecuteReader()
             While reader.Read
                 Sname = ""
                 If Bflug3 = True Then
@@ -73,17 +78,17 @@ Partial Module DataHyouziB
                 ' mainB.BdbStock all hold. Each matching stock row appends "_在", and Istock_mozi >
                 ' 1 also appends stock numbers.
                 If Istock_mozi > 0 AndAlso (mainB.Igrade > 3 AndAlso mainB.BdbStock) Then
-                    Dim s_cmd As New OleDbCommand
+                    s_cmd = New OleDbCommand
                     s_cmd.Connection = StockCON
                     s_cmd.CommandText = SqlB.StockDrugSQL("DR_ID,DR_keikaDate", "DR_resecode='" + (StrCheck(reader.Item("D_ID"))) + "'", 3)
-                    Dim s_reader As OleDbDataReader = s_cmd.ExecuteReader()
+                    s_reader = s_cmd.ExecuteReader()
                     While s_reader.Read
                         Sname = Sname + "_在"
                         If Istock_mozi > 1 Then
-                            Dim cmd_num As New OleDbCommand
+                            cmd_num = New OleDbCommand
                             cmd_num.Connection = StockCON
                             cmd_num.CommandText = SqlB.StockSQL("ST_number", CStr(s_reader.Item("DR_ID")), 1)
-                            Dim reader_num As OleDbDataReader = cmd_num.ExecuteReader()
+                            reader_num = cmd_num.ExecuteReader()
                             While reader_num.Read
                                 ' Keeps the last five characters, so "1234567" gives "34567" and
                                 ' "12" stays "12".
@@ -109,7 +114,15 @@ Partial Module DataHyouziB
             obj.Visible = True
             Application.DoEvents()
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
+            If Not reader_num Is Nothing AndAlso Not reader_num.IsClosed Then reader_num.Close()
+            If Not cmd_num Is Nothing Then cmd_num.Dispose()
+            If Not s_reader Is Nothing AndAlso Not s_reader.IsClosed Then s_reader.Close()
+            If Not s_cmd Is Nothing Then s_cmd.Dispose()
+            If Not reader Is Nothing AndAlso Not reader.IsClosed Then reader.Close()
             If Not cmd Is Nothing Then cmd.Dispose()
         End Try
 
@@ -190,6 +203,9 @@ Partial Module DataHyouziB
             obj.EndUpdate()
             obj.Visible = True
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
             mainB.CloseNewYouhouCON(ocn)
@@ -258,6 +274,9 @@ Partial Module DataHyouziB
             obj.EndUpdate()
             obj.Visible = True
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
             mainB.CloseNewYouhouCON(ocn)
@@ -295,6 +314,9 @@ Partial Module DataHyouziB
             obj.Visible = True
             obj.EndUpdate()
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
             mainB.CloseNewYouhouCON(ocn)
@@ -332,6 +354,9 @@ Partial Module DataHyouziB
             obj.EndUpdate()
             obj.Visible = True
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
             mainB.CloseNewYouhouCON(ocn)
@@ -382,6 +407,9 @@ Partial Module DataHyouziB
             obj.EndUpdate()
             obj.Visible = True
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
             mainB.CloseNewYouhouCON(ocn)
@@ -432,6 +460,9 @@ Partial Module DataHyouziB
             obj.EndUpdate()
             obj.Visible = True
         Catch ex As Exception
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not cmd Is Nothing Then cmd.Dispose()
             mainB.CloseNewYouhouCON(ocn)
