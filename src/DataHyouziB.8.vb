@@ -27,8 +27,8 @@ Partial Module DataHyouziB
                         Cm.CommandText = "SELECT * FROM suffixs WHERE SU_flug=2 OR SU_flug=3 ORDER BY SU_sort ASC"
                 End Select
 
-                ' If anything below throws, the empty Catch swallows it, and EndUpdate and Visible
-                ' = True are not reached.
+                ' If anything below throws, the Catch ends the update, shows the list again and
+                ' reports the error.
                 obj.Visible = False
                 obj.Items.Clear()
 
@@ -71,7 +71,9 @@ Partial Module DataHyouziB
                 obj.Visible = True
             End With
         Catch ex As Exception
-
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             ' The command is disposed and the connection is closed on both the success and the
             ' failure path.
@@ -139,7 +141,9 @@ Partial Module DataHyouziB
                 obj.Visible = True
             End With
         Catch ex As Exception
-
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not Cm Is Nothing Then Cm.Dispose()
             CloseNewYouhouCON(Cn)
@@ -189,7 +193,9 @@ Partial Module DataHyouziB
                 obj.Visible = True
             End With
         Catch ex As Exception
-
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not Cm Is Nothing Then Cm.Dispose()
             CloseNewYouhouCON(Cn)
@@ -240,7 +246,9 @@ Partial Module DataHyouziB
                 obj.Visible = True
             End With
         Catch ex As Exception
-
+            obj.EndUpdate()
+            obj.Visible = True
+            MsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly)
         Finally
             If Not Cm Is Nothing Then Cm.Dispose()
             CloseNewYouhouCON(Cn)
