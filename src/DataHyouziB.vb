@@ -136,10 +136,10 @@ Partial Module DataHyouziB
                                 " AND HO_telID='" & Replace(Sdata2, "'", "''") & "'"
                 End If
                 ' Each fragment begins with a space, so joining them keeps the keywords apart.
-                If Len(Wjoken(0)) > 1 Then
+                If Len(Wjoken(0)) > 1 And Len(Wjoken(1)) > 0 Then
                     Wjoken(2) = Wjoken(0) & " AND" & Wjoken(1)
                 Else
-                    Wjoken(2) = Wjoken(1)
+                    Wjoken(2) = Wjoken(0) & Wjoken(1)
                 End If
                 ' An Isort other than 1 or 2 adds no ORDER BY, leaving row order to the database.
                 If Isort = 1 Then
@@ -226,10 +226,10 @@ Partial Module DataHyouziB
                 Wjoken(1) = " IC_custTelID='" & Replace(Sdata1, "'", "''") & "'" & _
                             " AND HO_telID='" & Replace(Sdata2, "'", "''") & "'"
             End If
-            If Len(Wjoken(0)) > 1 Then
+            If Len(Wjoken(0)) > 1 And Len(Wjoken(1)) > 0 Then
                 Wjoken(2) = Wjoken(0) & " AND" & Wjoken(1)
             Else
-                Wjoken(2) = Wjoken(1)
+                Wjoken(2) = Wjoken(0) & Wjoken(1)
             End If
             If Isort = 1 Then
                 Wjoken(3) = " ORDER BY CO_consdate ASC"
@@ -247,7 +247,7 @@ Partial Module DataHyouziB
                 End If
             Else
                 yr_hrCMD.CommandText = "SELECT * FROM considerations" & _
-                                      " WHERE" & Wjoken(2) & Wjoken(3)
+                                      IIf(Len(Wjoken(2)) > 0, " WHERE" & Wjoken(2), "") & Wjoken(3)
             End If
             'オートサイズ行を禁止
             ObjDGV.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
@@ -394,7 +394,7 @@ Partial Module DataHyouziB
                 .Columns(12).HeaderText = "加算"
                 .Columns(13).HeaderText = "薬価"
 
-                For i = 0 To 12
+                For i = 0 To 13
                     Select Case i
                         Case 5, 6, 7, 8, 9
                             .Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -531,9 +531,13 @@ Partial Module DataHyouziB
             End With
 
         Catch ex As Exception
+            Throw
         Finally
-            ' Readers are closed inside the loops, and the commands are released here even after
-            ' an error.
+            ' Readers are closed inside the loops, and any left open by an error are closed here.
+            ' The commands are released here even after an error.
+            If Not dr_gsr1RDR Is Nothing AndAlso dr_gsr1RDR.IsClosed = False Then dr_gsr1RDR.Close()
+            If Not Yr_ho_gsr1RDR Is Nothing AndAlso Yr_ho_gsr1RDR.IsClosed = False Then Yr_ho_gsr1RDR.Close()
+            If Not yr_gsr1RDR Is Nothing AndAlso yr_gsr1RDR.IsClosed = False Then yr_gsr1RDR.Close()
             If Not yr_ho_gsr1CMD Is Nothing Then yr_ho_gsr1CMD.Dispose()
             If Not dr_gsr1CMD Is Nothing Then dr_gsr1CMD.Dispose()
         End Try
