@@ -440,7 +440,7 @@ Err_Renamed:
 
         All_resetDI(1)
 
-        doct_idT.Text = Format(Now(), "yyMMddhhmm")
+        doct_idT.Text = Format(Now(), "yyMMddHHmm")
 
         Dim Iキー As Integer
         For Iキー = 1 To 47
@@ -520,6 +520,8 @@ Err_Renamed:
                 mirrorCON.ConnectionString = ReadConnectDbMain(Smirror_folder & "Prepare12.mdb", "")
                 mirrorCON.Open()
                 If DeleteDHDsInOut(mirrorCON, SdoctCD_ID, ShospCD_tel, Format(IdepaCD_ID, "")) = False Then
+                    mirrorCON.Close()
+                    CloseNewTyouzaiCON(exCON)
                     Exit Sub
                 End If
                 If Not mirrorCON Is Nothing Then mirrorCON.Close()
@@ -572,7 +574,8 @@ Err_Renamed:
             Do While exDR.Read()
                 If MsgBox("長期に調剤をしていない医師名を、医師コンボに対して一括して表示または非表示にする=「はい」" & vbCrLf & "医師名を、医師コンボに対してすべて表示する=「いいえ」", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-                    Sdate = InputBox(CStr(exDR("min_date")) & " 以降、調剤されていない医師名を、医師コンボに対して一括して表示または非表示にできます。" & vbCrLf & "ボックス内の日付を変更すると、ボックス内の日付以降、調剤されていない医師データを表示または非表示にします。", "一括・表示or非表示", CStr(exDR("min_date")))
+                    Dim SminDate As String = If(IsDBNull(exDR("min_date")), "", CStr(exDR("min_date")))
+                    Sdate = InputBox(SminDate & " 以降、調剤されていない医師名を、医師コンボに対して一括して表示または非表示にできます。" & vbCrLf & "ボックス内の日付を変更すると、ボックス内の日付以降、調剤されていない医師データを表示または非表示にします。", "一括・表示or非表示", SminDate)
 
                     If Not IsDate(Sdate) Or Not Len(Sdate) = 10 Then
                         MsgBox("日付を「西暦/月(2桁)/日(2桁)」の形式で入力してください。")
