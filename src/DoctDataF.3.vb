@@ -86,6 +86,7 @@ Partial Public Class DoctDataF
                 Kc = Keys.None
                 Focus_Main_DA()
         End Select
+        If Kc = Keys.None Then e.Handled = True
     End Sub
     Private Sub DoctDataF_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo DT_set_Err
@@ -97,7 +98,9 @@ Partial Public Class DoctDataF
         If mutex.WaitOne(0, False) = False Then
             MsgBox("二重起動はできません。")
             GuideB7.FormZolder()
+            mutex.Close()
             Application.Exit()
+            Exit Sub
         End If
         mutex.Close()
 
@@ -579,9 +582,11 @@ Hi_syoho_End:
             ' hospital is filled in, and with more the names are listed in hospitalCO1.
             If I_ho = 0 Then
                 MsgBox(Sdata & " 様に関する、医療機関データが存在しません。")
+                If DH_DR IsNot Nothing AndAlso Not DH_DR.IsClosed Then DH_DR.Close()
                 Return False
             ElseIf I_ho = 1 Then
                 DBin_outB.DataHospInOut(DH_DR)
+                If DH_DR IsNot Nothing AndAlso Not DH_DR.IsClosed Then DH_DR.Close()
                 ShospCD_tel = DBin_outB.ShospS_tel
                 IN_HospHyouzi()
                 hospitalCO1.Items.Clear()
@@ -608,6 +613,7 @@ Hi_syoho_End:
                             departmentCO1.Items.Add(DE_DR("DE_name"))
                         Loop
                     End If
+                    If DE_DR IsNot Nothing AndAlso Not DE_DR.IsClosed Then DE_DR.Close()
                 End If
             Else
                 hospitalCO1.Items.Clear()
@@ -619,6 +625,7 @@ Hi_syoho_End:
                 End With
             End If
         End If
+        If DH_DR IsNot Nothing AndAlso Not DH_DR.IsClosed Then DH_DR.Close()
         Return True
     End Function
     Private Sub IN_DoctHyouzi()
