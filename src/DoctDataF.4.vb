@@ -250,10 +250,13 @@ Partial Public Class DoctDataF
 err_:
 
         ' Error 13 shows a date message and ends the handler without resuming. Retry repeats the
-        ' failing statement and Ignore continues after it. Abort only resets the cursor.
+        ' failing statement and Ignore continues after it. Abort resets the cursor and closes the
+        ' connections.
         If Err.Number = 13 Then
 
             MsgBox("年月日が認識できません。")
+            CloseNewTyouzaiCON(yr_uCON)
+            CloseNewStockCON(st_uCON)
         Else
             Dim SgyoSEL As Short
 
@@ -261,6 +264,8 @@ err_:
             Select Case SgyoSEL
                 Case MsgBoxResult.Abort
                     Cursor.Current = Cursors.Default
+                    CloseNewTyouzaiCON(yr_uCON)
+                    CloseNewStockCON(st_uCON)
                 Case MsgBoxResult.Retry
                     Resume
                 Case MsgBoxResult.Ignore
@@ -327,7 +332,7 @@ err_:
                         ' argument when writing the mirror.
                         Dim DBmirror_CON As New OleDbConnection()
 
-                        If DeleteDoctInOut(DBmirror_CONl, DBmirror_CON, SdoctCD_ID, doct_nameT.Text) = False Then Exit Function
+                        If DeleteDoctInOut(DBmirror_CONl, DBmirror_CON, SdoctCD_ID, doct_nameT.Text) = False Then DBmirror_CONl.Close() : Exit Function
 
                         If DBmirror_CON Is Nothing = False Then DBmirror_CON.Close()
                         If DBmirror_CONl Is Nothing = False Then DBmirror_CONl.Close()
@@ -377,7 +382,7 @@ err_:
 
                         Dim DBmirror_CON As New OleDbConnection()
 
-                        If DeleteHospInOut(DBmirror_CONl, DBmirror_CON, ShospCD_tel, hosp_nameT.Text) = False Then Exit Function
+                        If DeleteHospInOut(DBmirror_CONl, DBmirror_CON, ShospCD_tel, hosp_nameT.Text) = False Then DBmirror_CONl.Close() : Exit Function
 
                         If DBmirror_CON Is Nothing = False Then DBmirror_CON.Close()
                         If DBmirror_CONl Is Nothing = False Then DBmirror_CONl.Close()
@@ -421,7 +426,7 @@ err_:
                         DBmirror_CON.ConnectionString = mainB.ReadConnectDbMain(Smirror_folder & "Prepare12.mdb", "")
                         DBmirror_CON.Open()
 
-                        If DeleteDepaInOut(DBmirror_CON, IdepaCD_ID) = False Then Exit Function
+                        If DeleteDepaInOut(DBmirror_CON, IdepaCD_ID) = False Then DBmirror_CON.Close() : Exit Function
 
                         If DBmirror_CON Is Nothing = False Then DBmirror_CON.Close()
 
@@ -537,7 +542,7 @@ err_:
                         DBmirror_CON.ConnectionString = mainB.ReadConnectDbMain(Smirror_folder & "Prepare12.mdb", "")
                         DBmirror_CON.Open()
 
-                        If AddDHDsInOut(DBmirror_CON, SdoctCD_ID, ShospCD_tel, Format(IdepaCD_ID, "")) = False Then Exit Function
+                        If AddDHDsInOut(DBmirror_CON, SdoctCD_ID, ShospCD_tel, Format(IdepaCD_ID, "")) = False Then DBmirror_CON.Close() : Exit Function
 
                         If DBmirror_CON Is Nothing = False Then DBmirror_CON.Close()
 
@@ -648,7 +653,7 @@ err_:
                     DBmirror_CON.ConnectionString = mainB.ReadConnectDbMain(Smirror_folder & "Prepare12.mdb", "")
                     DBmirror_CON.Open()
 
-                    If AddDepaInOut(DBmirror_CON, Val(depa_noT.Text), Trim(depa_nameT.Text), Trim(depa_furiganaT.Text)) = False Then Exit Function
+                    If AddDepaInOut(DBmirror_CON, Val(depa_noT.Text), Trim(depa_nameT.Text), Trim(depa_furiganaT.Text)) = False Then DBmirror_CON.Close() : Exit Function
 
                     If DBmirror_CON Is Nothing = False Then DBmirror_CON.Close()
 
@@ -685,7 +690,7 @@ err_:
                     DBmirror_CON.ConnectionString = mainB.ReadConnectDbMain(Smirror_folder & "Prepare12.mdb", "")
                     DBmirror_CON.Open()
 
-                    If UpdateDepaInOut(DBmirror_CON, Val(depa_noT.Text), Trim(depa_nameT.Text), Trim(depa_furiganaT.Text), IdepaCD_ID) = False Then Exit Function
+                    If UpdateDepaInOut(DBmirror_CON, Val(depa_noT.Text), Trim(depa_nameT.Text), Trim(depa_furiganaT.Text), IdepaCD_ID) = False Then DBmirror_CON.Close() : Exit Function
 
                     If DBmirror_CON Is Nothing = False Then DBmirror_CON.Close()
 
