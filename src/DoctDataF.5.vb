@@ -57,7 +57,10 @@ Partial Public Class DoctDataF
                                                 Trim(hosp_addT.Text), _
                                                 LeftStrS(hosp_kenCO.Text, "-"), _
                                                 LeftStrS(hosp_tenCO.Text, "-"), _
-                                                Trim(hosp_codeT.Text)) = False Then Exit Function
+                                                Trim(hosp_codeT.Text)) = False Then
+                        S_mirror_CON.Close()
+                        Exit Function
+                    End If
                     If S_mirror_CON IsNot Nothing Then
                         S_mirror_CON.Close()
                     End If
@@ -100,7 +103,10 @@ Partial Public Class DoctDataF
                                             LeftStrS(hosp_kenCO.Text, "-"), _
                                             LeftStrS(hosp_tenCO.Text, "-"), _
                                             Trim(hosp_codeT.Text), _
-                                            ShospCD_tel) = False Then Exit Function
+                                            ShospCD_tel) = False Then
+                        S_mirror_CON.Close()
+                        Exit Function
+                    End If
                     If S_mirror_CON IsNot Nothing Then
                         S_mirror_CON.Close()
                     End If
@@ -166,7 +172,10 @@ Partial Public Class DoctDataF
                     If DBin_outB.AddDoctInOut(S_mirror_CON, _
                                                 Trim(doct_idT.Text), _
                                                 Trim(doct_nameT.Text), _
-                                                Trim(doct_furiganaT.Text)) = False Then Exit Function
+                                                Trim(doct_furiganaT.Text)) = False Then
+                        S_mirror_CON.Close()
+                        Exit Function
+                    End If
                     If S_mirror_CON IsNot Nothing Then
                         S_mirror_CON.Close()
                     End If
@@ -196,7 +205,10 @@ Partial Public Class DoctDataF
                                             Trim(doct_idT.Text), _
                                             Trim(doct_nameT.Text), _
                                             Trim(doct_furiganaT.Text), _
-                                            SdoctCD_ID) = False Then Exit Function
+                                            SdoctCD_ID) = False Then
+                        S_mirror_CON.Close()
+                        Exit Function
+                    End If
                     If S_mirror_CON IsNot Nothing Then
                         S_mirror_CON.Close()
                     End If
@@ -249,6 +261,7 @@ Partial Public Class DoctDataF
         Select Case KeyAscii
             Case System.Windows.Forms.Keys.Return 'エンターキー
                 KeyAscii = 0
+                eventArgs.Handled = True
                 'I_di_continue はフォームのアクティブidentifyの連続実行を抑制する
                 If I_di_continue = 0 Then Exit Sub
                 ' Only the length is checked. "1234567" passes, while "123456" or "12345678" is
