@@ -51,11 +51,11 @@ Public Class DrugImportF
 
             S_text = ""
 
-            Dim wc As New System.Net.WebClient
-            wc.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
+            Using wc As New System.Net.WebClient
+                wc.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
 
-            S_text = wc.DownloadString(S_URL)
-            wc.Dispose()
+                S_text = wc.DownloadString(S_URL)
+            End Using
 
             res = True
 
@@ -95,6 +95,8 @@ Public Class DrugImportF
             MsgBox("二重起動はできません。")
             GuideB7.FormZolder()
             Application.Exit()
+            SiniFile.Close()
+            Exit Sub
         End If
         SiniFile.Close()
 
@@ -169,8 +171,11 @@ Public Class DrugImportF
         Loop
         FileClose(CLinputFilenum)
         dataRT.Text = MHSstr
+        Exit Sub
 
 errorE:
+        MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
+        If CLinputFilenum <> 0 Then FileClose(CLinputFilenum)
 
     End Sub
 
@@ -322,6 +327,9 @@ errorE:
         End If
         Return True
 errorE:
+        If SQL1_Dr IsNot Nothing AndAlso SQL1_Dr.IsClosed = False Then SQL1_Dr.Close()
+        If SQL1_command IsNot Nothing Then SQL1_command.Dispose()
+        If SQL2_command IsNot Nothing Then SQL2_command.Dispose()
 
         Return False
     End Function
@@ -417,7 +425,9 @@ errorE:
         DrugDB2_Change = True
         Exit Function
 errorE:
-        Resume Next
+        If SQL1_Dr IsNot Nothing AndAlso SQL1_Dr.IsClosed = False Then SQL1_Dr.Close()
+        If SQL1_command IsNot Nothing Then SQL1_command.Dispose()
+        If SQL2_command IsNot Nothing Then SQL2_command.Dispose()
         DrugDB2_Change = False
     End Function
 
