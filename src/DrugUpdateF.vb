@@ -32,9 +32,11 @@ Public Class DrugUpdateF
         Dim Sinfotitle As String
         Dim rProcessMutex As New System.Threading.Mutex(False, System.Windows.Forms.Application.ProductName)
         If Not (rProcessMutex.WaitOne(0, False)) Then
+            rProcessMutex.Close()
             MsgBox("二重起動はできません。")
             Call GuideB7.FormZolder()
             Application.Exit()
+            Exit Sub
         End If
         rProcessMutex.Close()
 
@@ -99,6 +101,8 @@ Public Class DrugUpdateF
             If Drug_Update(dr_duCON) = False Then
                 Call mainB.CloseNewDrugCON(dr_duCON)
                 MsgBox("医薬品データ更新に失敗しました。")
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End If
             Call mainB.CloseNewDrugCON(dr_duCON)
 
@@ -119,6 +123,8 @@ Public Class DrugUpdateF
             If General_Update(dr_guCON) = False Then
                 Call mainB.CloseNewDrugCON(dr_guCON)
                 MsgBox("一般名データ更新に失敗しました。")
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End If
             Call mainB.CloseNewDrugCON(dr_guCON)
 
@@ -137,6 +143,8 @@ Public Class DrugUpdateF
             If English_Update(dr_euCON) = False Then
                 Call mainB.CloseNewDrugCON(dr_euCON)
                 MsgBox("英語説明文データ更新に失敗しました。")
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End If
             Call mainB.CloseNewDrugCON(dr_euCON)
 
@@ -155,6 +163,8 @@ Public Class DrugUpdateF
             If English_UpdateYou(dr_euyCON) = False Then
                 Call mainB.CloseNewYouhouCON(dr_euyCON)
                 MsgBox("英語用法データ更新に失敗しました。")
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End If
             Call mainB.CloseNewYouhouCON(dr_euyCON)
 
@@ -679,7 +689,10 @@ Err_Renamed:
         Exit Function
 Err_Renamed:
         Skekka &= "***更新失敗***　　　 "
-        Resume Next
+        If commCON IsNot Nothing Then
+            commCON.Close()
+        End If
+        Exit Function
     End Function
 
     Private Function General_Update(ByRef dr_guCON As System.Data.OleDb.OleDbConnection) As Boolean
@@ -861,7 +874,7 @@ Err_Renamed:
         Exit Function
 Err_Renamed:
         Skekka &= "***更新失敗***　　　 "
-        Resume Next
+        Exit Function
     End Function
 
     Private Function English_Update(ByRef dr_euCON As System.Data.OleDb.OleDbConnection) As Boolean
@@ -956,6 +969,9 @@ Err_Renamed:
         If commSE IsNot Nothing Then
             commSE.Dispose()
         End If
+        If commCON IsNot Nothing Then
+            commCON.Close()
+        End If
 
         Cursor.Current = Cursors.Default
         dataRT.Text = Skekka
@@ -965,7 +981,10 @@ Err_Renamed:
         Exit Function
 Err_Renamed:
         Skekka &= "***更新失敗***　　　 "
-        Resume Next
+        If commCON IsNot Nothing Then
+            commCON.Close()
+        End If
+        Exit Function
     End Function
 
     Private Function English_UpdateYou(ByRef you_euyCON As System.Data.OleDb.OleDbConnection) As Boolean
@@ -988,7 +1007,7 @@ Err_Renamed:
         Exit Function
 Err_Renamed:
         Skekka &= "***更新失敗***　　　 "
-        Resume Next
+        Exit Function
     End Function
 
     Private Sub En_UpYou(ByRef you_euyCON As System.Data.OleDb.OleDbConnection, ByVal Syou() As String, ByVal Stabl As String, ByVal Sjp As String, ByVal Sen As String)
