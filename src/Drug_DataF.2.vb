@@ -106,9 +106,10 @@ Partial Public Class Drug_DataF
 					' Typed text alone is not enough.
 					If Bmemo = False Then
                         MsgBox("医薬品名をリストから選択して下さい。")
+                        mainB.CloseNewDrugCON(DB_CON)
                         Exit Sub
 					End If
-                    If MsgBox("データを更新します。よろしいですか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
+                    If MsgBox("データを更新します。よろしいですか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then mainB.CloseNewDrugCON(DB_CON) : Exit Sub
 					If DrUpdateOk(DB_CON) = False Then
                         MsgBox("医薬品データベースの修正が正常に行われませんでした。")
 						' Update ends the session and clears Sindex on both success and failure.
@@ -147,6 +148,7 @@ Partial Public Class Drug_DataF
                             If Sdrugname = CStr(.Items.Item(i)) Then
                                 MsgBox("医薬品データベースに同じ名前の医薬品が存在します。")
                                 Cursor.Current = Cursors.Default
+                                mainB.CloseNewDrugCON(DB_CON)
                                 Exit Sub
                             End If
                         Next
@@ -173,6 +175,7 @@ Partial Public Class Drug_DataF
                 Case 2 'delete
                     If Bmemo = False Then
                         MsgBox("医薬品名をリストから選択して下さい。")
+                        mainB.CloseNewDrugCON(DB_CON)
                         Exit Sub
 					End If
                     If DrDeleteOk(DB_CON) = False Then
@@ -213,9 +216,10 @@ Partial Public Class Drug_DataF
 				Case 0 'update
 					If Bmemo = False Then
                         MsgBox("一般名リストから選択して下さい。")
+                        mainB.CloseNewDrugCON(DB_CON)
                         Exit Sub
                     End If
-                    If MsgBox("データを更新します。よろしいですか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
+                    If MsgBox("データを更新します。よろしいですか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then mainB.CloseNewDrugCON(DB_CON) : Exit Sub
 					If GeUpdateOk(DB_CON) = False Then
                         MsgBox("一般名データベースの修正が正常に行われませんでした。")
 						Sindex = ""
@@ -246,6 +250,7 @@ Partial Public Class Drug_DataF
                             If Sdrugname = CStr(.Items.Item(i)) Then
                                 MsgBox("一般名データベースに同じ名前の一般名が存在します。")
                                 Cursor.Current = Cursors.Default
+                                mainB.CloseNewDrugCON(DB_CON)
                                 Exit Sub
                             End If
                         Next i
@@ -272,6 +277,7 @@ Partial Public Class Drug_DataF
                 Case 2 'delete
                     If Bmemo = False Then
                         MsgBox("一般名名をリストから選択して下さい。")
+                        mainB.CloseNewDrugCON(DB_CON)
                         Exit Sub
                     End If
                     If GeDeleteOk(DB_CON) = False Then
@@ -466,12 +472,16 @@ Partial Public Class Drug_DataF
 
         DB_CON = mainB.OpenNewDrugCON
         Try
-            ' Sindex, S_d_name and Bmemo are set only when the record was found. Bmemo is what
-            ' lets update and delete go ahead in okB_Click.
+            ' Sindex, S_d_name and Bmemo are set only when the record was found, and Sindex and
+            ' Bmemo are cleared when it was not. Bmemo is what lets update and delete go ahead in
+            ' okB_Click.
             If IN_DrugText(DB_CON, Sdrug) = True Then
                 Sindex = Trim(drugT0.Text)
                 S_d_name = Trim(Sdrug)
                 Bmemo = True
+            Else
+                Sindex = ""
+                Bmemo = False
             End If
             ' The hit list is emptied after every load, so the next search starts from an empty
             ' overlay.
@@ -479,6 +489,9 @@ Partial Public Class Drug_DataF
                 Me.drugnameCO1.Items.Clear()
             End If
         Catch ex As Exception
+            Sindex = ""
+            Bmemo = False
+            MsgBox(ex.Message)
         Finally
             mainB.CloseNewDrugCON(DB_CON)
         End Try
@@ -528,6 +541,7 @@ Partial Public Class Drug_DataF
         On Error GoTo SubError
         If myKeyAscii = Keys.Enter Then            'Enter key, this screen is cursor control easy to input with the user
             myKeyAscii = 0
+            e.Handled = True
             If I_dd_continue > 0 Then
                 
                 Select Case Num
@@ -537,11 +551,11 @@ Partial Public Class Drug_DataF
                         If zaigataCO.Enabled = True Then zaigataCO.Focus()
                     Case 3
                         If drugT5.Enabled = True Then drugT5.Focus()
-                    Case 12
+                    Case 12, 16
                         Exit Sub
                     Case Else
                         ' Enter and Tab go to the next numbered box, but drugT0, drugT1 and drugT3
-                        ' jump elsewhere, and drugT12 goes nowhere. Enter only moves focus during
+                        ' jump elsewhere, and drugT12 and drugT16 go nowhere. Enter only moves focus during
                         ' an edit session. Tab always moves it.
                         If Me.drugPA.Controls.Item("drugT" & (Num + 1).ToString).Enabled = True _
                             Then Me.drugPA.Controls.Item("drugT" & (Num + 1).ToString).Focus()
@@ -555,7 +569,7 @@ Partial Public Class Drug_DataF
                     If zaigataCO.Enabled = True Then zaigataCO.Focus()
                 Case 3
                     If drugT5.Enabled = True Then drugT5.Focus()
-                Case 12
+                Case 12, 16
                     Exit Sub
                 Case Else
                     If Me.drugPA.Controls.Item("drugT" & (Num + 1).ToString).Enabled = True _
