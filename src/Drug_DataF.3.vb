@@ -112,6 +112,7 @@ ErrorHandler:
                     drugnameCO0.Focus()
                 End If
         End Select
+        If KeyCode = 0 Then e.Handled = True
     End Sub
 
     Private Sub Drug_DataF_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -128,6 +129,7 @@ ErrorHandler:
             MsgBox("二重起動はできません。")
             GuideB7.FormZolder()
             Application.Exit()
+            Exit Sub
         End If
 
         'ミューテックスを解放する
@@ -505,7 +507,7 @@ ErrorHandler:
     Function IN_DrugText(ByRef dr_idtCON As OleDbConnection, ByVal Sdata As String) As Boolean
 
         Dim dr_idtCommand As New OleDbCommand
-        Dim drDataReader As OleDbDataReader
+        Dim drDataReader As OleDbDataReader = Nothing
         Dim spicture As String
 
         Try
@@ -554,6 +556,7 @@ ErrorHandler:
                 drugT7.Text = StrCheck(drDataReader.Item("I_cust_tyuui"))   ''注意
                 drugT8.Text = StrCheck(drDataReader.Item("I_cust_sougo"))   ''相互作用
 
+                If IMdrug.Image IsNot Nothing Then IMdrug.Image.Dispose()
                 IMdrug.Image = Nothing    ''ピクチャーの初期化
                 If Len(StrCheck(drDataReader.Item("D_picture"))) > 1 Then
                     spicture = Trim(StrCheck(drDataReader.Item("D_picture"))) & ".jpg"
@@ -593,14 +596,17 @@ ErrorHandler:
 
             If Not drDataReader.IsClosed Then drDataReader.Close()
             ' With Bmsgbox off, a missing record shows no message and the result stays False. An
-            ' exception is swallowed and ends reading at that point.
+            ' exception ends reading at that point and the result is False.
             If Bmsgbox AndAlso Len(drugT0.Text) < 1 Then
                 MsgBox(Sdata & "が、データベースに見あたりません。")
                 IN_DrugText = False    '該当なし
             End If
 
         Catch ex As Exception
+            If Bmsgbox Then MessageBox.Show(ex.Message)
+            IN_DrugText = False
         Finally
+            If drDataReader IsNot Nothing AndAlso Not drDataReader.IsClosed Then drDataReader.Close()
             If dr_idtCommand IsNot Nothing Then
                 dr_idtCommand.Dispose()
             End If
@@ -628,13 +634,14 @@ ErrorHandler:
     Function IN_GeneralText(ByRef dr_igtCON As OleDbConnection, ByRef Sdata As String) As Boolean
 
         ' This fills the general-name fields from the matching rows, and the last row read wins.
-        ' It returns True if any row was read.
+        ' It returns True if any row was read without error.
         Dim dr_igtCommand As New OleDbCommand
+        Dim drDataReader As OleDbDataReader = Nothing
 
         Try
             dr_igtCommand.Connection = dr_igtCON
             dr_igtCommand.CommandText = GeneralSQL("*", "'" & Replace(Sdata, "'", "''") & "'", 2)
-            Dim drDataReader As OleDbDataReader = dr_igtCommand.ExecuteReader()
+            drDataReader = dr_igtCommand.ExecuteReader()
 
             ''表示
             While drDataReader.Read()
@@ -658,7 +665,10 @@ ErrorHandler:
             End If
 
         Catch ex As Exception
+            If Bmsgbox Then MessageBox.Show(ex.Message)
+            IN_GeneralText = False
         Finally
+            If drDataReader IsNot Nothing AndAlso Not drDataReader.IsClosed Then drDataReader.Close()
             If dr_igtCommand IsNot Nothing Then
                 dr_igtCommand.Dispose()
             End If
