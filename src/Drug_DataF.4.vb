@@ -7,7 +7,7 @@ Partial Public Class Drug_DataF
     Public Function TouKouDrugText(ByRef dr_tkdtCON As OleDbConnection, ByVal Sdata As String) As Boolean
 
         Dim ttdt_oledbc As New OleDbCommand
-        Dim ttdt_oledbr As OleDbDataReader
+        Dim ttdt_oledbr As OleDbDataReader = Nothing
         ' The result is True only if the join finds a row. With several rows, the labels keep the
         ' last row's values. An exception leaves the result as set so far and shows nothing.
         TouKouDrugText = False
@@ -30,6 +30,9 @@ Partial Public Class Drug_DataF
         Catch ex As Exception
 
         Finally
+            If Not (ttdt_oledbr Is Nothing) AndAlso ttdt_oledbr.IsClosed = False Then
+                ttdt_oledbr.Close()
+            End If
             If Not (ttdt_oledbc Is Nothing) Then
                 ttdt_oledbc.Dispose()
             End If
@@ -79,7 +82,7 @@ Partial Public Class Drug_DataF
     Private Function DrAddOk(ByRef dr_daoCON As OleDbConnection) As Boolean
 
         Dim dr_oledbc As New OleDbCommand
-        Dim dr_oledbr As OleDbDataReader
+        Dim dr_oledbr As OleDbDataReader = Nothing
         Dim IMaxNum As Integer
 
         DrAddOk = False
@@ -114,7 +117,7 @@ Partial Public Class Drug_DataF
                 MsgBox("医薬品名が入力されていません。")
                 Exit Function
             End If
-            If (IsNumeric(Trim(drugT1.Text)) = False) And (Val(drugT1.Text) < 1) Then
+            If (IsNumeric(Trim(drugT1.Text)) = False) Or (Val(drugT1.Text) <= 0) Then
                 MsgBox("薬価が入力されていません。")
                 Exit Function
             End If
@@ -162,7 +165,7 @@ Partial Public Class Drug_DataF
                 Exit Function
             End If
 
-            If SameData(dr_daoCON, "DrugDatas", "D_ID", Trim(drugnameCO0.Text)) = True Then
+            If SameData(dr_daoCON, "DrugDatas", "D_name", Trim(drugnameCO0.Text)) = True Then
                 MsgBox("医薬品データベースに同じ名前の医薬品コードが存在します。")
                 Exit Function
             End If
@@ -171,13 +174,15 @@ Partial Public Class Drug_DataF
                 dr_oledbc.Connection = dr_daoCON
                 If Trim(drugT0.Text) = "" Then
 
-                    ' A blank code gets a generated one. On an empty table MAX returns Null, the
-                    ' Integer assignment below throws, and the add returns False.
+                    ' A blank code gets a generated one. On an empty table MAX returns Null and
+                    ' numbering starts at 800000001.
                     dr_oledbc.CommandText = "SELECT MAX(val(D_ID)) AS max_ID FROM DrugDatas"
                     dr_oledbr = dr_oledbc.ExecuteReader()
 
                     Do While (dr_oledbr.Read()) '全てのレコード
-                        IMaxNum = (dr_oledbr("max_ID"))
+                        If Not IsDBNull(dr_oledbr("max_ID")) Then
+                            IMaxNum = (dr_oledbr("max_ID"))
+                        End If
                     Loop
 
                     If dr_oledbr.IsClosed = False Then
@@ -267,6 +272,9 @@ Partial Public Class Drug_DataF
         Finally
             ' Finally also runs on every Exit Function path above, so the command is disposed
             ' after validation failures too.
+            If Not (dr_oledbr Is Nothing) AndAlso dr_oledbr.IsClosed = False Then
+                dr_oledbr.Close()
+            End If
             If Not (dr_oledbc Is Nothing) Then
                 dr_oledbc.Dispose()
             End If
