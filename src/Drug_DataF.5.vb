@@ -43,7 +43,7 @@ Partial Public Class Drug_DataF
                 End If
 
                 '薬価が入力されていないときに警告
-                If IsNumeric(Trim(drugT1.Text)) = False And Val(drugT1.Text) < 1 Then
+                If IsNumeric(Trim(drugT1.Text)) = False OrElse Val(drugT1.Text) <= 0 Then
                     MsgBox("薬価が入力されていません。")
                     Exit Try
                 End If
