@@ -14,15 +14,16 @@ Partial Public Class Drug_DataF
         'ENTERキー及びTABキーをキャンセル
         If KeyAscii = 13 Then
             KeyAscii = 0
+            e.Handled = True
             ' Enter moves focus only while I_dd_continue is above zero; Tab below moves it
             ' regardless.
             If I_dd_continue > 0 Then
                 Select Case num
-                    ' Field 5 leads to the division selector instead of generalT6, and field 6
-                    ' keeps focus.
+                    ' Field 5 leads to the division selector instead of generalT6, and fields 6
+                    ' and 7 keep focus.
                     Case 5
                         If geneDividCO.Enabled Then geneDividCO.Focus()
-                    Case 6
+                    Case 6, 7
                         Exit Sub
                     Case Else
                         ' The next field is looked up by name, so generalT(num + 1) must exist in
@@ -35,7 +36,7 @@ Partial Public Class Drug_DataF
             Select Case num
                 Case 5
                     If geneDividCO.Enabled Then geneDividCO.Focus()
-                Case 6
+                Case 6, 7
                     Exit Sub
                 Case Else
                     If CType(generalPA.Controls("generalT" & (num + 1).ToString), TextBox).Enabled Then CType(generalPA.Controls("generalT" & (num + 1).ToString), TextBox).Focus()
