@@ -55,7 +55,7 @@ Module FileOutB
                     myOledbdR = .ExecuteReader
                     If myOledbdR.HasRows = True Then
                         Do While myOledbdR.Read()
-                            If Sx = 0 Then
+                            If SDop = "" Then
                                 SDop = CStr(myOledbdR.Item("DE_name"))
                             Else
                                 If InStr(SDop, CStr(myOledbdR.Item("DE_name"))) = 0 Then
@@ -274,6 +274,7 @@ ErrSYORI:
         Dim SData8(), SData8o As String
         Dim Sdr_id As Integer
         Dim Sx, STfle As Integer
+        Dim Sreading As Boolean
         Dim Dtay6 As Double
 
         SBdata = ""
@@ -298,6 +299,7 @@ ErrSYORI:
 
         STfle = FreeFile()
         FileOpen(STfle, SinfoDir & "\TaData\State\StNoEntry.dat", OpenMode.Input)
+        Sreading = True
         Do Until EOF(STfle)
             SData3 = LineInput(STfle)
             ' Lines without a comma are skipped and are not carried into the rewritten log. This
@@ -418,6 +420,7 @@ ErrSYORI:
         Loop
         ' The input file must be closed here, because it is deleted and recreated below.
         FileClose(STfle)
+        Sreading = False
 
         If Not ST_p_onplm_oleCMD Is Nothing Then
             ST_p_onplm_oleCMD.Dispose()
@@ -454,6 +457,20 @@ ErrSYORI:
             Resume Next
         End If
         Dim Sresult1 As Integer = MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
+        If Not nkeyst_myOledbdR Is Nothing AndAlso nkeyst_myOledbdR.IsClosed = False Then nkeyst_myOledbdR.Close()
+        If Not nkeyst_myOledbds Is Nothing AndAlso nkeyst_myOledbds.IsClosed = False Then nkeyst_myOledbds.Close()
+        If Not vkeyst_myOledbds Is Nothing AndAlso vkeyst_myOledbds.IsClosed = False Then vkeyst_myOledbds.Close()
+        If Sreading = True Then
+            ' The failed line and the unread lines stay in the log; booked lines leave it.
+            SBdata = SBdata & SData3 & vbCrLf
+            Do Until EOF(STfle)
+                SBdata = SBdata & LineInput(STfle) & vbCrLf
+            Loop
+            FileClose(STfle)
+            My.Computer.FileSystem.WriteAllText(SinfoDir & "\TaData\State\StNoEntry.dat", SBdata, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        Else
+            FileClose(STfle)
+        End If
         Select Case Sresult1
             Case 3 '中止 
                 Exit Function
