@@ -85,12 +85,12 @@ ERROR_OCCURED:
         'Sdata GuideID
         '-----------------------------------------------
         Dim Lerrflug As Short = 0
+        Dim W_con As OleDbConnection = Nothing
         On Error GoTo ERROR_OCCURED 'エラーを補足したら指定先へ
         If IniB.Bguide = True And mainB.Bguide_acti = False Then
             If Usefle.FormLoad("GuideF") = False Then
                 GuideF.Show()
             End If
-            Dim W_con As OleDbConnection
             W_con = OpenNewGuideCON()
             GuideF.ShowGuide(W_con, Sdata, Iflug, True, True)
             If W_con IsNot Nothing Then
@@ -103,6 +103,9 @@ ERROR_OCCURED:
 
 ' Any error ends the sub with no message.
 ERROR_OCCURED:
+        If W_con IsNot Nothing Then
+            W_con.Close()
+        End If
 
     End Sub
 
