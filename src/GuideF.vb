@@ -82,6 +82,8 @@ Public Class GuideF
             MsgBox("二重起動はできません。")
             Call GuideB7.FormZolder()
             Application.Exit()
+            m.Close()
+            Exit Sub
         End If
         m.Close()
         Lform_width = Me.Width
@@ -152,11 +154,12 @@ Command2a_Click:
             End If
             Exit Sub
         End If
+        Dim gu_hgCMD As New OleDb.OleDbCommand
+        Dim gu_hgDR As OleDb.OleDbDataReader = Nothing
         Try
-            Dim gu_hgCMD As New OleDb.OleDbCommand
             gu_hgCMD.Connection = gu_hgCON
             gu_hgCMD.CommandText = "SELECT * FROM historys WHERE Hi_ID=" & IhistoryID
-            Dim gu_hgDR As OleDb.OleDbDataReader = gu_hgCMD.ExecuteReader
+            gu_hgDR = gu_hgCMD.ExecuteReader
             If gu_hgDR.HasRows Then
                 Do While gu_hgDR.Read()
                     Call ShowGuide(gu_hgCON, gu_hgDR("Hi_GuId"), gu_hgDR("Hi_GuFlug"), Bflug, Blist)
@@ -165,7 +168,11 @@ Command2a_Click:
             If gu_hgDR.IsClosed = False Then gu_hgDR.Close()
             If gu_hgCMD IsNot Nothing Then gu_hgCMD.Dispose()
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Call GuideB7.FormZolder()
         Finally
+            If gu_hgDR IsNot Nothing AndAlso gu_hgDR.IsClosed = False Then gu_hgDR.Close()
+            If gu_hgCMD IsNot Nothing Then gu_hgCMD.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -269,6 +276,8 @@ Command2a_Click:
             If Bflug Then Me.seekT.Text = ""
             Call ButtonEnabled(gu_sgCON)
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Call GuideB7.FormZolder()
         Finally
         End Try
     End Sub
@@ -428,6 +437,8 @@ Command2a_Click:
             If gu_sngCMD IsNot Nothing Then gu_sngCMD.Dispose()
             Call ButtonEnabled(gu_sngCON)
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Call GuideB7.FormZolder()
         Finally
         End Try
     End Sub
@@ -443,9 +454,10 @@ Command2a_Click:
             End If
             Exit Sub
         End If
+        Dim gu_sghCON As OleDb.OleDbConnection = Nothing
         Try
             Dim Outcome As Integer
-            Dim gu_sghCON As OleDb.OleDbConnection = mainB.OpenNewGuideCON
+            gu_sghCON = mainB.OpenNewGuideCON
             Dim gu_sghCMD As New OleDb.OleDbCommand
             gu_sghCMD.Connection = gu_sghCON
             Dim gu_sghsCMD As New OleDb.OleDbCommand
@@ -480,6 +492,7 @@ Command2a_Click:
             If gu_sghCON IsNot Nothing Then gu_sghCON.Close()
         Catch ex As Exception
         Finally
+            If gu_sghCON IsNot Nothing Then gu_sghCON.Close()
         End Try
     End Sub
     Private Sub FormShow()
@@ -487,9 +500,14 @@ Command2a_Click:
     End Sub
 
     Private Sub GuideF_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' The position is saved to mainB so the next load reopens the window here.
-        mainB.Iguide_x = Me.Left
-        mainB.Iguide_y = Me.Top
+        ' The expanded window's position is saved to mainB so the next load reopens the window there.
+        If BwindowFlug Then
+            mainB.Iguide_x = Lform_left
+            mainB.Iguide_y = Lform_top
+        Else
+            mainB.Iguide_x = Me.Left
+            mainB.Iguide_y = Me.Top
+        End If
     End Sub
     '   KeyDown入力（ KeyCode　KEYCODEをVALUEで返す。　Shift 1:SHIFT KEY 　2:CTR KEY 3:SFT + CRTL KEY）
     Private Sub guideT_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles guideT.KeyDown
@@ -524,6 +542,7 @@ Command2a_Click:
             Application.DoEvents()
             mainB.Bguide_acti = False
         Else
+            Irec_iti = CInt(Val(sE.Value))
             Call HistoryGuide(gu_sliCON, Val(sE.Value), False, False)
         End If
         If gu_sliCON IsNot Nothing Then gu_sliCON.Close()
