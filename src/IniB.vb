@@ -928,6 +928,10 @@ Result:
         On Error Resume Next
         ifileno = FreeFile()
         FileOpen(ifileno, SinfoDir & "\TaData\Initial\DXInit.dat", OpenMode.Input)
+        If Err.Number <> 0 Then
+            If icu_data(0) = 0 Then icu_data(0) = 10
+            Exit Sub
+        End If
         Do Until EOF(ifileno)
             Sline = LineInput(ifileno)
             Select Case Left(Sline, 2)
@@ -1391,6 +1395,7 @@ Result:
         On Error Resume Next
         Ifileno = FreeFile()
         FileOpen(Ifileno, SinfoDir & "\TaData\Initial\TTInit.dat", OpenMode.Input)
+        If Err.Number <> 0 Then Exit Sub
         Do Until EOF(Ifileno)
             Sline = LineInput(Ifileno)
             Sline2 = Left(Sline, 2)
