@@ -25,6 +25,17 @@ Partial Public Class InitialF
                 Exit Sub
             End If
         End If
+        ' msgboxCH is read directly here, not the Bmsgbox used for the font checks. Example:
+        ' offset_x 5 + width 52.5 × 4 across = 215, which is over 211, so the warning shows.
+        If Me.msgboxCH.CheckState <> CheckState.Unchecked Then
+            If Val(tack_setT2.Text) + Val(tack_setT4.Text) * Val(tack_setT0.Text) > 211 Or _
+            Val(tack_setT3.Text) + Val(tack_setT5.Text) * Val(tack_setT1.Text) > 297 Then
+                ' Answering No ends this method before any value is copied into IniB.
+                If MsgBox("タック紙の印刷が、用紙サイズを超える可能性があります。このまま続けますか?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
+            End If
+        End If
         ' The lookup compares column 4 of the second dimension with the combo text and copies
         ' column 2. The first match wins. With no match, Sbase_code keeps its previous value.
         For i = 0 To UBound(ReseB.StyouMaster, 2)
@@ -219,19 +230,6 @@ Partial Public Class InitialF
         ElseIf connect2_RB.Checked Then
             IniB.I_db_connect = 2
         End If
-        ' Bmsgbox now holds the value just read from msgboxCH, not the one used for the font
-        ' checks. Example: offset_x 5 + width 52.5 × 4 across = 215, which is over 211, so the
-        ' warning shows.
-        If IniB.Bmsgbox Then
-            If IniB.SI_offset_x + IniB.SI_men_width * IniB.I_men_yoko > 211 Or _
-            IniB.SI_offset_y + IniB.SI_men_height * IniB.I_men_tate > 297 Then
-                ' Answering No only ends this method. Every value above has already been copied
-                ' into IniB.
-                If MsgBox("タック紙の印刷が、用紙サイズを超える可能性があります。このまま続けますか?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                    Exit Sub
-                End If
-            End If
-        End If
     End Sub
 
     ''' <summary>
@@ -246,7 +244,7 @@ Partial Public Class InitialF
         ' FileClose with no argument closes every file opened through FileOpen, not only this
         ' path.
         FileClose()
-        If Bkill Then
+        If Bkill AndAlso My.Computer.FileSystem.FileExists(S_pathname) Then
            My.Computer.FileSystem.DeleteFile(S_pathname)
         End If
 
@@ -369,6 +367,7 @@ ERR_:
                         ' A version key with its own Version value is complete. Only keys without
                         ' one are searched one level deeper.
                         If ver <> "" Then
+                            verReg.Dispose()
                             Continue For
                         End If
                         '更新パッチが適用されている場合のみ実行
@@ -387,6 +386,7 @@ ERR_:
                             End If
 
                             installCheck = pReg.GetValue("Install", "").ToString()
+                            pReg.Dispose()
 
                             If installCheck = "" Then
                                 ' インストールされていないバージョンを表示する場合
@@ -398,6 +398,7 @@ ERR_:
                                 strResult &= "  " & pkr & "  " & ver & Constants.vbCrLf
                             End If
                         Next
+                        verReg.Dispose()
                     End If
                 Next
             End Using
