@@ -178,12 +178,14 @@ Partial Module InsuB
         ' BoolFutanInsu and BoolFutanScopeInsu read that as no lookup.
         If Sdata = "0" Then Exit Function
 
+        I = -1
         For ii = 0 To UBound(Sfutankubun, 2)
             If Sfutankubun(0, ii) = "h" AndAlso Sfutankubun(1, ii) = Sdata Then
                 I = ii
                 Exit For
             End If
         Next ii
+        If I = -1 Then Exit Function
         '保険
         If Sfutankubun(2, I) = "t" Then
             Bho = True
@@ -246,6 +248,7 @@ Partial Module InsuB
                 Sfuta_ko_n(ii) = "_"
             Next ii
 
+            I = -1
             For ii = 0 To UBound(Sfutankubun, 2)
                 If Sfutankubun(0, ii) = "h" AndAlso _
                     Sfutankubun(1, ii) = Sdata Then
@@ -253,6 +256,7 @@ Partial Module InsuB
                     Exit For
                 End If
             Next ii
+            If I = -1 Then Return Sreturn
 
             '保険
             If Sfutankubun(2, I) = "t" Then Sfuta_ko_n(0) = "t"
@@ -599,7 +603,7 @@ ELSE_111:
     Public Function ConvDrugInsu(ByRef dr_cdiCON As OleDbConnection, ByVal Sdata As String, _
                           ByVal Imode As Integer, Optional ByVal Bflug As Boolean = False) As String
         Dim Caverun As New OleDbCommand
-        Dim Rdr As OleDbDataReader
+        Dim Rdr As OleDbDataReader = Nothing
         Dim Bflug1 As Boolean
         Dim Sreturn As String
 
@@ -672,6 +676,7 @@ ELSE_111:
                 MsgBox(ex.Message)
             End If
         Finally
+            If Rdr IsNot Nothing AndAlso Rdr.IsClosed = False Then Rdr.Close()
             If Not Caverun Is Nothing Then
                 Caverun.Dispose()
             End If
