@@ -17,7 +17,7 @@ Module InsuB
         Dim dbataRecord As Boolean
         Dim dr_cgiCMD As New OleDbCommand
         Dim sCode As String
-        Dim Readobj As OleDbDataReader
+        Dim Readobj As OleDbDataReader = Nothing
 
         dbataRecord = False
         dr_cgiCMD.Connection = dr_cgiCON
@@ -85,6 +85,7 @@ Module InsuB
                 MsgBox(exc.Message)
             End If
         Finally
+            If Not (Readobj Is Nothing) AndAlso Readobj.IsClosed = False Then Readobj.Close()
             If Not (dr_cgiCMD Is Nothing) Then
                 dr_cgiCMD.Dispose()
             End If
@@ -264,7 +265,9 @@ Module InsuB
                         Stext_sansai = "Take before sleep"
                     End If
                 End If
-                Stext = Stext & " " & Stext_sansai
+                If Len(Stext) > 0 Or Len(Stext_sansai) > 0 Then
+                    Stext = Stext & " " & Stext_sansai
+                End If
             End If
 
             If Len(Stext) > 0 Then
@@ -681,7 +684,7 @@ Label3:
         '   Bflug:true:データがない時は、メッセージを表示する
         ' 返り値   :取得する値
         '********************************************************************************************
-        Dim RecordObj As OleDbDataReader
+        Dim RecordObj As OleDbDataReader = Nothing
         Dim st_asiCMD As New OleDbCommand
 
         AcquStockInsu = ""
@@ -714,7 +717,11 @@ Label3:
                 End If
             End If
         Catch exc As Exception
+            If Bflug = True Then
+                MsgBox(exc.Message)
+            End If
         Finally
+            If Not (RecordObj Is Nothing) AndAlso RecordObj.IsClosed = False Then RecordObj.Close()
             If Not (st_asiCMD Is Nothing) Then
                 st_asiCMD.Dispose()
             End If
