@@ -39,7 +39,7 @@ Partial Module InsuB
                     '団体コードテーブル,団体コード,団体名検索(4桁の類似検索)
                     Srec = Format(Ihagaki, "")
                     cmd.CommandText = SqlB.DHDSQL("DO_name", Srec, 2)
-                    Dim adoRS1 As OleDbDataReader = cmd.ExecuteReader()
+                    Using adoRS1 As OleDbDataReader = cmd.ExecuteReader()
                     ' If several rows match, the last one read wins.
                     Do While adoRS1.Read()
                         Sbuf = adoRS1.Item("DO_name")
@@ -48,6 +48,7 @@ Partial Module InsuB
                     If adoRS1.IsClosed = False Then
                         adoRS1.Close()
                     End If
+                    End Using
                     If Bflug Then
                         If Len(Saite) < 1 Then
                             MsgBox(Format(Ihagaki, "") & "は、見つかりませんでした。データベースに登録されていません。")
@@ -57,7 +58,7 @@ Partial Module InsuB
                     '医院等コードテーブル,医院等コード,医療機関名検索(2桁の類似検索)
                     Srec = Format(Ihagaki, "")
                     cmd.CommandText = SqlB.DHDSQL("HO_medical", Srec, 1)
-                    Dim adoRS1 As OleDbDataReader = cmd.ExecuteReader()
+                    Using adoRS1 As OleDbDataReader = cmd.ExecuteReader()
                     Do While adoRS1.Read()
                         Sbuf = adoRS1.Item("HO_medical")
                         Saite = Sbuf
@@ -65,6 +66,7 @@ Partial Module InsuB
                     If adoRS1.IsClosed = False Then
                         adoRS1.Close()
                     End If
+                    End Using
                     If Bflug Then
                         If Len(Saite) < 1 Then
                             MsgBox(Format(Ihagaki, "") & "は、見つかりませんでした。データベースに登録されていません。")
@@ -74,7 +76,7 @@ Partial Module InsuB
                     '点検団体コードテーブル,点検団体コード,点検団体名検索(4桁の類似検索)
                     Srec = Format(Ihagaki, "")
                     cmd.CommandText = SqlB.DHDSQL("DE_name", Srec, 3)
-                    Dim adoRS1 As OleDbDataReader = cmd.ExecuteReader()
+                    Using adoRS1 As OleDbDataReader = cmd.ExecuteReader()
                     Do While adoRS1.Read()
                         Sbuf = adoRS1.Item("DE_name")
                         Saite = Sbuf
@@ -82,6 +84,7 @@ Partial Module InsuB
                     If adoRS1.IsClosed = False Then
                         adoRS1.Close()
                     End If
+                    End Using
                     If Bflug Then
                         If Len(Saite) < 1 Then
                             MsgBox(Format(Ihagaki, "") & "は、見つかりませんでした。データベースに登録されていません。")
