@@ -372,10 +372,10 @@ Partial Module InsuB
         IsNo = Usefle.SeekVal(StChar)
         Dim itan As Integer = InStr(StChar, Format(IsNo, ""))
 
-        ' Only a number found within the first four characters counts. Reading starts one
-        ' character after where it was found. Otherwise the result is 0.
+        ' Only a number found within the first four characters counts. Reading starts at the
+        ' character where it was found. Otherwise the result is 0.
         If itan >= 1 And itan < 5 Then
-            AcquZyouSuuInsu = Val(Mid(StChar, itan + 1))
+            AcquZyouSuuInsu = Val(Mid(StChar, itan))
         End If
     End Function
 
