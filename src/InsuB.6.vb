@@ -332,12 +332,13 @@ Partial Module InsuB
         Exit Function
 ERR_:
         ' Resume Next continues after the failing statement, so the result keeps whatever was
-        ' assigned before it, usually 0. Any other error leaves the function with the value
-        ' set so far.
+        ' assigned before it, usually 0. Any other error is shown, and the function returns the
+        ' value set so far.
         If Err.Number = 11 Then
             'ゼロ除算の時、発生事情不明
             Resume Next
         End If
+        MsgBox(ErrorToString())
     End Function
 
     '''<summary>
