@@ -57,6 +57,7 @@ Partial Module InsuB
         Dim Bbunki As Boolean
 
         Sdata = Trim(Sdata)
+        Dim Sorg As String = Sdata
         Bbunki = True
         Sret = ""
         Sbun = LeftStr(Sdata, ",")
@@ -85,7 +86,7 @@ Partial Module InsuB
         Next i
         If Len(Sret) <> 3 Then Bbunki = False
         If Bbunki = False Then
-            Return Sdata
+            Return Sorg
         Else
             Return Sret
         End If
@@ -198,7 +199,7 @@ L_ERROR:
             Bbunki = False
         End If
         Sbun = Right(Sdata, 1)
-        If Sbun = "2" Or Sbun = "4" Or Sbun = "6" Or Sbun = "8" Or Sbun = "0" Then
+        If Bbunki AndAlso (Sbun = "2" Or Sbun = "4" Or Sbun = "6" Or Sbun = "8" Or Sbun = "0") Then
             Bbunki = True
             Sret = Sret & "," & AcquGairaiInsu(Sdate, Sbun)
         Else
@@ -232,14 +233,14 @@ L_ERROR:
             Bbunki = False
         End If
         Sbun = Mid(Sdata, 2, 1)
-        If Sbun = "1" Or Sbun = "2" Or Sbun = "3" Or Sbun = "4" Or Sbun = "5" Then
+        If Bbunki AndAlso (Sbun = "1" Or Sbun = "2" Or Sbun = "3" Or Sbun = "4" Or Sbun = "5") Then
             Bbunki = True
             Sret = Sret & "," & AcquSyubetu2Insu(Sbun)
         Else
             Bbunki = False
         End If
         Sbun = Right(Sdata, 1)
-        If Sbun = "2" Or Sbun = "4" Or Sbun = "6" Or Sbun = "8" Or Sbun = "0" Then
+        If Bbunki AndAlso (Sbun = "2" Or Sbun = "4" Or Sbun = "6" Or Sbun = "8" Or Sbun = "0") Then
             Bbunki = True
             Sret = Sret & "," & AcquGairaiInsu(Sdate, Sbun)
         Else
