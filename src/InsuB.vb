@@ -273,7 +273,7 @@ Partial Module InsuB
 	Public Sub FutanKuBox4Insu(ByRef Obj As System.Windows.Forms.CheckBox, ByRef Obj1 As System.Windows.Forms.CheckBox, ByRef Obj2 As System.Windows.Forms.CheckBox, ByRef Obj3 As System.Windows.Forms.CheckBox, ByRef Obj4 As System.Windows.Forms.CheckBox, ByVal Sdata As String, ByVal Imozi As Integer)
 		
 		Dim Lcount As Integer
-		Dim Lcount1 As Integer
+		Dim Lcount1 As Integer = -1
 		
 		' "0" leaves the boxes as they were.
 		If Sdata = "0" Then
@@ -287,7 +287,8 @@ Partial Module InsuB
 				End If
 			End If
 		Next Lcount
-		' With no matching entry Lcount1 stays 0, so the first entry's flags are shown.
+		' A code with no matching entry leaves the boxes as they were, as "0" does.
+		If Lcount1 = -1 Then Exit Sub
 		If ReseB.Sfutankubun(2, Lcount1) = "t" Then
 			Obj.Checked = True
 		Else
@@ -443,6 +444,7 @@ Partial Module InsuB
 		
 		Catch yr_twiERR As Exception
 			MessageBox.Show(yr_twiERR.ToString)
+			Sqlstr = ""
 		Finally
 			' Only the command is disposed; the connection belongs to the caller.
 			If Not (yr_twiCMD Is Nothing) Then
@@ -487,6 +489,7 @@ Partial Module InsuB
 						Stext = Stext & " " & AcquKigouRese(Sbangou)
 					End If
 					If Iflug > 1 Then
+						Ltpoint = 0
 						If AcquTyouMastRese(Sbangou, 10) = "5" And AcquTyouMastRese(Sbangou, 21) = "21" Then
 							Ltpoint = AcquKasanPointInsu(Sbangou, CShort(Ltyou))
 						ElseIf AcquTyouMastRese(Sbangou, 21) = "21" Then 
