@@ -739,20 +739,20 @@ BasyoError:
                     For Jcounter = 0 To UBound(Spres_zai, 2)
                         Select Case Jcounter
                             Case 0
-                                Spres_zai(IpresNo, Jcounter, Jarray + 1) = Format(Val(Spres_zai(IpresNo, Jcounter, Jarray)) + 1, "")
+                                Spres_zai(Ino, Jcounter, Jarray + 1) = Format(Val(Spres_zai(Ino, Jcounter, Jarray)) + 1, "")
                             ' Column 1 is shifted only when the split group has a value there.
                             ' Values at or above that value go up by one.
                             Case 1
                                 If Bflug = True Then
-                                    If Val(Spres_zai(IpresNo, Jcounter, Jarray)) >= Jcode Then
-                                        Spres_zai(IpresNo, Jcounter, Jarray + 1) = Format(Val(Spres_zai(IpresNo, Jcounter, Jarray)) + 1, "")
+                                    If Val(Spres_zai(Ino, Jcounter, Jarray)) >= Jcode Then
+                                        Spres_zai(Ino, Jcounter, Jarray + 1) = Format(Val(Spres_zai(Ino, Jcounter, Jarray)) + 1, "")
                                     Else
-                                        Spres_zai(IpresNo, Jcounter, Jarray + 1) = _
-                                        Format(Val(Spres_zai(IpresNo, Jcounter, Jarray)), "")
+                                        Spres_zai(Ino, Jcounter, Jarray + 1) = _
+                                        Format(Val(Spres_zai(Ino, Jcounter, Jarray)), "")
                                     End If
                                 End If
                             Case Else
-                                Spres_zai(IpresNo, Jcounter, Jarray + 1) = Spres_zai(IpresNo, Jcounter, Jarray)
+                                Spres_zai(Ino, Jcounter, Jarray + 1) = Spres_zai(Ino, Jcounter, Jarray)
                         End Select
                     Next
                 End If
@@ -1003,7 +1003,7 @@ BasyoError:
         Spres_kihon(Ino) = ""
         Ipres_kihon(Ino) = 0
         Ipres_bunkatu_mae_kihon(Ino) = 0
-        Spres_data(IpresNo) = "00000000"
+        Spres_data(Ino) = "00000000"
         Bpres_kouhi(Ino) = False
         Dim Jcounter As Integer
         For Jcounter = 0 To 4
