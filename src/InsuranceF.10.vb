@@ -64,7 +64,9 @@ Partial Friend Class InsuranceF
         If Not Mut.WaitOne(0, False) Then
             MsgBox("二重起動はできません。")
             GuideB7.FormZolder()
+            Mut.Close()
             Application.Exit()
+            Exit Sub
         End If
         Mut.Close()
 
@@ -360,6 +362,8 @@ L0:
         ' Ignore (skip it).
         Select Case errorflug
             Case 3
+                If Not My.Forms.m_progressF Is Nothing Then progressF.Close()
+                Me.Visible = True
                 Exit Sub
             Case 4
                 Resume
