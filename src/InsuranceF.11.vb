@@ -48,6 +48,7 @@ Partial Friend Class InsuranceF
         If Lgoukei < 1 Then
             MsgBox(ReseB.Schoice_month & "　分のデータがありません。")
             If cmdCU IsNot Nothing Then : cmdCU.Dispose() : End If
+            CloseNewDrugCON(yr_dcCON_MG)
             Exit Sub
         End If
         B_all_print = True
@@ -56,6 +57,7 @@ Partial Friend Class InsuranceF
         mgKeijoY = InputBox("提出する年月を入力してください?", "提出月", Format(Now, "yyyy年M月")) '03.12.20
         If Len(mgKeijoY) < 1 Then
             ENABLED_Control_I(0)
+            CloseNewDrugCON(yr_dcCON_MG)
             Exit Sub
         End If
         ' An unreadable year and month raises error 13. ERR_PRO asks again, and Resume retries
@@ -121,10 +123,16 @@ Partial Friend Class InsuranceF
             Lrece_no += 1
             MGreseF.Show()
             MG_OUT(yr_dcCON_MG, MGreseF.mgT, Lrece_no, Sre_db_mark, "")
-            If Bcancel Then Exit Sub
+            If Bcancel Then
+                If rd.IsClosed = False Then rd.Close()
+                cmdRE.Dispose() : cmdCU.Dispose()
+                CloseNewDrugCON(yr_dcCON_MG)
+                If FormLoad("progressF") = True Then progressF.Close()
+                Exit Sub
+            End If
             System.Windows.Forms.Application.DoEvents()
-            ' Bsyoki_azukaru_n is False until the current file has its Out_YK header. It is set
-            ' back to False whenever the size limit starts a new file, so every file gets a header
+            ' Bsyoki_azukaru_n is False until the first file has its Out_YK header. Each later file
+            ' gets its header when the size limit starts it, so every file gets a header
             ' before its first receipt.
             If Bsyoki_azukaru_n = False Then
                 ReDim Preserve Srece_data(Idisk_suu)
@@ -138,7 +146,8 @@ Partial Friend Class InsuranceF
             If LenMozi(Srece_data(Idisk_suu)) > 1000000 Then
                 Srece_data(Idisk_suu) = Srece_data(Idisk_suu) & MG_reseB7.AcquGokeiMG(Format(Irece_kensuu, ""), Format(Lrece_goukei, ""), Idisk_suu + 1)
                 Idisk_suu = Idisk_suu + 1
-                Bsyoki_azukaru_n = False
+                ReDim Preserve Srece_data(Idisk_suu)
+                Srece_data(Idisk_suu) = Out_YK(Idisk_suu, S_month)
                 Irece_kensuu = 0
                 Lrece_goukei = 0
             End If
@@ -302,7 +311,7 @@ Partial Friend Class InsuranceF
 ERR_PRO:                                                '03.09.04
         ' Resume re-runs the failing DateValue call. An empty answer ends the run and closes the
         ' second connection.
-        If Err.Number = 13 Then
+        If Err.Number = 13 And Len(S_month) < 1 Then
             MsgBox("年月が認識できません。")
             mgKeijoY = InputBox("提出する年月を入力してください?", "提出月", Format(Now, "yyyy年M月")) '03.12.20
             If Len(mgKeijoY) < 1 Then
@@ -323,6 +332,10 @@ ERR_PRO:                                                '03.09.04
             CloseNewDrugCON(yr_dcCON_MG) : Exit Sub
         End If
         MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
+        If rd_d IsNot Nothing AndAlso rd_d.IsClosed = False Then rd_d.Close()
+        If rd IsNot Nothing AndAlso rd.IsClosed = False Then rd.Close()
+        cmdRE.Dispose() : cmdCU.Dispose()
+        CloseNewDrugCON(yr_dcCON_MG)
         ENABLED_Control_I(0)
     End Sub
 
@@ -391,7 +404,7 @@ ERR_PRO:                                                '03.09.04
                 If Bcancel Then Exit Sub
                 System.Windows.Forms.Application.DoEvents()
                 Iprogress += 1
-                progressF.indicateP.Left = 0 - progressF.baseP.Width + (progressF.baseP.Width * Iprogress) / Ihenrei_suu
+                progressF.indicateP.Left = 0 - progressF.baseP.Width + (progressF.baseP.Width * Iprogress) / (Ihenrei_suu + 1)
                 System.Windows.Forms.Application.DoEvents()
                 ' The text is cleared so the next claim does not carry over the previous one.
                 Shenrei_mozi = ""
