@@ -214,6 +214,7 @@ Partial Friend Class InsuranceF
             End If
 
         Catch ex As Exception
+            RemoveHandler PrinDocu.PrintPage, AddressOf Me.MeisaiSparePrint
             MessageBox.Show(ex.Message)
         End Try
     End Sub
