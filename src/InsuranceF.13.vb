@@ -118,11 +118,11 @@ Partial Friend Class InsuranceF
         If Not drm.IsClosed Then
             drm.Close()
         End If
-        ' With no recepts row the function stops here with a message. With several rows, the last
-        ' one read wins.
+        ' With no recepts row the function shows a message and goes to the cleanup at the end.
+        ' With several rows, the last one read wins.
         If Not f_reccor Then
             MsgBox("receptsレコードに異常があります。")
-            Exit Function
+            GoTo RECEIPT_Cleanup
         End If
 
         ' Without "_", the first and second characters become IrCo_hoken(0) and (1), e.g. "131"
@@ -466,11 +466,11 @@ Partial Friend Class InsuranceF
 
                     ReseB.SSH(1, Iseikyu_d) = StrCheck(dr("CR_kata"))
                     Saaa = StrCheck(dr("CR_nomikata"))
-                    If InStr(StrCheck(dr("CR_bunkatu")), "r") > 0 Then
-                        ReseB.SSH(2, Iseikyu_d) = Saaa & "　臨時投薬"
+                    If InStr(StrCheck(dr("CR_bunkatu")), "rs") > 0 Then
+                        ReseB.SSH(2, Iseikyu_d) = Saaa & "　臨時投薬 " & Format(StrCheck(drm("CO_consdate")), "m･d") & "日"
                     Else
-                        If InStr(StrCheck(dr("CR_bunkatu")), "rs") > 0 Then
-                            ReseB.SSH(2, Iseikyu_d) = Saaa & "　臨時投薬 " & Format(StrCheck(drm("CO_consdate")), "m･d") & "日"
+                        If InStr(StrCheck(dr("CR_bunkatu")), "r") > 0 Then
+                            ReseB.SSH(2, Iseikyu_d) = Saaa & "　臨時投薬"
                         Else
                             ReseB.SSH(2, Iseikyu_d) = Saaa
                         End If
@@ -780,7 +780,7 @@ Partial Friend Class InsuranceF
 
             If ReseB.Ipoint_r(2) > 0 Then
 
-                ReseB.Izikogen_futa_r(2) = AcquGendoPointInsu(ReseB.Ipoint_r(2), Val(ReseB.Ipoint_r(2) * DBin_outB.IinsuS_futan / 100 * 10), Izikogen)
+                ReseB.Izikogen_futa_r(2) = AcquGendoPointInsu(ReseB.Ipoint_r(2), Int(ReseB.Ipoint_r(2) * DBin_outB.IinsuS_futan / 100 + 0.5) * 10, Izikogen)
                 If ReseB.Izikogen_futa_r(2) < 1 Then
                     ReseB.Izikogen_futa_r(2) = Int(ReseB.Ipoint_r(2) * DBin_outB.IinsuS_futan / 100 + 0.5) * 10
                 Else
@@ -878,6 +878,7 @@ Partial Friend Class InsuranceF
             End If
         End If
 
+RECEIPT_Cleanup:
         If Not cmk Is Nothing Then
             cmk.Dispose()
         End If
