@@ -308,7 +308,11 @@ Partial Friend Class InsuranceF
                     End If
                 End If
             ElseIf Ir_hoken(0) <> 2 Then
-                Ibasis_r(0) = Ibasis_r(0) + InsuB.AcquKasanPointInsu(ReseB.SKI(4, ke), 0)
+                If ReseB.Bcu_kouhi(0) Then
+                    Ibasis_r(5) = Ibasis_r(5) + InsuB.AcquKasanPointInsu(ReseB.SKI(4, ke), 0)
+                Else
+                    Ibasis_r(0) = Ibasis_r(0) + InsuB.AcquKasanPointInsu(ReseB.SKI(4, ke), 0)
+                End If
             End If
             If InsuB.BoolFutanInsu(ReseB.SKI(3, ke), 1, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then Ibasis_r(1) = Ibasis_r(1) + InsuB.AcquKasanPointInsu(ReseB.SKI(4, ke), 0)
             If InsuB.BoolFutanInsu(ReseB.SKI(3, ke), 2, InsuDataB.Icust_aged(InsuDataB.IpresNo)) Then Ibasis_r(2) = Ibasis_r(2) + InsuB.AcquKasanPointInsu(ReseB.SKI(4, ke), 0)
