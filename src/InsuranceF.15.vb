@@ -38,6 +38,7 @@ Partial Friend Class InsuranceF
             ' The connection serves the drug-name lookups in both modes and is closed only at the
             ' end of the method, so every path must reach that close.
             Dim COB As System.Data.OleDb.OleDbConnection = mainB.OpenNewDrugCON()
+            Try
             If Iflug = 1 Then
                 .ColumnCount = 11
                 ' The row count is fixed at 150. Prescriptions, entries and drug lines together
@@ -220,7 +221,7 @@ Partial Friend Class InsuranceF
                                 ObjDGV(10, Iend_n).Value = ReseB.SCZ(7, Irows) '医区分
                                 ObjDGV(12, Iend_n).Value = ReseB.SCZ(12, Irows) '分割
                                 ObjDGV(13, Iend_n).Value = ReseB.SCZ(13, Irows) '済
-                                ReseB.SCZ(20, Ilist) = Format(Iend_n)
+                                ReseB.SCZ(20, Irows) = Format(Iend_n)
                                 If Iend_n >= 0 Then
                                     For Icolum = 1 To 3
                                         ObjDGV(Icolum, Iend_n).Style.BackColor = Color.FromArgb(255, 255, 255, 230)
@@ -278,7 +279,7 @@ Partial Friend Class InsuranceF
                         ObjDGV(5, Iend_n).Value = ReseB.SSH(3, Ilist) '用量
                         ' Field 9 of the prescription keeps the row number of its summary row.
                         ReseB.SSH(9, Ilist) = Format(Iend_n)
-                        If Iend_n > 0 Then
+                        If Iend_n >= 0 Then
                             For Icolum = 0 To .ColumnCount - 1
                                 ObjDGV(Icolum, Iend_n).Style.BackColor = Color.FromArgb(255, 230, 255, 240)
                                 ObjDGV(Icolum, Iend_n).Style.ForeColor = Color.FromArgb(255, 150, 0, 100)
@@ -289,7 +290,9 @@ Partial Friend Class InsuranceF
                 End If
             End If
 
-            Call mainB.CloseNewDrugCON(COB)
+            Finally
+                Call mainB.CloseNewDrugCON(COB)
+            End Try
             If IniB.Bmain_winsize = False Then
                 .AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
             End If
