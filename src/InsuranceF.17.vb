@@ -133,6 +133,11 @@ Partial Friend Class InsuranceF
 			Swork = LeftStrS(Skasan, ",")
 			Skasan = RightStr(Skasan, ",")
 			If InStr(Swork, "460000480") > 0 Or InStr(Swork, "460000780") > 0 Then
+				If InStr(Swork, "460000480") > 0 Then
+					Sdt(112) = "460000480"
+				ElseIf InStr(Swork, "460000780") > 0 Then 
+					Sdt(112) = "460000780"
+				End If
 				Sdata = Sdata & ",,,,"
 			Else
 				Sdt(Iichi + Icou - 1) = AcquKasanSplitInsu(Swork, 1)
