@@ -30,7 +30,6 @@ Partial Friend Class InsuranceF
 
         Dim Bdrug As Boolean
 
-        IangouCON = mainB.OpenNewTyouzaiCON
         dbcmd = New OleDb.OleDbCommand
         dbcmd.Connection = drug_moCON
         LineText = Out_RE(Lrese, Sre_mark, Sre_kensaku) & vbNewLine
@@ -235,7 +234,7 @@ Partial Friend Class InsuranceF
                         ' SCZ(0, k) links a row to prescription i, and SDR(0, k) below does the
                         ' same.
                         If i = Val(SCZ(0, k)) Then
-                            If Val(SCZ(9, i)) > 0 Then
+                            If Val(SCZ(9, k)) > 0 Then
                                 Bdrug = True
                             End If
                             LineText = LineText & Out_CZ(i, k, i + 1, dose_a) & vbNewLine
@@ -316,9 +315,9 @@ Partial Friend Class InsuranceF
                                 ' loop.
                                 IangouCON = mainB.OpenNewDrugCON
                                 For ll = 0 To UBound(SDR, 2)
-                                    ' Here the drug's column 0 is matched against the row index k,
-                                    ' not the prescription index.
-                                    If k = Val(SDR(0, ll)) Then
+                                    ' Here the drug's column 0 is matched against the
+                                    ' prescription index i.
+                                    If i = Val(SDR(0, ll)) Then
                                         LineText = LineText & Out_CO("810000001", LeftStrS(ConvDrugInsu(IangouCON, SDR(2, ll), 1, False), " ") & " " & SCZ(6, k) & "日分") & vbNewLine
                                     End If
                                 Next
