@@ -624,6 +624,8 @@ Private Sub DX_yakutaiF_FormClosing(ByVal sender As System.Object, ByVal e As Sy
 			Case 2
 				Call T_OUT_MOZI2()
 		End Select
+		' With no ticked row of size 1 to 5 there is nothing to write, and the form stays open.
+		If Sout_directory Is Nothing Then Exit Sub
 		
 		' Sout_mozi(I) is written to Sout_directory(I), so both arrays must share their bounds.
 		' Each folder's yakutai.tyo is deleted and rewritten with one line.
