@@ -186,7 +186,7 @@ Partial Friend Class DX_yakutaiF
             ' Usage text that wraps past the 78*P_thight line pushes Iy_iti down by the overflow,
             ' so the count, table and footer all move with it.
             If P_aidaY > (Iy_iti + 78 * P_thight) * SIbairitu Then
-                Iy_iti = CShort(Iy_iti + P_aidaY - (Iy_iti + 78 * P_thight) * SIbairitu)
+                Iy_iti = CShort(Iy_iti + (P_aidaY - (Iy_iti + 78 * P_thight) * SIbairitu) / SIbairitu)
             End If
             If IthisPoint > 1 Then
                 Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(2)))
@@ -344,6 +344,7 @@ Partial Friend Class DX_yakutaiF
                                 ' Maxyokuyou_y/20, so a row height of 10 halves them. The source
                                 ' rectangle crops the image in pixels.
                                 .DrawImage(Img, rectDest, rectSrc, GraphicsUnit.Pixel)
+                                Img.Dispose()
                             Else
                                 'ビットマップがない場合
 
@@ -625,10 +626,12 @@ Partial Friend Class DX_yakutaiF
 
                 ' Itai_blank selects the bottom-left block: 2 draws an image file, 3 the comment
                 ' text, 4 the notebook QR code.
-                .DrawImage(Image.FromFile(IniB.Simg_nai), CSng((Ix_iti + (10 * (1 / P_thight))) * SIbairitu), _
+                Img = Image.FromFile(IniB.Simg_nai)
+                .DrawImage(Img, CSng((Ix_iti + (10 * (1 / P_thight))) * SIbairitu), _
                            CSng(((Iy_iti + 185) + (45 * (1 - P_thight))) * SIbairitu), _
                            CSng((60 * SIbairitu) * P_thight), _
                            CSng((50 * SIbairitu) * P_thight))
+                Img.Dispose()
             ElseIf IniB.Itai_blank = 3 And Len(IniB.Simg_blank) > 0 Then
 
                 ''コメント
@@ -668,7 +671,7 @@ Partial Friend Class DX_yakutaiF
             ' An address that wraps past 7*Mm4X moves the phone, shop name and position lines down
             ' by the overflow.
             If P_aidaY > (Smokuyou_y + (7 * Mm4X)) * (SIbairitu) Then
-                Smokuyou_y += P_aidaY - ((Smokuyou_y + (7 * Mm4X)) * (SIbairitu))
+                Smokuyou_y += (P_aidaY - ((Smokuyou_y + (7 * Mm4X)) * (SIbairitu))) / SIbairitu
             End If
 
             '電話番号
