@@ -175,6 +175,56 @@ Public Class DxWindowsTests
         Assert.False(AppHost.Ui(Function() CType(Field(bag, "t_CH"), CheckBox())(0).Checked))
     End Sub
 
+    ''' <summary>
+    ''' The page of the one-pack bag of both drugs, taken in the morning, when the drug master gives
+    ''' them these colours ("" = none).
+    ''' </summary>
+    Private Function PackPage(colour1 As String, colour2 As String) As Drawing.Bitmap
+        Dim main = LoadPrescription("一包")
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewDrugCON()
+                       Sql(con, "UPDATE DrugDatas SET D_color=? WHERE D_ID=?", colour1, "620000021")
+                       Sql(con, "UPDATE DrugDatas SET D_color=? WHERE D_ID=?", colour2, "620000022")
+                       mainB.CloseNewDrugCON(con)
+                       InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, 1) = "一包" : InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, 1) = "1日3回毎食後"
+                       Click(main, "pre_jyouB_Click", main.pre_jyouB)
+                       Click(main, "yakutaiB_Click", main.yakutaiB)
+                   End Sub)
+        Dim bag = AppHost.Ui(Function() DX_yakutaiF.FormInstance)
+        PrintCounter()
+        Return AppHost.Ui(Function()
+                              bag.houCH1.Checked = True
+                              Click(bag, "updateB_Click", bag.updateB)
+                              Click(bag, "hou_kaiB_Click", bag.hou_kaiC)
+                              CType(Field(bag, "printRB"), RadioButton())(2).Checked = True
+                              Click(bag, "printB_Click", bag.printB)
+                              Dim pages = CType(mainB.PrinDocu.PrintController, Drawing.Printing.PreviewPrintController).GetPreviewPageInfo()
+                              Return New Drawing.Bitmap(pages(pages.Length - 1).Image)
+                          End Function)
+    End Function
+
+    <Fact>
+    Public Sub PackBagGivesADrugWithNoColourABlankColourCell()
+        Dim blank = PackPage("WHITE", "")
+        Dim red = PackPage("WHITE", "RED")
+        ' The second drug's colour cell is where the two pages differ; on the first it is blank.
+        Dim cell As Drawing.Rectangle = Drawing.Rectangle.Empty
+        For y = 0 To blank.Height - 1
+            For x = 0 To blank.Width - 1
+                If blank.GetPixel(x, y) <> red.GetPixel(x, y) Then cell = If(cell.IsEmpty, New Drawing.Rectangle(x, y, 1, 1), Drawing.Rectangle.Union(cell, New Drawing.Rectangle(x, y, 1, 1)))
+            Next
+        Next
+        Assert.False(cell.IsEmpty)
+        Dim background = blank.GetPixel(0, 0)
+        Dim drawn = 0
+        For y = cell.Top To cell.Bottom - 1
+            For x = cell.Left To cell.Right - 1
+                If blank.GetPixel(x, y) <> background Then drawn += 1
+            Next
+        Next
+        Assert.Equal(0, drawn)
+    End Sub
+
     <Fact>
     Public Sub LabelPrintPrintsOneLabelForEachTickedRow()
         Dim bag = OpenBags()
