@@ -53,13 +53,13 @@ Partial Module DBin_outB
                     MsgBox("IDの項目を15文字以下にしてください。") : GoTo DBErrPoint
                 ElseIf InsuB.BoolFieldBytInsu(yr_ucioCON, "insu_custs", "IC_customer", Scust_name) = True Then
                     MsgBox("患者名の項目を15文字以下にしてください。") : GoTo DBErrPoint
-                ElseIf Len(Scust_allergy) >= 49 Then
+                ElseIf Len(Scust_allergy) > 50 Then
                     MsgBox("アレルギーの項目を50文字以下にしてください。") : GoTo DBErrPoint
-                ElseIf Len(Scust_heiyou) >= 99 Then
+                ElseIf Len(Scust_heiyou) > 100 Then
                     MsgBox("併用薬の項目を100文字以下にしてください。") : GoTo DBErrPoint
-                ElseIf Len(Scust_otc_heiyou) >= 49 Then
+                ElseIf Len(Scust_otc_heiyou) > 50 Then
                     MsgBox("OTC併用薬の項目を50文字以下にしてください。") : GoTo DBErrPoint
-                ElseIf Len(Scust_address) >= 49 Then
+                ElseIf Len(Scust_address) > 50 Then
                     MsgBox("住所の項目を50文字以下にしてください。") : GoTo DBErrPoint
                 End If
 
@@ -74,7 +74,7 @@ Partial Module DBin_outB
                             ' i adds onto the previous attempt. For suffix "50", try 1 gives "51"
                             ' and try 2 gives 51+2, so "53". Scust_tel is ByRef, so the caller
                             ' sees whichever ID was saved.
-                            Scust_tel = Microsoft.VisualBasic.Left(Scust_tel, Len(Scust_tel) - 2) & Format(Val(Microsoft.VisualBasic.Right(Scust_tel, 2)) + i, "")
+                            Scust_tel = Microsoft.VisualBasic.Left(Scust_tel, Math.Max(Len(Scust_tel) - 2, 0)) & Format(Val(Microsoft.VisualBasic.Right(Scust_tel, 2)) + i, "")
                             ' After 99 tries the save is abandoned and the user must choose
                             ' another ID.
                             If i = 99 Then
