@@ -48,7 +48,7 @@ Public Class DataFormsTests
                           End Function)
     End Function
 
-    Private Shared Sub EnterPatient(f As CustDataF, tel As String, name As String, kana As String, birth As String, insurer As String, pub As String, recipient As String)
+    Private Shared Sub EnterPatient(f As CustDataF, tel As String, name As String, kana As String, birth As String, insurer As String, pub As String, recipient As String, Optional more As Action(Of CustDataF) = Nothing)
         AppHost.Ui(Sub()
                        f.addB.PerformClick()
                        f.cust_telT.Text = tel
@@ -64,6 +64,7 @@ Public Class DataFormsTests
                        f.insu_futanT.Text = "30"
                        f.pub1_NoCO.Text = pub
                        f.pub1_zyukyuT.Text = recipient
+                       If more IsNot Nothing Then more(f)
                    End Sub)
         ' The checks on the entry only warn; "No" (いいえ) goes on with the data as entered.
         For Each answer In {"No", "No", "No"}
@@ -84,6 +85,50 @@ Public Class DataFormsTests
         Assert.Equal({"0312340001", "06130017", "21130018", "1234566"}, {DBin_outB.ScustS_tel, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu})
         Assert.True(LoadPatient("佐藤　花子"))
         Assert.Equal({"0312340002", "01130012", "15130016", "7654320"}, {DBin_outB.ScustS_tel, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu})
+    End Sub
+
+    ' An address and an allergy of 50 characters, the most the messages allow, are saved on 登録
+    ' and again on 修正. A reduction (減免) entered with an insurance already stored is kept with
+    ' it, though another insurance holds the same reduction.
+    <Fact>
+    Public Sub SavesTextsAtTheirLimitAndAReductionOfAStoredInsurance()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of CustDataF)(main.data_custM)
+        Dim address = "東京都千代田区丸の内" & StrDup(40, "一")
+        Dim allergy = StrDup(50, "卵")
+        EnterPatient(f, "0312340006", "長尾　六郎", "ﾅｶﾞｵ ﾛｸﾛｳ", "1966/06/06", "06130017", "21130018", "1234566",
+                     Sub(x)
+                         x.data_custT0.Text = address
+                         x.data_custT2.Text = allergy
+                     End Sub)
+        Assert.True(LoadPatient("長尾　六郎"))
+        Assert.Equal({address, allergy}, {DBin_outB.ScustS_address, DBin_outB.ScustS_allergy})
+
+        Dim changed = "大阪府大阪市北区梅田" & StrDup(40, "二")
+        AppHost.Ui(Sub()
+                       f.cust_nameCO0.Text = "長尾"
+                       Key(f.cust_nameCO0, ChrW(13))
+                       f.updateB.PerformClick()
+                       f.data_custT0.Text = changed
+                   End Sub)
+        For Each answer In {"Yes", "No", "No", "No"}
+            AppHost.Answers.Enqueue(answer)
+        Next
+        AppHost.Ui(Sub() f.okB.PerformClick())
+        AppHost.Answers.Clear()
+        Assert.True(LoadPatient("長尾　六郎"))
+        Assert.Equal({changed, allergy}, {DBin_outB.ScustS_address, DBin_outB.ScustS_allergy})
+
+        Dim reduction As Action(Of CustDataF) = Sub(x)
+                                                    x.gen_NoT.Text = "5501"
+                                                    x.gen_kubunCO.Text = "1"
+                                                    x.gen_wariT.Text = "10"
+                                                    x.gen_kinT.Text = "0"
+                                                End Sub
+        EnterPatient(f, "0312340007", "森　七郎", "ﾓﾘ ｼﾁﾛｳ", "1961/07/07", "06130017", "21130018", "1234566", reduction)
+        EnterPatient(f, "0312340008", "森　八重", "ﾓﾘ ﾔｴ", "1963/08/08", "01130012", "15130016", "7654320")
+        EnterPatient(f, "0312340009", "森　九郎", "ﾓﾘ ｸﾛｳ", "1990/09/09", "01130012", "15130016", "7654320", reduction)
+        Assert.Equal({"5501"}, Rows("SELECT GE_bangou FROM insu_custs,genmens WHERE genmens.IN_ID=insu_custs.IN_ID AND IC_custTelID=?", "0312340009"))
     End Sub
 
     ''' <summary>Keeps the pages a print draws, as bitmaps, in place of a printer.</summary>
