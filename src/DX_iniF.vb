@@ -67,6 +67,7 @@ Friend Class DX_iniF
 		Dim strWK As String
 		iR = FreeFile
 		FileOpen(iR, mainB.SinfoDir & "\TaData\Initial\DXInit.dat", OpenMode.Input)
+		If Err.Number <> 0 Then Exit Sub
 		
 		Do Until EOF(iR)
 			mpR = LineInput(iR)
