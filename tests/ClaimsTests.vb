@@ -263,6 +263,33 @@ Public Class ClaimsTests
         Dim pages = AppHost.Ui(Function() preview.GetPreviewPageInfo())
         Assert.Equal(2, pages.Length)
     End Sub
+
+    <Fact>
+    Public Sub SeikyuPrintAfterACancelledClaimDateStillPrintsBothSheets()
+        Dim main = Month()
+        Claims()
+        AppHost.Ui(Sub() main.rece_seikyuM_Click(main.rece_seikyuM, EventArgs.Empty))
+        Dim sf = AppHost.Ui(Function() F().DX_seikyuF)
+        AppHost.Ui(Sub()
+                       sf.yearCO.Text = "2018"
+                       sf.monthCO.Text = "03"
+                       Click(sf, "makeB_Click", sf.makeB)
+                   End Sub)
+        ' The claim date is cancelled: the job ends with its message.
+        AppHost.Answers.Enqueue("")
+        Dim preview As New Drawing.Printing.PreviewPrintController()
+        AppHost.Ui(Sub()
+                       mainB.PrinDocu.PrintController = preview
+                       Click(sf, "printB_Click", sf.printB)
+                   End Sub)
+        ' The next job prints the two sheets on two pages, not overlaid on one.
+        preview = New Drawing.Printing.PreviewPrintController()
+        AppHost.Ui(Sub()
+                       mainB.PrinDocu.PrintController = preview
+                       Click(sf, "printB_Click", sf.printB)
+                   End Sub)
+        Assert.Equal(2, AppHost.Ui(Function() preview.GetPreviewPageInfo()).Length)
+    End Sub
     ''' <summary>Opens 集計処理 on March 2018 (月次).</summary>
     Private Shared Function Query() As QueryF
         Dim main = Month()

@@ -284,6 +284,35 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub GuideHistoryPickAndCollapsedCloseKeepTheirPlace()
+        AppHost.Start()
+        AppHost.Ui(Sub() GuideB7.GuideIndicateGu("DaMaDrIm1", 1))
+        Dim g = Opened(Of GuideF)()
+        AppHost.Ui(Sub()
+                       g.seekT.Text = "データベース"
+                       g.seekB.PerformClick()
+                       g.linkLI.SelectedIndex = 0
+                   End Sub)
+        ' The history list is newest first; picking the entry before the newest shows it and lets
+        ' forward go on.
+        AppHost.Ui(Sub()
+                       g.historyB.PerformClick()
+                       g.linkLI.SelectedIndex = 1
+                   End Sub)
+        Assert.Equal("新薬価品インポート", AppHost.Ui(Function() g.titleL.Text))
+        Assert.True(AppHost.Ui(Function() g.previousB.Enabled))
+        ' Closed while collapsed to its button, the guide opens again whole on the screen.
+        AppHost.Ui(Sub()
+                       g.historyB.PerformClick()
+                       g.closeB.PerformClick()
+                       g.Close()
+                       GuideB7.GuideIndicateGu("DaMaDrIm1", 1)
+                   End Sub)
+        g = Opened(Of GuideF)()
+        Assert.True(AppHost.Ui(Function() g.Bottom <= Screen.PrimaryScreen.Bounds.Height))
+    End Sub
+
+    <Fact>
     Public Sub SynchroPickerCopiesTheSuccessorsDrugInformation()
         AppHost.Start()
         Dim picked As New List(Of String)
