@@ -233,6 +233,28 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub MissingSettingsFilesAreReadWithoutHanging()
+        AppHost.Start()
+        Dim saved = {"DXInit.dat", "TTInit.dat"}.Where(Function(n) IO.File.Exists(Initial(n))).ToDictionary(Function(n) n, Function(n) IO.File.ReadAllBytes(Initial(n)))
+        For Each kv In saved
+            IO.File.Delete(Initial(kv.Key))
+        Next
+        Try
+            ' Read off the UI thread, so that a read that never ends fails the test instead of the run.
+            Dim reader As New Threading.Thread(Sub()
+                                                   IniB.INI_DX_READ()
+                                                   IniB.INI_TaTo_READ()
+                                               End Sub) With {.IsBackground = True}
+            reader.Start()
+            Assert.True(reader.Join(10000))
+        Finally
+            For Each kv In saved
+                IO.File.WriteAllBytes(Initial(kv.Key), kv.Value)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UsageListsAndFeeOrderAreEdited()
         Dim main = AppHost.Start()
         AppHost.Ui(Sub() main.set_youM.PerformClick())
