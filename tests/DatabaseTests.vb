@@ -129,4 +129,35 @@ Public Class DatabaseTests
                                End Function)
         Assert.Contains(plan, Function(c) c IsNot Nothing AndAlso c.StartsWith("予定　三郎 様"))
     End Sub
+
+    <Fact>
+    Public Sub TodaysDrugsAddTheSameDrugOfTwoRegistrations()
+        AppHost.Start()
+        Dim started = Format(Today.AddDays(-14), "yyyy/MM/dd")
+        Dim amounts = AppHost.Ui(Function()
+                                     Dim con = mainB.OpenNewTyouzaiCON()
+                                     Seed(con, "DB05", "予定　五郎", started, 14, 60, 30)
+                                     ' A second registration of the prescription: the same drug, count and days in both.
+                                     Sql(con, "INSERT INTO cons_regis (CO_ID,CR_CD_index,CR_C_index,CR_dhdID,CR_presdate,CR_consdate,CR_duringday,CR_kata,CR_nomikata,CR_kaisuu) " &
+                                         "VALUES (?,'2','1',(SELECT DHD_ID FROM DHDs WHERE HO_kID=?),?,?,14,'内服','1日3回毎食後',3)", "CDB05", "HDB05", started, started)
+                                     Dim r As Object = Cmd(con, "SELECT CR_ID FROM cons_regis WHERE CO_ID=?", {"CDB05"}).ExecuteReader()
+                                     Dim ids As New List(Of Integer)
+                                     While r.Read()
+                                         ids.Add(CInt(r("CR_ID")))
+                                     End While
+                                     r.Close()
+                                     For Each id In ids
+                                         Sql(con, "INSERT INTO drug_regis (CR_ID,D_ID,DR_yakka,DR_kosuu) VALUES (?,'620000051',10,3)", id)
+                                     Next
+                                     mainB.CloseNewTyouzaiCON(con)
+                                     Dim f = Global.調剤支援v12.My.MyProject.Forms.DX_expectF
+                                     f.Show()
+                                     f.todayDrugB.PerformClick()
+                                     Dim cells = Enumerable.Range(0, f.consDGV.RowCount).Select(Function(j) CStr(f.consDGV(2, j).Value)).ToList()
+                                     f.Close()
+                                     Return cells
+                                 End Function)
+        ' 14 days × 3 tablets in each registration.
+        Assert.Contains("84", amounts)
+    End Sub
 End Class
