@@ -471,7 +471,7 @@ catchE:
             End If
         Else
             '新しく医師を追加
-            ret = DBin_outB.AddDoctInOut(yr_dhsCON, Format(Now, "yyMMddhhmm"), Trim(doctNameCO.Text), Trim(doctFuriT.Text))
+            ret = DBin_outB.AddDoctInOut(yr_dhsCON, Format(Now, "yyMMddHHmm"), Trim(doctNameCO.Text), Trim(doctFuriT.Text))
             If ret = False Then
                 Return False
             End If
@@ -480,7 +480,7 @@ catchE:
                     Dim mirror_CON1 As New System.Data.OleDb.OleDbConnection
                     mirror_CON1.ConnectionString = ReadConnectDbMain(IniB.Smirror_folder & "Prepare12.mdb", "")
                     mirror_CON1.Open()
-                    ret = DBin_outB.AddDoctInOut(mirror_CON1, Format(Now, "yyMMddhhmm"), Trim(doctNameCO.Text), Trim(doctFuriT.Text))
+                    ret = DBin_outB.AddDoctInOut(mirror_CON1, Format(Now, "yyMMddHHmm"), Trim(doctNameCO.Text), Trim(doctFuriT.Text))
                     If ret = False Then
                         Return False
                     End If
