@@ -397,6 +397,47 @@ Public Class DataFormsTests
         Next
     End Sub
 
+    ' A price of 0 is no price: the add and the change are both refused, and nothing is written.
+    <Fact>
+    Public Sub RefusesADrugPriceOfZero()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of Drug_DataF)(main.data_drugM)
+        EnterDrug(f, "620990501", "ムリョウテスト錠1mg", "ﾑﾘｮｳﾃｽﾄ", "0", "5149901F1010")
+        Assert.False(Exists("DrugDatas", "D_ID", "620990501", True))
+        AppHost.Ui(Sub() f.cancelB.PerformClick())
+        EnterDrug(f, "620990502", "ムリョウテスト錠2mg", "ﾑﾘｮｳﾃｽﾄ", "7.25", "5149901F1020")
+        AppHost.Ui(Sub()
+                       f.drugnameCO0.Text = "ムリョウテスト錠2mg"
+                       Key(f.drugnameCO0, ChrW(13))
+                       f.updateB.PerformClick()
+                       f.drugT1.Text = "0"
+                   End Sub)
+        AppHost.Answers.Enqueue("Yes")
+        AppHost.Ui(Sub() f.okB.PerformClick())
+        AppHost.Answers.Clear()
+        Assert.True(Exists("DrugDatas", "D_yakka", "7.25", True))
+    End Sub
+
+    ' Enter in the last box of the drug panel (drugT16) and of the generic-name panel (generalT7)
+    ' keeps the focus there, as in the box before it, with no error message.
+    <Fact>
+    Public Sub EnterInTheLastBoxOfAPanelShowsNoError()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of Drug_DataF)(main.data_drugM)
+        Dim before = AppHost.Messages.Count
+        AppHost.Ui(Sub()
+                       f.addB.PerformClick()
+                       Key(f.drugT16, ChrW(13))
+                       f.cancelB.PerformClick()
+                       f.DrugGeneB.PerformClick()
+                       f.addB.PerformClick()
+                       Key(f.generalT7, ChrW(13))
+                       f.cancelB.PerformClick()
+                       f.DrugGeneB.PerformClick()
+                   End Sub)
+        Assert.Equal(before, AppHost.Messages.Count)
+    End Sub
+
     ' 医薬品 for the allergy field: a search with one hit lands in the field as a pick does.
     <Fact>
     Public Sub AOneHitDrugSearchLandsInTheAllergyField()
