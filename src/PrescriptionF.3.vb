@@ -413,6 +413,7 @@ catchE:
                     mirror_CON.Open()
                     ret = DBin_outB.AddHospInOut(mirror_CON, Trim(hospTelT.Text), Trim(hospNameCO.Text), Trim(hospFuriT.Text), Trim(hospAddressT.Text), "", "", "")
                     If ret = False Then
+                        mirror_CON.Close()
                         Return False
                     End If
                     If mirror_CON IsNot Nothing Then
@@ -482,6 +483,7 @@ catchE:
                     mirror_CON1.Open()
                     ret = DBin_outB.AddDoctInOut(mirror_CON1, Format(Now, "yyMMddHHmm"), Trim(doctNameCO.Text), Trim(doctFuriT.Text))
                     If ret = False Then
+                        mirror_CON1.Close()
                         Return False
                     End If
                     If mirror_CON1 IsNot Nothing Then
@@ -557,6 +559,7 @@ catchE:
                     mirror_CON2.Open()
                     ret = DBin_outB.AddDHDsInOut(mirror_CON2, DBin_outB.SdoctS_ID, DBin_outB.ShospS_tel, Format(DBin_outB.IdepaS_ID, ""))
                     If ret = False Then
+                        mirror_CON2.Close()
                         Return False
                     End If
                     If mirror_CON2 IsNot Nothing Then
