@@ -17,6 +17,7 @@ Partial Public Class Drug_DataF
 
         If KeyAscii = 13 Then
             KeyAscii = 0
+            e.Handled = True
             ' Display order must be numeric and at least 1. For example, "0" or "abc" is refused
             ' before any connection opens.
             If Not IsNumeric(kouHyouziT.Text) OrElse Val(kouHyouziT.Text) < 1 Then
@@ -106,6 +107,7 @@ Partial Public Class Drug_DataF
         On Error Resume Next
         If KeyAscii = 13 Then
             KeyAscii = 0
+            e.Handled = True
             '一致なしの場合は新規コンボ追加後選択移行
             If generalCO.SelectedIndex < 0 Then
                 Dim Sgene As String = ChrCndA(Trim(generalCO.Text))
