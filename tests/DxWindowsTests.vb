@@ -111,6 +111,17 @@ Public Class DxWindowsTests
         Assert.Equal({Drawing.Color.Red.ToArgb(), Drawing.Color.Red.ToArgb(), Drawing.SystemColors.WindowText.ToArgb()}, colours)
     End Sub
 
+    <Fact>
+    Public Sub DrugInformationShowsTheDoseWrittenForEachTime()
+        Dim main = LoadPrescription()
+        Dim doses = AppHost.Ui(Function()
+                                   InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, 0) = "朝2錠夕1錠"
+                                   Click(main, "pre_jyouB_Click", main.pre_jyouB)
+                                   Return {main.j_asaT(0).Text, main.j_hiruT(0).Text, main.j_yuuT(0).Text}
+                               End Function)
+        Assert.Equal({"2", "", "1"}, doses)
+    End Sub
+
     Private Shared Function OpenBags() As DX_yakutaiF
         Dim main = LoadPrescription()
         AppHost.Ui(Sub() Click(main, "yakutaiB_Click", main.yakutaiB))

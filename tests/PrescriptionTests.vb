@@ -381,6 +381,17 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub AnAddOnWithoutAPriceHereAddsNoPointsOfTheOneBefore()
+        Main()
+        ' 430004770 is priced by the days (14日分: 64点); the master gives 450000470 no price here.
+        Dim priced = AppHost.Ui(Function()
+                                    Dim s = "1x430004770,1x450000470,"
+                                    Return InsuB.ConvDrugKasanInsu(s, 0, 14, 4) & "|" & s
+                                End Function)
+        Assert.Equal("64|1x430004770y64,1x450000470y0,", priced)
+    End Sub
+
+    <Fact>
     Public Sub InteractingDrugsAreShownAfterTheCalculation()
         Dim m = Main()
         Start(m, "2018/04/12")
