@@ -203,6 +203,27 @@ Public Class DataFormsTests
         Assert.False(Exists("insu_custs", "IC_customer", "石井　一郎"))
     End Sub
 
+    ' 種別 typed as its number and Enter: a listed number becomes its item and sets the burden, and
+    ' a number the list lacks leaves the box empty to be typed again.
+    <Fact>
+    Public Sub TakesTheKindTypedAsItsNumber()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of CustDataF)(main.data_custM)
+        AppHost.Ui(Sub()
+                       f.addB.PerformClick()
+                       f.cust_birthT.Text = "1960/05/10"
+                       f.insu_noCO.Text = "06130017"
+                       f.cust_kindCO.Text = "5"
+                       Key(f.cust_kindCO, ChrW(13))
+                   End Sub)
+        Assert.Equal("", AppHost.Ui(Function() f.cust_kindCO.Text))
+        AppHost.Ui(Sub()
+                       f.cust_kindCO.Text = "2"
+                       Key(f.cust_kindCO, ChrW(13))
+                   End Sub)
+        Assert.Equal({"2 本外", "30"}, AppHost.Ui(Function() {f.cust_kindCO.Text, f.insu_futanT.Text}))
+    End Sub
+
     <Fact>
     Public Sub FindsAPatientByNameAndByKana()
         Dim main = AppHost.Start()
@@ -462,7 +483,8 @@ Public Class DataFormsTests
         Dim file = IO.Path.Combine(AppHost.Root, "patients.csv")
         IO.File.WriteAllLines(file, {
             "0312350001,伊藤　一郎,ｲﾄｳ ｲﾁﾛｳ,男,1955/04/01,06130017,12,345,30,本人,21130018,1234566,,,東京都千代田区丸の内1-1",
-            "0312350002,渡辺　恵子,ﾜﾀﾅﾍﾞ ｹｲｺ,女,1980/08/15,01130012,34,567,30,家族,,,,,東京都港区芝公園4-2"}, Text.Encoding.GetEncoding(932))
+            "0312350002,渡辺　恵子,ﾜﾀﾅﾍﾞ ｹｲｺ,女,1980/08/15,01130012,34,567,30,家族,,,,,東京都港区芝公園4-2",
+            "0312350003,山本　三郎,ﾔﾏﾓﾄ ｻﾌﾞﾛｳ,男,1948/10/20,06130017,56,789,30,本人,,,２１１３００１８,７６５４３２８,東京都港区芝公園4-3"}, Text.Encoding.GetEncoding(932))
         AppHost.Ui(Sub()
                        For Each open In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot main AndAlso o.Name <> "GuideF").ToList()
                            open.Close()
@@ -500,6 +522,9 @@ Public Class DataFormsTests
         Assert.Equal({"0312350001", "1", "06130017", "21130018", "1234566", "東京都千代田区丸の内1-1"}, {DBin_outB.ScustS_tel, DBin_outB.ScustS_disti, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu, DBin_outB.ScustS_address})
         Assert.True(LoadPatient("渡辺　恵子"))
         Assert.Equal({"0312350002", "2", "01130012"}, {DBin_outB.ScustS_tel, DBin_outB.ScustS_disti, DBin_outB.SinsuS_no})
+        ' The second public expense written in full-width digits is stored as half-width, as the first is.
+        Assert.True(LoadPatient("山本　三郎"))
+        Assert.Equal({"21130018", "7654328"}, {DBin_outB.SpubS2_No, DBin_outB.SpubS2_zyukyu})
     End Sub
 
 End Class
