@@ -559,6 +559,7 @@ Partial Public Class QueryF
 
 
         Catch e1 As Exception
+            RemoveHandler mainB.PrinDocu.PrintPage, AddressOf PrintQuery
             MessageBox.Show(e1.Message)
         End Try
 
@@ -610,6 +611,7 @@ Partial Public Class QueryF
             RemoveHandler mainB.PrinDocu.PrintPage, AddressOf PrintQuery
 
         Catch e1 As Exception
+            RemoveHandler mainB.PrinDocu.PrintPage, AddressOf PrintQuery
             MessageBox.Show(e1.Message)
         End Try
 
