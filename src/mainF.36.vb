@@ -168,6 +168,7 @@ Partial Friend Class mainF
 
                 End If
             Catch e As Exception
+                RemoveHandler PrinDocu.PrintPage, AddressOf JyouhouSparePrint
                 MessageBox.Show(e.Message)
             End Try
         End With
