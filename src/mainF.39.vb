@@ -537,6 +537,7 @@ ErrSection:
                 Pic_obj.Refresh()
             End If
         Catch appexp As System.Exception
+            RemoveHandler mainB.PrinDocu.PrintPage, AddressOf NotebookSparePrint
             MessageBox.Show(appexp.Message)
         End Try
     End Sub
