@@ -207,6 +207,7 @@ Partial Friend Class mainF
             Catch ex As Exception
                 ' Any failure while printing or previewing is shown here and not passed to the
                 ' caller.
+                RemoveHandler PrinDocu.PrintPage, AddressOf AccountKirokuSparePrint
                 MessageBox.Show(ex.Message)
             End Try
         End With
