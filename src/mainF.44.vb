@@ -97,6 +97,7 @@ Partial Friend Class mainF
                 End If
             Catch ex As Exception
                 ' Any print or preview error is shown here and is not raised to the caller.
+                RemoveHandler PrinDocu.PrintPage, AddressOf ReceiveSparePrint
                 MessageBox.Show(ex.Message)
             End Try
         End With
