@@ -69,6 +69,7 @@ Partial Friend Class mainF
                 Catch ex As Exception
                     ' A print or preview error is shown as a message and not passed on to the
                     ' caller.
+                    RemoveHandler PrinDocu.PrintPage, AddressOf KouhatuSparePrint
                     MessageBox.Show(ex.Message)
                 End Try
             End With
