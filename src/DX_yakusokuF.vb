@@ -193,6 +193,7 @@ ErrorHandle:
                     Me.yakunameCO.Focus()
                 End If
         End Select
+        If KeyCode = 0 Then e.Handled = True
     End Sub
 
     '' ** yakusoku buttonClick *************************************************
