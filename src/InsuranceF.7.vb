@@ -404,6 +404,7 @@ L0:
                 End If
 
         End Select
+        If KeyCode = 0 Then e.Handled = True
 
     End Sub
 
