@@ -305,6 +305,7 @@ ERR_PrescriptionF_doDGV_Click:
                 KeyCode = 0
                 If Me.qrReadB.Enabled Then Call Me.qrReadB_Click(Me.qrReadB, New System.EventArgs())
         End Select
+        If KeyCode = 0 Then e.Handled = True
     End Sub
 
     Public Sub PrescriptionBringToFront()
