@@ -386,6 +386,7 @@ CHECK_ERR:
 			Case Else
 				
 		End Select
+		If KeyCode = 0 Then eventArgs.Handled = True
 	End Sub
 	
 	Private Sub TT_dataF_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
