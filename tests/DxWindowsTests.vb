@@ -337,6 +337,59 @@ Public Class DxWindowsTests
     End Sub
 
     <Fact>
+    Public Sub DrugHistorySearchFindsAPatientRegisteredWhileTheWindowIsOpen()
+        AppHost.Start()
+        Dim reki = AppHost.Ui(Function()
+                                  InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 0
+                                  Click(AppHost.Start(), "yakurekiB_Click")
+                                  Return F().DX_yakurekiF
+                              End Function)
+        ' The patient and the entry come after the window listed its patients; the name finds one.
+        Dim row = AppHost.Ui(Function()
+                                 Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                 Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_flugs) VALUES ('0388887778','後日テスト医院','ｺﾞｼﾞﾂ',0)")
+                                 Sql(con, "INSERT INTO insu_custs (IC_custTelID,IC_customer,IC_furigana) VALUES ('0388880002','後日　次郎','ｺﾞｼﾞﾂ ｼﾞﾛｳ')")
+                                 Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun) VALUES ('2018/04/05/10/0000','0388880002','0388887778','2018/04/05',0)")
+                                 mainB.CloseNewTyouzaiCON(con)
+                                 con = mainB.OpenNewRekiCON()
+                                 Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes) VALUES ('2018/04/05/10/0000','0388880002','薬剤師B','2018/04/05 10:00','相談','新規')")
+                                 mainB.CloseNewRekiCON(con)
+                                 Click(reki, "recordB_Click")
+                                 reki.insp_cust_nameCO0.Text = "後日"
+                                 GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(reki.insp_cust_nameCO0, {New KeyPressEventArgs(ChrW(13))})
+                                 Click(reki, "insp_showB_Click")
+                                 Return If(reki.insp_recordDGV.RowCount = 0, "", CStr(reki.insp_recordDGV(2, 0).Value) & "|" & CStr(reki.insp_recordDGV(3, 0).Value))
+                             End Function)
+        AppHost.Ui(Sub() reki.Close())
+        Assert.Equal("後日テスト医院|薬剤師B", row)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingDrugHistoryClosesItsInputHelperBehindAnotherWindow()
+        Dim main = LoadPrescription()
+        ' The input helper is opened from the history window, and the bag window after it.
+        AppHost.Ui(Sub()
+                       InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 0
+                       Click(main, "yakurekiB_Click", main.yakurekiB)
+                       Click(F().DX_yakurekiF, "zyouhouC_Click")
+                       Click(main, "yakutaiB_Click", main.yakutaiB)
+                   End Sub)
+        ' An error in its closing would reach the window's message loop, so it is caught there.
+        Dim failure As Exception = Nothing
+        Dim caught As Threading.ThreadExceptionEventHandler = Sub(s, ev) failure = ev.Exception
+        AppHost.Ui(Sub()
+                       AddHandler Application.ThreadException, caught
+                       F().DX_yakurekiF.Close()
+                       RemoveHandler Application.ThreadException, caught
+                   End Sub)
+        Dim open = AppHost.Ui(Function() Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name).ToList())
+        AppHost.Ui(Sub() DX_yakutaiF.FormInstance.Close())
+        Assert.Null(failure)
+        Assert.DoesNotContain("DX_zyouhouF", open)
+        Assert.Contains("DX_yakutaiF", open)
+    End Sub
+
+    <Fact>
     Public Sub ElectronicDrugHistoryLogsThePharmacistInAndOut()
         Dim main = LoadPrescription()
         AppHost.ModalHandler = Function(frm)
