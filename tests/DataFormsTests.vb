@@ -48,7 +48,7 @@ Public Class DataFormsTests
                           End Function)
     End Function
 
-    Private Shared Sub EnterPatient(f As CustDataF, tel As String, name As String, kana As String, birth As String, insurer As String, pub As String, recipient As String)
+    Private Shared Sub EnterPatient(f As CustDataF, tel As String, name As String, kana As String, birth As String, insurer As String, pub As String, recipient As String, Optional more As Action(Of CustDataF) = Nothing)
         AppHost.Ui(Sub()
                        f.addB.PerformClick()
                        f.cust_telT.Text = tel
@@ -64,6 +64,7 @@ Public Class DataFormsTests
                        f.insu_futanT.Text = "30"
                        f.pub1_NoCO.Text = pub
                        f.pub1_zyukyuT.Text = recipient
+                       If more IsNot Nothing Then more(f)
                    End Sub)
         ' The checks on the entry only warn; "No" (いいえ) goes on with the data as entered.
         For Each answer In {"No", "No", "No"}
@@ -84,6 +85,50 @@ Public Class DataFormsTests
         Assert.Equal({"0312340001", "06130017", "21130018", "1234566"}, {DBin_outB.ScustS_tel, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu})
         Assert.True(LoadPatient("佐藤　花子"))
         Assert.Equal({"0312340002", "01130012", "15130016", "7654320"}, {DBin_outB.ScustS_tel, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu})
+    End Sub
+
+    ' An address and an allergy of 50 characters, the most the messages allow, are saved on 登録
+    ' and again on 修正. A reduction (減免) entered with an insurance already stored is kept with
+    ' it, though another insurance holds the same reduction.
+    <Fact>
+    Public Sub SavesTextsAtTheirLimitAndAReductionOfAStoredInsurance()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of CustDataF)(main.data_custM)
+        Dim address = "東京都千代田区丸の内" & StrDup(40, "一")
+        Dim allergy = StrDup(50, "卵")
+        EnterPatient(f, "0312340006", "長尾　六郎", "ﾅｶﾞｵ ﾛｸﾛｳ", "1966/06/06", "06130017", "21130018", "1234566",
+                     Sub(x)
+                         x.data_custT0.Text = address
+                         x.data_custT2.Text = allergy
+                     End Sub)
+        Assert.True(LoadPatient("長尾　六郎"))
+        Assert.Equal({address, allergy}, {DBin_outB.ScustS_address, DBin_outB.ScustS_allergy})
+
+        Dim changed = "大阪府大阪市北区梅田" & StrDup(40, "二")
+        AppHost.Ui(Sub()
+                       f.cust_nameCO0.Text = "長尾"
+                       Key(f.cust_nameCO0, ChrW(13))
+                       f.updateB.PerformClick()
+                       f.data_custT0.Text = changed
+                   End Sub)
+        For Each answer In {"Yes", "No", "No", "No"}
+            AppHost.Answers.Enqueue(answer)
+        Next
+        AppHost.Ui(Sub() f.okB.PerformClick())
+        AppHost.Answers.Clear()
+        Assert.True(LoadPatient("長尾　六郎"))
+        Assert.Equal({changed, allergy}, {DBin_outB.ScustS_address, DBin_outB.ScustS_allergy})
+
+        Dim reduction As Action(Of CustDataF) = Sub(x)
+                                                    x.gen_NoT.Text = "5501"
+                                                    x.gen_kubunCO.Text = "1"
+                                                    x.gen_wariT.Text = "10"
+                                                    x.gen_kinT.Text = "0"
+                                                End Sub
+        EnterPatient(f, "0312340007", "森　七郎", "ﾓﾘ ｼﾁﾛｳ", "1961/07/07", "06130017", "21130018", "1234566", reduction)
+        EnterPatient(f, "0312340008", "森　八重", "ﾓﾘ ﾔｴ", "1963/08/08", "01130012", "15130016", "7654320")
+        EnterPatient(f, "0312340009", "森　九郎", "ﾓﾘ ｸﾛｳ", "1990/09/09", "01130012", "15130016", "7654320", reduction)
+        Assert.Equal({"5501"}, Rows("SELECT GE_bangou FROM insu_custs,genmens WHERE genmens.IN_ID=insu_custs.IN_ID AND IC_custTelID=?", "0312340009"))
     End Sub
 
     ''' <summary>Keeps the pages a print draws, as bitmaps, in place of a printer.</summary>
@@ -156,6 +201,27 @@ Public Class DataFormsTests
         AppHost.Ui(Sub() f.okB.PerformClick())
         AppHost.Answers.Clear()
         Assert.False(Exists("insu_custs", "IC_customer", "石井　一郎"))
+    End Sub
+
+    ' 種別 typed as its number and Enter: a listed number becomes its item and sets the burden, and
+    ' a number the list lacks leaves the box empty to be typed again.
+    <Fact>
+    Public Sub TakesTheKindTypedAsItsNumber()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of CustDataF)(main.data_custM)
+        AppHost.Ui(Sub()
+                       f.addB.PerformClick()
+                       f.cust_birthT.Text = "1960/05/10"
+                       f.insu_noCO.Text = "06130017"
+                       f.cust_kindCO.Text = "5"
+                       Key(f.cust_kindCO, ChrW(13))
+                   End Sub)
+        Assert.Equal("", AppHost.Ui(Function() f.cust_kindCO.Text))
+        AppHost.Ui(Sub()
+                       f.cust_kindCO.Text = "2"
+                       Key(f.cust_kindCO, ChrW(13))
+                   End Sub)
+        Assert.Equal({"2 本外", "30"}, AppHost.Ui(Function() {f.cust_kindCO.Text, f.insu_futanT.Text}))
     End Sub
 
     <Fact>
@@ -352,6 +418,47 @@ Public Class DataFormsTests
         Next
     End Sub
 
+    ' A price of 0 is no price: the add and the change are both refused, and nothing is written.
+    <Fact>
+    Public Sub RefusesADrugPriceOfZero()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of Drug_DataF)(main.data_drugM)
+        EnterDrug(f, "620990501", "ムリョウテスト錠1mg", "ﾑﾘｮｳﾃｽﾄ", "0", "5149901F1010")
+        Assert.False(Exists("DrugDatas", "D_ID", "620990501", True))
+        AppHost.Ui(Sub() f.cancelB.PerformClick())
+        EnterDrug(f, "620990502", "ムリョウテスト錠2mg", "ﾑﾘｮｳﾃｽﾄ", "7.25", "5149901F1020")
+        AppHost.Ui(Sub()
+                       f.drugnameCO0.Text = "ムリョウテスト錠2mg"
+                       Key(f.drugnameCO0, ChrW(13))
+                       f.updateB.PerformClick()
+                       f.drugT1.Text = "0"
+                   End Sub)
+        AppHost.Answers.Enqueue("Yes")
+        AppHost.Ui(Sub() f.okB.PerformClick())
+        AppHost.Answers.Clear()
+        Assert.True(Exists("DrugDatas", "D_yakka", "7.25", True))
+    End Sub
+
+    ' Enter in the last box of the drug panel (drugT16) and of the generic-name panel (generalT7)
+    ' keeps the focus there, as in the box before it, with no error message.
+    <Fact>
+    Public Sub EnterInTheLastBoxOfAPanelShowsNoError()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of Drug_DataF)(main.data_drugM)
+        Dim before = AppHost.Messages.Count
+        AppHost.Ui(Sub()
+                       f.addB.PerformClick()
+                       Key(f.drugT16, ChrW(13))
+                       f.cancelB.PerformClick()
+                       f.DrugGeneB.PerformClick()
+                       f.addB.PerformClick()
+                       Key(f.generalT7, ChrW(13))
+                       f.cancelB.PerformClick()
+                       f.DrugGeneB.PerformClick()
+                   End Sub)
+        Assert.Equal(before, AppHost.Messages.Count)
+    End Sub
+
     ' 医薬品 for the allergy field: a search with one hit lands in the field as a pick does.
     <Fact>
     Public Sub AOneHitDrugSearchLandsInTheAllergyField()
@@ -376,7 +483,8 @@ Public Class DataFormsTests
         Dim file = IO.Path.Combine(AppHost.Root, "patients.csv")
         IO.File.WriteAllLines(file, {
             "0312350001,伊藤　一郎,ｲﾄｳ ｲﾁﾛｳ,男,1955/04/01,06130017,12,345,30,本人,21130018,1234566,,,東京都千代田区丸の内1-1",
-            "0312350002,渡辺　恵子,ﾜﾀﾅﾍﾞ ｹｲｺ,女,1980/08/15,01130012,34,567,30,家族,,,,,東京都港区芝公園4-2"}, Text.Encoding.GetEncoding(932))
+            "0312350002,渡辺　恵子,ﾜﾀﾅﾍﾞ ｹｲｺ,女,1980/08/15,01130012,34,567,30,家族,,,,,東京都港区芝公園4-2",
+            "0312350003,山本　三郎,ﾔﾏﾓﾄ ｻﾌﾞﾛｳ,男,1948/10/20,06130017,56,789,30,本人,,,２１１３００１８,７６５４３２８,東京都港区芝公園4-3"}, Text.Encoding.GetEncoding(932))
         AppHost.Ui(Sub()
                        For Each open In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot main AndAlso o.Name <> "GuideF").ToList()
                            open.Close()
@@ -414,6 +522,9 @@ Public Class DataFormsTests
         Assert.Equal({"0312350001", "1", "06130017", "21130018", "1234566", "東京都千代田区丸の内1-1"}, {DBin_outB.ScustS_tel, DBin_outB.ScustS_disti, DBin_outB.SinsuS_no, DBin_outB.SpubS1_No, DBin_outB.SpubS1_zyukyu, DBin_outB.ScustS_address})
         Assert.True(LoadPatient("渡辺　恵子"))
         Assert.Equal({"0312350002", "2", "01130012"}, {DBin_outB.ScustS_tel, DBin_outB.ScustS_disti, DBin_outB.SinsuS_no})
+        ' The second public expense written in full-width digits is stored as half-width, as the first is.
+        Assert.True(LoadPatient("山本　三郎"))
+        Assert.Equal({"21130018", "7654328"}, {DBin_outB.SpubS2_No, DBin_outB.SpubS2_zyukyu})
     End Sub
 
 End Class

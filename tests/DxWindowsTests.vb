@@ -111,6 +111,17 @@ Public Class DxWindowsTests
         Assert.Equal({Drawing.Color.Red.ToArgb(), Drawing.Color.Red.ToArgb(), Drawing.SystemColors.WindowText.ToArgb()}, colours)
     End Sub
 
+    <Fact>
+    Public Sub DrugInformationShowsTheDoseWrittenForEachTime()
+        Dim main = LoadPrescription()
+        Dim doses = AppHost.Ui(Function()
+                                   InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, 0) = "朝2錠夕1錠"
+                                   Click(main, "pre_jyouB_Click", main.pre_jyouB)
+                                   Return {main.j_asaT(0).Text, main.j_hiruT(0).Text, main.j_yuuT(0).Text}
+                               End Function)
+        Assert.Equal({"2", "", "1"}, doses)
+    End Sub
+
     Private Shared Function OpenBags() As DX_yakutaiF
         Dim main = LoadPrescription()
         AppHost.Ui(Sub() Click(main, "yakutaiB_Click", main.yakutaiB))
@@ -173,6 +184,56 @@ Public Class DxWindowsTests
         Assert.Equal({"包", "朝食後", "14"}, {Rows(bag, "y_zaiT", 2), Rows(bag, "y_youhouT", 2), Rows(bag, "y_suuT", 2)})
         AppHost.Ui(Sub() Click(bag, "hou_kaiB_Click", bag.hou_kaiC))
         Assert.False(AppHost.Ui(Function() CType(Field(bag, "t_CH"), CheckBox())(0).Checked))
+    End Sub
+
+    ''' <summary>
+    ''' The page of the one-pack bag of both drugs, taken in the morning, when the drug master gives
+    ''' them these colours ("" = none).
+    ''' </summary>
+    Private Function PackPage(colour1 As String, colour2 As String) As Drawing.Bitmap
+        Dim main = LoadPrescription("一包")
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewDrugCON()
+                       Sql(con, "UPDATE DrugDatas SET D_color=? WHERE D_ID=?", colour1, "620000021")
+                       Sql(con, "UPDATE DrugDatas SET D_color=? WHERE D_ID=?", colour2, "620000022")
+                       mainB.CloseNewDrugCON(con)
+                       InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, 1) = "一包" : InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, 1) = "1日3回毎食後"
+                       Click(main, "pre_jyouB_Click", main.pre_jyouB)
+                       Click(main, "yakutaiB_Click", main.yakutaiB)
+                   End Sub)
+        Dim bag = AppHost.Ui(Function() DX_yakutaiF.FormInstance)
+        PrintCounter()
+        Return AppHost.Ui(Function()
+                              bag.houCH1.Checked = True
+                              Click(bag, "updateB_Click", bag.updateB)
+                              Click(bag, "hou_kaiB_Click", bag.hou_kaiC)
+                              CType(Field(bag, "printRB"), RadioButton())(2).Checked = True
+                              Click(bag, "printB_Click", bag.printB)
+                              Dim pages = CType(mainB.PrinDocu.PrintController, Drawing.Printing.PreviewPrintController).GetPreviewPageInfo()
+                              Return New Drawing.Bitmap(pages(pages.Length - 1).Image)
+                          End Function)
+    End Function
+
+    <Fact>
+    Public Sub PackBagGivesADrugWithNoColourABlankColourCell()
+        Dim blank = PackPage("WHITE", "")
+        Dim red = PackPage("WHITE", "RED")
+        ' The second drug's colour cell is where the two pages differ; on the first it is blank.
+        Dim cell As Drawing.Rectangle = Drawing.Rectangle.Empty
+        For y = 0 To blank.Height - 1
+            For x = 0 To blank.Width - 1
+                If blank.GetPixel(x, y) <> red.GetPixel(x, y) Then cell = If(cell.IsEmpty, New Drawing.Rectangle(x, y, 1, 1), Drawing.Rectangle.Union(cell, New Drawing.Rectangle(x, y, 1, 1)))
+            Next
+        Next
+        Assert.False(cell.IsEmpty)
+        Dim background = blank.GetPixel(0, 0)
+        Dim drawn = 0
+        For y = cell.Top To cell.Bottom - 1
+            For x = cell.Left To cell.Right - 1
+                If blank.GetPixel(x, y) <> background Then drawn += 1
+            Next
+        Next
+        Assert.Equal(0, drawn)
     End Sub
 
     <Fact>
@@ -273,6 +334,59 @@ Public Class DxWindowsTests
                              End Function)
         AppHost.Ui(Sub() reki.Close())
         Assert.Equal({"相談", "2018/04/02", "履歴テスト医院", "薬剤師A", "2"}, row)
+    End Sub
+
+    <Fact>
+    Public Sub DrugHistorySearchFindsAPatientRegisteredWhileTheWindowIsOpen()
+        AppHost.Start()
+        Dim reki = AppHost.Ui(Function()
+                                  InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 0
+                                  Click(AppHost.Start(), "yakurekiB_Click")
+                                  Return F().DX_yakurekiF
+                              End Function)
+        ' The patient and the entry come after the window listed its patients; the name finds one.
+        Dim row = AppHost.Ui(Function()
+                                 Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                 Sql(con, "INSERT INTO hospitals (HO_telID,HO_medical,HO_furigana,HO_flugs) VALUES ('0388887778','後日テスト医院','ｺﾞｼﾞﾂ',0)")
+                                 Sql(con, "INSERT INTO insu_custs (IC_custTelID,IC_customer,IC_furigana) VALUES ('0388880002','後日　次郎','ｺﾞｼﾞﾂ ｼﾞﾛｳ')")
+                                 Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun) VALUES ('2018/04/05/10/0000','0388880002','0388887778','2018/04/05',0)")
+                                 mainB.CloseNewTyouzaiCON(con)
+                                 con = mainB.OpenNewRekiCON()
+                                 Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes) VALUES ('2018/04/05/10/0000','0388880002','薬剤師B','2018/04/05 10:00','相談','新規')")
+                                 mainB.CloseNewRekiCON(con)
+                                 Click(reki, "recordB_Click")
+                                 reki.insp_cust_nameCO0.Text = "後日"
+                                 GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(reki.insp_cust_nameCO0, {New KeyPressEventArgs(ChrW(13))})
+                                 Click(reki, "insp_showB_Click")
+                                 Return If(reki.insp_recordDGV.RowCount = 0, "", CStr(reki.insp_recordDGV(2, 0).Value) & "|" & CStr(reki.insp_recordDGV(3, 0).Value))
+                             End Function)
+        AppHost.Ui(Sub() reki.Close())
+        Assert.Equal("後日テスト医院|薬剤師B", row)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingDrugHistoryClosesItsInputHelperBehindAnotherWindow()
+        Dim main = LoadPrescription()
+        ' The input helper is opened from the history window, and the bag window after it.
+        AppHost.Ui(Sub()
+                       InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 0
+                       Click(main, "yakurekiB_Click", main.yakurekiB)
+                       Click(F().DX_yakurekiF, "zyouhouC_Click")
+                       Click(main, "yakutaiB_Click", main.yakutaiB)
+                   End Sub)
+        ' An error in its closing would reach the window's message loop, so it is caught there.
+        Dim failure As Exception = Nothing
+        Dim caught As Threading.ThreadExceptionEventHandler = Sub(s, ev) failure = ev.Exception
+        AppHost.Ui(Sub()
+                       AddHandler Application.ThreadException, caught
+                       F().DX_yakurekiF.Close()
+                       RemoveHandler Application.ThreadException, caught
+                   End Sub)
+        Dim open = AppHost.Ui(Function() Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name).ToList())
+        AppHost.Ui(Sub() DX_yakutaiF.FormInstance.Close())
+        Assert.Null(failure)
+        Assert.DoesNotContain("DX_zyouhouF", open)
+        Assert.Contains("DX_yakutaiF", open)
     End Sub
 
     <Fact>

@@ -233,6 +233,28 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub MissingSettingsFilesAreReadWithoutHanging()
+        AppHost.Start()
+        Dim saved = {"DXInit.dat", "TTInit.dat"}.Where(Function(n) IO.File.Exists(Initial(n))).ToDictionary(Function(n) n, Function(n) IO.File.ReadAllBytes(Initial(n)))
+        For Each kv In saved
+            IO.File.Delete(Initial(kv.Key))
+        Next
+        Try
+            ' Read off the UI thread, so that a read that never ends fails the test instead of the run.
+            Dim reader As New Threading.Thread(Sub()
+                                                   IniB.INI_DX_READ()
+                                                   IniB.INI_TaTo_READ()
+                                               End Sub) With {.IsBackground = True}
+            reader.Start()
+            Assert.True(reader.Join(10000))
+        Finally
+            For Each kv In saved
+                IO.File.WriteAllBytes(Initial(kv.Key), kv.Value)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UsageListsAndFeeOrderAreEdited()
         Dim main = AppHost.Start()
         AppHost.Ui(Sub() main.set_youM.PerformClick())
@@ -281,6 +303,35 @@ Public Class SettingsTests
         Assert.False(AppHost.Ui(Function() g.TopMost))
         AppHost.Ui(Sub() g.zorderCH.CheckState = CheckState.Checked)
         Assert.True(AppHost.Ui(Function() g.TopMost))
+    End Sub
+
+    <Fact>
+    Public Sub GuideHistoryPickAndCollapsedCloseKeepTheirPlace()
+        AppHost.Start()
+        AppHost.Ui(Sub() GuideB7.GuideIndicateGu("DaMaDrIm1", 1))
+        Dim g = Opened(Of GuideF)()
+        AppHost.Ui(Sub()
+                       g.seekT.Text = "データベース"
+                       g.seekB.PerformClick()
+                       g.linkLI.SelectedIndex = 0
+                   End Sub)
+        ' The history list is newest first; picking the entry before the newest shows it and lets
+        ' forward go on.
+        AppHost.Ui(Sub()
+                       g.historyB.PerformClick()
+                       g.linkLI.SelectedIndex = 1
+                   End Sub)
+        Assert.Equal("新薬価品インポート", AppHost.Ui(Function() g.titleL.Text))
+        Assert.True(AppHost.Ui(Function() g.previousB.Enabled))
+        ' Closed while collapsed to its button, the guide opens again whole on the screen.
+        AppHost.Ui(Sub()
+                       g.historyB.PerformClick()
+                       g.closeB.PerformClick()
+                       g.Close()
+                       GuideB7.GuideIndicateGu("DaMaDrIm1", 1)
+                   End Sub)
+        g = Opened(Of GuideF)()
+        Assert.True(AppHost.Ui(Function() g.Bottom <= Screen.PrimaryScreen.Bounds.Height))
     End Sub
 
     <Fact>
