@@ -30,9 +30,10 @@ Partial Public Class DX_yakurekiF
         changeL.Text = Scust_data(1, Icust_No, 34)
         record_dateL.Text = Scust_data(1, Icust_No, 32)
         writerL.Text = Scust_data(1, Icust_No, 25)
-        ' A redraw that a caller asked for (Bpaint) is queued, not run here, since the preview
-        ' itself calls this routine while it paints.
-        If Bpaint Then paperP.Invalidate()
+        ' A redraw that a caller asked for (Bpaint) is queued, but not for the entries of slot 10:
+        ' the preview and print of those call this routine while they paint, and the DoEvents of
+        ' PrintTextYmmPic would run the queued paint inside the current one, again and again.
+        If Bpaint AndAlso Icust_No <> 10 Then paperP.Invalidate()
     End Sub
 
     ''' <summary>

@@ -313,8 +313,8 @@ Public Class DxWindowsTests
                                   Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun) VALUES ('2018/04/02/10/0000','0388880001','0388887777','2018/04/02',0)")
                                   mainB.CloseNewTyouzaiCON(con)
                                   con = mainB.OpenNewRekiCON()
-                                  Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes) VALUES ('2018/04/02/10/0000','0388880001','薬剤師A','2018/04/02 10:00','相談','新規')")
-                                  Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes) VALUES ('2018/04/02/10/0000_1','0388880001','薬剤師A','2018/04/03 09:00','相談','変更')")
+                                  Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes,YA_zyouhou) VALUES ('2018/04/02/10/0000','0388880001','薬剤師A','2018/04/02 10:00','相談','新規','眠気がある')")
+                                  Sql(con, "INSERT INTO yakurekis (YA_ID,YA_custTelID,YA_yakuzaisi,YA_record_time,YA_head,YA_changes,YA_zyouhou) VALUES ('2018/04/02/10/0000_1','0388880001','薬剤師A','2018/04/03 09:00','相談','変更','眠気がある')")
                                   mainB.CloseNewRekiCON(con)
                                   InsuDataB.IpresOUTstate(InsuDataB.IpresNo) = 0
                                   Click(AppHost.Start(), "yakurekiB_Click")
@@ -332,8 +332,12 @@ Public Class DxWindowsTests
                                  shown.Add(CStr(reki.insp_logDGV.RowCount))
                                  Return shown.ToArray()
                              End Function)
+        ' 内容印刷 draws the entries on the screen's paper first, then prints them.
+        Dim pages = PrintCounter()
+        AppHost.Ui(Sub() Click(reki, "insp_printB_Click"))
         AppHost.Ui(Sub() reki.Close())
         Assert.Equal({"相談", "2018/04/02", "履歴テスト医院", "薬剤師A", "2"}, row)
+        Assert.Equal(1, pages())
     End Sub
 
     <Fact>
