@@ -304,28 +304,12 @@ Partial Module DBin_outB
 
             End If
 
-            If Not yCMD Is Nothing Then
-                yCMD.Dispose()
-            End If
-            If Not uCMD Is Nothing Then
-                uCMD.Dispose()
-            End If
-
-            If Not dCMD1 Is Nothing Then
-
-                dCMD1.Dispose()
-            End If
-            If Not dCMD Is Nothing Then
-
-                dCMD.Dispose()
-            End If
-            If Not dCMD2 Is Nothing Then
-
-                dCMD2.Dispose()
-            End If
-
         Catch ex As Exception
-            ' Any exception closes the readers and commands, shows the error and ends the sub.
+            ' Any exception shows the error and ends the sub.
+            Windows.Forms.MessageBox.Show(ex.ToString())
+            Exit Sub
+        Finally
+            ' On both paths the readers still open are closed and the commands disposed.
             If Not dREA Is Nothing AndAlso Not dREA.IsClosed Then
                 dREA.Close()
             End If
@@ -338,17 +322,19 @@ Partial Module DBin_outB
             If Not uCMD Is Nothing Then
                 uCMD.Dispose()
             End If
+
             If Not dCMD1 Is Nothing Then
+
                 dCMD1.Dispose()
             End If
             If Not dCMD Is Nothing Then
+
                 dCMD.Dispose()
             End If
             If Not dCMD2 Is Nothing Then
+
                 dCMD2.Dispose()
             End If
-            Windows.Forms.MessageBox.Show(ex.ToString())
-            Exit Sub
         End Try
 
     End Sub

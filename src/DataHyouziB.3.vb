@@ -317,7 +317,7 @@ Jump:
         Dim J As Integer
         Dim Sdata0 As String
         Dim Comboki As String
-        Dim Updating As Boolean = False
+        Dim Bupd As Boolean = False
         Dim COMs(2) As String
         Dim COM As OleDb.OleDbCommand
         Dim CON As OleDb.OleDbConnection = OpenNewTyouzaiCON()
@@ -413,7 +413,7 @@ Jump:
             Comboki = obj.Text
             obj.Items.Clear()
             obj.BeginUpdate()
-            Updating = True
+            Bupd = True
             obj.Text = Comboki
 
             dbdata = COM.ExecuteReader
@@ -427,12 +427,12 @@ Jump:
             End If
 
             obj.EndUpdate()
-            Updating = False
+            Bupd = False
             obj.Visible = True
 
         Catch ex As Exception
 
-            If Updating Then
+            If Bupd Then
                 obj.EndUpdate()
                 obj.Visible = True
             End If

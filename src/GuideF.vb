@@ -165,8 +165,6 @@ Command2a_Click:
                     Call ShowGuide(gu_hgCON, gu_hgDR("Hi_GuId"), gu_hgDR("Hi_GuFlug"), Bflug, Blist)
                 Loop
             End If
-            If gu_hgDR.IsClosed = False Then gu_hgDR.Close()
-            If gu_hgCMD IsNot Nothing Then gu_hgCMD.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message)
             Call GuideB7.FormZolder()
@@ -489,7 +487,6 @@ Command2a_Click:
             If gu_sghDR.IsClosed = False Then gu_sghDR.Close()
             If gu_sghsCMD IsNot Nothing Then gu_sghsCMD.Dispose()
             If gu_sghCMD IsNot Nothing Then gu_sghCMD.Dispose()
-            If gu_sghCON IsNot Nothing Then gu_sghCON.Close()
         Catch ex As Exception
         Finally
             If gu_sghCON IsNot Nothing Then gu_sghCON.Close()

@@ -45,9 +45,6 @@ Partial Module InsuB
                         Sbuf = adoRS1.Item("DO_name")
                         Saite = Sbuf
                     Loop
-                    If adoRS1.IsClosed = False Then
-                        adoRS1.Close()
-                    End If
                     End Using
                     If Bflug Then
                         If Len(Saite) < 1 Then
@@ -63,9 +60,6 @@ Partial Module InsuB
                         Sbuf = adoRS1.Item("HO_medical")
                         Saite = Sbuf
                     Loop
-                    If adoRS1.IsClosed = False Then
-                        adoRS1.Close()
-                    End If
                     End Using
                     If Bflug Then
                         If Len(Saite) < 1 Then
@@ -81,9 +75,6 @@ Partial Module InsuB
                         Sbuf = adoRS1.Item("DE_name")
                         Saite = Sbuf
                     Loop
-                    If adoRS1.IsClosed = False Then
-                        adoRS1.Close()
-                    End If
                     End Using
                     If Bflug Then
                         If Len(Saite) < 1 Then
