@@ -252,13 +252,12 @@ Partial Friend Class InsuranceF
 
                 End If
 
-                ' Saved remarks replace rebuilding for the whole month. If any earlier claim had
-                ' remarks, no claim's remarks are rebuilt, and a claim whose RE_ID is not among
-                ' the saved ones gets empty remarks.
-                If Ken_cou < 1 Then
-                    ' Unlike the UPDATE below, this query does not match a null CO_memo.
+                ' Saved remarks are kept for a claim whose RE_ID is among the saved ones. Any other
+                ' claim, including one that is new since the earlier run, has its remarks rebuilt.
+                If Ken_cou < 1 OrElse SavedRemarkIndex(Rese_a, Ken_cou, StrCheck(ReadReCom.Item("RE_ID"))) < 0 Then
+                    ' Like the UPDATE below, this query also matches a null CO_memo.
                     TokkiTekiCom.CommandText = "SELECT CO_ID,CO_consdate,CO_bas_add,CO_add,CO_data FROM considerations" & _
-                                     " WHERE IC_custTelID=? AND HO_telID=? AND CO_insu=? AND CO_kind=? AND CO_memo=? AND left(CO_consdate,7)=?"
+                                     " WHERE IC_custTelID=? AND HO_telID=? AND CO_insu=? AND CO_kind=? AND (CO_memo=? OR IsNull(CO_memo)) AND left(CO_consdate,7)=?"
                     TokkiTekiCom.Parameters.Clear()
                     TokkiTekiCom.Parameters.AddWithValue("?", StrCheck(ReadReCom.Item("IC_custTelID")))
                     TokkiTekiCom.Parameters.AddWithValue("?", StrCheck(ReadReCom.Item("HO_telID")))
@@ -462,6 +461,13 @@ Err1:
                                 MsgBoxStyle.AbortRetryIgnore)
         Select Case button
             Case MsgBoxResult.Abort
+                If Not TokkiTekiRe Is Nothing AndAlso Not TokkiTekiRe.IsClosed Then TokkiTekiRe.Close()
+                If Not RereadCom Is Nothing AndAlso Not RereadCom.IsClosed Then RereadCom.Close()
+                If Not ReadReCom Is Nothing AndAlso Not ReadReCom.IsClosed Then ReadReCom.Close()
+                If Not TokkiTekiCom Is Nothing Then TokkiTekiCom.Dispose()
+                If Not SetReCom3 Is Nothing Then SetReCom3.Dispose()
+                If Not SetReCom1 Is Nothing Then SetReCom1.Dispose()
+                mainB.CloseNewTyouzaiCON(cn)
             Case MsgBoxResult.Retry
                 Resume
             Case MsgBoxResult.Ignore
@@ -469,6 +475,13 @@ Err1:
         End Select
 
     End Sub
+
+    Private Function SavedRemarkIndex(ByVal saved(,) As String, ByVal cnt As Integer, ByVal reId As String) As Integer
+        For i As Integer = 0 To cnt - 1
+            If saved(0, i) = reId Then Return i
+        Next
+        Return -1
+    End Function
 
     Private Sub mgRB_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mgRB1.CheckedChanged, mgRB0.CheckedChanged
 
