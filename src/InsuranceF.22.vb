@@ -10,6 +10,7 @@ Partial Friend Class InsuranceF
         Dim Sline_dataH As String
         Dim Sline_data As String
         Dim Statu As System.Collections.DictionaryEntry
+        Dim Bupdate As Boolean = False
         Shen_rece_data = Nothing
         Ihen_list_id = 0
         On Error GoTo ErrorHandler
@@ -23,6 +24,7 @@ Partial Friend Class InsuranceF
         henraiLI.ValueMember = "Value"
         henraiLI.Items.Clear()
         henraiLI.BeginUpdate()
+        Bupdate = True
         Do Until EOF(Ifile)
             Sline_data = LineInput(Ifile)
             If Microsoft.VisualBasic.Left(Sline_data, 2) = "RE" Then
@@ -48,6 +50,7 @@ Partial Friend Class InsuranceF
             Shen_rece = Shen_rece & Sline_data & vbNewLine
         Loop
         henraiLI.EndUpdate()
+        Bupdate = False
         ' Stores the last claim. With only the first line in the file, index 0 holds an empty
         ' string.
         ReDim Preserve Shen_rece_data(Ihenrei_suu)
@@ -70,9 +73,12 @@ Partial Friend Class InsuranceF
         wariL.Text = "給付割合"
 
         Exit Sub
-' On a read error the file is closed, and the list keeps whatever was added before the error.
+' On a read error the error is shown, the file is closed and the list is emptied.
 ErrorHandler:
+        MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
         FileClose(Ifile)
+        henraiLI.Items.Clear()
+        If Bupdate Then henraiLI.EndUpdate()
     End Sub
 
     Private Sub paperP_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -118,7 +124,7 @@ ErrorHandler:
             ' "payRB3" gives 3. Renaming the buttons breaks this conversion.
             Ichoice = Mid(Slist_name, 6)
             ' Choices 0 and 3 force the first sort order and disable the second. Choices 3 and 4
-            ' disable printing all. Choice 4 enables sortRB0 without checking it.
+            ' disable printing all. Choice 4 enables and checks sortRB0.
             If Ichoice = 0 Then
                 Ipay_kikan = 0
                 sortRB1.Enabled = False
@@ -141,6 +147,7 @@ ErrorHandler:
                 Ipay_kikan = 4
                 sortRB1.Enabled = False
                 sortRB0.Enabled = True
+                sortRB0.Checked = True
                 all_printB.Enabled = False
             End If
         End If
@@ -428,8 +435,11 @@ ErrorHandling:
             If MsgBox("全データを出力する場合、このレセプトを出力しません。出力しないままで良い場合は「はい」、出力するようにする場合は「いいえ」、をクリックしてください。", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 ' The RE_ID parameter from the SELECT is still attached and fills this single
                 ' placeholder.
+                Ado_reader1.Close()
                 Ado_cmd.CommandText = "UPDATE recepts SET RE_recerve='' WHERE RE_ID=?"
                 Ierr = Ado_cmd.ExecuteNonQuery()
+                BdaF = True
+                Exit Do
             End If
             BdaF = True
         Loop
@@ -450,6 +460,9 @@ ErrorHandler:
         Select Case Ierr
             Case 3
                 Cursor.Current = Cursors.Default
+                If Not Ado_reader1 Is Nothing AndAlso Not Ado_reader1.IsClosed Then Ado_reader1.Close()
+                If Not Ado_cmd Is Nothing Then Ado_cmd.Dispose()
+                If Not Ado_con Is Nothing Then mainB.CloseNewTyouzaiCON(Ado_con)
                 Exit Sub
             Case 4
                 Resume
