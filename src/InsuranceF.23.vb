@@ -9,6 +9,7 @@ Partial Friend Class InsuranceF
         'このプロシージャでは
         'レセプトデータの件数、金額等の集計タグが入ったレセプトデータのコピーと置き換えまでを行う。
         Dim added_index As Integer
+        Dim i As Integer = 0
 
         On Error GoTo ERRHand
         With Me
@@ -54,7 +55,7 @@ Partial Friend Class InsuranceF
                 If .fileSaveSFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     ' An existing file is deleted before it is opened for output.
                     If Dir(.fileSaveSFD.FileName) <> "" Then Kill(.fileSaveSFD.FileName)
-                    Dim i As Integer = FreeFile()
+                    i = FreeFile()
                     FileOpen(i, .fileSaveSFD.FileName, OpenMode.Output)
                     PrintLine(i, Srece_data(added_index))
 
@@ -73,6 +74,7 @@ ERRHand:
         ' Errors 58 and 75 resume at the next statement, so a failed file operation does not stop
         ' the remaining disks.
         If Err().Number = 58 Or Err().Number = 75 Then Resume Next
+        If i <> 0 Then FileClose(i)
         MsgBox(CStr(Err().Number) & " - " & ErrorToString(Err().Number))
         ENABLED_Control_I(0)
     End Sub
@@ -311,14 +313,17 @@ ERRHand:
         Dim Icou As Integer
         Dim Ocon As OleDb.OleDbConnection = mainB.OpenNewTyouzaiCON
         Dim OcomR As New OleDb.OleDbCommand
+        Try
         OcomR.Connection = Ocon
         ' Mid(...,1,4) & Mid(...,6,2) drops the slash at position 5, so "yyyy/MM" becomes
         ' "yyyyMM". Every recepts row whose RE_ID starts with that month is deleted.
         OcomR.CommandText = "DELETE * FROM recepts WHERE left(RE_ID,6)= ?"
         OcomR.Parameters.AddWithValue("?", Mid(ReseB.Schoice_month, 1, 4) & Mid(ReseB.Schoice_month, 6, 2))
         Icou = OcomR.ExecuteNonQuery
+        Finally
         If OcomR IsNot Nothing Then OcomR.Dispose()
         mainB.CloseNewTyouzaiCON(Ocon)
+        End Try
     End Sub
 
 End Class
