@@ -24,8 +24,9 @@ Partial Friend Class InsuranceF
         Dim Bhen_f As Boolean
         Bhen_f = False
         '===================================================================================
+        Dim Fn As Integer
+        Fn = 0
         Try
-            Dim Fn As Integer
             Fn = FreeFile()
             FileOpen(Fn, Sfile, OpenMode.Input)
             Dim Stxt As String
@@ -87,6 +88,7 @@ Partial Friend Class InsuranceF
                 End If
             Loop
             FileClose(Fn)
+            Fn = 0
             ' The last record has no following RE, so it is flushed here under the same HR rule.
             If Bhen_f And Len(Strrec) > 0 Then
                 Lno = Lno + 1
@@ -101,6 +103,7 @@ Partial Friend Class InsuranceF
             ' Lno, Iken and Lkei keep any increments made before the failure even though the
             ' result is "".
             HenraiSaiseikyu = ""
+            If Fn <> 0 Then FileClose(Fn)
 
             MessageBox.Show(ex.ToString)
         Finally
@@ -145,9 +148,10 @@ Partial Friend Class InsuranceF
     End Sub
 
     Public Sub ReadJIS()    'JISコードの変換テーブル
+        Dim i As Integer
+        i = 0
         On Error GoTo READ_ERR
         If My.Computer.FileSystem.FileExists(sApplication & "\Code\JISx0208.dat") Then
-            Dim i As Integer
             i = FreeFile()
             ' SjisX0208 is cleared only when the file exists, so a missing file keeps any table
             ' read earlier.
@@ -163,6 +167,7 @@ Partial Friend Class InsuranceF
                 End If
             Loop
             FileClose(i)
+            i = 0
         Else
             MsgBox("漢字データファイル、JISx0208.dat　が見つかりません。")
         End If
@@ -173,6 +178,7 @@ READ_ERR:
         Select Case ret
             Case MsgBoxResult.Abort '■［中止］または［キャンセル］ボタンが押された場合の処理を記述
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                If i <> 0 Then FileClose(i)
                 Exit Sub
             Case MsgBoxResult.Retry '■［再試行］ボタンが押された場合の処理を記述
                 ' Retry repeats the failing statement. If the cause persists, the dialog comes
@@ -379,7 +385,8 @@ READ_ERR:
     Private Sub MAKE_det_custLI(ByRef yr_mdcCON As OleDbConnection)
         Dim yr_mdcCM1 As New OleDbCommand
         Dim yr_mdcCM2 As OleDbCommand
-        Dim yr_mdcDR2 As OleDbDataReader
+        Dim yr_mdcDR2 As OleDbDataReader = Nothing
+        Dim yr_mdcDR1 As OleDbDataReader = Nothing
         Dim bdat As Boolean
         Dim Iken_bui As Integer
         yr_mdcCM2 = New OleDbCommand
@@ -389,7 +396,6 @@ READ_ERR:
         Dim Isyouhyou_no(1) As String
         Dim Iseikyu_key(1) As String
         Try
-            Dim yr_mdcDR1 As OleDbDataReader
             yr_mdcCM1.Connection = yr_mdcCON
             yr_mdcCM2.Connection = yr_mdcCON
             yr_mdcCM1.CommandText = RECEIPT_REC_LIST()
@@ -452,8 +458,11 @@ READ_ERR:
             det_custLI.EndUpdate()
             Exit Sub
         Catch ex As Exception
+            det_custLI.EndUpdate()
             MessageBox.Show(ex.ToString)
         Finally
+            If Not yr_mdcDR2 Is Nothing AndAlso yr_mdcDR2.IsClosed = False Then yr_mdcDR2.Close()
+            If Not yr_mdcDR1 Is Nothing AndAlso yr_mdcDR1.IsClosed = False Then yr_mdcDR1.Close()
             If Not yr_mdcCM1 Is Nothing Then yr_mdcCM1.Dispose()
             If Not yr_mdcCM2 Is Nothing Then yr_mdcCM2.Dispose()
         End Try
