@@ -39,7 +39,7 @@ Partial Class InsuranceF
 
             ReseB.Schoice_month = yearCO.Text + "/" + monthCO.Text
 
-            If Len(ReseB.Schoice_month) > 0 Then
+            If Len(ReseB.Schoice_month) > Len("/") Then
                 '---年月が選択されていた場合
                 Dim myTyouzaiCon As OleDbConnection = mainB.OpenNewTyouzaiCON()
 
