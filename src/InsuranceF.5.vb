@@ -235,7 +235,7 @@ Partial Friend Class InsuranceF
                     Else
                         ReseB.Ipoint_r(3) = ReseB.Ipoint_r(3) + ValCheck(readerk3("K3_point"))
                         If AcquKouhiDataInsu(DBin_outB.SpubS3_No, 10) = "2" Then
-                            If DBin_outB.LpubS3_zyou > 0 And Int(CDbl(ValCheck(readerk3("K3_point")) * DBin_outB.IpubS3_futan / 100) + 0.5) * 10 <> DBin_outB.LpubS3_zyou Then
+                            If DBin_outB.LpubS3_zyou > 0 And Int(CDbl(ValCheck(readerk3("K3_point")) * DBin_outB.IpubS3_futan / 100) + 0.5) * 10 <> CDbl(ValCheck(readerk3("K3_hutan_wari"))) Then
                                 Ifutan_r(3) = Ifutan_r(3) + ValCheck(readerk3("K3_hutan_wari"))
                             Else
                                 If ValCheck(readerk3("K3_hutan_wari")) > 0 Then
@@ -253,24 +253,25 @@ Partial Friend Class InsuranceF
                 If readerk3.IsClosed = False Then readerk3.Close()
             End If
             If InStr(con04.CommandText, "SELECT") > 0 Then
+                Dim Sk4 As String = If(Barrange = True, "K" & Format(IkouhiNo(4), ""), "K4")
                 readerk4 = con04.ExecuteReader()
                 Do Until readerk4.Read = False
                     If kouhi_2L6.Visible = False Then
                         VisibleKouhi4(True)
                     End If
-                    ReseB.Ipoint_r(4) = ReseB.Ipoint_r(4) + ValCheck(readerk4("K4_point"))
+                    ReseB.Ipoint_r(4) = ReseB.Ipoint_r(4) + ValCheck(readerk4(Sk4 & "_point"))
                     If AcquKouhiDataInsu(DBin_outB.SpubS4_No, 10) = "2" Then
-                        If DBin_outB.LpubS4_zyou > 0 And Int(CDbl(ValCheck(readerk4("K4_point")) * DBin_outB.IpubS4_futan / 100) + 0.5) * 10 <> DBin_outB.LpubS4_zyou Then
-                            Ifutan_r(4) = Ifutan_r(4) + ValCheck(readerk4("K4_hutan_wari"))
+                        If DBin_outB.LpubS4_zyou > 0 And Int(CDbl(ValCheck(readerk4(Sk4 & "_point")) * DBin_outB.IpubS4_futan / 100) + 0.5) * 10 <> CDbl(ValCheck(readerk4(Sk4 & "_hutan_wari"))) Then
+                            Ifutan_r(4) = Ifutan_r(4) + ValCheck(readerk4(Sk4 & "_hutan_wari"))
                         Else
-                            If ValCheck(readerk4("K4_hutan_wari")) > 0 Then
-                                Ifutan_r(4) = Ifutan_r(4) + Int(ValCheck(readerk4("K4_point")) * DBin_outB.IpubS4_futan / 100 * 10)
+                            If ValCheck(readerk4(Sk4 & "_hutan_wari")) > 0 Then
+                                Ifutan_r(4) = Ifutan_r(4) + Int(ValCheck(readerk4(Sk4 & "_point")) * DBin_outB.IpubS4_futan / 100 * 10)
                             End If
                         End If
                     Else
-                        Ifutan_r(4) = Ifutan_r(4) + ValCheck(readerk4("K4_hutan_wari"))
+                        Ifutan_r(4) = Ifutan_r(4) + ValCheck(readerk4(Sk4 & "_hutan_wari"))
                     End If
-                    If InStr(StrCheck(readerk4("K4_memo")), "1") > 0 Then
+                    If InStr(StrCheck(readerk4(Sk4 & "_memo")), "1") > 0 Then
                         ReseB.Skounini_r(3) = "1"
                     End If
                 Loop
@@ -316,11 +317,16 @@ Partial Friend Class InsuranceF
             ' stay in ReseB and Ifutan_r.
             MessageBox.Show(ex.ToString)
         Finally
+            If readerk1 IsNot Nothing AndAlso readerk1.IsClosed = False Then readerk1.Close()
+            If readerk2 IsNot Nothing AndAlso readerk2.IsClosed = False Then readerk2.Close()
+            If readerk3 IsNot Nothing AndAlso readerk3.IsClosed = False Then readerk3.Close()
+            If readerk4 IsNot Nothing AndAlso readerk4.IsClosed = False Then readerk4.Close()
+            If readerk5 IsNot Nothing AndAlso readerk5.IsClosed = False Then readerk5.Close()
             If con01 IsNot Nothing Then con01.Dispose()
             If con02 IsNot Nothing Then con02.Dispose()
             If con03 IsNot Nothing Then con03.Dispose()
-            If con02 IsNot Nothing Then con02.Dispose()
-            If con02 IsNot Nothing Then con02.Dispose()
+            If con04 IsNot Nothing Then con04.Dispose()
+            If con05 IsNot Nothing Then con05.Dispose()
         End Try
     End Sub
 
