@@ -390,7 +390,7 @@ Partial Friend Class InsuranceF
                         Scol20 = Mid(ReseB.SCZ(7, h), 3)
 
                         If Scol = "1" Or Scol = "2" Or Scol = "5" Then
-                            If Scol20 = Microsoft.VisualBasic.Right(ReseB.SCZ(7, i), 2) Then
+                            If Scol20 = Microsoft.VisualBasic.Right(ReseB.SCZ(7, i), 2) And Len(ReseB.SCZ(19, h)) > 0 Then
                                 ReseB.SCZ(19, i) = Microsoft.VisualBasic.Right(ReseB.SCZ(19, h), 2)
                                 Exit For
                             End If
