@@ -73,7 +73,7 @@ Partial Class InsuranceF
 
         On Error Resume Next
         Erase SRE_ID_r
-        On Error GoTo 0
+        On Error GoTo L0
 
         'レセプトデータの読出し
         det_mediLI.DisplayMember = "Key" 'ListBox表示はKey
@@ -545,11 +545,13 @@ L0:
             FileClose(KE_num)
 
             'ファイルの上書き
-            If My.Computer.FileSystem.FileExists(SinfoDir & "\HenOpe\RECEIPTY." & Skakutyou) = True Then
+            If My.Computer.FileSystem.FileExists(SinfoDir & "\HenOpe\RECEIPTY." & Skakutyou) = True _
+            And String.Compare(System.IO.Path.GetFullPath(Sfile_name), System.IO.Path.GetFullPath(SinfoDir & "\HenOpe\RECEIPTY." & Skakutyou), True) <> 0 Then
                 Kill(SinfoDir & "\HenOpe\RECEIPTY." & Skakutyou)
             End If
 
-            If My.Computer.FileSystem.FileExists(SinfoDir & "\HenOpe\HenBackup\RECEIPTY." & Skakutyou) = True Then
+            If My.Computer.FileSystem.FileExists(SinfoDir & "\HenOpe\HenBackup\RECEIPTY." & Skakutyou) = True _
+            And String.Compare(System.IO.Path.GetFullPath(Sfile_name), System.IO.Path.GetFullPath(SinfoDir & "\HenOpe\HenBackup\RECEIPTY." & Skakutyou), True) <> 0 Then
                 Kill(SinfoDir & "\HenOpe\HenBackup\RECEIPTY." & Skakutyou)
             End If
 
@@ -574,8 +576,9 @@ L0:
 
 L0:
 
-        ' Any error just closes the file number and ends without a message. Nothing after the
-        ' failing step runs.
+        ' Any error shows its number and text, then closes the file number and ends. Nothing
+        ' after the failing step runs.
+        MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
         FileClose(KE_num)
 
     End Sub
