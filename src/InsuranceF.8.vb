@@ -91,6 +91,10 @@ Partial Friend Class InsuranceF
                         If Len(Usefle.StrCheck(Drec.Item("RE_ID"))) < 1 Then
                             MsgBox("再請求レセプトに関する、まとめが不完全です。")
                             FileClose(fileNo)
+                            If Not Drec.IsClosed Then Drec.Close()
+                            If Not Dcom Is Nothing Then Dcom.Dispose()
+                            mainB.CloseNewTyouzaiCON(mycn)
+                            mainB.CloseNewDrugCON(mycndrug)
                             Exit Sub
                         End If
                         Ihenrei_suu = Ihenrei_suu + 1
