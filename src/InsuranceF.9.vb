@@ -14,6 +14,7 @@ Partial Friend Class InsuranceF
         '返戻選択を確認する
         If ReseB.ScustID_r <> VB.Mid(ReseB.Scons_reserve, 6) Then
             MsgBox("返戻ファイルで選択した患者と異なった患者は取り込めません。")
+            Call CloseNewDrugCON(cn)
             Exit Sub
         End If
 
@@ -22,6 +23,7 @@ Partial Friend Class InsuranceF
         If VB.Left(ChrWid(ReseB.Smedical_r), 80) <> ReseB.Shen_medi Or _
         VB.Left(ChrWid(ReseB.Saddress_r), 80) <> ReseB.Shen_medi_add Then
             MsgBox("返戻ファイルで選択した医療機関と異なった医療機関は取り込めません。")
+            Call CloseNewDrugCON(cn)
             Exit Sub
         End If
 
