@@ -336,6 +336,7 @@ Public Class KubunF
             ' message appears only when both reduction rate and reduction amount parse above zero.
             If CDbl(Val(mainB.Skubun_form(3))) > 0 And CDbl(Val(mainB.Skubun_form(4))) > 0 Then
                 MsgBox("減額割合と減額金額は、同時に入力できません。")
+                Exit Sub
             End If
 
         ElseIf mainB.Ikubun_form = 3 Then '負担区分
