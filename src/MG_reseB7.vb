@@ -99,6 +99,7 @@ Module MG_reseB7
         Retu_str = ""
         If Bkinou = True Then
             '7byte(※)->1byte(数字)の変換
+            If Not IsDate(Sdate) Then Return ""
             dat_tmp = CDate(Sdate)
             S_gengou = DateJapan(dat_tmp, 2)
             If S_gengou = "明治" Then
