@@ -27,10 +27,6 @@ Public Class MGreseF
         Dim cmt As System.Data.OleDb.OleDbCommand
         If (Me.file_writeB.Text = "レセプトの追加") Then
 
-            ' The text is appended before the update, so it stays appended even if the update
-            ' fails.
-            mainB.Stuika_data = mainB.Stuika_data & Trim(Me.mgT.Text)
-
             ' レセプト追加モードの場合は、DBを更新するために使用する
             CNt = mainB.OpenNewTyouzaiCON()
             cmt = New OleDb.OleDbCommand
@@ -43,10 +39,14 @@ Public Class MGreseF
             cmt.Parameters.AddWithValue("@RE_ID", If(mainB.Sre_id, ""))
             stb = cmt.ExecuteNonQuery()
 
+            ' The text is appended only after the update succeeds.
+            mainB.Stuika_data = mainB.Stuika_data & Trim(Me.mgT.Text)
+
             ' リソースの解放
             If (cmt IsNot Nothing) Then cmt.Dispose()
 
             mainB.CloseNewTyouzaiCON(CNt)
+            CNt = Nothing
 
             If Not (Me Is Nothing) Then
                 Me.Close()
@@ -75,6 +75,8 @@ err_go:
             Resume Next
         Else
             MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
+            If (cmt IsNot Nothing) Then cmt.Dispose()
+            If (CNt IsNot Nothing) Then mainB.CloseNewTyouzaiCON(CNt)
             FileClose(mitu_file)
         End If
     End Sub
