@@ -189,7 +189,7 @@ Partial Public Class PrescriptionF
         ' input never disables it.
         If (Len(custNameCO.Text) > 1 And
             Len(custBirthT.Text) > 1) AndAlso
-            (Len(hospTelT.Text) > 1 And
+            (Len(hospNameCO.Text) > 1 And
             Len(hospAddressT.Text) > 1 And
             Len(hospTelT.Text) > 1) AndAlso
             (Len(doctNameCO.Text) > 1 And
