@@ -136,6 +136,9 @@ ErrorHandler:
         End If
         Cursor.Current = Cursors.Default
         MsgBox(ErrorToString(Err.Number))
+        If Berr = True Then
+            Bmsgbox = True
+        End If
     End Function
 
     Private Sub HospHyouzi()
@@ -177,7 +180,7 @@ ErrorHandler:
             Spub_datas(2, 0) = DBin_outB.SpubS3_No
             Spub_datas(2, 1) = DBin_outB.SpubS3_zyukyu
             Spub_datas(2, 2) = Format(DBin_outB.IpubS3_futan, "")
-            Spub_datas(2, 3) = DBin_outB.SpubS1_nini
+            Spub_datas(2, 3) = DBin_outB.SpubS3_nini
             Spub_datas(2, 4) = Format(DBin_outB.LpubS3_zyou, "")
         End If
 
