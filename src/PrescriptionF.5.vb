@@ -62,7 +62,7 @@ ErrorHandler:
     Private Sub dateConsT_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dateConsT.Leave
         ' This uses the same pattern as the Enter path, trailing space included, so the date text
         ' is the same whichever way the box is left.
-        dateConsT.Text = Format(DateValue(dateConsT.Text), "yyyy年M月d日 ")
+        If IsDate(dateConsT.Text) Then dateConsT.Text = Format(DateValue(dateConsT.Text), "yyyy年M月d日 ")
     End Sub
 
     Private Sub deleteB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles deleteB.Click
@@ -322,7 +322,7 @@ ErrorHandler:
             If Len(CHECK_DrInput(yc_cntCON, yd_cntCON, Ccheck_CF)) > 0 Then
                 ' Answering No jumps to ExitDrAdd, which skips ControlEnable and leaves
                 ' Bpres_change unset.
-                If MsgBox(CHECK_DrInput(yc_cntCON, yd_cntCON, Ccheck_CF) + vbCrLf + "そのまま続けますか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Cursor.Current = Cursors.Default : Ccheck_CF.Focus() : GoTo ExitDrAdd
+                If MsgBox(CHECK_DrInput(yc_cntCON, yd_cntCON, Ccheck_CF) + vbCrLf + "そのまま続けますか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Cursor.Current = Cursors.Default : Ccheck_CF.Focus() : Call CloseNewTyouzaiCON(yc_cntCON) : Call CloseNewDrugCON(yd_cntCON) : Call CloseNewStockCON(ys_cntCON) : GoTo ExitDrAdd
             End If
 
             If Bqr_code = False Then
@@ -342,7 +342,7 @@ ErrorHandler:
                     If Bmsgbox_flug Then
                         Cursor.Current = Cursors.Default
                         If drRyouT.Enabled Then drRyouT.Focus()
-                        Exit Sub
+                        Call CloseNewTyouzaiCON(yc_cntCON) : Call CloseNewDrugCON(yd_cntCON) : Call CloseNewStockCON(ys_cntCON) : Exit Sub
                     End If
                 End If
             End If
@@ -356,7 +356,7 @@ ErrorHandler:
                 MsgBox("薬の数が " & Format(80, "") & " 以上になりました。入力終了処理を行ってください。")
                 Cursor.Current = Cursors.Default
                 drRyouT.Focus()
-                Exit Sub
+                Call CloseNewTyouzaiCON(yc_cntCON) : Call CloseNewDrugCON(yd_cntCON) : Call CloseNewStockCON(ys_cntCON) : Exit Sub
             End If
 
             '新規データの判定分
@@ -376,7 +376,7 @@ ErrorHandler:
                 PZ.pzBun = Trim(drBunT.Text)
                 PZ.pzBetu = Sbetu_code
 
-                If PZaddInDa(IpresNo, -1, Icontinue) = False Then Exit Sub
+                If PZaddInDa(IpresNo, -1, Icontinue) = False Then Call CloseNewTyouzaiCON(yc_cntCON) : Call CloseNewDrugCON(yd_cntCON) : Call CloseNewStockCON(ys_cntCON) : Exit Sub
             Else
                 '２行目以降新規追加時、同分類の最後の行を検索
                 If Izai_array_suu(IpresNo) > 0 Then
@@ -417,7 +417,7 @@ ErrorHandler:
                         PZ.pzBun = Trim(drBunT.Text)
                         PZ.pzBetu = Sbetu_code
 
-                        If PZaddInDa(IpresNo, -1, Icontinue) = False Then Exit Sub
+                        If PZaddInDa(IpresNo, -1, Icontinue) = False Then Call CloseNewTyouzaiCON(yc_cntCON) : Call CloseNewDrugCON(yd_cntCON) : Call CloseNewStockCON(ys_cntCON) : Exit Sub
                     End If
                 End If
 
