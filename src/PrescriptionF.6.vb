@@ -442,7 +442,7 @@ EventExitSub:
         End If
     End Sub
     Private Sub datePresT_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles datePresT.Leave
-        datePresT.Text = Format(DateValue(datePresT.Text), "yyyy年M月d日 ")
+        If IsDate(datePresT.Text) Then datePresT.Text = Format(DateValue(datePresT.Text), "yyyy年M月d日 ")
         datePresT.BackColor = Cbg_color(0)
     End Sub
 
@@ -587,9 +587,8 @@ EventExitSub:
         Exit Sub
 miss:
         If Err.Number = 13 Then
-            MsgBox("生年月日が認識できません。")
-            Me.custBirthT.Text = ""
-            Me.custBirthT.Focus()
+            MsgBox(ErrorToString())
+            If Me.doctNameCO.Enabled Then Me.doctNameCO.Focus()
         Else
             MsgBox(ErrorToString())
         End If
