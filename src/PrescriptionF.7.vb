@@ -60,6 +60,11 @@ Partial Public Class PrescriptionF
                 ' raises error 13 and ends in the handler.
                 If Not mainF.PRES_DATA(Zcon, Dcon, Zcon2, DataHyouziB.Srow_ID(Me.doDGV.CurrentCell.RowIndex), "", Usefle.StrCheck(ZdrTyouzai.Item("CO_add")),
                 Format(DateValue(datePresT.Text), "yyyy/MM/dd"), Format(DateValue(dateConsT.Text), "yyyy/MM/dd"), doctNameCO.Text, False, Icontinue) Then
+                    If Not ZdrTyouzai.IsClosed Then ZdrTyouzai.Close()
+                    If ZcmdTyouzai IsNot Nothing Then ZcmdTyouzai.Dispose()
+                    mainB.CloseNewTyouzaiCON(Zcon)
+                    mainB.CloseNewDrugCON(Dcon)
+                    mainB.CloseNewStockCON(Zcon2)
                     System.Windows.Forms.Cursor.Current = Cursors.Default
                     Exit Sub
                 End If
@@ -100,13 +105,18 @@ Partial Public Class PrescriptionF
         Exit Sub
 
 ERR_PrescriptionF_doDGV_Click:
-        ' Error 13 is a type mismatch and is reported with the date-of-birth message; any other
+        ' Error 13 is a type mismatch and is reported with the date message; any other
         ' error shows its own text.
         If Err.Number = 13 Then
-            MsgBox("生年月日が認識できません。")
+            MsgBox("日付が認識できません。")
         Else
             MsgBox(ErrorToString())
         End If
+        If ZdrTyouzai IsNot Nothing AndAlso Not ZdrTyouzai.IsClosed Then ZdrTyouzai.Close()
+        If ZcmdTyouzai IsNot Nothing Then ZcmdTyouzai.Dispose()
+        If Zcon IsNot Nothing Then mainB.CloseNewTyouzaiCON(Zcon)
+        If Dcon IsNot Nothing Then mainB.CloseNewDrugCON(Dcon)
+        If Zcon2 IsNot Nothing Then mainB.CloseNewStockCON(Zcon2)
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
@@ -471,6 +481,8 @@ ERR_PrescriptionF_WindowResize:
         Igoto = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case Igoto
             Case MsgBoxResult.Abort
+                If progressF IsNot Nothing Then progressF.Close()
+                Me.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 Resume
