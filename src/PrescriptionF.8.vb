@@ -112,6 +112,7 @@ Partial Public Class PrescriptionF
         On Error GoTo ErrorHandler
 
         Dim BoutFlag As Boolean
+        Dim yr_cphcCON As OleDbConnection = Nothing '医療データベースコネクション
 
         ' BoutFlag starts False on every click, so the name search always wins and the kana search
         ' runs only when the name is blank.
@@ -130,7 +131,6 @@ Partial Public Class PrescriptionF
         ' the drop-down, and zero hits do nothing.
         If BoutFlag = True Then
             If hospNameCO.Items.Count = 1 Then  '検索された医療機関が1件の場合
-                Dim yr_cphcCON As OleDbConnection '医療データベースコネクション
                 yr_cphcCON = OpenNewTyouzaiCON()   '医療データベースコネクション取得
                 hospNameCO.Text = hospNameCO.Items(0)    '医療機関名称へ値を設置
                 Call ClickPresHospCO(yr_cphcCON, hospNameCO, hospNameCO.Text) ''顧客選択医療機関コンボボックスのクリック時処理
@@ -145,6 +145,10 @@ Partial Public Class PrescriptionF
 
         Exit Sub
 ErrorHandler:
+        If yr_cphcCON IsNot Nothing Then
+            Call CloseNewTyouzaiCON(yr_cphcCON)         '医療データベースコネクション破棄
+            yr_cphcCON = Nothing
+        End If
         ' Runtime error 13 (type mismatch) is reported as an unreadable birth date and focus moves
         ' to that box. Any other error only shows its description.
         If Err.Number = 13 Then
@@ -284,8 +288,14 @@ ErrorHandler:
                 Bprescrip_conti(IpresNo) = True
             End If
 
-            ' Both date boxes must hold text CDate can read. This method has no error handler, so
-            ' a bad date raises out of the click.
+            ' Both date boxes must hold text CDate can read. Otherwise the controls are enabled
+            ' again and the click ends.
+            If IsDate(datePresT.Text) = False Or IsDate(dateConsT.Text) = False Then
+                MsgBox("日付が認識できません。")
+                Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                Exit Sub
+            End If
             mainF.cons_pr_dateT.Text = Format(CDate(datePresT.Text), "yyyy/MM/dd")
             mainF.cons_co_dateT.Text = Format(CDate(dateConsT.Text), "yyyy/MM/dd")
 
@@ -297,6 +307,8 @@ ErrorHandler:
             If CustSyori(yr_cpnbCON, yr_obdrugCON) = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
+                Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
                 Exit Sub
             End If
             ' Only CustSyori is repeated on the mirror; doctor, clinic and drug data go to the
@@ -312,6 +324,12 @@ ErrorHandler:
                     yr_cpmyBCON2.ConnectionString = ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)  '薬品データベースコネクション取得
                     yr_cpmyBCON2.Open()
                     If CustSyori(yr_cpmyBCON1, yr_cpmyBCON2) = False Then
+                        yr_cpmyBCON1.Close()
+                        yr_cpmyBCON2.Close()
+                        Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
+                        Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
                         Exit Sub
                     End If
                     If yr_cpmyBCON1 IsNot Nothing Then
@@ -367,6 +385,7 @@ ErrorHandler:
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
                 Call CloseNewDrugCON(yr_obdrugCON) '薬品データベースコネクション破棄
+                Call CloseNewStockCON(yr_obstockCON) '在庫データベースコネクション破棄
 
                 Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
                 Exit Sub
