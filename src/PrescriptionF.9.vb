@@ -110,8 +110,8 @@ Partial Class PrescriptionF
             Dim ConD As OleDb.OleDbConnection
             Dim ConS As OleDb.OleDbConnection
 
-            ' Work is done under IpresDummyNo. The failure paths at 154, 198 and 209 restore the
-            ' caller's number from Ipres_no_bak.
+            ' Work is done under IpresDummyNo. Every failure path restores the caller's number from
+            ' Ipres_no_bak.
             IpresNo = IpresDummyNo
 
             ConT = OpenNewTyouzaiCON()
@@ -134,6 +134,8 @@ Partial Class PrescriptionF
                 ControlEnable(1, True)
                 Cursor.Current = Cursors.Default
                 IpresNo = Ipres_no_bak
+                CloseNewTyouzaiCON(ConT)
+                CloseNewDrugCON(ConD)
                 Exit Sub
             End If
 
@@ -151,6 +153,11 @@ Partial Class PrescriptionF
 
                     If CustSyori(Tcon, Dcon) = False Then
 
+                        ControlEnable(1, True)
+                        Cursor.Current = Cursors.Default
+                        IpresNo = Ipres_no_bak
+                        Tcon.Close()
+                        Dcon.Close()
                         CloseNewTyouzaiCON(ConT)
                         CloseNewDrugCON(ConD)
                         Exit Sub
@@ -208,6 +215,7 @@ Partial Class PrescriptionF
             If DrugSyori(ConT, ConD, ConS) = False Then
                 ControlEnable(1, True)
                 Cursor.Current = Cursors.Default
+                IpresNo = Ipres_no_bak
                 CloseNewTyouzaiCON(ConT)
                 CloseNewDrugCON(ConD)
                 CloseNewStockCON(ConS)
