@@ -332,7 +332,7 @@ Module PrintB
                 End If
 
                 '縦方向印字チェック
-                If SIendY < SGNowY + (e.Graphics.MeasureString(PrintStr, myFont)).Height Then Exit Sub
+                If SIendY < SGNowY + (e.Graphics.MeasureString(PrintStr, myFont)).Height Then myFont.Dispose() : Exit Sub
                 ' The check just above ends the whole routine at the first character whose height
                 ' would pass SIendY, so the rest of the text is dropped silently. Here, a
                 ' character that would pass SIendX starts a new line, moving down by the tallest
@@ -345,6 +345,7 @@ Module PrintB
 
                 SfontBru = New SolidBrush(objRT.SelectionColor)
                 e.Graphics.DrawString(PrintStr, myFont, SfontBru, SGNowX, SGNowY)
+                SfontBru.Dispose()
 
                 ' The 0.85 factor packs characters tighter than MeasureString's padded width. The
                 ' wrap test above uses the same factor, and the two must stay equal or wrapping
@@ -352,6 +353,7 @@ Module PrintB
                 SGNowX = SGNowX + (e.Graphics.MeasureString(PrintStr, myFont)).Width * 0.85     '次の開始キャラクタ
                 '高さの取得
                 If SIlineHi < (e.Graphics.MeasureString(PrintStr, myFont)).Height Then SIlineHi = (e.Graphics.MeasureString(PrintStr, myFont)).Height
+                myFont.Dispose()
 
             Next SSretu_i
 
@@ -461,11 +463,12 @@ Module PrintB
                 SIprintsize = G.MeasureString(Left(SStext, SSpo_i), FontMozi).Width
                 ' Grows the prefix one character at a time until it no longer fits, then the line
                 ' takes one character fewer. Each drawn line is therefore the longest prefix that
-                ' fits.
+                ' fits, and always at least one character.
                 Do While SIprintsize <= SSizeW
                     SSpo_i = SSpo_i + 1
                     SIprintsize = G.MeasureString(Left(SStext, SSpo_i), FontMozi).Width
                 Loop
+                If SSpo_i < 2 Then SSpo_i = 2
 
                 SStext0 = Left(SStext, SSpo_i - 1)
                 SStext = Mid(SStext, SSpo_i)
@@ -559,6 +562,7 @@ Module PrintB
                     SSpo_i = SSpo_i + 1
                     SIprintsize = G.MeasureString(Left(SStext, SSpo_i), FontMozi).Width
                 Loop
+                If SSpo_i < 2 Then SSpo_i = 2
 
                 SStext0 = Left(SStext, SSpo_i - 1)
                 SStext = Mid(SStext, SSpo_i)
@@ -924,7 +928,7 @@ Module PrintB
                             WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHcol_i) - Dmatrix(SHcol_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
                         End If
 
-                        If ObjG.Columns(SHcol_i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight Then
+                        If ObjG.Columns(SHcol_i + ItopGX).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight Then
                             SIlineStart = RightX(e, strW, Sfont, SItopX + Dmatrix(SHcol_i) + SIline_width / 2 - SItohaba)
                         Else
                             If SHcol_i = 0 Then
@@ -984,7 +988,7 @@ Module PrintB
 
                                 If SHcol_i > 0 Then      '集計を見渡す。
                                     If SHretu_i = SHcol_i - 1 Then      '集計を見渡す。
-                                        G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i - 1), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i - 1), DSIenterY)
+                                        G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DmatrixHeader(0), SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DSIenterY)
                                         strW = "合計"
                                         Bprint = True
                                         BprintRow = True
@@ -1021,7 +1025,7 @@ Module PrintB
                                     G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i), DSIenterY)
                                 End If
                                 If Bprint Then
-                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - Dmatrix(SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
+                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - LeftEdge(Dmatrix, SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
 
                                     SIlineStart = RightX(e, strW, Sfont, SItopX + Dmatrix(SHretu_i) + SIline_width / 2 - SItohaba)
                                     '左縦の印刷
@@ -1032,7 +1036,7 @@ Module PrintB
                             Next
 
                             If SHcol_i > 0 Then
-                                G.DrawLine(PenGrid, SItopX + Dmatrix(SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
+                                G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             Else
                                 G.DrawLine(PenGrid, SItopX, DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             End If
@@ -1068,7 +1072,7 @@ Module PrintB
 
                                 If SHcol_i > 0 Then      '集計を見渡す。
                                     If SHretu_i = SHcol_i - 1 Then      '集計を見渡す。
-                                        G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i - 1), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i - 1), DSIenterY)
+                                        G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DmatrixHeader(0), SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DSIenterY)
                                         strW = "合計"
                                         Bprint = True
                                         BprintRow = True
@@ -1094,7 +1098,7 @@ Module PrintB
                                     G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i), DSIenterY)
                                 End If
                                 If Bprint Then
-                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - Dmatrix(SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
+                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - LeftEdge(Dmatrix, SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
 
                                     SIlineStart = RightX(e, strW, Sfont, SItopX + Dmatrix(SHretu_i) + SIline_width / 2 - SItohaba)
                                     '左縦の印刷
@@ -1105,7 +1109,7 @@ Module PrintB
                             Next
 
                             If SHcol_i > 0 Then
-                                G.DrawLine(PenGrid, SItopX + Dmatrix(SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
+                                G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             Else
                                 G.DrawLine(PenGrid, SItopX, DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             End If
@@ -1134,6 +1138,12 @@ Module PrintB
 
         Next SHcount
 
+        PenGrid.Dispose()
+        PenGridM.Dispose()
+        StrGridPrint.Dispose()
+        StrGridInage.Dispose()
+        Sfont_MS.Dispose()
+        If Sfont IsNot Nothing Then Sfont.Dispose()
         G = Nothing
         PrintDataGridViewSetHirei = True
         Exit Function
@@ -1141,6 +1151,12 @@ Module PrintB
 ' Any runtime error lands here. Lines already drawn stay on the page, and e.HasMorePages keeps
 ' whatever it held.
 ErrorHandler:       'ゼロ除算のときにここに分岐する
+        PenGrid.Dispose()
+        PenGridM.Dispose()
+        StrGridPrint.Dispose()
+        StrGridInage.Dispose()
+        Sfont_MS.Dispose()
+        If Sfont IsNot Nothing Then Sfont.Dispose()
         PrintDataGridViewSetHirei = False
         Exit Function
     End Function
@@ -1416,7 +1432,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
                             WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHcol_i) - Dmatrix(SHcol_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
                         End If
 
-                        If ObjG.Columns(SHcol_i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight Then
+                        If ObjG.Columns(SHcol_i + ItopGX).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight Then
                             SIlineStart = RightX(e, strW, Sfont, SItopX + Dmatrix(SHcol_i) + SIline_width / 2 - SItohaba)
                         Else
                             If SHcol_i = 0 Then
@@ -1461,7 +1477,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
 
                                 If SHcol_i > 0 Then      '集計を見渡す。
                                     If SHretu_i = SHcol_i - 1 Then      '集計を見渡す。
-                                        G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i - 1), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i - 1), DSIenterY)
+                                        G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DmatrixHeader(0), SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DSIenterY)
                                         ' The caller's SsumText replaces the fixed label used in
                                         ' PrintDataGridViewSetHirei.
                                         strW = SsumText
@@ -1498,7 +1514,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
                                     G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i), DSIenterY)
                                 End If
                                 If Bprint Then
-                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - Dmatrix(SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
+                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - LeftEdge(Dmatrix, SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
 
                                     SIlineStart = RightX(e, strW, Sfont, SItopX + Dmatrix(SHretu_i) + SIline_width / 2 - SItohaba)
                                     '左縦の印刷
@@ -1509,7 +1525,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
                             Next
 
                             If SHcol_i > 0 Then
-                                G.DrawLine(PenGrid, SItopX + Dmatrix(SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
+                                G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             Else
                                 G.DrawLine(PenGrid, SItopX, DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             End If
@@ -1543,7 +1559,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
 
                                 If SHcol_i > 0 Then      '集計を見渡す。
                                     If SHretu_i = SHcol_i - 1 Then      '集計を見渡す。
-                                        G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i - 1), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i - 1), DSIenterY)
+                                        G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DmatrixHeader(0), SItopX + LeftEdge(Dmatrix, SHretu_i - 1), DSIenterY)
                                         strW = SsumText
                                         Bprint = True
                                         BprintRow = True
@@ -1569,7 +1585,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
                                     G.DrawLine(PenGrid, SItopX + Dmatrix(SHretu_i), DmatrixHeader(0), SItopX + Dmatrix(SHretu_i), DSIenterY)
                                 End If
                                 If Bprint Then
-                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - Dmatrix(SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
+                                    WidthFont(e, strW, Sfont, "ＭＳ Ｐゴシック", Ifontsize, Dmatrix(SHretu_i) - LeftEdge(Dmatrix, SHretu_i - 1) - SIline_width / 2 - SItohaba, SHrestrct)
 
                                     SIlineStart = RightX(e, strW, Sfont, SItopX + Dmatrix(SHretu_i) + SIline_width / 2 - SItohaba)
                                     '左縦の印刷
@@ -1580,7 +1596,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
                             Next
 
                             If SHcol_i > 0 Then
-                                G.DrawLine(PenGrid, SItopX + Dmatrix(SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
+                                G.DrawLine(PenGrid, SItopX + LeftEdge(Dmatrix, SHcol_i - 2), DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             Else
                                 G.DrawLine(PenGrid, SItopX, DSIenterY, SItopX + Dmatrix(SHsum_end), DSIenterY)
                             End If
@@ -1603,6 +1619,12 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
 
         Next SHcount
 
+        PenGrid.Dispose()
+        PenGridM.Dispose()
+        StrGridPrint.Dispose()
+        StrGridInage.Dispose()
+        Sfont_MS.Dispose()
+        If Sfont IsNot Nothing Then Sfont.Dispose()
         G = Nothing
         ' When a totals row was printed, DSIenterY was moved to its bottom, so that is the value
         ' returned.
@@ -1610,6 +1632,12 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
         Exit Function
 
 ErrorHandler:       'ゼロ除算のときにここに分岐する
+        PenGrid.Dispose()
+        PenGridM.Dispose()
+        StrGridPrint.Dispose()
+        StrGridInage.Dispose()
+        Sfont_MS.Dispose()
+        If Sfont IsNot Nothing Then Sfont.Dispose()
         PrintDataGridViewSetHireiY = -1
         Exit Function
     End Function
@@ -1822,7 +1850,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
                     Dmatrix(SHcol_i) = ObjG.Columns(SHcol_i + Icol).Width * DmatrixHeader(0)
                 End If
             Else
-                Dmatrix(SHcol_i) = Dmatrix(SHcol_i - 1) + ObjG.Columns(SHcol_i + Icol).Width * DmatrixHeader(0)
+                Dmatrix(SHcol_i) = Dmatrix(SHcol_i - 1) + ObjG.Columns(SHcol_i - SHheader_suu + Icol).Width * DmatrixHeader(0)
             End If
         Next
 
@@ -1890,7 +1918,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
                 If ObjG.Columns(SItoColY).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight Then
                     SIlineStart = RightX(e, strW, Sfont, DmatrixHeader(2) + Dmatrix(SHretu_i) + SIline_width / 2 - SItohaba)
                 Else
-                    SIlineStart = DmatrixHeader(2) + Dmatrix(SHretu_i) + 1 + SIline_width / 2
+                    SIlineStart = DmatrixHeader(2) + LeftEdge(Dmatrix, SHretu_i - 1) + 1 + SIline_width / 2
                 End If
                 SIprintY = DSIenterY - SheightRow + SIspace + SIline_width
                 G.DrawString(strW, Sfont, StrGridPrint, SIlineStart, SIprintY)
@@ -1948,12 +1976,24 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
             e.HasMorePages = True
         End If
 
+        PenGrid.Dispose()
+        PenGridM.Dispose()
+        StrGridPrint.Dispose()
+        StrGridInage.Dispose()
+        Sfont_MS.Dispose()
+        If Sfont IsNot Nothing Then Sfont.Dispose()
         G = Nothing
 
         PrintDataGridViewSetHireiXY = DSIenterY
         Exit Function
 
 ErrorHandler:
+        PenGrid.Dispose()
+        PenGridM.Dispose()
+        StrGridPrint.Dispose()
+        StrGridInage.Dispose()
+        Sfont_MS.Dispose()
+        If Sfont IsNot Nothing Then Sfont.Dispose()
         PrintDataGridViewSetHireiXY = -1
         Exit Function
     End Function
@@ -1988,20 +2028,28 @@ ErrorHandler:
 
         Select Case Iflug
             Case 1    '縮小せず印刷 1.フォントの大きさをそのまま使用,
+                If Fnt IsNot Nothing Then Fnt.Dispose()
                 Fnt = New System.Drawing.Font(Fname, Fsize)
 
             Case 2     '文字の大きさを整える
                 getFontG = New PrintFontLen(Sdata, Fname, Fsize, Iwidth)
+                If Fnt IsNot Nothing Then Fnt.Dispose()
                 Fnt = getFontG.ChSiseFont(e)
 
 
             Case 3      'キャラクタ数を調整してフォントの大きさを決定する
                 cPrint = New PrintFontDel(Sdata, Fname, Fsize, Iwidth)
                 Sdata = cPrint.ChDelString(e)
+                If Fnt IsNot Nothing Then Fnt.Dispose()
                 Fnt = New System.Drawing.Font(Fname, Fsize)
 
         End Select
     End Sub
+
+    Private Function LeftEdge(ByVal Dm() As Single, ByVal Idx As Integer) As Single
+        If Idx < 0 Then Return 0
+        Return Dm(Idx)
+    End Function
 
     '*************************************************************************************************
     '関数名:October 21, 2008, 8:59 PM
@@ -2170,7 +2218,7 @@ ErrorHandler:
         ' Every digit pattern has exactly two wide bars among its five, so each digit takes the
         ' same width.
         For SIsi_i = 1 To Len(Smozi)
-            Select Case Val(Mid(Smozi, SIsi_i, 1))
+            Select Case InStr("0123456789", Mid(Smozi, SIsi_i, 1)) - 1
                 Case 0
                     G.FillRectangle(Brushes.Black, SIstarex + SIx * SIbairitu, SIy * SIbairitu, SIsusper * SIline_bai, SIda * SIbairitu)
                     SIstarex = SIstarex + (SIsusper + SIbars) * SIline_bai
@@ -2355,7 +2403,7 @@ ErrorHandler:
         SIstarex = SIstarex + (SIsusper + SIdabar) * SIline_bai
 
         For SIsi_i = 1 To Len(Smozi)
-            Select Case Val(Mid(Smozi, SIsi_i, 1))
+            Select Case InStr("0123456789", Mid(Smozi, SIsi_i, 1)) - 1
                 Case 0
                     G.FillRectangle(Brushes.Black, SIstarex + SIx * SIbairitu, SIy * SIbairitu, SIsusper * SIline_bai, SIda * SIbairitu)
                     SIstarex = SIstarex + (SIsusper + SIbars) * SIline_bai
@@ -2571,6 +2619,7 @@ ErrorHandler:
         Exit Function
 
 ErrorHandler:
+        If G IsNot Nothing AndAlso gMode <> GraphicsUnit.World Then G.PageUnit = gMode
 
     End Function
 
