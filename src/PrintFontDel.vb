@@ -83,6 +83,7 @@ Public Class PrintFontDel
 			Next 
 		End If
 		
+		ovw.Dispose()
 		ChDelString = Smozi
 	End Function
 End Class
