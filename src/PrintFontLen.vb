@@ -67,6 +67,7 @@ Public Class PrintFontLen
 		Dim ovw As Font
 		Dim sitem As Single
 		Dim SIZE As SizeF
+		Dim Ifsize As Integer = Ifont_size
 		SIZE.Height = CSng(0)
 		SIZE.Width = CSng(0)
 		' フォントの設定
@@ -75,12 +76,13 @@ Public Class PrintFontLen
 		SIZE = e.Graphics.MeasureString(Smozi, ovw)
 		sitem = SIZE.Width
 		Do While sitem > SIlength
-			Ifont_size = Ifont_size - 1
-			ovw = New Font(Sfont_name, Ifont_size)
+			Ifsize = Ifsize - 1
+			ovw.Dispose()
+			ovw = New Font(Sfont_name, Ifsize)
 			'   フォントサイズ
 			SIZE = e.Graphics.MeasureString(Smozi, ovw)
 			sitem = SIZE.Width
-			If Ifont_size < 5 Then Exit Do
+			If Ifsize < 5 Then Exit Do
 		Loop 
 		ChSiseFont = ovw
 	End Function
@@ -89,6 +91,7 @@ Public Class PrintFontLen
 		Dim ovw As Font
 		Dim sitem As Single
 		Dim SIZE As SizeF
+		Dim Ifsize As Integer = Ifont_size
 		SIZE.Height = CSng(0)
 		SIZE.Width = CSng(0)
 		' フォントの設定
@@ -97,12 +100,13 @@ Public Class PrintFontLen
 		SIZE = e.Graphics.MeasureString(Smozi, ovw)
 		sitem = SIZE.Width
 		Do While sitem > SIlength
-			Ifont_size = Ifont_size - 1
-			ovw = New Font(Sfont_name, Ifont_size)
+			Ifsize = Ifsize - 1
+			ovw.Dispose()
+			ovw = New Font(Sfont_name, Ifsize)
 			'   フォントサイズ
 			SIZE = e.Graphics.MeasureString(Smozi, ovw)
 			sitem = SIZE.Width
-			If Ifont_size < 5 Then Exit Do
+			If Ifsize < 5 Then Exit Do
 		Loop 
 		ChSiseFontPic = ovw
 	End Function
