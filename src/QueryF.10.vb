@@ -113,6 +113,9 @@ Err_Renamed:
         rtn = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case rtn
             Case MsgBoxResult.Abort
+                If Not drDRUG0 Is Nothing AndAlso Not drDRUG0.IsClosed Then drDRUG0.Close()
+                cmdB.Dispose()
+                queryDGV.Visible = True
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Sub
             Case MsgBoxResult.Retry
@@ -143,6 +146,7 @@ Err_Renamed:
         Dim SstrC As String = ""
         Dim SstrK As String = ""
         Dim SstrS As String = ""
+        Dim IposD As Integer = 0
 
         Try
             'ストライク関係は通らず終わり
@@ -161,6 +165,7 @@ Err_Renamed:
                         If Len(SsumRow) > 0 Then
                             SstrS = SsumRow
                             Do Until SstrS = ""
+                                IposD = IposD + 1
                                 If InStr(SstrS, ",") > 0 Then
                                     SstrC = SeekStrLeft(SstrS, ",", 1)
                                     SstrS = Mid(SstrS, InStr(SstrS, ",") + 1)
@@ -171,23 +176,23 @@ Err_Renamed:
                                 ' The numbers in SsumRow are 1-based, so grid index e.ColumnIndex
                                 ' is number e.ColumnIndex + 1. ColumnCount here already excludes
                                 ' the removed column.
-                                For queryD = 1 To .ColumnCount     '一部の列検索
+                                For queryD = 1 To .ColumnCount + 1     '一部の列検索
                                     SstrK = Format(queryD, "")
                                     '合計行の更新
                                     If SstrK = SstrC Then
                                         ' Summed columns to the right of the removed one move down
                                         ' by one number.
                                         If queryD > e.ColumnIndex + 1 Then
-                                            SsumRow = SsumRow.Replace(SstrK, Format(queryD - 1, ""))
+                                            SsumRow = ReplaceSumItem(SsumRow, IposD, Format(queryD - 1, ""))
                                         ElseIf queryD = e.ColumnIndex + 1 Then
                                             If BKeyF = True Then
-                                                SsumRow = SsumRow.Replace(SstrK, "")
+                                                SsumRow = ReplaceSumItem(SsumRow, IposD, "")
                                                 IintD = IintD - 1
-                                            ElseIf queryD = .ColumnCount Then
-                                                SsumRow = SsumRow.Replace(SstrK, "")
+                                            ElseIf queryD = .ColumnCount + 1 Then
+                                                SsumRow = ReplaceSumItem(SsumRow, IposD, "")
                                                 IintD = IintD - 1
                                             Else
-                                                SsumRow = SsumRow.Replace(SstrK, Format(queryD - 1, ""))
+                                                SsumRow = ReplaceSumItem(SsumRow, IposD, Format(queryD - 1, ""))
                                             End If
                                         End If
                                         BKeyF = True
@@ -206,6 +211,12 @@ Err_Renamed:
             MessageBox.Show(ex.Message)
         End Try
     End Sub
+
+    Private Function ReplaceSumItem(ByVal SlistR As String, ByVal IposR As Integer, ByVal SnewR As String) As String
+        Dim SitemR() As String = SlistR.Split(","c)
+        SitemR(IposR - 1) = SnewR
+        Return String.Join(",", SitemR)
+    End Function
 
     Private Sub queryDGV_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles queryDGV.CellValueChanged
         If Bkouhatu = False Then Exit Sub
@@ -379,8 +390,15 @@ Err_Renamed:
 
             queryDGV.SortedColumn.ValueType = GetType(Double)       'ソートは全て実数型
 
-            ' A pair that includes the pinned row is marked handled with SortResult left at zero.
+            ' A pair that includes the pinned row is marked handled, with the pinned row placed last.
             If e.RowIndex1 = IflexRow Or e.RowIndex2 = IflexRow Then
+                If e.RowIndex1 = e.RowIndex2 Then
+                    e.SortResult = 0
+                ElseIf (e.RowIndex1 = IflexRow) = (queryDGV.SortOrder <> System.Windows.Forms.SortOrder.Descending) Then
+                    e.SortResult = 1
+                Else
+                    e.SortResult = -1
+                End If
                 e.Handled = True
             Else
                 If SsortBL = True Then
