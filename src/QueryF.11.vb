@@ -219,7 +219,7 @@ Partial Public Class QueryF
             Cust_DRcls.CommandText = "SELECT DISTINCT IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY IC_furigana ASC"
         ElseIf Isort = 2 Then
             ' Adding CO_ID to the grouping splits each patient and hospital into one row per
-            ' CO_ID. The public-expense sub-queries still match on patient and hospital only.
+            ' CO_ID. The sub-queries below then also match on that CO_ID.
             Cust_DRcls.CommandText = "SELECT DISTINCT considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY considerations.CO_ID ASC"
         End If
 
@@ -251,10 +251,11 @@ Partial Public Class QueryF
                     ' order of the "?" marks; the names given are not used for matching. SQL_Date
                     ' is appended here too, so the public-expense counts cover the same date range
                     ' as the main query.
-                    BaseFVCsql.CommandText = "SELECT K1_point FROM considerations,kouhi1s WHERE considerations.IC_custTelID=? AND considerations.HO_telID=? AND considerations.CO_ID=kouhi1s.CO_ID " & SQL_Date
+                    BaseFVCsql.CommandText = "SELECT K1_point FROM considerations,kouhi1s WHERE considerations.IC_custTelID=? AND considerations.HO_telID=? AND considerations.CO_ID=kouhi1s.CO_ID " & If(Isort = 2, "AND considerations.CO_ID=? ", "") & SQL_Date
                     BaseFVCsql.Parameters.Clear()
                     BaseFVCsql.Parameters.AddWithValue("IC_custTelID", CStr(Cust_DR("IC_custTelID")))
                     BaseFVCsql.Parameters.AddWithValue("HO_telID", CStr(Cust_DR("HO_telID")))
+                    If Isort = 2 Then BaseFVCsql.Parameters.AddWithValue("CO_ID", Cust_DR("CO_ID"))
                     ' Reset for each patient, so counts do not carry over from the previous row.
                     BCO_C(0) = 0 : ACO_c(0) = 0
 
@@ -267,10 +268,11 @@ Partial Public Class QueryF
                     End If
                     If BaseFVCdr.IsClosed = False Then BaseFVCdr.Close()
 
-                    PaFVCsql.CommandText = "SELECT K2_point FROM considerations,kouhi2s WHERE considerations.IC_custTelID=? AND considerations.HO_telID=? AND considerations.CO_ID=kouhi2s.CO_ID " & SQL_Date
+                    PaFVCsql.CommandText = "SELECT K2_point FROM considerations,kouhi2s WHERE considerations.IC_custTelID=? AND considerations.HO_telID=? AND considerations.CO_ID=kouhi2s.CO_ID " & If(Isort = 2, "AND considerations.CO_ID=? ", "") & SQL_Date
                     PaFVCsql.Parameters.Clear()
                     PaFVCsql.Parameters.AddWithValue("IC_custTelID", CStr(Cust_DR("IC_custTelID")))
                     PaFVCsql.Parameters.AddWithValue("HO_telID", CStr(Cust_DR("HO_telID")))
+                    If Isort = 2 Then PaFVCsql.Parameters.AddWithValue("CO_ID", Cust_DR("CO_ID"))
                     ' Reset for each patient, as for kouhi1s.
                     BCO_C(1) = 0 : ACO_c(1) = 0
                     PaFVCdr = PaFVCsql.ExecuteReader
@@ -354,10 +356,11 @@ Partial Public Class QueryF
 
                     ' Counts distinct CO_IDs for this patient and hospital that have a cons_regis
                     ' row.
-                    CO_IDsql.CommandText = "SELECT DISTINCT considerations.CO_ID FROM considerations,cons_regis WHERE considerations.IC_custTelID=? AND considerations.HO_telID=? AND considerations.CO_ID=cons_regis.CO_ID " & SQL_Date & " GROUP BY considerations.CO_ID"
+                    CO_IDsql.CommandText = "SELECT DISTINCT considerations.CO_ID FROM considerations,cons_regis WHERE considerations.IC_custTelID=? AND considerations.HO_telID=? AND considerations.CO_ID=cons_regis.CO_ID " & If(Isort = 2, "AND considerations.CO_ID=? ", "") & SQL_Date & " GROUP BY considerations.CO_ID"
                     CO_IDsql.Parameters.Clear()
                     CO_IDsql.Parameters.AddWithValue("IC_custTelID", CStr(Cust_DR("IC_custTelID")))
                     CO_IDsql.Parameters.AddWithValue("HO_telID", CStr(Cust_DR("HO_telID")))
+                    If Isort = 2 Then CO_IDsql.Parameters.AddWithValue("CO_ID", Cust_DR("CO_ID"))
                     ' Reset before each patient's count.
                     ArripointC = 0
 
@@ -371,10 +374,11 @@ Partial Public Class QueryF
 
                     ' Each CO_ID is counted once, even when CO_bas_add contains both codes. INSTR
                     ' matches the code anywhere in the field.
-                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND (INSTR(CO_bas_add,'450000470')>0 OR INSTR(CO_bas_add,'450000770')>0) " & SQL_Date & " GROUP BY CO_ID"
+                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND (INSTR(CO_bas_add,'450000470')>0 OR INSTR(CO_bas_add,'450000770')>0) " & If(Isort = 2, "AND CO_ID=? ", "") & SQL_Date & " GROUP BY CO_ID"
                     GCOIDsql.Parameters.Clear()
                     GCOIDsql.Parameters.AddWithValue("IC_custTelID", CStr(Cust_DR("IC_custTelID")))
                     GCOIDsql.Parameters.AddWithValue("HO_telID", CStr(Cust_DR("HO_telID")))
+                    If Isort = 2 Then GCOIDsql.Parameters.AddWithValue("CO_ID", Cust_DR("CO_ID"))
                     NofutanC = 0
 
                     GCOIDdr = GCOIDsql.ExecuteReader
@@ -385,10 +389,11 @@ Partial Public Class QueryF
                     End If
                     If GCOIDdr.IsClosed = False Then GCOIDdr.Close()
 
-                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND INSTR(CO_bas_add,'450000570')>0 " & SQL_Date & " GROUP BY CO_ID"
+                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND INSTR(CO_bas_add,'450000570')>0 " & If(Isort = 2, "AND CO_ID=? ", "") & SQL_Date & " GROUP BY CO_ID"
                     GCOIDsql.Parameters.Clear()
                     GCOIDsql.Parameters.AddWithValue("IC_custTelID", CStr(Cust_DR("IC_custTelID")))
                     GCOIDsql.Parameters.AddWithValue("HO_telID", CStr(Cust_DR("HO_telID")))
+                    If Isort = 2 Then GCOIDsql.Parameters.AddWithValue("CO_ID", Cust_DR("CO_ID"))
                     KokuhifutanC = 0
 
                     GCOIDdr = GCOIDsql.ExecuteReader
@@ -399,10 +404,11 @@ Partial Public Class QueryF
                     End If
                     If GCOIDdr.IsClosed = False Then GCOIDdr.Close()
 
-                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND INSTR(CO_bas_add,'450000670')>0 " & SQL_Date & " GROUP BY CO_ID"
+                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND INSTR(CO_bas_add,'450000670')>0 " & If(Isort = 2, "AND CO_ID=? ", "") & SQL_Date & " GROUP BY CO_ID"
                     GCOIDsql.Parameters.Clear()
                     GCOIDsql.Parameters.AddWithValue("IC_custTelID", CStr(Cust_DR("IC_custTelID")))
                     GCOIDsql.Parameters.AddWithValue("HO_telID", CStr(Cust_DR("HO_telID")))
+                    If Isort = 2 Then GCOIDsql.Parameters.AddWithValue("CO_ID", Cust_DR("CO_ID"))
                     T510_1S = 0
 
                     GCOIDdr = GCOIDsql.ExecuteReader
@@ -413,10 +419,11 @@ Partial Public Class QueryF
                     End If
                     If GCOIDdr.IsClosed = False Then GCOIDdr.Close()
 
-                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND INSTR(CO_bas_add,'450000870')>0 " & SQL_Date & " GROUP BY CO_ID"
+                    GCOIDsql.CommandText = "SELECT DISTINCT CO_ID FROM considerations WHERE IC_custTelID=? AND HO_telID=? AND INSTR(CO_bas_add,'450000870')>0 " & If(Isort = 2, "AND CO_ID=? ", "") & SQL_Date & " GROUP BY CO_ID"
                     GCOIDsql.Parameters.Clear()
                     GCOIDsql.Parameters.AddWithValue("IC_custTelID", CStr(Cust_DR("IC_custTelID")))
                     GCOIDsql.Parameters.AddWithValue("HO_telID", CStr(Cust_DR("HO_telID")))
+                    If Isort = 2 Then GCOIDsql.Parameters.AddWithValue("CO_ID", Cust_DR("CO_ID"))
                     T510_2S = 0
 
                     GCOIDdr = GCOIDsql.ExecuteReader
@@ -512,6 +519,19 @@ ErrorHandler:
         Select Case errRC
             Case vbAbort
                 Cursor.Current = Cursors.Default
+                If Cust_DR IsNot Nothing AndAlso Cust_DR.IsClosed = False Then Cust_DR.Close()
+                If BaseFVCdr IsNot Nothing AndAlso BaseFVCdr.IsClosed = False Then BaseFVCdr.Close()
+                If PaFVCdr IsNot Nothing AndAlso PaFVCdr.IsClosed = False Then PaFVCdr.Close()
+                If CO_IDdr IsNot Nothing AndAlso CO_IDdr.IsClosed = False Then CO_IDdr.Close()
+                If GCOIDdr IsNot Nothing AndAlso GCOIDdr.IsClosed = False Then GCOIDdr.Close()
+                If Cust_DRcls IsNot Nothing Then Cust_DRcls.Dispose()
+                If BaseFVCsql IsNot Nothing Then BaseFVCsql.Dispose()
+                If PaFVCsql IsNot Nothing Then PaFVCsql.Dispose()
+                If CO_IDsql IsNot Nothing Then CO_IDsql.Dispose()
+                If GCOIDsql IsNot Nothing Then GCOIDsql.Dispose()
+                If Cleansql IsNot Nothing Then Cleansql.Dispose()
+                If Kubunsql IsNot Nothing Then Kubunsql.Dispose()
+                queryDGV.Visible = True
                 Exit Sub
             Case vbRetry
                 Resume
