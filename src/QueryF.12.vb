@@ -274,10 +274,10 @@ Partial Public Class QueryF
                          "   合    計", _
                          Format(Su_Ttl3(0), "#,###,###"), _
                          Format(Su_Ttl3(1), "#,###,###"), _
-                         Format(Su_Ttl3(1) / Su_Ttl3(0) * 100, "##0.00"), _
+                         If(Su_Ttl3(0) = 0, "", Format(Su_Ttl3(1) / Su_Ttl3(0) * 100, "##0.00")), _
                          Format(Su_Ttl3(2), "#,###,###"), _
                          Format(Su_Ttl3(3), "#,###,###"), _
-                         Format(Su_Ttl3(3) / Su_Ttl3(2) * 100, "##0.00"))
+                         If(Su_Ttl3(2) = 0, "", Format(Su_Ttl3(3) / Su_Ttl3(2) * 100, "##0.00")))
 
             commentT.Text = Format(quDateFrontDTP.Value, "") & "～" & Format(quDateBackDTP.Value, "") & "　医師に関する調剤集計表"
             IflexRow = .RowCount - 1
@@ -320,6 +320,16 @@ Catch_Err_Renamed:
         Select Case Wint
             Case MsgBoxResult.Abort
                 Cursor.Current = System.Windows.Forms.Cursors.Default
+                If Not adoCom_Read Is Nothing AndAlso Not adoCom_Read.IsClosed Then adoCom_Read.Close()
+                If Not adoCom_Read_One Is Nothing AndAlso Not adoCom_Read_One.IsClosed Then adoCom_Read_One.Close()
+                If Not adoCom_Read_Two Is Nothing AndAlso Not adoCom_Read_Two.IsClosed Then adoCom_Read_Two.Close()
+                If Not adoCom_Read_Three Is Nothing AndAlso Not adoCom_Read_Three.IsClosed Then adoCom_Read_Three.Close()
+                If Not adoCom_Read_Four Is Nothing AndAlso Not adoCom_Read_Four.IsClosed Then adoCom_Read_Four.Close()
+                adoCom.Dispose()
+                reOne.Dispose()
+                reTwo.Dispose()
+                adoComOne.Dispose()
+                adoComTwo.Dispose()
                 Exit Sub
             Case MsgBoxResult.Retry
                 '       再実行
