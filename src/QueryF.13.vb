@@ -11,8 +11,8 @@ Partial Public Class QueryF
     ''' </summary>
     ''' <param name="SHflug">(SHflug)：１．医療機関集計，２．医師集計</param>
     Private Sub DetailsHosp(ByRef yr_dehCON As OleDbConnection, ByVal SHflug As Integer)
-        ' mkHospRow counts rows added so far and also supplies the No column. HospRow is the total
-        ' counted in the first pass.
+        ' mkHospRow counts rows read so far and, in the institution summary, also supplies the No
+        ' column. HospRow is the total counted in the first pass.
         Dim mkHospRow As Integer = 0
         Dim HospRow As Integer = 0
         Dim i As Integer
@@ -460,7 +460,7 @@ Partial Public Class QueryF
                             ' Ratios are rounded to whole percent and turned back into numbers by
                             ' CDbl, so the cells sort numerically. For example, 3 of 9 receptions
                             ' gives 33.
-                            .Rows.Add(mkHospRow + 1, Hosp1RD("HO_medical"), InsuB.AcquHospKubunInsu(Val(Usefle.StrCheck(Hosp1RD("HO_division")))), Hosp1RD("Point_sum"), Hosp1RD("Bear_sum"),
+                            .Rows.Add(.RowCount + 1, Hosp1RD("HO_medical"), InsuB.AcquHospKubunInsu(Val(Usefle.StrCheck(Hosp1RD("HO_division")))), Hosp1RD("Point_sum"), Hosp1RD("Bear_sum"),
                              SanbunCount, KS2Count, CDbl(Format(KS2Count / SanbunCount * 100, "##0")), SheetCount, KS2Sum, CDbl(Format(KS2Sum / SheetCount * 100, "##0")))
                         End If
                         '領収書枚数
@@ -501,8 +501,8 @@ Partial Public Class QueryF
 
                 '合計行表示
                 .Rows.Add("", "", "   合    計", Format(Sum(2), "#,###,###"), Format(Sum(4), "#,###,###"),
-                          Format(Sum(5), "#,###,###"), Format(Sum(6), "#,###,###"), Format(Sum(6) / Sum(5) * 100, "##0.00"),
-                          Format(Sum(7), "#,###,###"), Format(Sum(8), "#,###,###"), Format(Sum(8) / Sum(7) * 100, "##0.00"))
+                          Format(Sum(5), "#,###,###"), Format(Sum(6), "#,###,###"), If(Sum(5) > 0, Format(Sum(6) / Sum(5) * 100, "##0.00"), ""),
+                          Format(Sum(7), "#,###,###"), Format(Sum(8), "#,###,###"), If(Sum(7) > 0, Format(Sum(8) / Sum(7) * 100, "##0.00"), ""))
 
                 commentT.Text = Format(quDateFrontDTP.Value, "") & "～" & Format(quDateBackDTP.Value, "") & "　" & "医師に関する調剤集計表"
                 progressF.Close()
@@ -561,8 +561,27 @@ zyoken_err:
                 Resume
             Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                CloseReaderIfOpen(KouhiRD)
+                CloseReaderIfOpen(Kouhi2RD)
+                CloseReaderIfOpen(LKDateRD)
+                CloseReaderIfOpen(DrugAdvanceRD)
+                CloseReaderIfOpen(DrugRD)
+                CloseReaderIfOpen(mkRDadvance)
+                CloseReaderIfOpen(Hosp1RD)
+                YR_deh1CMD.Dispose()
+                KouhiCMD.Dispose()
+                Kouhi2CMD.Dispose()
+                LKDateCMD.Dispose()
+                DrugAdvanceCMD.Dispose()
+                DrugCMD.Dispose()
+                mkCMDadvance.Dispose()
+                Me.queryDGV.Visible = True
         End Select
 
+    End Sub
+
+    Private Sub CloseReaderIfOpen(ByVal rd As OleDbDataReader)
+        If rd IsNot Nothing AndAlso Not rd.IsClosed Then rd.Close()
     End Sub
 
 
