@@ -282,6 +282,7 @@ Partial Public Class QueryF
                                 ' Any other CR_kata only raises a warning that this drug's total
                                 ' may be wrong. The message can appear once per row.
                                 MsgBox(ConvDrugInsu(dr_detCON, READtr("D_ID"), 1, False) & "の集計値に、誤りがある可能性があります。")
+                                QTY = 0
                             End If
 
                             SUMa = SUMa + QTY
@@ -518,8 +519,8 @@ Partial Public Class QueryF
                     End If
                     ' This is the ratio as a percentage, truncated to two decimals, e.g. 1234 /
                     ' 5000 = 0.2468 → Floor(2468) / 100 = 24.68 %.
-                    calculateL.Text = "カットオフ値" & Format(Math.Floor(SUMzd / SUMzb * 10000) / 100, "###.00") & " %"
-                    calculate_zaiL.Text = "後発割(後有)" & Format(Math.Floor(SUMzf / SUMzd * 10000) / 100, "###.00") & " %"
+                    calculateL.Text = "カットオフ値" & Format(If(SUMzb > 0, Math.Floor(SUMzd / SUMzb * 10000) / 100, 0), "###.00") & " %"
+                    calculate_zaiL.Text = "後発割(後有)" & Format(If(SUMzd > 0, Math.Floor(SUMzf / SUMzd * 10000) / 100, 0), "###.00") & " %"
 
                 End If
 
@@ -599,6 +600,12 @@ Err_command:
         Select Case A
             Case MsgBoxResult.Abort
                 Windows.Forms.Cursor.Current = Cursors.Default
+                If TORItr IsNot Nothing AndAlso Not TORItr.IsClosed Then TORItr.Close()
+                If KIHONtr IsNot Nothing AndAlso Not KIHONtr.IsClosed Then KIHONtr.Close()
+                If READtr IsNot Nothing AndAlso Not READtr.IsClosed Then READtr.Close()
+                If READcmd IsNot Nothing Then READcmd.Dispose()
+                If TORIcmd IsNot Nothing Then TORIcmd.Dispose()
+                If KIHONcmd IsNot Nothing Then KIHONcmd.Dispose()
                 Exit Sub
             Case MsgBoxResult.Retry
                 ' This re-executes the statement that failed, so a lasting error brings the dialog
