@@ -31,7 +31,9 @@ Partial Public Class QueryF
         If mObject.WaitOne(0, False) = False Then
             MsgBox("二重起動はできません。")
             Call GuideB7.FormZolder()
+            mObject.Close()
             Application.Exit()
+            Exit Sub
         End If
         mObject.Close()
 
@@ -56,6 +58,7 @@ Partial Public Class QueryF
         Call AllClear()
 
         '全ての調剤データから最小年と最大年を取得
+        Try
         conn = mainB.OpenNewTyouzaiCON()
         comm = New OleDbCommand
         comm.Connection = conn
@@ -64,8 +67,8 @@ Partial Public Class QueryF
         comm.CommandText = "SELECT MIN(CO_consdate) AS min_date,MAX(CO_consdate) AS max_date FROM considerations"
         dataReader = comm.ExecuteReader
 
-        If dataReader.HasRows Then
-            Do While dataReader.Read
+        If dataReader.Read AndAlso Not IsDBNull(dataReader.Item("min_date")) Then
+            Do
 
                 '処方計算2の期間設定
                 quDateFrontDTP.MinDate = dataReader.Item("min_date")
@@ -83,7 +86,7 @@ Partial Public Class QueryF
                 quDateBackDTP.Value = dataReader.Item("max_date")
 
                 MaxYear = Strings.Left(dataReader.Item("max_date"), 4)
-            Loop
+            Loop While dataReader.Read
         Else
             '調剤データが一件もないとき
             MsgBox("参照できる調剤データはありません。")
@@ -91,13 +94,17 @@ Partial Public Class QueryF
             Exit Sub
         End If
 
-        If Not dataReader.IsClosed Then
+        Finally
+        If Not dataReader Is Nothing AndAlso Not dataReader.IsClosed Then
             dataReader.Close()
         End If
         If Not comm Is Nothing Then
             comm.Dispose()
         End If
-        Call mainB.CloseNewTyouzaiCON(conn)
+        If Not conn Is Nothing Then
+            Call mainB.CloseNewTyouzaiCON(conn)
+        End If
+        End Try
 
         '薬歴データの年を選択
         '年だけの入力
