@@ -175,6 +175,8 @@ Partial Public Class QueryF
                 Else
                     MsgBox("該当する調剤が見つかりません。")
                     ' Returns False with the pickers unchanged.
+                    If yr_dcDR.IsClosed = False Then yr_dcDR.Close()
+                    If yr_dcCMD IsNot Nothing Then yr_dcCMD.Dispose()
                     Exit Function
                 End If
             End While
@@ -198,9 +200,10 @@ DateChangeErr:
             MsgBox(ErrorToString)
         End If
 
-        ' Resume Next continues after the failed statement, so the function can still reach
-        ' DateChange = True after a message.
-        Resume Next
+        ' The reader and command are released and the function returns False after a message.
+        If yr_dcDR IsNot Nothing AndAlso yr_dcDR.IsClosed = False Then yr_dcDR.Close()
+        If yr_dcCMD IsNot Nothing Then yr_dcCMD.Dispose()
+        Exit Function
 
     End Function
 
@@ -236,6 +239,8 @@ DateChangeErr:
             MsgBox("該当する調剤が見つかりません。")
             ' Returns False before the doctor, hospital and drug lists are cleared, so they keep
             ' their previous items.
+            If yr_csDR.IsClosed = False Then yr_csDR.Close()
+            If yr_csCMD IsNot Nothing Then yr_csCMD.Dispose()
             Exit Function
         End If
         If yr_csDR.IsClosed = False Then yr_csDR.Close()
@@ -496,6 +501,8 @@ SeikyuKokuhoErr:
         Select Case MsgBox(CType(Err.Number, String) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
             Case 3 'Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                If yr_skDR IsNot Nothing AndAlso yr_skDR.IsClosed = False Then yr_skDR.Close()
+                If yr_skCMD IsNot Nothing Then yr_skCMD.Dispose()
                 Exit Sub
             Case 4 'Retry
                 ' Retry reruns the failing statement, so a lasting error shows the box again until
