@@ -11,7 +11,7 @@ Partial Public Class QueryF
                             ByRef Lsuu_c As Integer, ByVal Lsuu_s As Integer, ByVal Lsuu_s1 As Integer)
 
         Dim yr_ksCMD As New OleDbCommand
-        Dim yr_ksDR As OleDbDataReader
+        Dim yr_ksDR As OleDbDataReader = Nothing
 
         Dim LSumArr(4), LSuuArr(4), LSouArr(4), LTotArr(4) As Integer
         Dim MeisArr(4) As Integer
@@ -40,6 +40,7 @@ Partial Public Class QueryF
 
             FNum = FreeFile()
             FileOpen(FNum, sApplication & "\Code\kokuho.dat", OpenMode.Input)
+            Try
             While Not EOF(FNum)
                 Sline = LineInput(FNum)
                 TmpArr(0) = SeekStrRight(Sline, ",", 1)        '-- 先方
@@ -151,7 +152,12 @@ Partial Public Class QueryF
                 progressF.indicateP.Left = CInt(-progressF.baseP.Width + (progressF.baseP.Width * Lsuu_c) / (Lsuu_s * Lsuu_s1))
                 Application.DoEvents()
             End While
-            FileClose(FNum)
+            Finally
+                If yr_ksDR IsNot Nothing AndAlso yr_ksDR.IsClosed = False Then
+                    yr_ksDR.Close()
+                End If
+                FileClose(FNum)
+            End Try
         End If
 
         ' Anything added to LSouArr after the last "gk" line is cleared here and never printed.
