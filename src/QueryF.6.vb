@@ -30,9 +30,9 @@ Partial Public Class QueryF
         ReDim ksyori(4), koheikei(4), Kpoint(4)
         ReDim Kdata(1), KouID(2)
 
-        ' From here a runtime error moves on to the next statement instead of leaving the
-        ' procedure, so the file loop and the later queries keep running after a failure.
-        On Error Resume Next
+        ' From here a runtime error jumps to KOUHI_SEIKYU_Err, which releases the open reader,
+        ' file and command and passes the error on to the caller.
+        On Error GoTo KOUHI_SEIKYU_Err
 
         cmd_ks1.Connection = yr_ksCON
         QnaDGV = queryDGV
@@ -40,8 +40,8 @@ Partial Public Class QueryF
         ' the date condition entirely.
         If SdateSQL = "" Then SQL_Date = "" Else SQL_Date = "AND " & SdateSQL
 
-        ' The Ldata outputs, the file close and the command disposal all happen inside this branch
-        ' only.
+        ' The Ldata outputs, and the file close and the command disposal on success, all happen
+        ' inside this branch only.
         If Dir(sApplication & "\Code\" & Sfile) <> "" Then
             kfl = FreeFile()
             FileOpen(kfl, sApplication & "\Code\" & Sfile, OpenMode.Input)
@@ -305,6 +305,14 @@ Partial Public Class QueryF
         End If
 
         QnaDGV = Nothing
+        Exit Sub
+
+KOUHI_SEIKYU_Err:
+        If Not (myReader_ks Is Nothing) AndAlso Not myReader_ks.IsClosed Then myReader_ks.Close()
+        If kfl <> 0 Then FileClose(kfl)
+        If Not (cmd_ks1 Is Nothing) Then cmd_ks1.Dispose()
+        QnaDGV = Nothing
+        Throw Err.GetException()
 
     End Sub
 
