@@ -70,7 +70,7 @@ Partial Public Class QueryF
             .ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
             '行のセットアップ
-            .ColumnCount = 7
+            .ColumnCount = 8
             .RowCount = 1
             For Icolumn = 0 To (.ColumnCount - 1)
                 .Columns(Icolumn).ReadOnly = True   '読み込み専用化
@@ -293,7 +293,7 @@ Partial Public Class QueryF
                                     Format(Iseik(2), "#,###,###"), Format(Iseik(3), "#,###,###"), _
                                     IIf(Iseik(4) > 0, Format(Iseik(4), "#,###,###"), ""))
 
-                            For I = 0 To 6
+                            For I = 0 To 7
                                 ' Styles the total row just added, which is always the last row.
                                 queryDGV.Item(I, .RowCount - 1).Style.BackColor = Color.FromArgb(255, 230, 255, 230)
                                 queryDGV.Item(I, .RowCount - 1).Style.ForeColor = Color.FromArgb(255, 20, 20, 150)
@@ -345,6 +345,13 @@ ErrKekka:
         Select Case MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
             Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
+                If dr_sg2 IsNot Nothing AndAlso dr_sg2.IsClosed = False Then dr_sg2.Close()
+                If dr_sg1 IsNot Nothing AndAlso dr_sg1.IsClosed = False Then dr_sg1.Close()
+                If dr_sg3 IsNot Nothing AndAlso dr_sg3.IsClosed = False Then dr_sg3.Close()
+                If yr_sg3 IsNot Nothing Then yr_sg3.Dispose()
+                If yr_sg1 IsNot Nothing Then yr_sg1.Dispose()
+                If yr_sg2 IsNot Nothing Then yr_sg2.Dispose()
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 Resume
@@ -384,8 +391,8 @@ ErrKekka:
         Dim yr_ccmp1 As New OleDbCommand
         Dim strSQL As String
 
-        ' Errors are skipped, including errors raised inside SQL_GRID_SHOW. A failed Fill or CInt
-        ' leaves Sdata as it was, and QUERY_GRIDSHOW still runs with it.
+        ' Errors are skipped, including errors raised inside SQL_GRID_SHOW. A failed Fill leaves
+        ' Sdata erased and a failed CInt leaves it as it was, and QUERY_GRIDSHOW still runs with it.
         On Error Resume Next
 
         ' Both year and month must be chosen. If either is blank, nothing is queried.
@@ -495,10 +502,10 @@ ErrKekka:
         Dim yr_sgst As New DataSet
         Dim B_ta As DataTable
 
+        Erase Sdata
         yr_sgs1.Fill(yr_sgst, "taDST")
         B_ta = yr_sgst.Tables("taDST")
 
-        Erase Sdata
         J = yr_sgst.Tables("taDST").Columns.Count
         K = yr_sgst.Tables("taDST").Rows.Count
         I = 0
