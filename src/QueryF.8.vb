@@ -159,6 +159,8 @@ Partial Public Class QueryF
             Else
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 MsgBox(InsuB.AcquNameInsu(quCustCO0.Text) & "様のレコードが見つかりません。")
+                AdRe_yakureki.Close()
+                ACd_yakureki.Dispose()
                 Exit Sub
             End If
             If AdRe_yakureki.IsClosed = False Then
@@ -222,13 +224,13 @@ ErrorHandler:
             If SdateSQL = "" Then
                 SQL_Date = ""
             Else
-                SQL_Date = SdateSQL
+                SQL_Date = SdateSQL & " AND "
             End If
 
             ACd_riyou.CommandText =
                 "SELECT CO_consdate,HO_medical,CO_bear" &
                 " FROM hospitals INNER JOIN considerations ON considerations.HO_telID=hospitals.HO_telID" &
-                " WHERE " & SQL_Date & " AND  IC_custTelID=(SELECT IC_custTelID FROM insu_custs WHERE IC_customer=?)" &
+                " WHERE " & SQL_Date & "IC_custTelID=(SELECT IC_custTelID FROM insu_custs WHERE IC_customer=?)" &
                 " ORDER BY CO_consdate"
             ACd_riyou.Parameters.AddWithValue("?", Trim(quCustCO0.Text))
 
