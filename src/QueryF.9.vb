@@ -161,6 +161,7 @@ Partial Public Class QueryF
                         ElseIf Usefle.StrCheck(QuerySelreader("CR_kata")) = "材料" Then
                             suu = Usefle.ValCheck(QuerySelreader("CR_duringday"))
                         Else
+                            suu = 0
                             MsgBox(InsuB.ConvDrugInsu(dr_dhdCON, cordoHosReader("D_ID"), 1, False) + "の集計値に、誤りがある可能性があります。")
                         End If
                         '
@@ -221,7 +222,11 @@ Partial Public Class QueryF
             DrCom.Dispose()
         End If
 
-        Me.commentT.Text = Format(quDateFrontDTP.Value, "") & "～" & Format(quDateBackDTP.Value, "") & "の、" & Trim(quDoctCO0.Text) & "医師が処方した医薬品に関する集計表"
+        If SHflug = 1 Then
+            Me.commentT.Text = Format(quDateFrontDTP.Value, "") & "～" & Format(quDateBackDTP.Value, "") & "の、" & Trim(quDoctCO0.Text) & "医師が処方した医薬品に関する集計表"
+        Else
+            Me.commentT.Text = Format(quDateFrontDTP.Value, "") & "～" & Format(quDateBackDTP.Value, "") & "の、" & Trim(quHospCO0.Text) & "で処方された医薬品に関する集計表"
+        End If
         Cursor.Current = Cursors.Default
         Exit Sub
 ErrorHandle:
@@ -234,6 +239,12 @@ ErrorHandle:
         ErrorNo = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case ErrorNo
             Case MsgBoxResult.Abort
+                If Not QuerySelreader Is Nothing AndAlso Not QuerySelreader.IsClosed Then QuerySelreader.Close()
+                If Not DrReader Is Nothing AndAlso Not DrReader.IsClosed Then DrReader.Close()
+                If Not cordoHosReader Is Nothing AndAlso Not cordoHosReader.IsClosed Then cordoHosReader.Close()
+                DoHosCom.Dispose()
+                QuerySelCom.Dispose()
+                DrCom.Dispose()
                 Cursor.Current = Cursors.Default
                 Exit Sub
 
@@ -350,6 +361,8 @@ ErrorHandle:
         ErrorNo = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case ErrorNo
             Case MsgBoxResult.Abort
+                If Not DrCustreader Is Nothing AndAlso Not DrCustreader.IsClosed Then DrCustreader.Close()
+                DrCustCom.Dispose()
                 Cursor.Current = Cursors.Default
                 Exit Sub
 
@@ -461,6 +474,8 @@ ErrorHandle:
         ErrorNo = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case ErrorNo
             Case MsgBoxResult.Abort
+                If Not DrDoBReader Is Nothing AndAlso Not DrDoBReader.IsClosed Then DrDoBReader.Close()
+                DrDoCom.Dispose()
                 Cursor.Current = Cursors.Default
                 Exit Sub
 
