@@ -23,6 +23,10 @@ Partial Public Class QueryF
         Dim objCmd2 As New OleDbCommand
         Dim objCmd3 As New OleDbCommand
         Dim objCmd4 As New OleDbCommand
+        Dim objct1 As OleDbDataReader = Nothing
+        Dim objct2 As OleDbDataReader = Nothing
+        Dim objct3 As OleDbDataReader = Nothing
+        Dim objct4 As OleDbDataReader = Nothing
 
         Dim rowN As Integer
         Dim ByouinIryouD As Single
@@ -114,7 +118,7 @@ Partial Public Class QueryF
             objCmd1.CommandText = "SELECT DISTINCT D_ID FROM considerations,cons_regis,drug_regis" & _
             " WHERE considerations.CO_ID=cons_regis.CO_ID AND drug_regis.CR_ID=cons_regis.CR_ID " & KoukabunStr & SQL_Date & " ORDER BY D_ID ASC"
 
-            Dim objct1 As OleDbDataReader = objCmd1.ExecuteReader()
+            objct1 = objCmd1.ExecuteReader()
 
             If objct1.HasRows Then
                 While objct1.Read
@@ -238,7 +242,7 @@ Partial Public Class QueryF
                     KoukabunwariQ = 0
 
                     '価格計算 在庫
-                    Dim objct2 As OleDbDataReader = objCmd2.ExecuteReader()
+                    objct2 = objCmd2.ExecuteReader()
 
                     If objct2.HasRows Then
                         While objct2.Read
@@ -263,6 +267,7 @@ Partial Public Class QueryF
                             Else
                                 ' Any other CR_kata value shows only a warning naming the drug.
                                 MsgBox(InsuB.ConvDrugInsu(dr_ddcCON, objct1.Item("D_ID"), 1, False) & "の集計値に、誤りがある可能性があります。")
+                                ByouinIryouD = 0
 
                             End If
 
@@ -283,7 +288,7 @@ Partial Public Class QueryF
                     objCmd4.CommandText = "SELECT * FROM DrugDatas WHERE D_ID=?"
                     objCmd4.Parameters.Clear()
                     objCmd4.Parameters.AddWithValue("@D_ID", Strings.Left(objct1.Item("D_ID"), 9))
-                    Dim objct4 As OleDbDataReader = objCmd4.ExecuteReader()
+                    objct4 = objCmd4.ExecuteReader()
 
                     ' With several DrugDatas rows for one D_ID, each writes over the same grid
                     ' row. With none, only the name and the totals are filled.
@@ -330,13 +335,13 @@ Partial Public Class QueryF
                     End If
 
                     '使用患者数の出力
-                    objCmd3.CommandText = "SELECT DISTINCT IC_custTelID FROM considerations WHERE CO_ID = ANY (SELECT CO_ID FROM cons_regis,drug_regis WHERE drug_regis.CR_ID=cons_regis.CR_ID AND D_ID=?) " & SQL_Date
+                    objCmd3.CommandText = "SELECT DISTINCT IC_custTelID FROM considerations WHERE CO_ID = ANY (SELECT CO_ID FROM cons_regis,drug_regis WHERE drug_regis.CR_ID=cons_regis.CR_ID AND D_ID=? " & KoukabunStr & ") " & SQL_Date
                     objCmd3.Parameters.Clear()
                     objCmd3.Parameters.AddWithValue("@D_ID", Strings.Left(objct1.Item("D_ID"), 9))
 
                     TelCount = 0
 
-                    Dim objct3 As OleDbDataReader = objCmd3.ExecuteReader()
+                    objct3 = objCmd3.ExecuteReader()
 
                     If objct3.HasRows Then
                         While objct3.Read
@@ -434,6 +439,14 @@ Error_Handler:
         Select Case mynum
             Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
+                If Not objct1 Is Nothing AndAlso Not objct1.IsClosed Then objct1.Close()
+                If Not objct2 Is Nothing AndAlso Not objct2.IsClosed Then objct2.Close()
+                If Not objct3 Is Nothing AndAlso Not objct3.IsClosed Then objct3.Close()
+                If Not objct4 Is Nothing AndAlso Not objct4.IsClosed Then objct4.Close()
+                objCmd1.Dispose()
+                objCmd2.Dispose()
+                objCmd3.Dispose()
+                objCmd4.Dispose()
                 Exit Sub
             Case MsgBoxResult.Retry
                 Resume
