@@ -386,6 +386,9 @@ ERR_SYORI:
         Err1 = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case Err1
             Case MsgBoxResult.Abort
+                If f <> 0 Then FileClose(f)
+                If InsuranceDR IsNot Nothing AndAlso InsuranceDR.IsClosed = False Then InsuranceDR.Close()
+                If SyahoDR IsNot Nothing AndAlso SyahoDR.IsClosed = False Then SyahoDR.Close()
                 If KanaCMD IsNot Nothing Then KanaCMD.Dispose()
                 If insuranceCMD IsNot Nothing Then insuranceCMD.Dispose()
                 Cursor.Current = Cursors.Default
