@@ -28,8 +28,9 @@ Public Class ReseMainteF
     ''' </summary>
     Dim Isubject As Integer
     ''' <summary>
-    ''' Set by a double-click and reset to 0 after each save attempt. While Iclick_col is below 3,
-    ''' CellValueChanged does nothing, so filling the grid from code cannot trigger a save.
+    ''' Set by a double-click and reset to 0 after each save attempt and when the mode 1 grid is
+    ''' rebuilt. While Iclick_col is below 3, CellValueChanged does nothing, so filling the grid
+    ''' from code cannot trigger a save.
     ''' </summary>
     Dim Iclick_col As Integer
     Dim Iclick_row As Integer
@@ -474,6 +475,10 @@ Err_chk:
                             Iupret = UpCOM.ExecuteNonQuery()
                     End Select
 
+                    If Iupret = 0 Then
+                        MsgBox(Ssetdata(0) & " 様の " & Ssetdata(1) & " は保存されませんでした。")
+                    End If
+
                     If Not UpCOM Is Nothing Then UpCOM.Dispose()
 
                     Call mainB.CloseNewTyouzaiCON(OpenCON)
@@ -648,6 +653,10 @@ Err_chk:
         Dim MDR(2) As OleDbDataReader
         Dim myComama_A As OleDbCommand
         Dim computerRead() As OleDbDataReader = New OleDbDataReader(2) {}
+
+        Iclick_col = 0
+        Iclick_row = 0
+        Stext = ""
 
         With mainteDGV
             .Refresh()
