@@ -62,6 +62,7 @@ Module SeikyuB
                 If .IsClosed = False Then .Close()
             End With
         Catch ee As Exception
+            Throw
         Finally
             If Cmd IsNot Nothing Then Cmd.Dispose()
             If ComseiCMD IsNot Nothing Then ComseiCMD.Dispose()
@@ -94,6 +95,7 @@ Module SeikyuB
                 If .IsClosed = False Then .Close()
             End With
         Catch ee As Exception
+            Throw
         Finally
             If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
@@ -149,6 +151,7 @@ Module SeikyuB
                 If .IsClosed = False Then .Close()
             End With
         Catch ee As Exception
+            Throw
         Finally
             If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
@@ -177,6 +180,7 @@ Module SeikyuB
                 If .IsClosed = False Then .Close()
             End With
         Catch ee As Exception
+            Throw
         Finally
             If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
@@ -205,6 +209,7 @@ Module SeikyuB
                 If .IsClosed = False Then .Close()
             End With
         Catch ee As Exception
+            Throw
         Finally
             If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
