@@ -181,6 +181,8 @@ Friend Class TT_dataF
 		GoTo cust_nameCO_EXT
 cust_nameCO_ERR: 
 		
+		If Not INS01 Is Nothing Then INS01.Dispose()
+		If Not Midyn Is Nothing Then Call CloseNewTyouzaiCON(Midyn)
 		If Err.Number <> 13 Then
 			MsgBox(ErrorToString(Err.Number))
 		End If
@@ -508,6 +510,7 @@ TT_dataF_Load_ERR:
         End If
         If reader.IsClosed = False Then reader.Close()
         If Not INS03 Is Nothing Then INS03.Dispose()
+        Call CloseNewTyouzaiCON(midyn)
     End Function
 	
 	
@@ -534,6 +537,7 @@ TT_dataF_Load_ERR:
 		' Same name-based index as in the Enter handler. It only works while the names keep the
 		' form insu_custT plus a digit.
 		Index = CShort(Mid(X.Name, 11))
+		If Index = 1 And KeyAscii = System.Windows.Forms.Keys.Return And insu_custT1.Text <> "" Then Exit Sub
 		
 		Dim Aphone As String
 		Dim Ibday As Integer
@@ -652,8 +656,8 @@ cust_DATE_EXT:
 		Skatakana = ""
 	End Sub
 	''' <summary>
-	''' insu_custT1 is also handled by insu_custT_KeyPress. Both handlers share these event args, so
-	''' whichever runs first and zeroes KeyChar hides the Enter from the other.
+	''' insu_custT1 is also handled by insu_custT_KeyPress, which leaves the Enter of a typed name
+	''' to this handler.
 	''' </summary>
 	Private Sub nameText_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles insu_custT1.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
@@ -790,6 +794,7 @@ okB_ERR:
 				Else
 					MsgBox("ｃｕｓｔＩＤが異なるか、不足箇所があります。")
 					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+					Call CloseNewTyouzaiCON(Midyn)
 					Exit Function
 				End If
 				Call CloseNewTyouzaiCON(Midyn)
@@ -993,6 +998,7 @@ deleteOK_ERR:
 				Else
 					MsgBox("不足箇所があります。")
 					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+					Call CloseNewTyouzaiCON(Midyn)
 					Exit Function
 				End If
 				Call CloseNewTyouzaiCON(Midyn)
