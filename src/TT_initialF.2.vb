@@ -63,7 +63,7 @@ lbl_Exit:
         'くくり文字の初期化
         commaMoji = "" : mojiOneL = ""
 
-        Dim cn As OleDb.OleDbConnection 'コネクトクラス
+        Dim cn As OleDb.OleDbConnection = Nothing 'コネクトクラス
         Try
             cn = mainB.OpenNewDrugCON()
 
@@ -215,7 +215,7 @@ lbl_Exit:
             Do
                 kenI = False
                 For j = 0 To UBound(warikomiP, 1)
-                    If mSuuKaunt > 0 Then
+                    If ii = 0 AndAlso mSuuKaunt > 0 Then
                         If warikomiP(j, ii) = mSuuKaunt Then
                             differentI = mSuuKaunt
                             connectDreseRB.Checked = True
@@ -226,7 +226,7 @@ lbl_Exit:
                             kenI = True : Exit For
                         End If
                     End If
-                    If kikaunT > 0 Then
+                    If ii = 1 AndAlso kikaunT > 0 Then
                         If warikomiP(j, ii) = kikaunT Then
                             differentI = kikaunT
                             connectDyjRB.Checked = True
@@ -294,10 +294,10 @@ lbl_Exit:
                     Next
                 End If
             End If
-            mainB.CloseNewDrugCON(cn)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         Finally
+            If cn IsNot Nothing Then mainB.CloseNewDrugCON(cn)
             Cursor.Current = Cursors.Default '元に戻す。
         End Try
     End Sub
@@ -305,9 +305,9 @@ lbl_Exit:
 
     Private Sub fileOutT_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles fileOutT.DoubleClick
         Dim FolderDlg As New FolderBrowserDialog
-        FolderDlg.ShowDialog()
-
-        fileOutT.Text = FolderDlg.SelectedPath
+        If FolderDlg.ShowDialog() = DialogResult.OK Then
+            fileOutT.Text = FolderDlg.SelectedPath
+        End If
 
     End Sub
 
