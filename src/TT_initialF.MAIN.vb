@@ -19,7 +19,9 @@ Partial Class TT_initialF
         If Iapp.WaitOne(0, False) = False Then
             MsgBox("二重起動はできません。")
             GuideB7.FormZolder()
+            Iapp.Close()
             Application.Exit()
+            Exit Sub
         End If
         Iapp.Close()
         '******************************************************************************二重起動禁止#
@@ -55,7 +57,7 @@ Load_error:
         If Err.Number = 340 Then
             Resume Next
         End If
-        Select Case MsgBox(Err.Number.ToString + " - " + ErrorToString(Err.Number), MsgBoxStyle.Information)
+        Select Case MsgBox(Err.Number.ToString + " - " + ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
             Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 End
@@ -363,12 +365,13 @@ Load_error:
 
         ' The combos are rebuilt from the printer names read just above, so ComboID resolves each
         ' tray against the new printer's list; keep this after the name reads.
+        Dim Sps() As String = {PaperSourceCO0.Text, PaperSourceCO1.Text, PaperSourceCO2.Text}
         SetPaperSourceCombo(PaperSourceCO0, Spr_name(0), Ipr_PaperSource(0))
         SetPaperSourceCombo(PaperSourceCO1, Spr_name(1), Ipr_PaperSource(1))
         SetPaperSourceCombo(PaperSourceCO2, Spr_name(5), Ipr_PaperSource(5))
-        Ipr_PaperSource(0) = ComboID(PaperSourceCO0, PaperSourceCO0.Text)
-        Ipr_PaperSource(1) = ComboID(PaperSourceCO1, PaperSourceCO1.Text)
-        Ipr_PaperSource(5) = ComboID(PaperSourceCO2, PaperSourceCO2.Text)
+        Ipr_PaperSource(0) = ComboID(PaperSourceCO0, Sps(0))
+        Ipr_PaperSource(1) = ComboID(PaperSourceCO1, Sps(1))
+        Ipr_PaperSource(5) = ComboID(PaperSourceCO2, Sps(2))
 
         SconnectName = connectFolderT.Text
         BconnectAuto = auto_readCH.Checked
@@ -435,7 +438,7 @@ Load_error:
         ' The limits 211 and 297 are compared with sheet offset plus label size times count.
         ' Example: offset_x 5 + width 50 × 4 across = 205, no warning; offset_x 15 gives 215 and
         ' warns. Answering Yes lets the close and save go ahead.
-        If (SI_offset_x + SI_men_width * I_men_yoko) > 211 Or (SI_offset_y + SI_men_height * I_men_tate) > 297 Then
+        If (Val(tack_setT2.Text) + Val(tack_setT4.Text) * Val(tack_setT0.Text)) > 211 Or (Val(tack_setT3.Text) + Val(tack_setT5.Text) * Val(tack_setT1.Text)) > 297 Then
             Select Case MsgBox("タック紙の印刷が、用紙サイズを超える可能性があります。このまま続けますか?", MsgBoxStyle.YesNo)
                 Case MsgBoxResult.No
                     e.Cancel = True
@@ -456,8 +459,8 @@ Load_error:
         End If
 
         ' The form is read into the settings only here, after the checks and timer switch above,
-        ' so those use the values loaded or saved last, not this session's edits; the settings
-        ' file is then written.
+        ' so the timer switch uses the values loaded or saved last, not this session's edits; the
+        ' settings file is then written.
         Call TaToINI_DATA_YOMI()
         IniB.INI_TaTo_WRITE()
 
