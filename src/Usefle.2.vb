@@ -282,8 +282,8 @@ Partial Module Usefle
                     j &= "･"
                 ElseIf [cChar] = "－" Then
                     j &= "-"
-                ElseIf [cChar] = "%" Then
-                    j &= "％"
+                ElseIf [cChar] = "％" Then
+                    j &= "%"
                 Else
                     ' Any character not listed above is copied unchanged, including kana and
                     ' kanji.
