@@ -462,10 +462,9 @@ Partial Module Usefle
 					Case "ン"
 						ChrCnd = ChrCnd & "ﾝ"
 					Case "ー"
-						' Chr converts values above 127 through the system's current ANSI code
-						' page, so the character appended here depends on the machine's locale
-						' setting.
-						ChrCnd = ChrCnd & Chr(176)
+						' ChrW takes a Unicode code point, so the half-width long vowel mark is
+						' appended whatever the machine's locale setting.
+						ChrCnd = ChrCnd & ChrW(&HFF70)
 					' Small kana map to the small half-width forms, keeping geminate and
 					' contracted sounds distinct from the full-size kana.
 					Case "ァ"
