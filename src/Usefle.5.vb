@@ -5,8 +5,8 @@ Partial Module Usefle
 	
 	''全角数字に変換
 	Public Function ChrWid(ByVal IMPCHR As String) As String
-		' The function converts one character per step. Every branch appends at most one
-		' character, so the result is never longer than the input.
+		' The function converts one character per step, or one kana with its voicing mark. Every
+		' branch appends at most one character, so the result is never longer than the input.
 		Dim CutGCDL As Integer
 		Dim C1GCDL As Integer
 		Dim CHKLEN As Integer
@@ -27,6 +27,10 @@ Partial Module Usefle
 		If CHKLEN > 0 Then
 			For CHKGCDL = 1 To CHKLEN
 				C2CHR = Mid(IMPCHR, CHKGCDL, 1)
+				If (Mid(IMPCHR, CHKGCDL + 1, 1) = "ﾞ" AndAlso InStr("ｶｷｸｹｺｻｼｽｾｿﾀﾁﾂﾃﾄﾊﾋﾌﾍﾎ", C2CHR) > 0) OrElse (Mid(IMPCHR, CHKGCDL + 1, 1) = "ﾟ" AndAlso InStr("ﾊﾋﾌﾍﾎ", C2CHR) > 0) Then
+					C2CHR = Mid(IMPCHR, CHKGCDL, 2)
+					CHKGCDL = CHKGCDL + 1
+				End If
 				' Only the ten Case values below append anything. A character that passes this
 				' range test but matches none of them is dropped, not copied through.
 				If C2CHR >= "0" And C2CHR <= "9" Then
