@@ -446,8 +446,9 @@ Partial Module Usefle
                         NewStr = Mid(str, 1, moji_num - 1) & "n" & Mid(str, moji_num + 2, len_num - moji_num - 1)
                     End If
                     str = NewStr
-                    ' The search resumes two characters on, so the same pair is not matched again.
-                    start_num = moji_num + 2
+                    ' The search resumes after the pair, or after the single n left in its place, so
+                    ' the same pair is not matched again.
+                    start_num = moji_num + 2 - (len_num - Len(str))
                 End If
             End If
         Loop
@@ -806,6 +807,9 @@ Partial Module Usefle
             StrCut = Smozi & Space(Llen - slen)
         Else
             StrCut = Left(Smozi, Llen)
+            Do While Uni.GetByteCount(StrCut) > Llen
+                StrCut = Left(StrCut, Len(StrCut) - 1)
+            Loop
             ' If a NUL character is in the kept part, it and everything after it are replaced by
             ' one space.
             If InStr(StrCut, vbNullChar) > 0 Then
@@ -842,15 +846,14 @@ Partial Module Usefle
         ReDim ByteArray(Length - 1)
         System.Array.Copy(U8Enc.GetBytes(str), Start - 1, ByteArray, 0, Length)
         strTmp = U8Enc.GetString(ByteArray)
-        TmpLen = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strTmp) - Start + 1
-        If Asc(Right(strTmp, 1)) = 0 Then
+        ' A double-byte character cut at the end decodes to a two-byte "・", which Mono follows
+        ' with a NUL; the NUL is dropped before the width check.
+        If Asc(Right(strTmp, 1)) = 0 Then strTmp = strTmp.Substring(0, strTmp.Length - 1)
+        TmpLen = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strTmp)
+        If Length = TmpLen - 1 Then
             StrMidB = strTmp.Substring(0, strTmp.Length - 1)
         Else
-            If Length = TmpLen - 1 Then
-                StrMidB = strTmp.Substring(0, strTmp.Length - 1)
-            Else
-                StrMidB = strTmp
-            End If
+            StrMidB = strTmp
         End If
         Exit Function
     End Function
