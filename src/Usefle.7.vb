@@ -47,22 +47,22 @@ Partial Module Usefle
         Dim Stmp As String = ""
         If TypeOf Ctl Is TextBox Then
             If IsDate(Ctl.Text) = True Then
-                Stmp = Format(Ctl.Text, "yyyy-MM-dd")
+                Stmp = Format(CDate(Ctl.Text), "yyyy-MM-dd")
                 If Left(Stmp, 4) >= "2000" Then
-                    Ctl.Text = Format(Stmp, "yyyy-M-d")
+                    Ctl.Text = Format(CDate(Stmp), "yyyy-M-d")
                 Else
-                    Ctl.Text = Format(Stmp, "yy-M-d")
+                    Ctl.Text = Format(CDate(Stmp), "yy-M-d")
                 End If
                 DateInput = True
             End If
         End If
         If TypeOf Ctl Is Label Then
             If IsDate(Ctl.Text) = True Then
-                Stmp = Format(Ctl.Text, "yyyy-MM-dd")
+                Stmp = Format(CDate(Ctl.Text), "yyyy-MM-dd")
                 If Left(Stmp, 4) >= "2000" Then
-                    Ctl.Text = Format(Stmp, "yyyy-M-d")
+                    Ctl.Text = Format(CDate(Stmp), "yyyy-M-d")
                 Else
-                    Ctl.Text = Format(Stmp, "yy-M-d")
+                    Ctl.Text = Format(CDate(Stmp), "yy-M-d")
                 End If
                 DateInput = True
             End If
@@ -215,11 +215,11 @@ Partial Module Usefle
                     If (uStyle And 12582912) = 12582912 Then  '外枠
                         'アウトサイドでサイズを設定していた場合の個別設定
                         width = width + xBorder * 2
-                        height = height + xBorder * 2
+                        height = height + yBorder * 2
                     Else
                         'インサイドでサイズを設定していた場合の個別設定
                         width = width - xBorder * 2
-                        height = height - xBorder * 2
+                        height = height - yBorder * 2
                     End If
                 Case System.Windows.Forms.FormBorderStyle.SizableToolWindow, _
                     System.Windows.Forms.FormBorderStyle.Sizable
@@ -486,15 +486,20 @@ Resumeno:
 
             Dim f As New System.Drawing.Text.InstalledFontCollection
             Dim fonts As FontFamily() = f.Families()
+            f.Dispose()
 
             Dim fo As FontFamily = Nothing
 
             For Each fo In fonts
                 ' コンボボックスに一覧を登録
                 If Bflug = True Then
-                    Dim ft As New System.Drawing.Font(fo, 8)
-                    Obj.Items.Add(ft.Name)
-                    ft.Dispose()
+                    Try
+                        Dim ft As New System.Drawing.Font(fo, 8)
+                        Obj.Items.Add(ft.Name)
+                        ft.Dispose()
+                    Catch
+                        Obj.Items.Add(fo.Name)
+                    End Try
                     'すべてのフォント選択となる
                 ElseIf fo.IsStyleAvailable(FontStyle.Regular) = True Then
                     Dim ft As New System.Drawing.Font(fo, 8)
@@ -513,15 +518,20 @@ Resumeno:
 
             Dim f As New System.Drawing.Text.InstalledFontCollection
             Dim fonts As FontFamily() = f.Families()
+            f.Dispose()
 
             Dim fo As FontFamily = Nothing
 
             For Each fo In fonts
                 ' リストボックスに一覧を登録
                 If Bflug = True Then
-                    Dim ft As New System.Drawing.Font(fo, 8)
-                    Obj.Items.Add(ft.Name)
-                    ft.Dispose()
+                    Try
+                        Dim ft As New System.Drawing.Font(fo, 8)
+                        Obj.Items.Add(ft.Name)
+                        ft.Dispose()
+                    Catch
+                        Obj.Items.Add(fo.Name)
+                    End Try
                     'すべてのフォント選択となる
                 ElseIf fo.IsStyleAvailable(FontStyle.Regular) = True Then
                     Dim ft As New System.Drawing.Font(fo, 8)
@@ -540,15 +550,20 @@ Resumeno:
 
             Dim f As New System.Drawing.Text.InstalledFontCollection
             Dim fonts As FontFamily() = f.Families()
+            f.Dispose()
 
             Dim fo As FontFamily = Nothing
 
             For Each fo In fonts
                 ' コンボボックスに一覧を登録
                 If Bflug = True Then
-                    Dim ft As New System.Drawing.Font(fo, 8)
-                    Obj.Items.Add(ft.Name)
-                    ft.Dispose()
+                    Try
+                        Dim ft As New System.Drawing.Font(fo, 8)
+                        Obj.Items.Add(ft.Name)
+                        ft.Dispose()
+                    Catch
+                        Obj.Items.Add(fo.Name)
+                    End Try
                     'すべてのフォント選択となる
                 ElseIf fo.IsStyleAvailable(FontStyle.Regular) = True Then
                     Dim ft As New System.Drawing.Font(fo, 8)
@@ -574,9 +589,10 @@ Resumeno:
                     Obj.Text = ppSrc.SourceName
                 End If
             Next
-            ' Spr_nameM is set back only when no exception occurs before this line.
+            ' Spr_nameM is set back here, or in the handler when an exception occurs.
             SetPrinterPrint(Spr_nameM)
         Catch exp As Exception
+            SetPrinterPrint(Spr_nameM)
         End Try
     End Sub
     Public Sub SetPaperSizeCombo(ByVal Obj As ComboBox, ByVal Spri_name As String, ByVal Ssize As String)
@@ -595,6 +611,7 @@ Resumeno:
             Next
             SetPrinterPrint(Spr_nameM)
         Catch exp As Exception
+            SetPrinterPrint(Spr_nameM)
         End Try
     End Sub
     Public Function SetGetPrinterList(ByVal Obj As ListBox) As String
