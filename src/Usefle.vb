@@ -62,7 +62,7 @@ Partial Module Usefle
         ElseIf iPoint2 = 1 And iPoint3 > 1 Then
 
             Stext = Mid(Sdata, iPoint3 + Len(Sinstr))
-            Sacdata = Schange & Stext
+            Sacdata = Left(Sdata, iPoint2 + Len(Sinstr) - 1) & Schange & Stext
             Sacdata = Trim(Sacdata)
 
         ElseIf iPoint2 > 1 And iPoint3 > 1 Then
@@ -744,14 +744,13 @@ ErrJump:
         ' and so on. Example with Iketa 1: 1.25 gives 1.3 and -1.25 gives -1.3.
         DEkeisan = 10 ^ Iketa
 
-        ' The arithmetic runs in Double, so the result carries Double precision rather than
-        ' Decimal.
+        ' The arithmetic runs in Decimal, so exact decimal halves are rounded as written.
         If DEdata > 0 Then
             'Floor 与えられた数値以下の、最大の整数値を求める関数
-            Dedx = (Math.Floor(CDbl(DEdata) * DEkeisan + 0.5)) / DEkeisan
+            Dedx = (Math.Floor(DEdata * CDec(DEkeisan) + 0.5D)) / CDec(DEkeisan)
         Else
             'Ceiling:与えられた数値以上の、最小の整数値を求める関数
-            Dedx = (Math.Ceiling(CDbl(DEdata) * DEkeisan - 0.5)) / DEkeisan
+            Dedx = (Math.Ceiling(DEdata * CDec(DEkeisan) - 0.5D)) / CDec(DEkeisan)
         End If
 
         SisyaGonyu = Dedx
