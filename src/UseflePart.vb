@@ -164,7 +164,7 @@ Partial Module Usefle
 			Dim Sfull_file As String
 			Dim Lret As Integer
 			
-			Sfull_file = New String(ControlChars.NullChar, 256)
+			Sfull_file = New String(ControlChars.NullChar, MAX_PATH + 1)
 			Lret = SearchTreeForFile(Sroot_folder, Sfile_name, Sfull_file)
 			
 			If Lret <> 0 Then
@@ -210,18 +210,18 @@ Partial Module Usefle
             ' An unknown operator returns 0 before any parsing, which is the same value the error
             ' handler gives.
             If Senzan <> "+" And Senzan <> "-" And Senzan <> "*" And Senzan <> "/" Then Exit Function
-            Ltime1dwn = Format(Ltime1, "0000000000")
-            Ltime2dwn = Format(Ltime2, "0000000000")
+            Ltime1dwn = Format(Math.Abs(Ltime1), "0000000000")
+            Ltime2dwn = Format(Math.Abs(Ltime2), "0000000000")
             '問題の時刻を　右からSPLITする
             Ltime1top = Right(Ltime1dwn, 5)
             Ltime1dwn = Left(Ltime1dwn, Len(Ltime1dwn) - 5)
             ' An upper part above about 35791 overflows the Integer and jumps to L0, so the result
             ' is 0. Low digits of 60000 or more are not rejected; they simply add to the total.
-            LW_hunn1 = (Val(Ltime1dwn)) * 60000 + (Val(Ltime1top))
+            LW_hunn1 = Math.Sign(Ltime1) * ((Val(Ltime1dwn)) * 60000 + (Val(Ltime1top)))
 
             Ltime2top = Right(Ltime2dwn, 5)
             Ltime2dwn = Left(Ltime2dwn, Len(Ltime2dwn) - 5)
-            LW_hunn2 = (Val(Ltime2dwn)) * 60000 + (Val(Ltime2top))
+            LW_hunn2 = Math.Sign(Ltime2) * ((Val(Ltime2dwn)) * 60000 + (Val(Ltime2top)))
 
 
             If Senzan = "+" Then
