@@ -60,9 +60,9 @@ Module UsefulDB
     End Function
     '参照データ呼出
     Public Function RefData(ByRef yr_rdCON As OleDbConnection, ByRef sTable As String, ByRef sFilde As String, ByRef Sdata As String, ByRef sFildeR As String) As String
-        Dim rdTmpCMD As OleDbCommand
+        Dim rdTmpCMD As OleDbCommand = Nothing
         Dim Sreturn As String = ""
-        Dim sqlread As OleDbDataReader
+        Dim sqlread As OleDbDataReader = Nothing
         Try
             '参照データ検索
             rdTmpCMD = New OleDbCommand
@@ -79,15 +79,14 @@ Module UsefulDB
                     Sreturn = StrCheck(sqlread(sFildeR))
                 Loop
             End If
-            If sqlread.IsClosed = False Then
+        Catch ex As Exception
+        Finally
+            If sqlread IsNot Nothing AndAlso sqlread.IsClosed = False Then
                 sqlread.Close()
             End If
             If Not rdTmpCMD Is Nothing Then
                 rdTmpCMD.Dispose()
             End If
-        Catch ex As Exception
-        Finally
-
         End Try
         Return Sreturn
     End Function
@@ -188,9 +187,13 @@ Module UsefulDB
         Return True
     End Function
     'データベースパスワード編集
-    Public Sub dbPassEdite(ByVal Sbd_file As String, ByVal Snew_pass As String, ByVal Sold_pass As String)
+    ''' <summary>
+    ''' Returns True only when the password was changed, on the first try or a retry.
+    ''' </summary>
+    Public Function dbPassEdite(ByVal Sbd_file As String, ByVal Snew_pass As String, ByVal Sold_pass As String) As Boolean
+        Dim con As New OleDbConnection()
+        Dim sNewPlain As String = Snew_pass
         Try
-            Dim con As New OleDbConnection()
             ''接続文字列を設定
             Dim sqlConnectionString As String = ""
             ' If I_db_connect is neither 1 nor 2, no provider is set, so Open fails and the error
@@ -243,26 +246,28 @@ Module UsefulDB
             'データベースを閉じる
             con.Close()
             con.Dispose()
+            Return True
 
         Catch Ex As Exception
+            con.Dispose()
             ' Only the provider's Japanese wrong-password text is recognised here. Every other
             ' error is shown unchanged.
             If Ex.Message = "パスワードが正しくありません。" Then
 
                 Sold_pass = InputBox("旧データベースパスワードが正しくありません。旧データベースパスワードを入力してください。")
                 If Len(Sold_pass) > 4 And Len(Sold_pass) < 16 Then
-
+                    Return dbPassEdite(Sbd_file, sNewPlain, Sold_pass)
                 Else
                     If MsgBox("旧データベースパスワードが正しくありません。再度入力しますか?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-
+                        Return dbPassEdite(Sbd_file, sNewPlain, Sold_pass)
                     End If
-                    Exit Sub
                 End If
             Else
                 MessageBox.Show(Ex.Message)
             End If
         Finally
         End Try
-    End Sub
+        Return False
+    End Function
 
 End Module
