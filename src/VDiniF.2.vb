@@ -82,6 +82,8 @@ Partial Public Class VDiniF
             MsgBox("二重起動はできません。")
             GuideB7.FormZolder()
             Application.Exit()
+            objMutex.Close()
+            Return
         End If
         objMutex.Close()
         Dim Dt_p As String = mainB.TaTo
