@@ -158,10 +158,9 @@ Partial Public Class VDiniF
             expectPeriodT.Text = "7"
             Exit Sub
         ElseIf IsNumeric(expectPeriodT.Text) Then
-            ' CShort rounds half to even: "2.5" becomes 2 and is rejected, "2.6" becomes 3 and
-            ' passes. A value outside the Short range, such as "40000", throws in CShort before
-            ' the range test.
-            If CShort(Val(expectPeriodT.Text)) < 3 Or CShort(Val(expectPeriodT.Text)) > 30 Then
+            ' Math.Round rounds half to even: "2.5" becomes 2 and is rejected, "2.6" becomes 3 and
+            ' passes. A large value, such as "40000", is rejected by the range test.
+            If Math.Round(Val(expectPeriodT.Text)) < 3 Or Math.Round(Val(expectPeriodT.Text)) > 30 Then
                 MsgBox("Expect への表示数は、3～30日です。")
                 expectPeriodT.Text = "7"
                 Exit Sub
@@ -191,13 +190,13 @@ Partial Public Class VDiniF
     End Sub
 
     Private Sub EditeDBpass(ByVal Snew As String, ByVal Sold As String)
-        ' Any error inside dbPassEdite is skipped, so the cursor is always restored. IniB has
-        ' already been updated by the caller at that point.
+        ' IniB has already been updated by the caller, so a change that fails puts the old
+        ' password back. Any error is skipped, so the cursor is always restored.
         On Error Resume Next
 
         Cursor.Current = Cursors.WaitCursor
 
-        dbPassEdite(IniB.SrekiDB_Sien, Snew, Sold)
+        If Not dbPassEdite(IniB.SrekiDB_Sien, Snew, Sold) Then IniB.Sreki_db_p = Sold
 
         Cursor.Current = Cursors.Default
     End Sub
@@ -372,6 +371,7 @@ Partial Public Class VDiniF
                     End If
                 End If
                 reki_admini_passT.Text = ""
+                Iadmini_flug = 0
 
             End If
         End If
