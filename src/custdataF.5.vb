@@ -599,6 +599,7 @@ SASKIP1:
                     System.Windows.Forms.Cursor.Current = Cursors.Default
                     CloseNewTyouzaiCON(yr_adCON)                                       '調剤DBを閉じる（新規）
                     CloseNewDrugCON(yr_dkadCON)                                       '薬品名rezeDBを閉じる
+                    CloseNewStockCON(yr_stakCON)                                       '在庫DBを閉じる
                     Exit Sub
                 End If
             Case 2
@@ -610,6 +611,7 @@ SASKIP1:
                     System.Windows.Forms.Cursor.Current = Cursors.Default
                     CloseNewTyouzaiCON(yr_adCON)                                       '調剤DBを閉じる（新規）
                     CloseNewDrugCON(yr_dkadCON)                                       '薬品名rezeDBを閉じる
+                    CloseNewStockCON(yr_stakCON)                                       '在庫DBを閉じる
                     cancelB_Click(cancelB, New System.EventArgs()) 'キャンセルボタンイベントへジャンプ
                     Exit Sub
                 End If
@@ -640,6 +642,7 @@ SASKIP1:
             mainF.ClickMainCustCO(yr_adCON, yr_dkadCON, mainF.cons_custCO0)
             CloseNewTyouzaiCON(yr_adCON)                                               '調剤DBを閉じる（新規）
             CloseNewDrugCON(yr_dkadCON)                                               '薬品名rezeDBを閉じる
+            CloseNewStockCON(yr_stakCON)                                               '在庫DBを閉じる
         Else
             CloseNewTyouzaiCON(yr_adCON)                                               '調剤DBを閉じる（新規）
             CloseNewDrugCON(yr_dkadCON)                                               '薬品名rezeDBを閉じる
@@ -657,12 +660,18 @@ cust_add_Error:
         ' and the sub ends.
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
+            If Not yr_adCON Is Nothing Then CloseNewTyouzaiCON(yr_adCON)
+            If Not yr_dkadCON Is Nothing Then CloseNewDrugCON(yr_dkadCON)
+            If Not yr_stakCON Is Nothing Then CloseNewStockCON(yr_stakCON)
             Exit Sub
         Else
             YrIrec = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
             Select Case YrIrec
                 Case MsgBoxResult.Abort
                     System.Windows.Forms.Cursor.Current = Cursors.Default
+                    If Not yr_adCON Is Nothing Then CloseNewTyouzaiCON(yr_adCON)
+                    If Not yr_dkadCON Is Nothing Then CloseNewDrugCON(yr_dkadCON)
+                    If Not yr_stakCON Is Nothing Then CloseNewStockCON(yr_stakCON)
                     Exit Sub
                 Case MsgBoxResult.Retry
                     ' Retry runs the statement that raised the error again. Ignore continues at
