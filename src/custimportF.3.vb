@@ -18,14 +18,14 @@ Partial Public Class CustImportF
 			objExcel = CreateObject("Excel.Application")
 			Bexcel = True
 		Catch ex As Exception
-			' Raised outside the later Try, so Load stops here and no backup prompt, departments
-			' check or path display happens when Excel cannot be started.
-			Throw New Exception("Microsoft Office Excelがインストールされていないため" & vbCrLf & "フリガナ変換はできません。")
+			' Shown outside the later Try; the backup prompt, departments check and path display
+			' still run when Excel cannot be started.
+			MsgBox("Microsoft Office Excelがインストールされていないため" & vbCrLf & "フリガナ変換はできません。")
 		End Try
 
-		Dim yr_dcCON As System.Data.OleDb.OleDbConnection		' コネクション
-		Dim yr_myComm As System.Data.OleDb.OleDbCommand	' オブジェクト
-		Dim yr_myR As System.Data.OleDb.OleDbDataReader	' レコードセットオブジェクト
+		Dim yr_dcCON As System.Data.OleDb.OleDbConnection = Nothing		' コネクション
+		Dim yr_myComm As System.Data.OleDb.OleDbCommand = Nothing	' オブジェクト
+		Dim yr_myR As System.Data.OleDb.OleDbDataReader = Nothing	' レコードセットオブジェクト
 		Dim yr_ret As Integer
 		Try
 			CustImportF.FormInstance = Me
@@ -65,6 +65,7 @@ Partial Public Class CustImportF
 				Else
 					MsgBox("バックアップを取らないと、このウィンドウは開きません。")
 					Me.Close()
+					Exit Sub
 				End If
 			End If
 			'---------------------------------
@@ -93,6 +94,7 @@ Partial Public Class CustImportF
 			yr_myR = yr_myComm.ExecuteReader
 
 			If yr_myR.HasRows = False Then
+				yr_myR.Close()
 				' No column list, so the four values must match the departments columns in count
 				' and order; one row of 0 and three empty strings is added only when the table is
 				' empty.
@@ -116,6 +118,9 @@ Partial Public Class CustImportF
 			Else
 				MsgBox("Error " & Err.Number & ": " & ErrorToString())
 			End If
+			If Not yr_myR Is Nothing AndAlso Not yr_myR.IsClosed Then yr_myR.Close()
+			If Not yr_myComm Is Nothing Then yr_myComm.Dispose()
+			If Not yr_dcCON Is Nothing AndAlso yr_dcCON.State <> System.Data.ConnectionState.Closed Then mainB.CloseNewTyouzaiCON(yr_dcCON)
 		End Try
 	End Sub
 	'--------------------------------------------------------------------------------
@@ -533,11 +538,15 @@ Partial Public Class CustImportF
 
 		' ＣｏｍｍｏｎＤｉａｌｏｇコントロールの詳細については、
 		' ヘルプを参照してください。
-		fileOFD.Filter = "すべてのファイル (*.*)|*.*|保険 ファイル (*.csv)|*.csv|"
+		fileOFD.Filter = "すべてのファイル (*.*)|*.*|保険 ファイル (*.csv)|*.csv"
 		' FilterIndex is 1-based, so 2 preselects the csv filter.
 		fileOFD.FilterIndex = 2
 		' ダイアログボックス加工処理
-		fileOFD.ShowDialog()
+		If fileOFD.ShowDialog() <> DialogResult.OK Then
+			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+			Call EnabledConcrol(1)
+			Exit Sub
+		End If
 
 		Soption2 = fileOFD.FileName
 
