@@ -811,6 +811,11 @@ Partial Module mainB
 
 
         Catch ex As Exception 'エラー処理
+            MsgBox("調剤データーベースの作成に失敗しました。" & vbCrLf & ex.Message)
+        Finally
+            If cat.ActiveConnection IsNot Nothing Then
+                CallByName(cat.ActiveConnection, "Close", CallType.Method)
+            End If
         End Try
 
 

@@ -41,6 +41,8 @@ Namespace Global.ADOX
     Public Class Catalog
         Friend File As String
         Public ReadOnly Property Tables As New TableList(Me)
+        ' Each call opens and closes its own connection, so none is held between calls.
+        Public ReadOnly Property ActiveConnection As Object = Nothing
 
         ' Fails when the file already exists, or for a connection string OLE DB would refuse.
         Public Function Create(connectString As String) As Object
