@@ -657,7 +657,7 @@ Partial Module mainB
 
                 .Columns.Append("CR_reserve", ADOX.DataTypeEnum.adVarWChar, 20)
 
-                For c = 14 To 22
+                For c = 14 To 21
                     .Columns(c).Attributes = ADOX.ColumnAttributesEnum.adColFixed
                 Next
 
@@ -1526,7 +1526,11 @@ Partial Module mainB
             MsgBox("調剤データーベースを作成しました。")
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+        Finally
+            If cat.ActiveConnection IsNot Nothing Then
+                CallByName(cat.ActiveConnection, "Close", CallType.Method)
+            End If
         End Try
 
     End Sub
