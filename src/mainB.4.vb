@@ -73,7 +73,7 @@ Partial Module mainB
 		Sdepart(1, 14) = "ｼﾞｭﾝｶﾝｷｶ"
 		Sdepart(1, 15) = "ｱﾚﾙｷﾞｰｶ"
 		Sdepart(1, 16) = "ﾘｭｳﾏﾁｶ"
-		Sdepart(1, 17) = "ｾｲｹｲｹﾞｶ"
+		Sdepart(1, 17) = "ｹｲｾｲｹﾞｶ"
 		Sdepart(1, 18) = "ﾋﾞﾖｳｹﾞｶ"
 		Sdepart(1, 19) = "ﾘﾊﾋﾞﾘｶ"
 		Sdepart(1, 20) = "ﾉｳｼﾝｹｲｹﾞｶ"
@@ -840,6 +840,8 @@ Partial Module mainB
 
         Catch ex As Exception
 
+        Finally
+            If Not cat.ActiveConnection Is Nothing Then cat.ActiveConnection.Close()
         End Try
 
 
