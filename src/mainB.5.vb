@@ -318,11 +318,13 @@ Partial Module mainB
             cat.Tables.Append(tbl)
             tbl = Nothing
 
-            If (cat IsNot Nothing) Then cat = Nothing
-
             ' Reached only after all five tables are appended.
             MsgBox("医薬品データーベースを作成しました。")
         Catch ex As System.Exception
+            MsgBox(ex.Message)
+        Finally
+            If cat.ActiveConnection IsNot Nothing Then cat.ActiveConnection.Close()
+            cat = Nothing
         End Try
     End Sub
 End Module
