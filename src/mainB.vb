@@ -225,7 +225,7 @@ Partial Module mainB
         Catch ex As Exception
             ' After a Commit or Rollback the transaction's Connection is Nothing, so this skips a
             ' second rollback once the transaction has already ended.
-            If Not (Otra.Connection Is Nothing) Then
+            If Not (Otra Is Nothing) AndAlso Not (Otra.Connection Is Nothing) Then
                 Otra.Rollback()
             End If
             MessageBox.Show(ex.Message)
@@ -283,7 +283,7 @@ Partial Module mainB
             Otra.Commit()
 
         Catch ex As Exception
-            If Not (Otra.Connection Is Nothing) Then
+            If Not (Otra Is Nothing) AndAlso Not (Otra.Connection Is Nothing) Then
                 Otra.Rollback()
             End If
             MessageBox.Show(ex.Message)
