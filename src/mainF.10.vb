@@ -26,6 +26,7 @@ Partial Friend Class mainF
                 Focus_Main()
                 CloseNewTyouzaiCON(OleDbTyouzaiCON)
                 CloseNewDrugCON(OleDbDrugCON)
+                CloseNewStockCON(OleDbStockCON)
                 Exit Sub
             End If
 
@@ -111,7 +112,7 @@ Partial Friend Class mainF
 
                 GuideIndicateGu("PrInEdIn", 1)
                 Bpres_change = True
-                Exit Sub
+                GoTo PROC_END
             Else
                 GuideIndicateGu("PrInEdCh_1", 1)
                 Call ENABLED_Control(IpresNo, 5)
@@ -138,11 +139,11 @@ Partial Friend Class mainF
 
             ' 調剤用データベースへの書込1(IpresNoはSaitei)
             If Not CDS_1(OleDbTyouzaiCON, OleDbDrugCON, False) Then
-                Exit Sub
+                GoTo PROC_END
             End If
             ' 調剤用データベースへの書込2(調剤基本データベース)
             If Not CDS_2(OleDbTyouzaiCON, OleDbDrugCON, 0, 0, False) Then
-                Exit Sub
+                GoTo PROC_END
             End If
 
             ' 各種ボタン設定
@@ -177,7 +178,7 @@ Partial Friend Class mainF
 
             If MsgBox("現在表示されている調剤に関するデータを訂正しますか？", vbYesNo) = vbNo Then
                 Bpres_change = True
-                Exit Sub
+                GoTo PROC_END
             End If
 
             Bkokugen(IpresNo) = False
@@ -215,7 +216,7 @@ Partial Friend Class mainF
 
             If Not CUST_YOMIKOMI(OleDbTyouzaiCON, Scust_pres_name(IpresNo)) Then
                 System.Windows.Forms.Cursor.Current = Cursors.Default    ' カーソルを元に戻す
-                Exit Sub
+                GoTo PROC_END
             End If
 
             Call ReplaceCustPresDataInDa(IpresNo)
@@ -263,6 +264,7 @@ PROC_ERR:
         Dim OleDbDrugCON As OleDbConnection = OpenNewDrugCON()
         Dim OleDbStockCON As OleDbConnection = OpenNewStockCON()
         Dim tyouzai_trns As OleDbTransaction = Nothing
+        Dim OleDbMirrorCON As OleDbConnection = Nothing
 
         Try
             ' 調剤行で削除される場合
@@ -354,7 +356,7 @@ PROC_ERR:
                             If My.Computer.FileSystem.FileExists(smirror_folder & "Prepare12.mdb") Then
 
                                 ' Prepare12.mdb をオープンして、 DeleteConsInOut() を呼ぶ
-                                Dim OleDbMirrorCON As New OleDbConnection
+                                OleDbMirrorCON = New OleDbConnection
                                 OleDbMirrorCON.ConnectionString = ReadConnectDbMain(smirror_folder & "Prepare12.mdb", "")
                                 OleDbMirrorCON.Open()
 
@@ -422,6 +424,7 @@ PROC_ERR:
             CloseNewTyouzaiCON(OleDbTyouzaiCON)
             CloseNewDrugCON(OleDbDrugCON)
             CloseNewStockCON(OleDbStockCON)
+            If OleDbMirrorCON IsNot Nothing Then OleDbMirrorCON.Close()
         End Try
 
     End Sub
