@@ -168,6 +168,9 @@ Partial Friend Class mainF
                             If IniB.Bmsgbox Then
                                 Cursor.Current = Cursors.Default
                                 If MsgBox("本日、すでに同じ薬を処方しています。このまま続けますか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                                    If Drea.IsClosed = False Then Drea.Close()
+                                    If CO_MSs.IsClosed = False Then CO_MSs.Close()
+                                    comDrugs.Dispose()
                                     Call Focus_Main()
                                     InsuDataB.Bpres_change = True
                                     cons_dr_syuB.Enabled = True
@@ -183,7 +186,7 @@ Partial Friend Class mainF
             Loop
             If CO_MSs.IsClosed = False Then CO_MSs.Close()
 
-            If Not comDrugs Is Nothing Then comCONSs.Dispose()
+            If Not comDrugs Is Nothing Then comDrugs.Dispose()
 
 
             Call MonthFutankin(yr_cdsctCON)
