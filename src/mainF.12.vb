@@ -226,6 +226,7 @@ Partial Friend Class mainF
 							' of 5000 with 4200 already paid this month leaves 800.
 							i_Integer = CInt(Shutan_DX(0, 1)) - Lm_futankin(IpresNo, 1)
 							kouhiT3.Text = CStr(i_Integer)
+							Lpres_futankin(IpresNo, 1) = i_Integer
 							LimtGuideFlug = True
 						End If
 					End If
@@ -240,6 +241,7 @@ Partial Friend Class mainF
 						If MsgBox("患者さんには、一部負担上限額" & Shutan_DX(1, 1) & "が設定されています。" & vbNewLine & "上限額までの支払いとしますか。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 							i_Integer = CInt(Shutan_DX(1, 1)) - Lm_futankin(IpresNo, 2)
 							kouhiT7.Text = CStr(i_Integer)
+							Lpres_futankin(IpresNo, 2) = i_Integer
 							LimtGuideFlug = True
 						End If
 					End If
@@ -255,6 +257,7 @@ Partial Friend Class mainF
 						If MsgBox("患者さんには、一部負担上限額" & Shutan_DX(2, 1) & "が設定されています。" & vbNewLine & "上限額までの支払いとしますか。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 							i_Integer = CInt(Shutan_DX(2, 1)) - Lm_futankin(IpresNo, 3)
 							kouhiT11.Text = CStr(i_Integer)
+							Lpres_futankin(IpresNo, 3) = i_Integer
 							LimtGuideFlug = True
 						End If
 					End If
@@ -269,6 +272,7 @@ Partial Friend Class mainF
 						If MsgBox("患者さんには、一部負担上限額" & Shutan_DX(3, 1) & "が設定されています。" & vbNewLine & "上限額までの支払いとしますか。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 							i_Integer = CInt(Shutan_DX(3, 1)) - Lm_futankin(IpresNo, 4)
 							kouhiT15.Text = CStr(i_Integer)
+							Lpres_futankin(IpresNo, 4) = i_Integer
 							LimtGuideFlug = True
 						End If
 					End If
@@ -283,6 +287,7 @@ Partial Friend Class mainF
 						If MsgBox("患者さんには、一部負担上限額" & Shutan_DX(4, 1) & "が設定されています。" & vbNewLine & "上限額までの支払いとしますか。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 							i_Integer = CInt(Shutan_DX(4, 1)) - Lm_futankin(IpresNo, 5)
 							kouhiT19.Text = CStr(i_Integer)
+							Lpres_futankin(IpresNo, 5) = i_Integer
 							LimtGuideFlug = True
 						End If
 					End If
@@ -290,7 +295,7 @@ Partial Friend Class mainF
 			End If
 			
 			If LimtGuideFlug Then
-				Lpres_futankin(IpresNo, 0) = CInt(Val(kouhiT3.Text) + Val(kouhiT7.Text) + Val(kouhiT11.Text))
+				Lpres_futankin(IpresNo, 0) = CInt(Val(kouhiT3.Text) + Val(kouhiT7.Text) + Val(kouhiT11.Text) + Val(kouhiT15.Text) + Val(kouhiT19.Text))
 				considerationT6.Text = CStr(Lpres_futankin(IpresNo, 0))
 			End If
 			
