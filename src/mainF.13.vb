@@ -19,6 +19,7 @@ Partial Friend Class mainF
         Dim Ida, Ii, Ib, Idx As Integer
         Dim III_count As Integer = 0
         Dim III As Integer = 0
+        Dim IIIfirst As Integer = 0
         Dim Ibun As Integer = 0
         Dim Sstr As String
         Dim SxArry(,) As String = _
@@ -87,6 +88,7 @@ Partial Friend Class mainF
                             If Spres_zai(IpresNo, 0, Ii) = Spres_drug(IpresNo, 0, III) Then
                                 If Sstr = "" Then
                                     Sstr = Spres_drug(IpresNo, 5, III)
+                                    IIIfirst = III
                                 End If
                                 ' Drugs of one preparation are compared by column 5 against the
                                 ' first drug found. Any drug whose value differs makes the
@@ -94,7 +96,7 @@ Partial Friend Class mainF
                                 If Sstr <> Spres_drug(IpresNo, 5, III) Then
                                     GuideIndicateGu("PrIn9_4", 1)
                                     If MsgBox(Spres_zai(IpresNo, 7, Ii) & " する、" & ConvDrugInsu(dr_cdscCON, Spres_drug(IpresNo, 1, III), 1, False) & _
-                                    " は、" & ConvDrugInsu(dr_cdscCON, Spres_drug(IpresNo, 1, III - 1), 1, False) & " と、同一種類として計算しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                                    " は、" & ConvDrugInsu(dr_cdscCON, Spres_drug(IpresNo, 1, IIIfirst), 1, False) & " と、同一種類として計算しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                                         ' Yes overwrites the drug's column 5 so it counts as the
                                         ' same kind as the first drug.
                                         Spres_drug(IpresNo, 5, III) = Sstr
@@ -255,8 +257,8 @@ Partial Friend Class mainF
                         Else
                             Kpoint = AcquKasanPointInsu(SsyorikodoX1, Ityouzaisuu)
                         End If
-                        If SsyorikodoX1 <> "440004510" Then
-                            ' This replaces the point above: codes that share master column 51
+                        If SsyorikodoX1 <> "440004510" AndAlso Val(AcquTyouMastRese(SsyorikodoX1, 22)) <> 2 Then
+                            ' For codes not scored zero above, this replaces the point: codes that share master column 51
                             ' with 440004510 are priced from 440004510's point instead of
                             ' Ityouzaisuu.
                             If AcquTyouMastRese("440004510", 51) = AcquTyouMastRese(SsyorikodoX1, 51) Then
