@@ -184,6 +184,7 @@ Partial Friend Class mainF
 				Ei = Sh_idx(Isuu)
 			End If
 			
+			Bbunkatu_flag = False
 			For Iwork = Si To Ei
 				If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, Iwork) = "一包" Then
 					Bbunkatu_flag = True
