@@ -356,7 +356,7 @@ ERROR_EXIT:
                     ' Takes the first remaining row with that day count, so equal counts keep
                     ' their order. Its source is blanked, and a blanked row has an empty form, so
                     ' it is never picked twice.
-                    If Imintumeai = CInt(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))) And (InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "内服" Or InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "一包") Then
+                    If Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i)) <> 3 And Imintumeai = CInt(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))) And (InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "内服" Or InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "一包") Then
                         For k = 0 To UBound(InsuDataB.Spres_zai, 2)
                             Sallrec(j - 1, k) = InsuDataB.Spres_zai(InsuDataB.IpresNo, k, i)
                             InsuDataB.Spres_zai(InsuDataB.IpresNo, k, i) = ""
