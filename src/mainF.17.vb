@@ -129,7 +129,7 @@ Partial Friend Class mainF
 							Ninatterut = 0
 							
 							If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, j) = "一包" And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "3") > 0 Then
-                                If (Decnenbns = 0 Or Decnenbns = 4) And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) Or DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Ninatterutt) Then
+                                If (Decnenbns = 0 Or Decnenbns = 4) And Ninatterutt = 0 And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) Or Decnenbns > 0 And Decnenbns < 4 And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Ninatterutt) Then
 									Ninatterut = Ninatterut + 1
 									For k = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
 										If j <> k And InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j) <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k) And Len(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, k)) < 1 Then
@@ -148,9 +148,10 @@ Partial Friend Class mainF
 													Ninatterut = Ninatterut + 1
 													' The second hit means another group shares this
 													' slot, so this group's days after "|" are added to
-													' the current pattern total.
+													' the current pattern total when the group is of that
+													' pattern (its number after "_").
 													If Ninatterut > 1 Then
-														Biknpat(Biknpatk - 1) = Biknpat(Biknpatk - 1) + CInt(Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, j), "|")))
+														If Neknbns > 0 And Neknbns = Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "_")) Then Biknpat(Biknpatk - 1) = Biknpat(Biknpatk - 1) + CInt(Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, j), "|")))
 														If Not Bhukusyo And InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "内服" Then
                                                             ' Bhukusyo makes this question appear at most once
                                                             ' per call. The answer, kept in Biarigatou, decides
