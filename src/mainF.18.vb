@@ -122,8 +122,8 @@ Partial Friend Class mainF
         Dim i As Integer
         Dim COcmd As New OleDbCommand
         Dim Kcmd As New OleDbCommand
-        Dim COdr As OleDbDataReader
-        Dim Kdr As OleDbDataReader
+        Dim COdr As OleDbDataReader = Nothing
+        Dim Kdr As OleDbDataReader = Nothing
         Try
 
             COcmd.Connection = yr_mfCON
@@ -186,6 +186,8 @@ Partial Friend Class mainF
 
         Catch excpt As Exception
         Finally
+            If Not Kdr Is Nothing AndAlso Not Kdr.IsClosed Then Kdr.Close()
+            If Not COdr Is Nothing AndAlso Not COdr.IsClosed Then COdr.Close()
             If Not COcmd Is Nothing Then
                 COcmd.Dispose()
             End If
@@ -212,12 +214,12 @@ Partial Friend Class mainF
             For i = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
                 ' The "|" test skips a "3_N" row that already has a total. The sum below adds only
                 ' "3_N" rows that come after row i.
-                If (InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3t_" & Format(Zenhari, "")) > 0) Or (InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3_" & Format(Zenhari, "")) > 0 And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i), "|") = 0) Then
+                If ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3t_" & Format(Zenhari, "")) Or (ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3_" & Format(Zenhari, "")) And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i), "|") = 0) Then
 
                     Ameari = Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))
 
                     For j = i + 1 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
-                        If InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "3_" & Format(Zenhari, "")) > 0 Then
+                        If ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "3_" & Format(Zenhari, "")) Then
                             Ameari = Ameari + CInt(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, j)))
                         End If
                     Next
@@ -233,6 +235,16 @@ Partial Friend Class mainF
 
         ZENGEN_Syori = True
 
+    End Function
+
+    ' True when Stag occurs in Sval and is not followed by another digit.
+    Private Function ZenTagHit(ByVal Sval As String, ByVal Stag As String) As Boolean
+        Dim p As Integer = InStr(Sval, Stag)
+        While p > 0
+            If p + Len(Stag) > Len(Sval) OrElse Not Char.IsDigit(Sval.Chars(p + Len(Stag) - 1)) Then Return True
+            p = InStr(p + 1, Sval, Stag)
+        End While
+        Return False
     End Function
 
     ''' <summary>
