@@ -297,6 +297,7 @@ Partial Class mainF
                     ' 1.
                     If Not IsNumeric(considerationT5.Text) Or Val(considerationT5.Text) < 1 Then
                         MsgBox("患者支払金額を決定してください。")
+                        ENABLED_InCmmand(IpresNo, IpresOUTstate(IpresNo))
                         Exit Sub
                     End If
 
@@ -400,6 +401,8 @@ ERR:
         Dim Comd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         Dim TyouzaiREADER As OleDb.OleDbDataReader
         Dim SyouTran As OleDb.OleDbTransaction = Nothing
+        Dim StockCON As OleDb.OleDbConnection = Nothing
+        Dim DrugCON As OleDb.OleDbConnection = Nothing
 
 
         Sbui = ""
@@ -465,7 +468,7 @@ ERR:
             Cursor.Current = Cursors.WaitCursor
 
             Comd.Connection = TyouzaiCON
-            Dim StockCON As OleDb.OleDbConnection = OpenNewStockCON()
+            StockCON = OpenNewStockCON()
             ' Re-confirming a corrected prescription first deletes the stored one, and CoAddOk
             ' then adds it again.
             If Bteisei_kako(IpresNo) Then   '訂正した処方の確定ボタン再押下は２号しか出現しない
@@ -526,7 +529,7 @@ ERR:
             If Not BalwaysOpen Then
                 If TyouzaiCON.State = ConnectionState.Closed Then TyouzaiCON.Open()
             End If
-            Dim DrugCON As OleDb.OleDbConnection = OpenNewDrugCON()
+            DrugCON = OpenNewDrugCON()
             If CoAddOk(TyouzaiCON, DrugCON, StockCON, Sbui, True) = False Then
                 MsgBox("データベースの処理に失敗しました。")
                 Cursor.Current = Cursors.Default
@@ -551,7 +554,6 @@ ERR:
                     Dim StockmiCON As OleDb.OleDbConnection = New OleDb.OleDbConnection
                     If CoAddOk(TyouzaimiCON, DrugmiCON, StockmiCON, Sbui, False) = False Then
                         Cursor.Current = Cursors.Default
-                        Exit Sub
                     End If
 
                     If TyouzaimiCON IsNot Nothing Then
@@ -618,6 +620,8 @@ ERR:
             If Not Comd Is Nothing Then Comd.Dispose()
             ' Runs on every exit path, including the early Exit Sub returns inside the Try block.
             CloseNewTyouzaiCON(TyouzaiCON)
+            If DrugCON IsNot Nothing Then CloseNewDrugCON(DrugCON)
+            If StockCON IsNot Nothing Then CloseNewStockCON(StockCON)
         End Try
 
     End Sub
