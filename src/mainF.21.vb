@@ -10,6 +10,7 @@ Partial Class mainF
     ''' </summary>
     Private Function CustDxUpdate(ByRef yr_cduCON As OleDbConnection, ByRef dr_cduCON As OleDbConnection, ByVal Sdata As String, ByVal Ino As Integer) As Boolean
         Dim customer_updateB As Boolean
+        Dim mr_cduCON As OleDbConnection = Nothing
         Dim Supdateda(3) As String, Iinsu_futan(4) As Integer
 
         On Error GoTo Err_Renamed
@@ -90,7 +91,7 @@ Partial Class mainF
             ' returns False, although the main database already holds the change.
             If IniB.Bmirror Then
                 If My.Computer.FileSystem.FileExists(IniB.Smirror_folder & "Prepare12.mdb") Then
-                    Dim mr_cduCON As New OleDbConnection()
+                    mr_cduCON = New OleDbConnection()
                     ' The heiyou conversion still reads through dr_cduCON, not through the mirror
                     ' connection.
                     mr_cduCON.ConnectionString = mainB.ReadConnectDbMain(IniB.Smirror_folder & "Prepare12.mdb", "")
@@ -103,7 +104,7 @@ Partial Class mainF
                         Trim(custT11.Text), Trim(custT12.Text), Format(Iinsu_futan(2), ""), "", 0,
                         Trim(custT14.Text), Trim(custT15.Text), Format(Iinsu_futan(3), ""), "", 0,
                         Trim(custT17.Text), Trim(custT18.Text), Format(Iinsu_futan(4), ""), "", 0,
-                        "", "", "", "", "", "", InsuDataB.Scust_pres_tel(Ino), InsuDataB.Scust_pres_name(Ino), 2) = False Then Return CustDxUpdate
+                        "", "", "", "", "", "", InsuDataB.Scust_pres_tel(Ino), InsuDataB.Scust_pres_name(Ino), 2) = False Then mr_cduCON.Close() : Return CustDxUpdate
                     If mr_cduCON IsNot Nothing Then mr_cduCON.Close()
                 ElseIf mainB.Bmirror_msg = False Then
                     ' This warning repeats on every save until the user answers Yes. The default
@@ -129,7 +130,8 @@ Partial Class mainF
         Return True
 
 Err_Renamed:
-        If Err.Number = 13 Then MsgBox("生年月日が認識できません。") : custT1.Focus() : Exit Function
+        If mr_cduCON IsNot Nothing Then mr_cduCON.Close()
+        If Err.Number = 13 Then MsgBox("生年月日が認識できません。") : custT2.Focus() : Exit Function
         MsgBox(ErrorToString)
     End Function
 
@@ -217,6 +219,7 @@ Err_Renamed:
 
     Public Sub DoSyhou(ByRef yr_dsCON As OleDbConnection, ByRef dr_dsCON As OleDbConnection, ByRef st_dsCON As OleDbConnection)
         Dim dosyhou_Wbtn As Short
+        Dim myReader_dosyobou2 As OleDbDataReader = Nothing, myReader_dosyobou3 As OleDbDataReader = Nothing
         On Error GoTo DoError ' ユーザー定義エラー処理を設定します。
 
         Dim comm_yr As New OleDbCommand
@@ -227,7 +230,6 @@ Err_Renamed:
             .CommandText = "SELECT CO_ID,CO_consdate,CO_add,HO_medical FROM considerations,hospitals WHERE considerations.HO_telID=hospitals.HO_telID  AND IC_custTelID=? AND considerations.HO_telID=? ORDER BY CO_consdate DESC"
             .Parameters.AddWithValue("@IC_custTelID", InsuDataB.Scust_pres_tel(InsuDataB.IpresNo) & "")
             .Parameters.AddWithValue("@HO_telID", InsuDataB.Shosp_pres_tel(InsuDataB.IpresNo) & "")
-            Dim myReader_dosyobou2 As OleDbDataReader
             myReader_dosyobou2 = comm_yr.ExecuteReader
 
             While myReader_dosyobou2.Read()
@@ -235,7 +237,6 @@ Err_Renamed:
                 If MsgBox(myReader_dosyobou2.Item("HO_medical") & "における前回の調剤記録を参照しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Cursor.Current = Cursors.WaitCursor
                     comm_yr2.CommandText = SqlB.ConsRegiSQL("*", myReader_dosyobou2.Item("CO_ID"))
-                    Dim myReader_dosyobou3 As OleDbDataReader
                     myReader_dosyobou3 = comm_yr2.ExecuteReader
                     While myReader_dosyobou3.Read()
                         ' Split dispensing is detected by T, B or D anywhere in CR_bunkatu. D is
@@ -266,7 +267,7 @@ Err_Renamed:
                     If myReader_dosyobou3.IsClosed = False Then myReader_dosyobou3.Close()
                     ' DateValue throws on an empty or unreadable date box, which sends control to
                     ' DoError.
-                    If PRES_DATA(yr_dsCON, dr_dsCON, st_dsCON, Usefle.StrCheck(myReader_dosyobou2.Item("CO_ID")), "", Usefle.StrCheck(myReader_dosyobou2.Item("CO_add")), Format(DateValue(cons_pr_dateT.Text), "yyyy/MM/dd"), Format(DateValue(cons_co_dateT.Text), "yyyy/MM/dd"), InsuDataB.Sdoct_pres_name(InsuDataB.IpresNo), False, I_ii_continue(InsuDataB.IpresNo)) = False Then Exit Sub
+                    If PRES_DATA(yr_dsCON, dr_dsCON, st_dsCON, Usefle.StrCheck(myReader_dosyobou2.Item("CO_ID")), "", Usefle.StrCheck(myReader_dosyobou2.Item("CO_add")), Format(DateValue(cons_pr_dateT.Text), "yyyy/MM/dd"), Format(DateValue(cons_co_dateT.Text), "yyyy/MM/dd"), InsuDataB.Sdoct_pres_name(InsuDataB.IpresNo), False, I_ii_continue(InsuDataB.IpresNo)) = False Then myReader_dosyobou2.Close() : comm_yr.Dispose() : comm_yr2.Dispose() : Exit Sub
                     DataHyouziB.GridShowConsDaHy(yr_dsCON, dr_dsCON, st_dsCON, Me, prepareDGV, 4, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
                     DataHyouziB.ClearConsiderationDaHy(0, 8)
                     enoughT.Text = ""
@@ -301,6 +302,10 @@ DoError:
                 Resume Next
             Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
+                If myReader_dosyobou3 IsNot Nothing Then If myReader_dosyobou3.IsClosed = False Then myReader_dosyobou3.Close()
+                If myReader_dosyobou2 IsNot Nothing Then If myReader_dosyobou2.IsClosed = False Then myReader_dosyobou2.Close()
+                If comm_yr IsNot Nothing Then comm_yr.Dispose()
+                If comm_yr2 IsNot Nothing Then comm_yr2.Dispose()
                 Exit Sub
         End Select
 
