@@ -165,8 +165,8 @@ Partial Friend Class mainF
         Sbas_add_keep(InsuDataB.IpresNo) = ""
         Sco_add_keep(InsuDataB.IpresNo) = ""
         Dim II As Integer, JJ As Integer
-        For II = 0 To 6
-            Idispe_Keep(InsuDataB.IpresNo, 5) = 0
+        For II = 0 To 5
+            Idispe_Keep(InsuDataB.IpresNo, II) = 0
         Next
         For II = 0 To 3
             ' Clears the whole 4 x 80 grid for this prescription.
@@ -442,6 +442,7 @@ Partial Friend Class mainF
                 obj = Me.cons_dr_ryouT
             End If
         Catch ex As Exception
+            CHECK_cons_drT = CHECK_cons_drT & ex.Message & vbCrLf
         Finally
         End Try
 
