@@ -145,17 +145,17 @@ Partial Friend Class mainF
                                 ElseIf Bteishutu_flug = True And ReseB.AcquTyouMastRese(CStr(MDitem.Value), 51) <> "0" And _
                                     ReseB.AcquTyouMastRese(CStr(MDitem.Value), 51) = ReseB.AcquTyouMastRese(RSkacode(Iwork), 51) And _
                                     ReseB.AcquTyouMastRese(CStr(MDitem.Value), 52) = ReseB.AcquTyouMastRese(RSkacode(Iwork), 52) And _
-                                    Iwork <> Iclick_id Then       '今回クリックした項目はOK
+                                    CStr(RSkacode(Iwork)) <> CStr(MDitem.Value) Then       '今回クリックした項目はOK
 
                                     MsgBox(ReseB.AcquTyouMastRese(RSkacode(Iwork), 5) & "が、すでに算定されています。" & vbNewLine & ReseB.AcquTyouMastRese(MDitem.Value, 5) & "は算定できません。", MsgBoxStyle.OkOnly)
                                     Exit For
                                 Else
 
-                                    ' Age is taken as of today's clock, not the consultation date
-                                    ' in cons_co_dateT. A true result stops the remaining
+                                    ' Age is taken as of the stored consultation date. A true
+                                    ' result stops the remaining
                                     ' comparisons.
                                     If ReseB.BoolNenreiRese(MDitem.Key, MDitem.Value, InsuDataB.Icust_aged(InsuDataB.IpresNo), _
-                                    InsuB.AcquNenreiInsu(1, Format(Now, "yyyy/MM/dd"), InsuDataB.Scust_pres_birth(InsuDataB.IpresNo))) = True Then
+                                    InsuB.AcquNenreiInsu(1, Format(Dco_Date(InsuDataB.IpresNo), "yyyy/MM/dd"), InsuDataB.Scust_pres_birth(InsuDataB.IpresNo))) = True Then
                                         Exit For
                                     End If
                                 End If
@@ -194,6 +194,8 @@ Partial Friend Class mainF
             End If
             ' ErrorToString() with no argument reports the Err state set by the caught exception.
             MsgBox(ErrorToString())
+            If yr_ccalDR IsNot Nothing AndAlso yr_ccalDR.IsClosed = False Then yr_ccalDR.Close()
+            If yr_ccalCOM IsNot Nothing Then yr_ccalCOM.Dispose()
             Cursor.Current = Cursors.Default
         End Try
     End Sub
@@ -326,9 +328,10 @@ ERR_Renamed:
         End If
 
         ' Set after a failed parse, so refocusing does not repeat the same error on Leave.
-        If Bdate_flug = True Then Exit Sub
+        If Bdate_flug = True And IsDate(cons_co_dateT.Text) = False Then Exit Sub
 
         Dco_Date(InsuDataB.IpresNo) = DateValue(cons_co_dateT.Text)
+        Bdate_flug = False
         cons_co_dateT.Text = Format(Dco_Date(InsuDataB.IpresNo), "yyyy/MM/dd")
         cons_co_dateT.BackColor = Cbg_color(1)
 
