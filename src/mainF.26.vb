@@ -11,6 +11,10 @@ Partial Friend Class mainF
 
         Dim Ilendgts As Integer
 
+        Dim DrugCon0 As OleDb.OleDbConnection = Nothing
+        Dim DrugCon As OleDb.OleDbConnection = Nothing
+        Dim StockCon As OleDb.OleDbConnection = Nothing
+
         Dim KeyAsciiCopy As Integer
         KeyAsciiCopy = Asc(e.KeyChar)
         ' Error 13 is raised when DateValue or CDate cannot parse the text. The handler then shows
@@ -95,15 +99,13 @@ Partial Friend Class mainF
                                     "このまま処理を続け、後日医療機関コードを入力してください。")
             End If
 
-            Dim DrugCon0 As OleDb.OleDbConnection
-            Dim DrugCon As OleDb.OleDbConnection
-            Dim StockCon As OleDb.OleDbConnection
             DrugCon0 = OpenNewTyouzaiCON()
             DrugCon = OpenNewDrugCON()
             StockCon = OpenNewStockCON()
 
             If Not CustDxUpdate(DrugCon0, DrugCon, _
                 Scust_pres_tel(IpresNo), IpresNo) Then
+                CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
                 Exit Sub
             End If
 
@@ -122,12 +124,14 @@ Partial Friend Class mainF
                         kubunCO.Text = "4-自費"
                     Else
                         If MsgBox("このまま続けますか?", vbYesNo) = vbNo Then
+                            CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
                             Exit Sub
                         End If
                     End If
                 End If
             ElseIf Ipres_kubun(IpresNo) = 4 Then
                 If MsgBox("支払区分が「自費」となっています。" & vbCrLf & "このまま続けますか?", vbYesNo) = vbNo Then
+                    CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
                     Exit Sub
                 End If
             End If
@@ -221,6 +225,7 @@ ErrHand:
         If Err.Number = 5 Then Resume Next
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
+            CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
             Exit Sub
         End If
         MsgBox(ErrorToString())
