@@ -56,6 +56,7 @@ Partial Friend Class mainF
                 ' the SQL literal.
                 dr_cmdcCM.CommandText = DrugSQL("*", "'" & Replace(Schoice_dr, "'", "''") & "'", 2)
                 dr_cmdcREA = dr_cmdcCM.ExecuteReader
+                Try
                 Do While dr_cmdcREA.Read()
                     DrugAddList(dr_cmdcCON, dr_cmdcREA)
                     ' Characters 5 to 7 of D_kizyunCode in the range 700 to 999, followed by "S"
@@ -130,6 +131,7 @@ Partial Friend Class mainF
                             End If
                     End Select
                 Loop
+                Finally
                 ' Only the reader and the command are released here. The connection belongs to the
                 ' caller and stays open.
                 If dr_cmdcREA.IsClosed = False Then
@@ -138,6 +140,7 @@ Partial Friend Class mainF
                 If Not dr_cmdcCM Is Nothing Then
                     dr_cmdcCM.Dispose()
                 End If
+                End Try
             Else
                 dr_dataB.Visible = True '新規データベース追加
                 Call GuideIndicateGu("PrIn5_1", 1)
@@ -359,6 +362,8 @@ Partial Friend Class mainF
                     cons_dr_youhouT.Focus()
                 End If
         End Select
+        eventArgs.KeyChar = Chr(Skey)
+        If Skey = 0 Then eventArgs.Handled = True
     End Sub
 
     Private Sub cons_dr_suuT_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cons_dr_suuT.Leave
