@@ -124,6 +124,7 @@ Partial Friend Class mainF
             Dim CnT As OleDbConnection = mainB.OpenNewTyouzaiCON()
             Cn = mainB.OpenNewDrugCON()
             Dim CnZ As OleDbConnection = mainB.OpenNewStockCON()
+            Try
 
             ' All six fields must be filled before anything is saved. Otherwise focus goes to the
             ' first empty one, in screen order.
@@ -298,9 +299,6 @@ Partial Friend Class mainF
                     End If
                 End If
 
-                mainB.CloseNewTyouzaiCON(CnT)
-                mainB.CloseNewDrugCON(Cn)
-                mainB.CloseNewStockCON(CnZ)
             Else
                 If Bprescrip_show = False Then '20111210
                     If Trim(cons_drugCO0.Text) = "" Then
@@ -318,6 +316,11 @@ Partial Friend Class mainF
                     End If
                 End If
             End If
+            Finally
+                mainB.CloseNewTyouzaiCON(CnT)
+                mainB.CloseNewDrugCON(Cn)
+                mainB.CloseNewStockCON(CnZ)
+            End Try
 
             ' Set even when the entry was incomplete and nothing was saved.
             Bpres_change = True
