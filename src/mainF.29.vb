@@ -354,17 +354,18 @@ Partial Friend Class mainF
         If IcolDrug <> 2 Then Exit Sub
 
         ' The cell is made editable, then replaced by a combo cell built from its current value.
-        prepareDGV(IcolDrug, IrowDrug).ReadOnly = False
-
         Dim drugCON = OpenNewDrugCON()
-        prepareDGV(IcolDrug, IrowDrug) = DrugComboDGV(drugCON)
+        Dim CB_drug As DataGridViewComboBoxCell = DrugComboDGV(drugCON)
         CloseNewDrugCON(drugCON)
+        If CB_drug Is Nothing Then Exit Sub
+        prepareDGV(IcolDrug, IrowDrug).ReadOnly = False
+        prepareDGV(IcolDrug, IrowDrug) = CB_drug
         ' Nothing in these handlers clears this flag.
         BdatagridCO = True
     End Sub
     ''' <summary>
     ''' Builds the picker cell for the selected drug cell. It returns an empty combo cell when no
-    ''' row matches or the query throws, because errors are swallowed.
+    ''' row matches, and shows the error and returns Nothing when the query throws.
     ''' </summary>
     Private Function DrugComboDGV(ByRef dr_dcdCON As OleDbConnection) As DataGridViewComboBoxCell
         Dim CB_dcd As New DataGridViewComboBoxCell
@@ -391,6 +392,8 @@ Partial Friend Class mainF
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Return Nothing
         Finally
         End Try
         Return CB_dcd
