@@ -45,11 +45,16 @@ Partial Friend Class mainF
                 Wtyouzai_cn = mainB.OpenNewTyouzaiCON()
                 W_drug_cn = mainB.OpenNewDrugCON()
                 W_stock_cn = mainB.OpenNewStockCON()
-                CLICK_prepareDGV(Wtyouzai_cn, W_drug_cn, W_stock_cn)
-                .CurrentCell = prepareDGV(.CurrentCell.ColumnIndex, .CurrentCell.RowIndex - 1)  'カーソル元の位置へ戻す
-                mainB.CloseNewTyouzaiCON(Wtyouzai_cn)
-                mainB.CloseNewDrugCON(W_drug_cn)
-                mainB.CloseNewStockCON(W_stock_cn)
+                Try
+                    CLICK_prepareDGV(Wtyouzai_cn, W_drug_cn, W_stock_cn)
+                    If .CurrentCell.RowIndex > 0 Then
+                        .CurrentCell = prepareDGV(.CurrentCell.ColumnIndex, .CurrentCell.RowIndex - 1)  'カーソル元の位置へ戻す
+                    End If
+                Finally
+                    mainB.CloseNewTyouzaiCON(Wtyouzai_cn)
+                    mainB.CloseNewDrugCON(W_drug_cn)
+                    mainB.CloseNewStockCON(W_stock_cn)
+                End Try
             End If
         End With
 
@@ -135,7 +140,7 @@ Partial Friend Class mainF
                     Else
                     End If
                 Case 7
-                    If Usefle.LenMozi(Sdata) >= 60 Then
+                    If Usefle.LenMozi(Sdata) > 60 Then
                         MsgBox("このセルの内容は、６０バイトまでです。")
                         ErrFlug = True
                     Else
