@@ -7,13 +7,12 @@ Partial Friend Class mainF
 
 
     Private Sub zengenB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles zengenB.Click
+        Dim CONdr As OleDb.OleDbConnection = Nothing, CONpreP As OleDb.OleDbConnection = Nothing, CONstock As OleDb.OleDbConnection = Nothing
 
         If zengenB.Text = "漸減療法開始" Then
             Dim Ilast_no As Integer
             Dim Ifirst_No As Integer
-            Dim CONdr As OleDb.OleDbConnection = OpenNewTyouzaiCON()
-            Dim CONpreP As OleDb.OleDbConnection = OpenNewDrugCON()
-            Dim CONstock As OleDb.OleDbConnection = OpenNewStockCON()
+            CONdr = OpenNewTyouzaiCON() : CONpreP = OpenNewDrugCON() : CONstock = OpenNewStockCON()
             ' Every path out of this branch, including a finished marking loop, falls through to
             ' 4567. So the button reads 漸減療法終了 only while the prompts are open.
             zengenB.Text = "漸減療法終了"
@@ -49,13 +48,16 @@ Partial Friend Class mainF
             InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, Ifirst_No) = "3t_" & Format(Itokusyu_suu(InsuDataB.IpresNo, 0), "")
             ' Redraws the grid so the marked row shows before the next prompt.
             Call DataHyouziB.GridShowConsDaHy(CONdr, CONpreP, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
+            Ilast_no = Ifirst_No
             Do
-                Ilast_no = Ifirst_No
                 Ifirst_No = Val(InputBox("次に服用する剤(前回入力した行より下部行)の行番号(緑色行のNo)を入力してください。", "漸減療法")) - 1
                 If Ifirst_No < 0 Or Ifirst_No > InsuDataB.Izai_array_suu(InsuDataB.IpresNo) Then
                     If MsgBox("入力した数字に誤りがあります。漸減療法に関する入力を続けますか。", _
-                                                MsgBoxStyle.YesNo) <> MsgBoxResult.Yes OrElse _
-                                                Ifirst_No <= Ilast_no AndAlso MsgBox("前回入力した剤の行番号よりも大きな剤の行番号を入力してください。漸減療法に関する入力を続けますか。", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
+                                                MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
+                        Exit Do
+                    End If
+                ElseIf Ifirst_No <= Ilast_no Then
+                    If MsgBox("前回入力した剤の行番号よりも大きな剤の行番号を入力してください。漸減療法に関する入力を続けますか。", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
                         Exit Do
                     End If
                 ElseIf InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, Ifirst_No), "内服") < 1 And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, Ifirst_No), "一包") < 1 Then
@@ -65,6 +67,7 @@ Partial Friend Class mainF
                     End If
                 Else
                     InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, Ifirst_No) = "3_" & Format(Itokusyu_suu(InsuDataB.IpresNo, 0), "")
+                    Ilast_no = Ifirst_No
                     Call DataHyouziB.GridShowConsDaHy(CONdr, CONpreP, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
                     If MsgBox("漸減療法に関する入力を続けますか。", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Do
                 End If
@@ -75,17 +78,17 @@ Partial Friend Class mainF
             Exit Sub
         End If
 4567:
+        CloseNewTyouzaiCON(CONdr) : CloseNewDrugCON(CONpreP) : CloseNewStockCON(CONstock)
         zengenB.Text = "漸減療法開始"
         Call ENABLED_Control(InsuDataB.IpresNo, 2)
     End Sub
 
     Private Sub kakuzituB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kakuzituB.Click
+        Dim CONdr As OleDb.OleDbConnection = Nothing, CONpreP As OleDb.OleDbConnection = Nothing, CONstock As OleDb.OleDbConnection = Nothing
 
         If kakuzituB.Text = "隔日投与開始" Then
             Dim Iitem_no As Integer
-            Dim CONdr As OleDb.OleDbConnection = OpenNewTyouzaiCON()
-            Dim CONpreP As OleDb.OleDbConnection = OpenNewDrugCON()
-            Dim CONstock As OleDb.OleDbConnection = OpenNewStockCON()
+            CONdr = OpenNewTyouzaiCON() : CONpreP = OpenNewDrugCON() : CONstock = OpenNewStockCON()
             kakuzituB.Text = "隔日投与終了"
             ' Column 1 counts alternate-day groups separately from the tapering groups in column
             ' 0.
@@ -136,6 +139,7 @@ Partial Friend Class mainF
             Exit Sub
         End If
 4567:
+        CloseNewTyouzaiCON(CONdr) : CloseNewDrugCON(CONpreP) : CloseNewStockCON(CONstock)
         kakuzituB.Text = "隔日投与開始"
         Call ENABLED_Control(InsuDataB.IpresNo, 2)
     End Sub
@@ -234,8 +238,8 @@ Partial Friend Class mainF
 1234:
             For Ikid As Integer = 0 To .Items.Count - 1
                 DEy = .Items(Ikid)
-                ' The last list item is never tested for conflicts with the clicked item.
-                If .GetSelected(Ikid) = True And Ikid < .Items.Count - 1 Then
+                ' Every other selected list item is tested for conflicts with the clicked item.
+                If .GetSelected(Ikid) = True Then
                     If Ikid <> Iclick_id Then
                         If BoolHaihanRese(41, CStr(DE.Value), CStr(DEy.Value)) = True _
                          Or BoolHaihanRese(42, CStr(DE.Value), CStr(DEy.Value)) = True Then
