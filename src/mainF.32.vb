@@ -6,6 +6,8 @@ Partial Friend Class mainF
         Dim OCOM As New OleDbCommand
         Dim ORD_yomi As New OleDbCommand
         Dim CONREA As OleDbDataReader
+        Dim ORECON, EORECON, DORECON As OleDbConnection
+        Dim ICONREA As OleDbDataReader
         On Error GoTo ERR_GoTo
 
         ' Only cells whose text contains "/" (a date) start a load. Clicks on other cells do
@@ -16,10 +18,9 @@ Partial Friend Class mainF
                 historyDGV.Focus()
                 Exit Sub
             End If
-            Dim ORECON As OleDbConnection = OpenNewTyouzaiCON()
-            Dim EORECON As OleDbConnection = OpenNewDrugCON()
-            Dim DORECON As OleDbConnection = OpenNewStockCON()
-            Dim ICONREA As OleDbDataReader
+            ORECON = OpenNewTyouzaiCON()
+            EORECON = OpenNewDrugCON()
+            DORECON = OpenNewStockCON()
 
             ' I_ii_continue selects the mode. 0 loads the whole past record into the slot. 1 keeps
             ' the current slot and takes only dates, additions and divided-dispensing state from
@@ -93,6 +94,10 @@ Partial Friend Class mainF
                         If Igrade > 2 Then
                             If BLANK_SELECT() = False Then
                                 MsgBox("処方入力枠がいっぱいです。いずれかの処方を終了してから、入力してください。")
+                                ICONREA.Close()
+                                CloseNewTyouzaiCON(ORECON)
+                                CloseNewDrugCON(EORECON)
+                                CloseNewStockCON(DORECON)
                                 Exit Sub
                             End If
                         End If
@@ -102,6 +107,10 @@ Partial Friend Class mainF
                         ' plus each possible IpresNo must exist on the form.
                         CType(Controls("cust_selectL" & IpresNo.ToString), Label).Text = Scust_pres_name(IpresNo)
                         If PRES_DATA(ORECON, EORECON, DORECON, Srow_ID(historyDGV.CurrentCell.RowIndex), StrCheck(ICONREA("CO_bas_add")), StrCheck(ICONREA("CO_add")), "", "", "", True, I_ii_continue(IpresNo)) = False Then
+                            ICONREA.Close()
+                            CloseNewTyouzaiCON(ORECON)
+                            CloseNewDrugCON(EORECON)
+                            CloseNewStockCON(DORECON)
                             Exit Sub
                         End If
                         ' Grid mode 2 is used for a full load. The continue mode below uses mode 4
@@ -170,6 +179,10 @@ Partial Friend Class mainF
                         ' makes CDate raise error 13, which the handler reports with the
                         ' birth-date message.
                         If PRES_DATA(ORECON, EORECON, DORECON, Srow_ID(historyDGV.CurrentCell.RowIndex), "", StrCheck(ICONREA("CO_add")), Format(CDate(cons_pr_dateT.Text), "yyyy/MM/dd"), Format(CDate(cons_co_dateT.Text), "yyyy/MM/dd"), (cons_doctT.Text), False, I_ii_continue(IpresNo)) = False Then
+                            ICONREA.Close()
+                            CloseNewTyouzaiCON(ORECON)
+                            CloseNewDrugCON(EORECON)
+                            CloseNewStockCON(DORECON)
                             Exit Sub
                         End If
                     End While
@@ -207,6 +220,8 @@ ERR_GoTo:
         ' message.
         If Err.Number = 13 Then
             MsgBox("生年月日が認識できません。")
+            If ICONREA IsNot Nothing AndAlso ICONREA.IsClosed = False Then ICONREA.Close()
+            CloseNewTyouzaiCON(ORECON) : CloseNewDrugCON(EORECON) : CloseNewStockCON(DORECON)
             Exit Sub
         End If
 
@@ -215,6 +230,8 @@ ERR_GoTo:
         Dim er As Short = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         If er = 3 Then
             Cursor.Current = Cursors.Default
+            If ICONREA IsNot Nothing AndAlso ICONREA.IsClosed = False Then ICONREA.Close()
+            CloseNewTyouzaiCON(ORECON) : CloseNewDrugCON(EORECON) : CloseNewStockCON(DORECON)
             Exit Sub
         ElseIf er = 4 Then
             Resume
@@ -333,6 +350,8 @@ ERR_GoTo:
             If Len(cons_custCO0.Text) < 2 Then
                 Cursor.Current = Cursors.Default
                 MsgBox("患者名が選択されていません。")
+                CloseNewTyouzaiCON(RECON)
+                CloseNewDrugCON(EORECON)
                 Exit Sub
             End If
             historyDGV.Visible = False
@@ -340,6 +359,8 @@ ERR_GoTo:
                 Cursor.Current = Cursors.Default
                 MsgBox("患者レコードが見つかりません。")
                 Focus_cons_custCO()
+                CloseNewTyouzaiCON(RECON)
+                CloseNewDrugCON(EORECON)
                 Exit Sub
             End If
 
@@ -353,6 +374,8 @@ ERR_GoTo:
             End If
             If HyouziRekiDaHy(RECON, EORECON, historyDGV, Syou_kubun, 1, 7, 2, Scust_pres_tel(IpresNo), "") = False Then
                 Cursor.Current = Cursors.Default
+                CloseNewTyouzaiCON(RECON)
+                CloseNewDrugCON(EORECON)
                 Exit Sub
             End If
             historyDGV.Visible = True
@@ -367,6 +390,8 @@ ERR_GoTo:
 
             If HyouziRekiDaHy(RECON, EORECON, historyDGV, Syou_kubun, 1, 7, 2, Scust_pres_tel(IpresNo), "") = False Then
                 Cursor.Current = Cursors.Default
+                CloseNewTyouzaiCON(RECON)
+                CloseNewDrugCON(EORECON)
                 Exit Sub
             End If
             If Igrade > 1 And Icu_data_iti < 3 Then
@@ -387,6 +412,7 @@ ERR_GoTo:
         If er = 3 Then
             Cursor.Current = Cursors.Default
             CloseNewTyouzaiCON(RECON)
+            CloseNewDrugCON(EORECON)
             Exit Sub
         ElseIf er = 4 Then
             Resume
