@@ -112,7 +112,7 @@ Partial Friend Class mainF
                 Tscb = "" : Tmsg2 = ""
                 BCN = mainB.OpenNewDrugCON()
                 Litem = 6
-                If mainB.Igrade <= 3 Then Exit Sub
+                If mainB.Igrade <= 3 Then mainB.CloseNewDrugCON(BCN) : Exit Sub
                 ' A True return means a warning applies; Tmsg2 then holds its text.
                 If InsuB.ConvWarningInsu(BCN, .Text, InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Ti1), Litem), Tscb, Tmsg2) Then
                     mainB.CloseNewDrugCON(BCN)
@@ -127,6 +127,8 @@ Partial Friend Class mainF
                         .SelectionColor = Color.FromArgb(255, 255, 0, 0)
                         .SelectionFont = New System.Drawing.Font("ＭＳ Ｐゴシック", 14, Drawing.FontStyle.Bold)
                     End With
+                Else
+                    mainB.CloseNewDrugCON(BCN)
                 End If
             End If
         End With
@@ -336,6 +338,26 @@ Partial Friend Class mainF
                 Me.j_hyouziPA.Controls.Remove(Me.j_kouhatuCO(Ti))
                 Me.j_hyouziPA.Controls.Remove(Me.j_sayouT(Ti))
                 Me.j_hyouziPA.Controls.Remove(Me.j_tyuuiT(Ti))
+                Me.j_noL(Ti).Dispose()
+                Me.j_pictureP(Ti).Dispose()
+                Me.j_sikibetuT(Ti).Dispose()
+                Me.j_youL(Ti).Dispose()
+                Me.j_kaisibiT(Ti).Dispose()
+                Me.j_touyobiT(Ti).Dispose()
+                Me.j_cicleT(Ti).Dispose()
+                Me.j_suuT(Ti).Dispose()
+                Me.j_drugT(Ti).Dispose()
+                Me.j_seibunT(Ti).Dispose()
+                Me.j_kikimeT(Ti).Dispose()
+                Me.j_okiT(Ti).Dispose()
+                Me.j_asaT(Ti).Dispose()
+                Me.j_hiruT(Ti).Dispose()
+                Me.j_yuuT(Ti).Dispose()
+                Me.j_neruT(Ti).Dispose()
+                Me.j_youhouT(Ti).Dispose()
+                Me.j_kouhatuCO(Ti).Dispose()
+                Me.j_sayouT(Ti).Dispose()
+                Me.j_tyuuiT(Ti).Dispose()
             Next
         End If
 
