@@ -257,9 +257,9 @@ Partial Class mainF
         Next
 
         For i = 0 To Idrug_array_suu(IpresNo)
-            ' The source is fixed at the first drug whose current (Spres_zai column 11) or backup
-            ' (Sback_zai_data column 8) instruction holds "3t". The current one wins when both
-            ' match.
+            ' The source is fixed, for each course, at the first drug whose current (Spres_zai
+            ' column 11) or backup (Sback_zai_data column 8) instruction holds "3t". The current
+            ' one wins when both match.
             If Bchi_zi_flug = False Then
 
                 If InStr(Spres_zai(IpresNo, 11, CInt(Spres_drug(IpresNo, 0, i))), "3t") > 0 Then
@@ -331,7 +331,7 @@ Partial Class mainF
                             ' about again.
                             i = t_w
                         End If
-                        If InStr(Ssai_d, Schi_zi_zi) < 0 And Bchi_zi_flug Then
+                        If InStr(Ssai_d, Schi_zi_zi) = 0 And Bchi_zi_flug Then
                             Bchi_zi_flug = False
                         End If
                     Next
