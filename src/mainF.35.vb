@@ -404,6 +404,8 @@ Err_Renamed:
                     Dim results As Integer
                     Dim Idr_ajsCON As OleDbConnection = OpenNewDrugCON()
 
+                    com = Nothing
+                    Try
                     com = New OleDbCommand
                     com.Connection = Idr_ajsCON
 
@@ -413,10 +415,12 @@ Err_Renamed:
                     com.Parameters.AddWithValue("@I_cust_sayou", Trim(j_sayouT(index).Text))
                     com.Parameters.AddWithValue("@D_name", Trim(j_drugT(index).Text))
                     results = com.ExecuteNonQuery()
+                    Finally
                     If Not (com Is Nothing) Then
                         com.Dispose()
                     End If
                     CloseNewDrugCON(Idr_ajsCON)
+                    End Try
                 End If
             End If
 
@@ -442,6 +446,8 @@ Err_Renamed:
                     Dim results As Integer
                     Dim Idr_ajsCON As OleDbConnection = OpenNewDrugCON()
 
+                    com = Nothing
+                    Try
                     com = New OleDbCommand
                     com.Connection = Idr_ajsCON
 
@@ -451,10 +457,12 @@ Err_Renamed:
                     com.Parameters.AddWithValue("@I_cust_tyuui", Trim(j_tyuuiT(index).Text))
                     com.Parameters.AddWithValue("@D_name", Trim(j_drugT(index).Text))
                     results = com.ExecuteNonQuery()
+                    Finally
                     If Not (com Is Nothing) Then
                         com.Dispose()
                     End If
                     CloseNewDrugCON(Idr_ajsCON)
+                    End Try
                 End If
             End If
 
@@ -492,6 +500,7 @@ Err_Renamed:
 
         '書き換え
         For Ij = 0 To Idrug_array_suu(IpresNo)
+            W_shape = 0
             ' ToOle gives the same R,G,B order as RGB(), so a highlighted box maps back to its
             ' slot plus one: wake = 1 up to bedtime = 5.
             If ColorTranslator.ToOle(j_okiT(Ij).BackColor) = RGB(100, 255, 255) Then
