@@ -18,6 +18,7 @@ Partial Friend Class InsuranceF
         Dim cmdCU As New OleDbCommand
         Dim cmdRE As New OleDbCommand
         Dim rd_d As OleDbDataReader
+        Dim Fn As Integer
         Dim yr_dcCON_MG As OleDbConnection = OpenNewDrugCON()
         ' Clearing the arrays must not fail the run. Errors after this point go to ERR_PRO.
         On Error Resume Next
@@ -288,7 +289,7 @@ Partial Friend Class InsuranceF
                     ' The old file is deleted first because Append mode would otherwise add this
                     ' data after its old contents.
                     If Dir(fileSaveSFD.FileName) <> "" Then Kill(fileSaveSFD.FileName)
-                    Dim Fn As Integer = FreeFile()
+                    Fn = FreeFile()
                     FileOpen(Fn, fileSaveSFD.FileName, OpenMode.Append)
                     PrintLine(Fn, Srece_data(I))
                     FileClose(Fn)
@@ -325,6 +326,7 @@ ERR_PRO:                                                '03.09.04
         End If
         ' Errors 58 and 75 only skip the failing statement. The run then carries on.
         If Err.Number = 58 Or Err.Number = 75 Then Resume Next
+        If Fn <> 0 Then FileClose(Fn)
         ' Error 32755 ends the run without a message and re-enables the controls.
         If Err.Number = 32755 Then
             ENABLED_Control_I(0)
