@@ -88,6 +88,38 @@ Public Class ClaimsTests
         Assert.Equal({"2018/03/05/10/3000|201803_S_2", "2018/03/12/11/0000|201803_S_1"}, Rows("SELECT CO_ID,RE_ID FROM considerations ORDER BY CO_ID").ToArray())
     End Sub
 
+    ''' <summary>
+    ''' 再まとめ of February: 山田's claim keeps the remark saved since the first まとめ, and 鈴木's
+    ''' prescription, new since then and carrying addition 450000470, gets its own remark.
+    ''' </summary>
+    <Fact>
+    Public Sub RematomeKeepsSavedRemarksAndBuildsThoseOfANewClaim()
+        Dim ins = Claims()
+        Dim db = Sub(text As String, values() As Object) AppHost.Ui(Sub()
+                                                                        Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                                                        Sql(con, text, values)
+                                                                        mainB.CloseNewTyouzaiCON(con)
+                                                                    End Sub)
+        ' A February prescription like the patient's March one, with the given addition.
+        Dim addFeb = Sub(tel As String, coId As String, basAdd As String) db("INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,CO_bas_add,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,CO_reserve,RE_ID,CO_data) " &
+            "SELECT ?,IC_custTelID,HO_telID,?,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,?,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,'','',CO_data FROM considerations WHERE IC_custTelID=? AND left(CO_consdate,7)='2018/03'", {coId, Left(coId, 10), basAdd, tel})
+        Dim matome = Sub() AppHost.Ui(Sub()
+                                          ins.monthCO.Text = "02"
+                                          Click(ins, "matomeB_Click", ins.matomeB)
+                                      End Sub)
+        Try
+            addFeb("0311110001", "2018/02/05/10/3000", "")
+            matome()
+            db("UPDATE recepts SET RE_tekiyou='820000167;,' WHERE left(RE_ID,6)='201802'", {})
+            addFeb("0311110002", "2018/02/12/11/0000", "450000470")
+            matome()
+            Assert.Equal({"201802_S_1|840000028;02121100,", "201802_S_2|820000167;,"}, Rows("SELECT RE_ID,RE_tekiyou FROM recepts WHERE left(RE_ID,6)=? ORDER BY RE_ID", "201802").ToArray())
+        Finally
+            db("DELETE FROM considerations WHERE left(CO_consdate,7)='2018/02'", {})
+            db("DELETE FROM recepts WHERE left(RE_ID,6)='201802'", {})
+        End Try
+    End Sub
+
     ''' <summary>閲覧 lists the patients; a patient's claim fills the screen and its 明細書 preview.</summary>
     Private Shared Function Inspect(ins As InsuranceF, patient As String) As InsuranceF
         AppHost.Ui(Sub()
@@ -190,6 +222,30 @@ Public Class ClaimsTests
         Assert.Equal("鈴木　花子", AppHost.Ui(Function() ins.detailsT0.Text))
         Assert.Equal("90", AppHost.Ui(Function() ins.insuranceT1.Text))
         Assert.Contains("保険者番号不備", AppHost.Ui(Function() F().MessageF.messageRT.Text))
+    End Sub
+
+    ''' <summary>
+    ''' Importing the working copy itself (返戻ファイルの読込み offered on HenOpe\RECEIPTY.HEN) keeps it
+    ''' and its backup.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportingTheWorkingCopyAgainKeepsTheReturnedFile()
+        Dim ins = Claims()
+        Dim sjis = Text.Encoding.GetEncoding("shift_jis")
+        Dim lines = {"HY,1,43003,9876543", "RE,1,1127,43003,鈴木　花子", "HR,1,,,A1,保険者番号不備"}
+        Dim dir = AppHost.Root & "henrei2"
+        IO.Directory.CreateDirectory(dir)
+        IO.File.WriteAllLines(dir & "/RECEIPTY.HEN", lines, sjis)
+        Dim work = AppHost.Ui(Function() mainB.SinfoDir.Replace("\", "/") & "/HenOpe")
+        For Each folder In {dir, work}
+            AppHost.Ui(Sub()
+                           ins.henRB0.Checked = True
+                           ins.fileOpenOFD.InitialDirectory = folder
+                           Click(ins, "henFileImportB_Click", ins.henFileImportB)
+                       End Sub)
+        Next
+        Assert.Equal(lines, IO.File.ReadAllLines(work & "/RECEIPTY.HEN", sjis))
+        Assert.Equal(lines, IO.File.ReadAllLines(work & "/HenBackup/RECEIPTY.HEN", sjis))
     End Sub
 
     <Fact>
