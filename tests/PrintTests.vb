@@ -204,4 +204,40 @@ Public Class PrintTests
                       "301,2,発熱時,5,回分,3,1,,1",
                       ""}, lines.Skip(lines.Length - 7).ToArray())
     End Sub
+
+    ''' <summary>An A4 page of 827 × 1169 pixels, for the routines that draw on any page.</summary>
+    Private Shared Function Page(g As Graphics) As PrintPageEventArgs
+        Return New PrintPageEventArgs(g, New Rectangle(0, 0, 748, 1090), New Rectangle(0, 0, 827, 1169), Nothing)
+    End Function
+
+    <Fact>
+    Public Sub TextWrapsInAColumnNarrowerThanOneCharacter()
+        ' Each line takes at least one character, so the text ends, one character a line.
+        Dim bottom As Single = -1
+        Dim job As New Threading.Thread(Sub()
+                                            Using bmp As New Bitmap(827, 1169), g = Graphics.FromImage(bmp), f As New Font("ＭＳ Ｐゴシック", 20)
+                                                bottom = PrintB.PrintTextYmm(Page(g), "発熱時", f, Brushes.Black, 10, 10, 12, 0, 0, 300)
+                                            End Using
+                                        End Sub) With {.IsBackground = True}
+        job.Start()
+        Assert.True(job.Join(20000), "the text never finished printing")
+        Assert.True(bottom > 10 + 2 * 20, "three lines were not printed")
+    End Sub
+
+    <Fact>
+    Public Sub GridTotalsRowWithItsLabelInTheFirstColumnPrints()
+        ' Ssum "1,2," sums columns 1 and 2, so 合計 goes in column 0, the left edge of the table.
+        Dim grid As New DataGridView With {.AllowUserToAddRows = False}
+        grid.Columns.Add("name", "品名")
+        grid.Columns.Add("count", "数量")
+        grid.Columns.Add("price", "金額")
+        grid.Rows.Add("印刷錠５ｍｇ", "3", "30")
+        grid.Rows.Add("印刷散", "1", "10")
+        Dim row = 0, pageNo = 1, rowNo = 1
+        Dim sums(2) As Double
+        Using bmp As New Bitmap(827, 1169), g = Graphics.FromImage(bmp)
+            Assert.True(PrintB.PrintDataGridViewSetHirei(Page(g), grid, row, pageNo, rowNo, sums, 0.1, 10, 10, 20, 190, 270, 0, 0, 2, 1, 0.5, 2, 2, False, "1,2,", False, False, False),
+                        "the totals row stopped with an error")
+        End Using
+    End Sub
 End Class
