@@ -57,8 +57,8 @@ Partial Public Class QueryF
             .AllowUserToAddRows = False
             .AllowUserToDeleteRows = False
             .AllowUserToOrderColumns = False
-            ' The grid stays hidden while it is rebuilt and filled, and is shown again only after
-            ' the total row has been added.
+            ' The grid stays hidden while it is rebuilt and filled, and is shown again after the
+            ' total row has been added, or on Abort.
             .Visible = False
 
             .ColumnCount = 8
@@ -245,6 +245,7 @@ ErrorHandle:
                 DoHosCom.Dispose()
                 QuerySelCom.Dispose()
                 DrCom.Dispose()
+                Me.queryDGV.Visible = True
                 Cursor.Current = Cursors.Default
                 Exit Sub
 
@@ -363,6 +364,7 @@ ErrorHandle:
             Case MsgBoxResult.Abort
                 If Not DrCustreader Is Nothing AndAlso Not DrCustreader.IsClosed Then DrCustreader.Close()
                 DrCustCom.Dispose()
+                Me.queryDGV.Visible = True
                 Cursor.Current = Cursors.Default
                 Exit Sub
 
@@ -476,6 +478,7 @@ ErrorHandle:
             Case MsgBoxResult.Abort
                 If Not DrDoBReader Is Nothing AndAlso Not DrDoBReader.IsClosed Then DrDoBReader.Close()
                 DrDoCom.Dispose()
+                Me.queryDGV.Visible = True
                 Cursor.Current = Cursors.Default
                 Exit Sub
 
