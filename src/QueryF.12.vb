@@ -54,7 +54,7 @@ Partial Public Class QueryF
             .AllowUserToResizeRows = False 'ユーザーは行の高さを変えられない
             .AllowUserToAddRows = False 'ユーザーは行を追加できない
             .AllowUserToDeleteRows = False
-            ' The grid stays hidden while it is filled and is shown again only on the normal path.
+            ' The grid stays hidden while it is filled and is shown again at the end or on Abort.
             .Visible = False
             adoCom.Connection = yr_dedCON
             reOne.Connection = yr_dedCON
@@ -315,7 +315,7 @@ Catch_Err_Renamed:
         Dim Wint As Integer
 
         ' Retry runs the failing statement again. Ignore continues with the statement after it.
-        ' Abort leaves the progress form closed and the grid possibly still hidden.
+        ' Abort leaves the progress form closed.
         Wint = CShort(MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case Wint
             Case MsgBoxResult.Abort
@@ -330,6 +330,7 @@ Catch_Err_Renamed:
                 reTwo.Dispose()
                 adoComOne.Dispose()
                 adoComTwo.Dispose()
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 '       再実行
