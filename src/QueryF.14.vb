@@ -606,6 +606,7 @@ Err_command:
                 If READcmd IsNot Nothing Then READcmd.Dispose()
                 If TORIcmd IsNot Nothing Then TORIcmd.Dispose()
                 If KIHONcmd IsNot Nothing Then KIHONcmd.Dispose()
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 ' This re-executes the statement that failed, so a lasting error brings the dialog
