@@ -309,12 +309,11 @@ Err_Renamed:
                 queryDGV(11, queryDGV.RowCount - 1).Value = ZaikaiUnit
                 queryDGV(12, queryDGV.RowCount - 1).Value = SumZ
                 queryDGV(13, queryDGV.RowCount - 1).Value = SumC
-                ' Example: SumZ 30 and ZaikaiUnit 120 give 25.00 %. With nothing ticked the
-                ' divisor is zero, and Double division then gives NaN or Infinity instead of
-                ' raising an error.
-                calculateL.Text = "カットオフ値" & Format(SumZ / ZaikaiUnit * 100 _
+                ' Example: SumZ 30 and ZaikaiUnit 120 give 25.00 %. A zero divisor, as with nothing
+                ' ticked, gives 0, as DetailsDrug shows it.
+                calculateL.Text = "カットオフ値" & Format(If(ZaikaiUnit > 0, SumZ / ZaikaiUnit * 100, 0) _
                                         , "###.00") & " %"
-                calculate_zaiL.Text = "後発割(後有)" & Format(SumC / SumZ * 100 _
+                calculate_zaiL.Text = "後発割(後有)" & Format(If(SumZ > 0, SumC / SumZ * 100, 0) _
                                         , "###.00") & " %"
             End If
         End If
