@@ -23,8 +23,8 @@ Partial Public Class QueryF
         Cursor.Current = Cursors.WaitCursor
         '------------------------------------------------------------------------
         yr_mhCOM.Connection = yr_mhCON
-        ' The grid is hidden from before the columns are rebuilt until every row is added, so only
-        ' the finished list is shown.
+        ' The grid is hidden from before the columns are rebuilt until every row is added or the
+        ' load is aborted.
         With queryDGV
             .Refresh()
             .ClearSelection()
@@ -135,6 +135,8 @@ ErrEND:
         ' with the statement after it.
         yr_mhERR = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         If yr_mhERR = MsgBoxResult.Abort Then	'中止
+            If Not yr_mhRED Is Nothing AndAlso Not yr_mhRED.IsClosed Then yr_mhRED.Close()
+            queryDGV.Visible = True
             Cursor.Current = Cursors.Default
             Exit Sub
         ElseIf yr_mhERR = MsgBoxResult.Retry Then '再試行
@@ -235,6 +237,8 @@ ErrEND:
         End If
         yr_mdERR = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         If yr_mdERR = MsgBoxResult.Abort Then	'中止
+            If Not yr_mdRED Is Nothing AndAlso Not yr_mdRED.IsClosed Then yr_mdRED.Close()
+            queryDGV.Visible = True
             Cursor.Current = Cursors.Default
             Exit Sub
         ElseIf yr_mdERR = MsgBoxResult.Retry Then '再試行
@@ -335,6 +339,8 @@ ErrEND:
         End If
         yr_madERR = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         If yr_madERR = MsgBoxResult.Abort Then	'中止
+            If Not yr_madRED Is Nothing AndAlso Not yr_madRED.IsClosed Then yr_madRED.Close()
+            queryDGV.Visible = True
             Cursor.Current = Cursors.Default
             Exit Sub
         ElseIf yr_madERR = MsgBoxResult.Retry Then '再試行
@@ -440,6 +446,8 @@ ErrEND:
         End If
         yr_mjERR = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         If yr_mjERR = MsgBoxResult.Abort Then	'中止
+            If Not yr_mjRED Is Nothing AndAlso Not yr_mjRED.IsClosed Then yr_mjRED.Close()
+            queryDGV.Visible = True
             Cursor.Current = Cursors.Default
             Exit Sub
         ElseIf yr_mjERR = MsgBoxResult.Retry Then '再試行
