@@ -409,6 +409,58 @@ Public Class ClaimsTests
         Assert.Equal({"1|1|D001|0311112222|901"}, Run(q, "masterRB_Click", "maJoinRB").ToArray())
     End Sub
 
+    ''' <summary>
+    ''' 山田　太郎 twice in February 2018 at テスト医院: on 2/5 テスト錠 3錠 14日分 with the 時間外加算
+    ''' (450000470), on 2/19 テスト錠 2錠 7日分 entered with no dosage form. Removed again after the check.
+    ''' </summary>
+    Private Shared Sub February(check As Action(Of QueryF))
+        Month()
+        Dim visits = {"2018/02/05/10/0000", "2018/02/19/10/0000"}
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewTyouzaiCON()
+                       Dim r As Object = Cmd(con, "SELECT DHD_ID FROM DHDs WHERE DO_kID=?", {"D001"}).ExecuteReader()
+                       r.Read() : Dim dhd = CInt(r("DHD_ID")) : r.Close()
+                       For i = 0 To 1
+                           Dim day = visits(i).Substring(0, 10), tablets = 3 - i, days = 14 - 7 * i
+                           Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,CO_bas_add,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,CO_reserve,RE_ID,CO_data) VALUES (?,'0311110001','0311112222',?,1,0,0,30,'1','410000110',0,0,?,0,?,'',?,30,0,0,0,'12','',0,'','','','')",
+                               visits(i), day, tablets * days, If(i = 0, "450000470", ""), tablets * days)
+                           Sql(con, "INSERT INTO cons_regis (CO_ID,CR_CD_index,CR_C_index,CR_dhdID,CR_presdate,CR_consdate,CR_duringday,CR_kata,CR_nomikata,CR_kaisuu,CR_C_kubun,CR_C_charge,CR_D_charge,CR_add,CR_kouhi1,CR_kouhi2,CR_kouhi3,CR_kouhi4,CR_hoken,CR_bunkatu,CR_reserve) VALUES (?,'1','1',?,?,?,?,?,'1日3回毎食後',3,'11',0,?,'','','','','','1','','')",
+                               visits(i), dhd, day, day, days, If(i = 0, "内服", ""), tablets * days)
+                           r = Cmd(con, "SELECT MAX(CR_ID) AS M FROM cons_regis", {}).ExecuteReader()
+                           r.Read() : Dim crId = CInt(r("M")) : r.Close()
+                           Sql(con, "INSERT INTO drug_regis (CR_ID,D_ID,DR_yakka,DR_kosuu,DR_futan,DR_data,DR_asa,DR_syohou) VALUES (?,'620000001',10,?,'1','000','','')", crId, tablets)
+                       Next
+                       mainB.CloseNewTyouzaiCON(con)
+                   End Sub)
+        Dim q = Query()
+        Try
+            AppHost.Ui(Sub()
+                           q.date_monthCO.Text = "02"
+                           Click(q, "monthB_Click", q.monthB)
+                       End Sub)
+            check(q)
+        Finally
+            AppHost.Ui(Sub()
+                           Dim con As Object = mainB.OpenNewTyouzaiCON()
+                           Sql(con, "DELETE FROM cons_regis WHERE CO_ID IN (?,?)", visits(0), visits(1))
+                           Sql(con, "DELETE FROM considerations WHERE CO_ID IN (?,?)", visits(0), visits(1))
+                           mainB.CloseNewTyouzaiCON(con)
+                       End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub QueryCountsEachVisitOnceAndARowWithNoFormAsNothing()
+        February(Sub(q)
+                     ' 時間外加算等 in input order: a row for each visit, its own count and add-ons.
+                     Dim rows = Run(q, "detailsRB_Click", "deCustRB", "indicateRB_Click", "indiKouhatuRB", "deCuSortRB_Click", "deCuInpRB")
+                     Assert.Equal("||||||   合    計|56||2|1||||1", rows.Last())
+                     ' 使用医薬品 of 医師　一郎: the row with no dosage form adds no quantity (42 = 3 x 14).
+                     AppHost.Ui(Sub() q.quDoctCO0.Text = "医師　一郎")
+                     Assert.Contains(Run(q, "queryRB_Click", "quDoctRB", "quDoctRB_Click", "quDoctDrugRB"), Function(r) r.StartsWith("テスト錠５ｍｇ|") And r.EndsWith("|42.00|420.00"))
+                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub MeisaiLongerThanAPageGoesOnToMorePages()
         Dim ins = Inspect(Claims(), "山田　太郎")
