@@ -315,9 +315,9 @@ Partial Module Usefle
 					Case "ン"
 						ChrCndK = ChrCndK & "ﾝ"
 					Case "ー"
-						' Chr treats values above 127 through the system ANSI code page, so the
-						' character appended here depends on the machine's code page setting.
-						ChrCndK = ChrCndK & Chr(176)
+						' ChrW takes a Unicode code point, so the half-width long vowel mark is
+						' appended whatever the machine's code page setting.
+						ChrCndK = ChrCndK & ChrW(&HFF70)
 					Case "ァ"
 						ChrCndK = ChrCndK & "ｧ"
 					Case "ィ"
