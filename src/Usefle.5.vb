@@ -317,7 +317,7 @@ Partial Module Usefle
 					ChrWid = ChrWid & "ヲ"
 				ElseIf C2CHR = "ﾝ" Then 
 					ChrWid = ChrWid & "ン"
-				ElseIf C2CHR = Chr(176) Then 
+				ElseIf C2CHR = ChrW(&HFF70) Then 
 					ChrWid = ChrWid & "ー"
 				ElseIf C2CHR = "ｧ" Then 
 					ChrWid = ChrWid & "ァ"
