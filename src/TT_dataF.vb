@@ -406,8 +406,9 @@ CHECK_ERR:
         If MyMutex.WaitOne(0, False) = False Then
             MsgBox("二重起動はできません。")
             Call GuideB7.FormZolder()
-            ' Application.Exit returns, and the rest of Load still runs.
             System.Windows.Forms.Application.Exit()
+            MyMutex.Close()
+            Exit Sub
         End If
         MyMutex.Close()
         Call Frm_Center(Me)
@@ -465,9 +466,8 @@ TT_dataF_Load_ERR:
 		If Err.Number = 438 Or Err.Number = 393 Then
 			Resume Next
 		End If
-		' The Information style shows only an OK button. Case Else is therefore the path taken,
-		' and the 3/4/5 branches are for Abort/Retry/Ignore results.
-		Iret = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.Information)
+		' The 3/4/5 branches are for Abort/Retry/Ignore results.
+		Iret = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
 		Select Case Iret
 			Case 3
 				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
