@@ -136,6 +136,39 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub VdSettingsRefuseALongExpectCountAndReopenTheAdministratorMenu()
+        Dim main = AppHost.Start()
+        AppHost.Ui(Sub() main.set_vdM.PerformClick())
+        Dim f = Opened(Of VDiniF)()
+        ' A count far above 30 is refused like any other outside 3 to 30.
+        AppHost.Ui(Sub()
+                       f.expectPeriodT.Text = "40000"
+                       Run(f, "expectPeriodT_LostFocus", f.expectPeriodT, EventArgs.Empty)
+                   End Sub)
+        Assert.Equal("7", AppHost.Ui(Function() f.expectPeriodT.Text))
+        ' Menu 3 changes the administrator password; the menu then opens with the new one.
+        Dim before = AppHost.Messages.Count
+        For Each answer In {"3", "Yes", "1"}
+            AppHost.Answers.Enqueue(answer)
+        Next
+        AppHost.Ui(Sub()
+                       IniB.Sreki_db_p = "dbpass1" : IniB.Sreki_admini_p = "admin1"
+                       For Each pass In {"admin1", "admin2", "admin2"}
+                           f.reki_admini_passT.Text = pass
+                           Enter(f, "reki_admini_passT_KeyPress", f.reki_admini_passT)
+                       Next
+                   End Sub)
+        Dim left = AppHost.Answers.Count
+        AppHost.Answers.Clear()
+        AppHost.Ui(Sub()
+                       IniB.Sreki_db_p = "" : IniB.Sreki_admini_p = ""
+                       f.set_closeC.PerformClick()
+                   End Sub)
+        Assert.Equal(0, left)
+        Assert.Contains(AppHost.Messages.Skip(before), Function(m) m.Contains("データベースパスワード・・・dbpass1"))
+    End Sub
+
+    <Fact>
     Public Sub PublicExpenseEntryIsAddedAndReachesThePatientWindow()
         Dim main = AppHost.Start()
         Dim file = AppHost.Root & "norvinex/tyouV12/TaData/public.dat"
