@@ -199,6 +199,18 @@ Public Class ClaimsTests
     End Sub
 
     <Fact>
+    Public Sub ReceiptyFileWidensAPharmacyNameInHalfWidthKana()
+        Dim ins = Claims()
+        Dim name = AppHost.Ui(Function() IniB.S_YakkyokuName)
+        AppHost.Ui(Sub() IniB.S_YakkyokuName = "ﾐﾄﾞﾘ ﾊﾟｰｸ薬局")
+        Dim file = WriteReceipty(ins)
+        AppHost.Ui(Sub() IniB.S_YakkyokuName = name)
+        ' The voiced kana become one full-width character each.
+        Dim lines = IO.File.ReadAllLines(file.Replace("\", "/"), Text.Encoding.GetEncoding("shift_jis"))
+        Assert.Equal("ミドリ　パーク薬局", lines(0).Split(","c)(5))
+    End Sub
+
+    <Fact>
     Public Sub ReturnedFileIsReadAndItsReasonsShown()
         Dim ins = Claims()
         Dim lines = IO.File.ReadAllLines(WriteReceipty(ins).Replace("\", "/"), Text.Encoding.GetEncoding("shift_jis")).Where(Function(l) l.StartsWith("YK,") = False And l.StartsWith("GO,") = False).ToList()
