@@ -613,6 +613,8 @@ Partial Public Class QueryF
         Catch e1 As Exception
             RemoveHandler mainB.PrinDocu.PrintPage, AddressOf PrintQuery
             MessageBox.Show(e1.Message)
+        Finally
+            myDialog.Dispose()
         End Try
 
     End Sub
@@ -620,8 +622,8 @@ Partial Public Class QueryF
     'TO CSV
     Private Sub csvB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles csvB.Click
 
-        ' Any runtime error in the export jumps to L0, which only restores the cursor and shows
-        ' the error text.
+        ' Any runtime error in the export jumps to L0, which closes the file, restores the cursor
+        ' and shows the error text.
         On Error GoTo L0
 
         'ファイル名
@@ -756,6 +758,7 @@ Partial Public Class QueryF
 
         Exit Sub
 L0:
+        If FileNum <> 0 Then FileClose(FileNum)
         Cursor.Current = Cursors.Default
         MessageBox.Show(ErrorToString(Err.Number))
     End Sub
