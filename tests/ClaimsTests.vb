@@ -307,6 +307,27 @@ Public Class ClaimsTests
     End Sub
 
     <Fact>
+    Public Sub MaintenanceRerunAfterADoubleClickedCellLeftAsItWasAsksNothing()
+        Dim main = Month()
+        Claims()
+        AppHost.Ui(Sub() main.rece_mainteM_Click(main.rece_mainteM, EventArgs.Empty))
+        Dim mt = AppHost.Ui(Function() F().ReseMainteF)
+        Dim before = AppHost.Messages.Count
+        AppHost.Ui(Sub()
+                       mt.yearCO.Text = "2018"
+                       mt.monthCO.Text = "03"
+                       mt.modeRB0.Checked = True
+                       mt.showRB0.Checked = True
+                       mt.noCO0.Text = "01"
+                       Click(mt, "practiceB_Click", mt.practiceB)
+                       mt.mainteDGV.CurrentCell = mt.mainteDGV(3, 0)
+                       Click(mt, "mainteDGV_CellDoubleClick", mt.mainteDGV)
+                       Click(mt, "practiceB_Click", mt.practiceB)
+                   End Sub)
+        Assert.DoesNotContain(AppHost.Messages.Skip(before), Function(m) m.Contains("変更を保存"))
+    End Sub
+
+    <Fact>
     Public Sub SeikyuFormTotalsTheMonthsShahoClaimsAndPrintsBothSheets()
         Dim main = Month()
         Claims()
@@ -388,6 +409,22 @@ Public Class ClaimsTests
                               Return Enumerable.Range(0, g.RowCount).Select(Function(r) String.Join("|", Enumerable.Range(0, g.ColumnCount).Select(Function(c) CStr(g(c, r).Value)))).ToList()
                           End Function)
     End Function
+
+    <Fact>
+    Public Sub QueryMonthWithoutAYearChoosesNoPeriod()
+        Dim main = Month()
+        AppHost.Ui(Sub()
+                       If FormLoad("QueryF") Then F().QueryF.Close()
+                       Click(main, "queryM_Click", main.queryM)
+                   End Sub)
+        Dim q = AppHost.Ui(Function() F().QueryF)
+        AppHost.Ui(Sub()
+                       q.date_yearCO.Text = ""
+                       q.date_monthCO.Text = "03"
+                       Click(q, "monthB_Click", q.monthB)
+                   End Sub)
+        Assert.False(AppHost.Ui(Function() q.monthPA.Enabled))
+    End Sub
 
     <Fact>
     Public Sub QueryBillingAndCrossTablesTotalTheStoredPrescriptions()
@@ -496,5 +533,12 @@ Public Class ClaimsTests
         ' 職務上の事由 1 (職上) in field 7 of a HO record.
         AppHost.Ui(Sub() ReseB.Read_HO("HO,01130012,1234,567,1,146,,1,,,,,,"))
         Assert.Equal("1", AppHost.Ui(Function() InsuDataB.Sinsu_pres_syoku(InsuDataB.IpresNo)))
+    End Sub
+
+    <Fact>
+    Public Sub EraDigitsOfAnUnreadableDateAreEmpty()
+        AppHost.Start()
+        ' The 対象調剤日 box's own text, confirmed as it stands.
+        Assert.Equal("", AppHost.Ui(Function() MG_reseB7.ConvNengetuMG(True, "平成 年 月 日", 2)))
     End Sub
 End Class
