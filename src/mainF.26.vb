@@ -240,13 +240,14 @@ ErrHand:
             Exit Sub
         End If
 
-        ' Set after a failed parse so that leaving again does not repeat the message. Only Enter
-        ' clears it.
-        If Bdate_flug = True Then
+        ' Set after a failed parse so that leaving again does not repeat the message. Enter or a
+        ' date that parses clears it.
+        If Bdate_flug = True And IsDate(cons_pr_dateT.Text) = False Then
             Exit Sub
         End If
 
         Dpr_Date(IpresNo) = DateValue(cons_pr_dateT.Text)
+        Bdate_flug = False
         cons_pr_dateT.Text = Format(Dpr_Date(IpresNo), "yyyy/MM/dd")
         cons_pr_dateT.BackColor = Cbg_color(1)
         If DateDiff(DateInterval.Day, DateValue(cons_pr_dateT.Text), DateValue(Slimit_date)) < 0 Then
