@@ -249,9 +249,9 @@ Partial Friend Class mainF
                         End If
                     End If
                 End If
-                ' AcquNenreiInsu is given Now and the birth date. A failed age rule deselects the
-                ' clicked item.
-                If BoolNenreiRese(CStr(DE.Key), CStr(DE.Value), InsuDataB.Icust_aged(InsuDataB.IpresNo), AcquNenreiInsu(1, Now, InsuDataB.Scust_pres_birth(InsuDataB.IpresNo))) = True Then
+                ' AcquNenreiInsu is given the consultation date and the birth date. A failed age rule
+                ' deselects the clicked item.
+                If BoolNenreiRese(CStr(DE.Key), CStr(DE.Value), InsuDataB.Icust_aged(InsuDataB.IpresNo), AcquNenreiInsu(1, Format(Dco_Date(InsuDataB.IpresNo), "yyyy/MM/dd"), InsuDataB.Scust_pres_birth(InsuDataB.IpresNo))) = True Then
                     .SetSelected(Iclick_id, False)
                     Exit Sub
                 End If
