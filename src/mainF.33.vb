@@ -423,6 +423,7 @@ Partial Friend Class mainF
             ' way.
             If Len(Me.j_noL(Ti).Text) > 0 Or Len(Me.j_kouhatuCO(Ti).Text) > 0 Then
                 Me.j_noL(Ti).Text = ""
+                If Me.j_pictureP(Ti).Image IsNot Nothing Then Me.j_pictureP(Ti).Image.Dispose()
                 Me.j_pictureP(Ti).Image = Nothing
                 Me.j_sikibetuT(Ti).Text = ""
                 Me.j_kaisibiT(Ti).Tag = ""
