@@ -249,10 +249,12 @@ Partial Friend Class mainF
                     Font = New System.Drawing.Font(Spr_font(0), 12)
                     Dim drawFontHeight As Single
                     drawFontHeight = (e.Graphics.MeasureString("あ", Font).Height + 0.5) * Ilen
+                    Font.Dispose()
                     ' Coordinates are in millimetres here. 175 is the lowest printable line, with
                     ' a 1 mm gap. With a 4.5 mm line height and 6 lines, (4.5 + 0.5) * 6 = 30, so
-                    ' a block starting at 150 ends at 181 and moves to a new page.
-                    If dummty_bottom + 1 + drawFontHeight > 175 Then
+                    ' a block starting at 150 ends at 181 and moves to a new page. On a page of its
+                    ' own (0) the block is printed whatever its height.
+                    If dummty_bottom > 0 AndAlso dummty_bottom + 1 + drawFontHeight > 175 Then
                         Binfo_page_change = True
                         ' The notes then start from the top of the next page. The 10 mm floor
                         ' below is applied on that call.
