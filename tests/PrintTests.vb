@@ -130,6 +130,33 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub NotesTallerThanThePageLeftGoOnOneMorePage()
+        Dim main = Prescription()
+        AppHost.Ui(Sub() Run(main, "pre_jyouB_Click", main.pre_jyouB, EventArgs.Empty))
+        Dim notes = IniB.Sj_info
+        ' 100 lines of 初期設定's notes are more than what is left below the drugs, and more than a page.
+        IniB.Sj_info = String.Join(vbCrLf, Enumerable.Range(1, 100).Select(Function(i) "薬局からのお知らせ " & i))
+        ' A print that asks for pages without end is stopped at the tenth.
+        Dim count = 0
+        Dim stopper As PrintPageEventHandler = Sub(s, e)
+                                                   count += 1
+                                                   If count >= 10 Then e.Cancel = True
+                                               End Sub
+        Dim pages As List(Of Bitmap)
+        Try
+            pages = Print(Sub()
+                              AddHandler mainB.PrinDocu.PrintPage, stopper
+                              main.JyouhouHandlerPrint(mainB.PrinDocu, False)
+                          End Sub)
+        Finally
+            AppHost.Ui(Sub() RemoveHandler mainB.PrinDocu.PrintPage, stopper)
+            IniB.Sj_info = notes
+        End Try
+        AssertPrinted(pages)
+        Assert.Equal(2, pages.Count)
+    End Sub
+
+    <Fact>
     Public Sub NotebookStickerPrints()
         Dim main = Prescription()
         AppHost.Ui(Sub() Run(main, "pre_noteB_Click", main.pre_noteB, EventArgs.Empty))
