@@ -352,6 +352,23 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub TaperingTakesNoGroupAboveTheOneBefore()
+        Dim m = Main()
+        Start(m, "2018/03/30")
+        DrugLine(m, "14", "3")
+        DrugLine(m, "7", "2")
+        AppHost.Ui(Sub()
+                       ' 漸減療法開始: the second group first, then the first one; the warning is answered No.
+                       For Each a In {"2", "1", "No"}
+                           AppHost.Answers.Enqueue(a)
+                       Next
+                       Click(m, "zengenB_Click", m.zengenB)
+                   End Sub)
+        Assert.Equal("", AppHost.Ui(Function() InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, 0)))
+        Assert.StartsWith("3t_", AppHost.Ui(Function() InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, 1)))
+    End Sub
+
+    <Fact>
     Public Sub SaveOfATakenIdFailsAndLeavesNoPartOfThePrescription()
         Dim m = Main()
         Start(m, "2018/04/14")
