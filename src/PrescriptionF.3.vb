@@ -246,6 +246,7 @@ Partial Public Class PrescriptionF
                                                         "", "", "", "", "", "", "", "", "", "", "", "", "", _
                                                         "", "", "", "", "")
                         If ret = False Then
+                            mirror_CON.Close()
                             Return False
                         End If
                         If mirror_CON IsNot Nothing Then
@@ -286,12 +287,13 @@ Partial Public Class PrescriptionF
 
 catchE:
         Cursor.Current = Cursors.Default
+        If Rs IsNot Nothing AndAlso Rs.IsClosed = False Then Rs.Close()
+        If cmd IsNot Nothing Then
+            cmd.Dispose()
+        End If
         ' Error 13 is a type mismatch. DateValue raises it when the birth date text is not a date.
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
-            If cmd IsNot Nothing Then
-                cmd.Dispose()
-            End If
             Return False
         End If
         MsgBox(ErrorToString(Err.Number))
@@ -472,7 +474,8 @@ catchE:
             End If
         Else
             '新しく医師を追加
-            ret = DBin_outB.AddDoctInOut(yr_dhsCON, Format(Now, "yyMMddHHmm"), Trim(doctNameCO.Text), Trim(doctFuriT.Text))
+            Dim doct_ID As String = Format(Now, "yyMMddHHmm")
+            ret = DBin_outB.AddDoctInOut(yr_dhsCON, doct_ID, Trim(doctNameCO.Text), Trim(doctFuriT.Text))
             If ret = False Then
                 Return False
             End If
@@ -481,7 +484,7 @@ catchE:
                     Dim mirror_CON1 As New System.Data.OleDb.OleDbConnection
                     mirror_CON1.ConnectionString = ReadConnectDbMain(IniB.Smirror_folder & "Prepare12.mdb", "")
                     mirror_CON1.Open()
-                    ret = DBin_outB.AddDoctInOut(mirror_CON1, Format(Now, "yyMMddHHmm"), Trim(doctNameCO.Text), Trim(doctFuriT.Text))
+                    ret = DBin_outB.AddDoctInOut(mirror_CON1, doct_ID, Trim(doctNameCO.Text), Trim(doctFuriT.Text))
                     If ret = False Then
                         mirror_CON1.Close()
                         Return False
@@ -589,11 +592,12 @@ catchE:
         Return True
 catchE:
         Cursor.Current = Cursors.Default
+        If Rs IsNot Nothing AndAlso Rs.IsClosed = False Then Rs.Close()
+        If cmd IsNot Nothing Then
+            cmd.Dispose()
+        End If
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
-            If cmd IsNot Nothing Then
-                cmd.Dispose()
-            End If
             Return False
         End If
         MsgBox(ErrorToString(Err.Number))
