@@ -51,7 +51,7 @@ ErrorHandler:
         ' Error 13 is the type mismatch raised when DateValue cannot read the text. The box is
         ' emptied and focus returned for re-entry.
         If Err.Number = 13 Then
-            MsgBox("生年月日が認識できません。")
+            MsgBox("日付が認識できません。")
             dateConsT.Text = ""
             dateConsT.Focus()
         Else
@@ -305,6 +305,7 @@ ErrorHandler:
         Inum = -1
 
         drRyouT.Text = ChrCnd(drRyouT.Text)
+        If IsDate(datePresT.Text) = False Or IsDate(dateConsT.Text) = False Then MsgBox("日付が認識できません。") : Exit Sub
 
         ' Val returns 0 for empty or non-numeric text, so count, divisions and amount must each be
         ' positive. Otherwise the first empty field, in the order below, gets focus.
