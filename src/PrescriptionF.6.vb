@@ -429,7 +429,7 @@ miss:
         GoTo EventExitSub
 miss:
         If Err.Number = 13 Then
-            MsgBox("生年月日が認識できません。")
+            MsgBox("日付が認識できません。")
             datePresT.Text = ""
             datePresT.Focus()
         Else
