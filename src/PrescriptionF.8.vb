@@ -149,12 +149,11 @@ ErrorHandler:
             Call CloseNewTyouzaiCON(yr_cphcCON)         '医療データベースコネクション破棄
             yr_cphcCON = Nothing
         End If
-        ' Runtime error 13 (type mismatch) is reported as an unreadable birth date and focus moves
-        ' to that box. Any other error only shows its description.
+        ' Runtime error 13 (type mismatch) sends focus back to the hospital name. Any error shows
+        ' its description.
         If Err.Number = 13 Then
-            MsgBox("生年月日が認識できません。")
-            custBirthT.Text = ""
-            custBirthT.Focus()
+            MsgBox(Err.Description)
+            If hospNameCO.Enabled Then hospNameCO.Focus()
             Exit Sub
         Else
             MsgBox(Err.Description)
@@ -268,7 +267,7 @@ ErrorHandler:
         Dim yr_obstockCON As OleDbConnection
 
         ' IpresDummyNo serves as the working slot while this prescription is saved; it is reset to
-        ' 3 near the end.
+        ' 3 near the end and on every failure path.
         IpresNo = IpresDummyNo '処方箋を１つセットしたがまた追加あるかもしれない
 
         Call ControlEnable(1, False) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
@@ -293,6 +292,7 @@ ErrorHandler:
             If IsDate(datePresT.Text) = False Or IsDate(dateConsT.Text) = False Then
                 MsgBox("日付が認識できません。")
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Sub
             End If
@@ -306,6 +306,7 @@ ErrorHandler:
             ' drugs. Each failure re-enables the controls and returns before the later steps.
             If CustSyori(yr_cpnbCON, yr_obdrugCON) = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
                 Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
@@ -327,6 +328,7 @@ ErrorHandler:
                         yr_cpmyBCON1.Close()
                         yr_cpmyBCON2.Close()
                         Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                        IpresNo = 3
                         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
                         Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
@@ -356,6 +358,7 @@ ErrorHandler:
 
             If DoctHospSyori(yr_cpnbCON) = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
                 Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
@@ -369,6 +372,7 @@ ErrorHandler:
 
             If Bprescrip_cons_pr_dateT = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 Bprescrip_cons_pr_dateT = False
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -382,6 +386,7 @@ ErrorHandler:
             yr_obstockCON = OpenNewStockCON() '在庫データベースコネクション取得
             If DrugSyori(yr_cpnbCON, yr_obdrugCON, yr_obstockCON) = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
                 Call CloseNewDrugCON(yr_obdrugCON) '薬品データベースコネクション破棄
@@ -398,6 +403,7 @@ ErrorHandler:
             ' and the next prescription starts.
             If MsgBox("入力不足箇所があります。再入力しますか。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then '処方内容不足の場合
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Sub
             End If
