@@ -126,6 +126,15 @@ Partial Class PrescriptionF
                 Bprescrip_conti(IpresNo) = True
             End If
 
+            If IsDate(datePresT.Text) = False Or IsDate(dateConsT.Text) = False Then
+                MsgBox("日付が認識できません。")
+                ControlEnable(1, True)
+                Cursor.Current = Cursors.Default
+                IpresNo = Ipres_no_bak
+                CloseNewTyouzaiCON(ConT)
+                CloseNewDrugCON(ConD)
+                Exit Sub
+            End If
             mainF.cons_pr_dateT.Text = Format(CDate(datePresT.Text), "yyyy/MM/dd")
 
             mainF.cons_co_dateT.Text = Format(CDate(dateConsT.Text), "yyyy/MM/dd")
