@@ -321,6 +321,63 @@ Public Class PrescriptionTests
         Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
     End Sub
 
+    ''' <summary>The prescription form filled from QR text, as 処方箋様入力's QR読込 does.</summary>
+    Private Shared Function QrForm(m As mainF, qr As String) As PrescriptionF
+        If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
+        IniB.Binput_style = False
+        Click(m, "QRcodeM_Click", m.QRcodeM)
+        Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+        f.qrT.Text = qr
+        Click(f, "qrReadB_Click", f.qrReadB)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub AnUnreadableDateInThePrescriptionFormIsReportedAndTheFormStaysInUse()
+        Dim m = Main()
+        Dim qr = String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,処方 テスト,ｼｮﾎｳ ﾃｽﾄ", "12,1", "13,19600510",
+                                     "22,01130012", "23,1234,568,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"})
+        Dim usable = AppHost.Ui(Function()
+                                    Dim f = QrForm(m, qr)
+                                    ' 4月31日 is no date; leaving the box keeps the text.
+                                    f.datePresT.Text = "2018年4月31日"
+                                    Click(f, "datePresT_Leave", f.datePresT)
+                                    AppHost.Messages.Clear()
+                                    Click(f, "inputSyuB_Click", f.inputSyuB)
+                                    Dim r = f.inputSyuB.Enabled And InsuDataB.IpresNo = 3
+                                    f.Close()
+                                    Return r
+                                End Function)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("日付が認識できません"))
+        Assert.True(usable)
+    End Sub
+
+    <Fact>
+    Public Sub AStoredThirdPublicSubsidyKeepsItsOwnFlagWhenThePrescriptionFormSavesThePatient()
+        Dim m = Main()
+        Const tel3 = "0399990003"
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewTyouzaiCON()
+                       Sql(con, "INSERT INTO insurances (IN_insurance,IN_kigou,IN_bangou,IN_rate,IN_syokumu,IN_koufu_date,IN_yuukou_date,IN_recerve) VALUES ('01130012','1234','569',30,'','','','')")
+                       Dim ids As New List(Of Integer)
+                       For Each p In {"10131019|1", "12131018|0", "15131017|0"}
+                           Sql(con, "INSERT INTO publics (PU_No,PU_bangou,PU_rate,PU_nini,PU_itibu,PU_recerve) VALUES (?,'1234567',0,?,0,'')", Split(p, "|")(0), Split(p, "|")(1))
+                       Next
+                       Dim r As Object = Cmd(con, "SELECT MAX(IN_ID) AS M FROM insurances", {}).ExecuteReader()
+                       r.Read() : Dim inId = CInt(r("M")) : r.Close()
+                       r = Cmd(con, "SELECT MAX(PU_ID) AS M FROM publics", {}).ExecuteReader()
+                       r.Read() : Dim pu = CInt(r("M")) : r.Close()
+                       Sql(con, "INSERT INTO insu_custs (IC_custTelID,IC_customer,IC_furigana,IC_distinction,IC_birthdate,IC_kind,IC_kubun,IN_ID,PU_1ID,PU_2ID,PU_3ID,PU_4ID,LO_ID,IC_mode,IC_flugs) VALUES (?,'公費　テスト','ｺｳﾋ ﾃｽﾄ','1','1950/02/03','2','0',?,?,?,?,0,0,'0000000000',0)", tel3, inId, pu - 2, pu - 1, pu)
+                       mainB.CloseNewTyouzaiCON(con)
+                       ' The QR text names no public subsidy, so the stored ones are written back.
+                       Dim f = QrForm(m, String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,公費 テスト,ｺｳﾋ ﾃｽﾄ", "12,1", "13,19500203",
+                                     "22,01130012", "23,1234,569,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"}))
+                       f.dateConsT.Text = "2018年4月12日"
+                       Click(f, "inputSyuB_Click", f.inputSyuB)
+                   End Sub)
+        Assert.Equal({"15131017|0"}, Rows("SELECT PU_No,PU_nini FROM publics WHERE PU_ID IN (SELECT PU_3ID FROM insu_custs WHERE IC_custTelID=?)", tel3).ToArray())
+    End Sub
+
     <Fact>
     Public Sub HospitalSearchInThePrescriptionFormFillsInItsOneDoctor()
         Dim m = Main()
