@@ -37,7 +37,7 @@ Partial Friend Class mainF
         Idx = 1
         Ibun = 1
         For Ii = 0 To Izai_array_suu(IpresNo)
-            If InStr(Spres_zai(IpresNo, 11, Ii), "3t_" & Format(Idx)) > 0 Then
+            If ZenTagHit(Spres_zai(IpresNo, 11, Ii), "3t_" & Format(Idx)) Then
                 If Spres_zai(IpresNo, 1, Ii) = "" Then
                     '1p
                     Spres_zai(IpresNo, 1, Ii) = Format(Ida)
@@ -46,7 +46,7 @@ Partial Friend Class mainF
                             ' Only later unassigned preparations of the same dosage form that
                             ' carry the matching "3_" member marker join this head's group.
                             If Spres_zai(IpresNo, 6, Ii) = Spres_zai(IpresNo, 6, Ib) _
-                            And InStr(Spres_zai(IpresNo, 11, Ib), "3_" & Format(Idx)) > 0 _
+                            And ZenTagHit(Spres_zai(IpresNo, 11, Ib), "3_" & Format(Idx)) _
                             AndAlso Spres_zai(IpresNo, 1, Ib) = "" Then
                                 Spres_zai(IpresNo, 1, Ib) = Format(Ida)
                                 Spres_zai(IpresNo, 12, Ib) = Format(Ii)
@@ -56,14 +56,14 @@ Partial Friend Class mainF
                     Ida = Ida + 1
                     Idx = Idx + 1
                 End If
-            ElseIf InStr(Spres_zai(IpresNo, 11, Ii), "4t_" & Format(Ibun)) > 0 Then
+            ElseIf ZenTagHit(Spres_zai(IpresNo, 11, Ii), "4t_" & Format(Ibun)) Then
                 If Spres_zai(IpresNo, 1, Ii) = "" Then
                     '1tumi
                     Spres_zai(IpresNo, 1, Ii) = Format(Ida)
                     If Ii < Izai_array_suu(IpresNo) Then
                         For Ib = (Ii + 1) To Izai_array_suu(IpresNo)
                             If Spres_zai(IpresNo, 6, Ii) = Spres_zai(IpresNo, 6, Ib) _
-                            And InStr(Spres_zai(IpresNo, 11, Ib), "4_" & Format(Ibun)) > 0 _
+                            And ZenTagHit(Spres_zai(IpresNo, 11, Ib), "4_" & Format(Ibun)) _
                             AndAlso Spres_zai(IpresNo, 1, Ib) = "" Then
                                 Spres_zai(IpresNo, 1, Ib) = Format(Ida)
                                 Spres_zai(IpresNo, 12, Ib) = Format(Ii)
