@@ -289,7 +289,7 @@ End Function
 
 ''' <summary>
 ''' Creates a new Access file at SrekiDB_Sien with the yakurekis table. With I_db_connect neither 1
-''' nor 2 the connection string stays "", Create fails, and the error is swallowed with no message.
+''' nor 2 the connection string stays "", Create fails, and the error's message is shown.
 ''' The success message appears only when every step has completed.
 ''' </summary>
 Public Sub MakeYakuDbDX(ByRef Bflug As Boolean)
@@ -359,12 +359,13 @@ Public Sub MakeYakuDbDX(ByRef Bflug As Boolean)
         catDB.Tables.Append(trb1)
 
         If trb1 IsNot Nothing Then trb1 = Nothing
-        If catDB IsNot Nothing Then catDB = Nothing
 
         MsgBox("薬歴 データーベースを作成しました。")
     Catch ex As Exception
+        MsgBox(ex.Message)
     Finally
-
+        If catDB.ActiveConnection IsNot Nothing Then catDB.ActiveConnection.Close()
+        catDB = Nothing
     End Try
 End Sub
 
@@ -969,11 +970,13 @@ Public Sub MakeYakusokuDbDX()
         catDB.Tables.Append(trb1)
 
         If trb1 IsNot Nothing Then trb1 = Nothing
-        If catDB IsNot Nothing Then catDB = Nothing
 
         MsgBox("約束処方データーベースを作成しました。")
     Catch ex As Exception
-
+        MsgBox(ex.Message)
+    Finally
+        If catDB.ActiveConnection IsNot Nothing Then catDB.ActiveConnection.Close()
+        catDB = Nothing
     End Try
 End Sub
 
