@@ -455,6 +455,26 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub AFeeThatTheComprehensiveFeeIncludesAddsNoPoints()
+        Dim m = Main()
+        Start(m, "2018/03/20")
+        DrugLine(m, "14", "3")
+        AppHost.Ui(Sub()
+                       ' かかりつけ薬剤師包括管理料 (270点, with 基本料 and 調剤料 in it) and 薬剤服用歴管理指導料１, which it
+                       ' includes too, clicked in 薬学管理料: 270点 in all.
+                       Click(m, "co_addLI_Enter", m.co_addLI)
+                       For Each code In {"440004510", "440000110"}
+                           Dim i = m.co_addLI.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CStr(d.Value) = code)
+                           m.co_addLI.TopIndex = i
+                           m.co_addLI.SetSelected(i, True)
+                           Dim r = m.co_addLI.GetItemRectangle(i)
+                           m.GetType().GetMethod("co_addLI_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.co_addLI, New MouseEventArgs(MouseButtons.Left, 1, r.X + 1, r.Y + 1, 0)})
+                       Next
+                   End Sub)
+        Assert.Equal("0,270,0,42,0,312,940,0,940", Calculate(m))
+    End Sub
+
+    <Fact>
     Public Sub AnAddOnWithoutAPriceHereAddsNoPointsOfTheOneBefore()
         Main()
         ' 430004770 is priced by the days (14日分: 64点); the master gives 450000470 no price here.
