@@ -475,6 +475,22 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub PrintOnTheAccountPanelBeforeTheCalculationLeavesTheOutputButtonsOn()
+        Dim m = Main()
+        Start(m, "2018/03/21")
+        DrugLine(m, "14", "3")
+        Dim buttons = AppHost.Ui(Function()
+                                     ' 会計 during the entry, then 印刷 with no payment yet.
+                                     Click(m, "pre_accoB_Click", m.pre_accoB)
+                                     AppHost.Messages.Clear()
+                                     Click(m, "printB_Click", m.printB)
+                                     Return {m.printB.Enabled, m.medi_receiveB.Enabled, m.yakurekiB.Enabled}
+                                 End Function)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("患者支払金額を決定してください"))
+        Assert.Equal({True, True, True}, buttons)
+    End Sub
+
+    <Fact>
     Public Sub AnAddOnWithoutAPriceHereAddsNoPointsOfTheOneBefore()
         Main()
         ' 430004770 is priced by the days (14日分: 64点); the master gives 450000470 no price here.
