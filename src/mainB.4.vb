@@ -363,7 +363,7 @@ Partial Module mainB
 			strDdl = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & IniB.SyouhouDB & _
 					 ";Jet OLEDB:Engine Type=5;"
 		End If
-        ' Every failure, including the target file already existing, is caught with no message.
+        ' Every failure, including the target file already existing, is caught and its message shown.
         ' The completion message appears only when all nine tables were appended.
         Try
 
@@ -839,7 +839,7 @@ Partial Module mainB
             MsgBox("Youhou データーベースを作成しました。")
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             If Not cat.ActiveConnection Is Nothing Then cat.ActiveConnection.Close()
         End Try
