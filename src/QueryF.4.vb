@@ -503,6 +503,7 @@ SeikyuKokuhoErr:
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 If yr_skDR IsNot Nothing AndAlso yr_skDR.IsClosed = False Then yr_skDR.Close()
                 If yr_skCMD IsNot Nothing Then yr_skCMD.Dispose()
+                queryDGV.Visible = True
                 Exit Sub
             Case 4 'Retry
                 ' Retry reruns the failing statement, so a lasting error shows the box again until
