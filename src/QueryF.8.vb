@@ -593,6 +593,7 @@ ErrorHandler:
         Select Case msgboxvalue
             Case vbAbort
                 System.Windows.Forms.Cursor.Current = Cursors.Default
+                queryDGV.Visible = True
                 Exit Sub
             Case vbRetry
                 ' Retry runs the failing statement again, so an error that persists comes back
