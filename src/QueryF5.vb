@@ -447,6 +447,7 @@ Error_Handler:
                 objCmd2.Dispose()
                 objCmd3.Dispose()
                 objCmd4.Dispose()
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 Resume
@@ -632,6 +633,7 @@ Error_Handler:
         Select Case mynum
             Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 Resume
