@@ -43,8 +43,7 @@ Partial Public Class QueryF
             .AllowUserToAddRows = False
             .AllowUserToDeleteRows = False
             .AllowUserToOrderColumns = False
-            ' Hidden while rows are added and shown at the end. The Abort path of the error
-            ' handler leaves it hidden.
+            ' Hidden while rows are added and shown at the end or on Abort.
             .Visible = False
             .ColumnHeadersHeight = 25
             .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
@@ -392,6 +391,7 @@ ERR_SYORI:
                 If KanaCMD IsNot Nothing Then KanaCMD.Dispose()
                 If insuranceCMD IsNot Nothing Then insuranceCMD.Dispose()
                 Cursor.Current = Cursors.Default
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 ' Retry reruns the failing statement, so an error that persists brings this dialog
