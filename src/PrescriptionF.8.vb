@@ -112,6 +112,7 @@ Partial Public Class PrescriptionF
         On Error GoTo ErrorHandler
 
         Dim BoutFlag As Boolean
+        Dim yr_cphcCON As OleDbConnection = Nothing '医療データベースコネクション
 
         ' BoutFlag starts False on every click, so the name search always wins and the kana search
         ' runs only when the name is blank.
@@ -130,7 +131,6 @@ Partial Public Class PrescriptionF
         ' the drop-down, and zero hits do nothing.
         If BoutFlag = True Then
             If hospNameCO.Items.Count = 1 Then  '検索された医療機関が1件の場合
-                Dim yr_cphcCON As OleDbConnection '医療データベースコネクション
                 yr_cphcCON = OpenNewTyouzaiCON()   '医療データベースコネクション取得
                 hospNameCO.Text = hospNameCO.Items(0)    '医療機関名称へ値を設置
                 Call ClickPresHospCO(yr_cphcCON, hospNameCO, hospNameCO.Text) ''顧客選択医療機関コンボボックスのクリック時処理
@@ -145,12 +145,15 @@ Partial Public Class PrescriptionF
 
         Exit Sub
 ErrorHandler:
-        ' Runtime error 13 (type mismatch) is reported as an unreadable birth date and focus moves
-        ' to that box. Any other error only shows its description.
+        If yr_cphcCON IsNot Nothing Then
+            Call CloseNewTyouzaiCON(yr_cphcCON)         '医療データベースコネクション破棄
+            yr_cphcCON = Nothing
+        End If
+        ' Runtime error 13 (type mismatch) sends focus back to the hospital name. Any error shows
+        ' its description.
         If Err.Number = 13 Then
-            MsgBox("生年月日が認識できません。")
-            custBirthT.Text = ""
-            custBirthT.Focus()
+            MsgBox(Err.Description)
+            If hospNameCO.Enabled Then hospNameCO.Focus()
             Exit Sub
         Else
             MsgBox(Err.Description)
@@ -264,7 +267,7 @@ ErrorHandler:
         Dim yr_obstockCON As OleDbConnection
 
         ' IpresDummyNo serves as the working slot while this prescription is saved; it is reset to
-        ' 3 near the end.
+        ' 3 near the end and on every failure path.
         IpresNo = IpresDummyNo '処方箋を１つセットしたがまた追加あるかもしれない
 
         Call ControlEnable(1, False) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
@@ -284,8 +287,15 @@ ErrorHandler:
                 Bprescrip_conti(IpresNo) = True
             End If
 
-            ' Both date boxes must hold text CDate can read. This method has no error handler, so
-            ' a bad date raises out of the click.
+            ' Both date boxes must hold text CDate can read. Otherwise the controls are enabled
+            ' again and the click ends.
+            If IsDate(datePresT.Text) = False Or IsDate(dateConsT.Text) = False Then
+                MsgBox("日付が認識できません。")
+                Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                Exit Sub
+            End If
             mainF.cons_pr_dateT.Text = Format(CDate(datePresT.Text), "yyyy/MM/dd")
             mainF.cons_co_dateT.Text = Format(CDate(dateConsT.Text), "yyyy/MM/dd")
 
@@ -296,7 +306,10 @@ ErrorHandler:
             ' drugs. Each failure re-enables the controls and returns before the later steps.
             If CustSyori(yr_cpnbCON, yr_obdrugCON) = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
+                Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
                 Exit Sub
             End If
             ' Only CustSyori is repeated on the mirror; doctor, clinic and drug data go to the
@@ -312,6 +325,13 @@ ErrorHandler:
                     yr_cpmyBCON2.ConnectionString = ReadConnectDbMain(IniB.Smirror_folder & "drugDB12.mdb", C_drug_pass)  '薬品データベースコネクション取得
                     yr_cpmyBCON2.Open()
                     If CustSyori(yr_cpmyBCON1, yr_cpmyBCON2) = False Then
+                        yr_cpmyBCON1.Close()
+                        yr_cpmyBCON2.Close()
+                        Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                        IpresNo = 3
+                        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
+                        Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
                         Exit Sub
                     End If
                     If yr_cpmyBCON1 IsNot Nothing Then
@@ -338,6 +358,7 @@ ErrorHandler:
 
             If DoctHospSyori(yr_cpnbCON) = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
                 Call CloseNewDrugCON(yr_obdrugCON) '医療薬品データベースコネクション破棄
@@ -351,6 +372,7 @@ ErrorHandler:
 
             If Bprescrip_cons_pr_dateT = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 Bprescrip_cons_pr_dateT = False
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -364,9 +386,11 @@ ErrorHandler:
             yr_obstockCON = OpenNewStockCON() '在庫データベースコネクション取得
             If DrugSyori(yr_cpnbCON, yr_obdrugCON, yr_obstockCON) = False Then
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
                 Call CloseNewDrugCON(yr_obdrugCON) '薬品データベースコネクション破棄
+                Call CloseNewStockCON(yr_obstockCON) '在庫データベースコネクション破棄
 
                 Call CloseNewTyouzaiCON(yr_cpnbCON) '医療データベースコネクション破棄
                 Exit Sub
@@ -379,6 +403,7 @@ ErrorHandler:
             ' and the next prescription starts.
             If MsgBox("入力不足箇所があります。再入力しますか。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then '処方内容不足の場合
                 Call ControlEnable(1, True) 'コントロールエナブル処理　スタートボタン以外非表示No = 1
+                IpresNo = 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Sub
             End If

@@ -110,8 +110,8 @@ Partial Class PrescriptionF
             Dim ConD As OleDb.OleDbConnection
             Dim ConS As OleDb.OleDbConnection
 
-            ' Work is done under IpresDummyNo. The failure paths at 154, 198 and 209 restore the
-            ' caller's number from Ipres_no_bak.
+            ' Work is done under IpresDummyNo. Every failure path restores the caller's number from
+            ' Ipres_no_bak.
             IpresNo = IpresDummyNo
 
             ConT = OpenNewTyouzaiCON()
@@ -126,6 +126,15 @@ Partial Class PrescriptionF
                 Bprescrip_conti(IpresNo) = True
             End If
 
+            If IsDate(datePresT.Text) = False Or IsDate(dateConsT.Text) = False Then
+                MsgBox("日付が認識できません。")
+                ControlEnable(1, True)
+                Cursor.Current = Cursors.Default
+                IpresNo = Ipres_no_bak
+                CloseNewTyouzaiCON(ConT)
+                CloseNewDrugCON(ConD)
+                Exit Sub
+            End If
             mainF.cons_pr_dateT.Text = Format(CDate(datePresT.Text), "yyyy/MM/dd")
 
             mainF.cons_co_dateT.Text = Format(CDate(dateConsT.Text), "yyyy/MM/dd")
@@ -134,6 +143,8 @@ Partial Class PrescriptionF
                 ControlEnable(1, True)
                 Cursor.Current = Cursors.Default
                 IpresNo = Ipres_no_bak
+                CloseNewTyouzaiCON(ConT)
+                CloseNewDrugCON(ConD)
                 Exit Sub
             End If
 
@@ -151,6 +162,11 @@ Partial Class PrescriptionF
 
                     If CustSyori(Tcon, Dcon) = False Then
 
+                        ControlEnable(1, True)
+                        Cursor.Current = Cursors.Default
+                        IpresNo = Ipres_no_bak
+                        Tcon.Close()
+                        Dcon.Close()
                         CloseNewTyouzaiCON(ConT)
                         CloseNewDrugCON(ConD)
                         Exit Sub
@@ -208,6 +224,7 @@ Partial Class PrescriptionF
             If DrugSyori(ConT, ConD, ConS) = False Then
                 ControlEnable(1, True)
                 Cursor.Current = Cursors.Default
+                IpresNo = Ipres_no_bak
                 CloseNewTyouzaiCON(ConT)
                 CloseNewDrugCON(ConD)
                 CloseNewStockCON(ConS)

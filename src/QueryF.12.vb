@@ -54,7 +54,7 @@ Partial Public Class QueryF
             .AllowUserToResizeRows = False 'ユーザーは行の高さを変えられない
             .AllowUserToAddRows = False 'ユーザーは行を追加できない
             .AllowUserToDeleteRows = False
-            ' The grid stays hidden while it is filled and is shown again only on the normal path.
+            ' The grid stays hidden while it is filled and is shown again at the end or on Abort.
             .Visible = False
             adoCom.Connection = yr_dedCON
             reOne.Connection = yr_dedCON
@@ -274,10 +274,10 @@ Partial Public Class QueryF
                          "   合    計", _
                          Format(Su_Ttl3(0), "#,###,###"), _
                          Format(Su_Ttl3(1), "#,###,###"), _
-                         Format(Su_Ttl3(1) / Su_Ttl3(0) * 100, "##0.00"), _
+                         If(Su_Ttl3(0) = 0, "", Format(Su_Ttl3(1) / Su_Ttl3(0) * 100, "##0.00")), _
                          Format(Su_Ttl3(2), "#,###,###"), _
                          Format(Su_Ttl3(3), "#,###,###"), _
-                         Format(Su_Ttl3(3) / Su_Ttl3(2) * 100, "##0.00"))
+                         If(Su_Ttl3(2) = 0, "", Format(Su_Ttl3(3) / Su_Ttl3(2) * 100, "##0.00")))
 
             commentT.Text = Format(quDateFrontDTP.Value, "") & "～" & Format(quDateBackDTP.Value, "") & "　医師に関する調剤集計表"
             IflexRow = .RowCount - 1
@@ -315,11 +315,22 @@ Catch_Err_Renamed:
         Dim Wint As Integer
 
         ' Retry runs the failing statement again. Ignore continues with the statement after it.
-        ' Abort leaves the progress form closed and the grid possibly still hidden.
+        ' Abort leaves the progress form closed.
         Wint = CShort(MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case Wint
             Case MsgBoxResult.Abort
                 Cursor.Current = System.Windows.Forms.Cursors.Default
+                If Not adoCom_Read Is Nothing AndAlso Not adoCom_Read.IsClosed Then adoCom_Read.Close()
+                If Not adoCom_Read_One Is Nothing AndAlso Not adoCom_Read_One.IsClosed Then adoCom_Read_One.Close()
+                If Not adoCom_Read_Two Is Nothing AndAlso Not adoCom_Read_Two.IsClosed Then adoCom_Read_Two.Close()
+                If Not adoCom_Read_Three Is Nothing AndAlso Not adoCom_Read_Three.IsClosed Then adoCom_Read_Three.Close()
+                If Not adoCom_Read_Four Is Nothing AndAlso Not adoCom_Read_Four.IsClosed Then adoCom_Read_Four.Close()
+                adoCom.Dispose()
+                reOne.Dispose()
+                reTwo.Dispose()
+                adoComOne.Dispose()
+                adoComTwo.Dispose()
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 '       再実行

@@ -43,8 +43,7 @@ Partial Public Class QueryF
             .AllowUserToAddRows = False
             .AllowUserToDeleteRows = False
             .AllowUserToOrderColumns = False
-            ' Hidden while rows are added and shown at the end. The Abort path of the error
-            ' handler leaves it hidden.
+            ' Hidden while rows are added and shown at the end or on Abort.
             .Visible = False
             .ColumnHeadersHeight = 25
             .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
@@ -386,9 +385,13 @@ ERR_SYORI:
         Err1 = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case Err1
             Case MsgBoxResult.Abort
+                If f <> 0 Then FileClose(f)
+                If InsuranceDR IsNot Nothing AndAlso InsuranceDR.IsClosed = False Then InsuranceDR.Close()
+                If SyahoDR IsNot Nothing AndAlso SyahoDR.IsClosed = False Then SyahoDR.Close()
                 If KanaCMD IsNot Nothing Then KanaCMD.Dispose()
                 If insuranceCMD IsNot Nothing Then insuranceCMD.Dispose()
                 Cursor.Current = Cursors.Default
+                queryDGV.Visible = True
                 Exit Sub
             Case MsgBoxResult.Retry
                 ' Retry reruns the failing statement, so an error that persists brings this dialog

@@ -73,7 +73,7 @@ Partial Module mainB
 		Sdepart(1, 14) = "ｼﾞｭﾝｶﾝｷｶ"
 		Sdepart(1, 15) = "ｱﾚﾙｷﾞｰｶ"
 		Sdepart(1, 16) = "ﾘｭｳﾏﾁｶ"
-		Sdepart(1, 17) = "ｾｲｹｲｹﾞｶ"
+		Sdepart(1, 17) = "ｹｲｾｲｹﾞｶ"
 		Sdepart(1, 18) = "ﾋﾞﾖｳｹﾞｶ"
 		Sdepart(1, 19) = "ﾘﾊﾋﾞﾘｶ"
 		Sdepart(1, 20) = "ﾉｳｼﾝｹｲｹﾞｶ"
@@ -363,7 +363,7 @@ Partial Module mainB
 			strDdl = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & IniB.SyouhouDB & _
 					 ";Jet OLEDB:Engine Type=5;"
 		End If
-        ' Every failure, including the target file already existing, is caught with no message.
+        ' Every failure, including the target file already existing, is caught and its message shown.
         ' The completion message appears only when all nine tables were appended.
         Try
 
@@ -839,7 +839,9 @@ Partial Module mainB
             MsgBox("Youhou データーベースを作成しました。")
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+        Finally
+            If Not cat.ActiveConnection Is Nothing Then cat.ActiveConnection.Close()
         End Try
 
 

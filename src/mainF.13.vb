@@ -19,6 +19,7 @@ Partial Friend Class mainF
         Dim Ida, Ii, Ib, Idx As Integer
         Dim III_count As Integer = 0
         Dim III As Integer = 0
+        Dim IIIfirst As Integer = 0
         Dim Ibun As Integer = 0
         Dim Sstr As String
         Dim SxArry(,) As String = _
@@ -36,7 +37,7 @@ Partial Friend Class mainF
         Idx = 1
         Ibun = 1
         For Ii = 0 To Izai_array_suu(IpresNo)
-            If InStr(Spres_zai(IpresNo, 11, Ii), "3t_" & Format(Idx)) > 0 Then
+            If ZenTagHit(Spres_zai(IpresNo, 11, Ii), "3t_" & Format(Idx)) Then
                 If Spres_zai(IpresNo, 1, Ii) = "" Then
                     '1p
                     Spres_zai(IpresNo, 1, Ii) = Format(Ida)
@@ -45,7 +46,7 @@ Partial Friend Class mainF
                             ' Only later unassigned preparations of the same dosage form that
                             ' carry the matching "3_" member marker join this head's group.
                             If Spres_zai(IpresNo, 6, Ii) = Spres_zai(IpresNo, 6, Ib) _
-                            And InStr(Spres_zai(IpresNo, 11, Ib), "3_" & Format(Idx)) > 0 _
+                            And ZenTagHit(Spres_zai(IpresNo, 11, Ib), "3_" & Format(Idx)) _
                             AndAlso Spres_zai(IpresNo, 1, Ib) = "" Then
                                 Spres_zai(IpresNo, 1, Ib) = Format(Ida)
                                 Spres_zai(IpresNo, 12, Ib) = Format(Ii)
@@ -55,14 +56,14 @@ Partial Friend Class mainF
                     Ida = Ida + 1
                     Idx = Idx + 1
                 End If
-            ElseIf InStr(Spres_zai(IpresNo, 11, Ii), "4t_" & Format(Ibun)) > 0 Then
+            ElseIf ZenTagHit(Spres_zai(IpresNo, 11, Ii), "4t_" & Format(Ibun)) Then
                 If Spres_zai(IpresNo, 1, Ii) = "" Then
                     '1tumi
                     Spres_zai(IpresNo, 1, Ii) = Format(Ida)
                     If Ii < Izai_array_suu(IpresNo) Then
                         For Ib = (Ii + 1) To Izai_array_suu(IpresNo)
                             If Spres_zai(IpresNo, 6, Ii) = Spres_zai(IpresNo, 6, Ib) _
-                            And InStr(Spres_zai(IpresNo, 11, Ib), "4_" & Format(Ibun)) > 0 _
+                            And ZenTagHit(Spres_zai(IpresNo, 11, Ib), "4_" & Format(Ibun)) _
                             AndAlso Spres_zai(IpresNo, 1, Ib) = "" Then
                                 Spres_zai(IpresNo, 1, Ib) = Format(Ida)
                                 Spres_zai(IpresNo, 12, Ib) = Format(Ii)
@@ -87,6 +88,7 @@ Partial Friend Class mainF
                             If Spres_zai(IpresNo, 0, Ii) = Spres_drug(IpresNo, 0, III) Then
                                 If Sstr = "" Then
                                     Sstr = Spres_drug(IpresNo, 5, III)
+                                    IIIfirst = III
                                 End If
                                 ' Drugs of one preparation are compared by column 5 against the
                                 ' first drug found. Any drug whose value differs makes the
@@ -94,7 +96,7 @@ Partial Friend Class mainF
                                 If Sstr <> Spres_drug(IpresNo, 5, III) Then
                                     GuideIndicateGu("PrIn9_4", 1)
                                     If MsgBox(Spres_zai(IpresNo, 7, Ii) & " する、" & ConvDrugInsu(dr_cdscCON, Spres_drug(IpresNo, 1, III), 1, False) & _
-                                    " は、" & ConvDrugInsu(dr_cdscCON, Spres_drug(IpresNo, 1, III - 1), 1, False) & " と、同一種類として計算しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                                    " は、" & ConvDrugInsu(dr_cdscCON, Spres_drug(IpresNo, 1, IIIfirst), 1, False) & " と、同一種類として計算しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                                         ' Yes overwrites the drug's column 5 so it counts as the
                                         ' same kind as the first drug.
                                         Spres_drug(IpresNo, 5, III) = Sstr
@@ -255,8 +257,8 @@ Partial Friend Class mainF
                         Else
                             Kpoint = AcquKasanPointInsu(SsyorikodoX1, Ityouzaisuu)
                         End If
-                        If SsyorikodoX1 <> "440004510" Then
-                            ' This replaces the point above: codes that share master column 51
+                        If SsyorikodoX1 <> "440004510" AndAlso Val(AcquTyouMastRese(SsyorikodoX1, 22)) <> 2 Then
+                            ' For codes not scored zero above, this replaces the point: codes that share master column 51
                             ' with 440004510 are priced from 440004510's point instead of
                             ' Ityouzaisuu.
                             If AcquTyouMastRese("440004510", 51) = AcquTyouMastRese(SsyorikodoX1, 51) Then

@@ -88,6 +88,38 @@ Public Class ClaimsTests
         Assert.Equal({"2018/03/05/10/3000|201803_S_2", "2018/03/12/11/0000|201803_S_1"}, Rows("SELECT CO_ID,RE_ID FROM considerations ORDER BY CO_ID").ToArray())
     End Sub
 
+    ''' <summary>
+    ''' 再まとめ of February: 山田's claim keeps the remark saved since the first まとめ, and 鈴木's
+    ''' prescription, new since then and carrying addition 450000470, gets its own remark.
+    ''' </summary>
+    <Fact>
+    Public Sub RematomeKeepsSavedRemarksAndBuildsThoseOfANewClaim()
+        Dim ins = Claims()
+        Dim db = Sub(text As String, values() As Object) AppHost.Ui(Sub()
+                                                                        Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                                                        Sql(con, text, values)
+                                                                        mainB.CloseNewTyouzaiCON(con)
+                                                                    End Sub)
+        ' A February prescription like the patient's March one, with the given addition.
+        Dim addFeb = Sub(tel As String, coId As String, basAdd As String) db("INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,CO_bas_add,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,CO_reserve,RE_ID,CO_data) " &
+            "SELECT ?,IC_custTelID,HO_telID,?,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,?,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,'','',CO_data FROM considerations WHERE IC_custTelID=? AND left(CO_consdate,7)='2018/03'", {coId, Left(coId, 10), basAdd, tel})
+        Dim matome = Sub() AppHost.Ui(Sub()
+                                          ins.monthCO.Text = "02"
+                                          Click(ins, "matomeB_Click", ins.matomeB)
+                                      End Sub)
+        Try
+            addFeb("0311110001", "2018/02/05/10/3000", "")
+            matome()
+            db("UPDATE recepts SET RE_tekiyou='820000167;,' WHERE left(RE_ID,6)='201802'", {})
+            addFeb("0311110002", "2018/02/12/11/0000", "450000470")
+            matome()
+            Assert.Equal({"201802_S_1|840000028;02121100,", "201802_S_2|820000167;,"}, Rows("SELECT RE_ID,RE_tekiyou FROM recepts WHERE left(RE_ID,6)=? ORDER BY RE_ID", "201802").ToArray())
+        Finally
+            db("DELETE FROM considerations WHERE left(CO_consdate,7)='2018/02'", {})
+            db("DELETE FROM recepts WHERE left(RE_ID,6)='201802'", {})
+        End Try
+    End Sub
+
     ''' <summary>閲覧 lists the patients; a patient's claim fills the screen and its 明細書 preview.</summary>
     Private Shared Function Inspect(ins As InsuranceF, patient As String) As InsuranceF
         AppHost.Ui(Sub()
@@ -167,6 +199,18 @@ Public Class ClaimsTests
     End Sub
 
     <Fact>
+    Public Sub ReceiptyFileWidensAPharmacyNameInHalfWidthKana()
+        Dim ins = Claims()
+        Dim name = AppHost.Ui(Function() IniB.S_YakkyokuName)
+        AppHost.Ui(Sub() IniB.S_YakkyokuName = "ﾐﾄﾞﾘ ﾊﾟｰｸ薬局")
+        Dim file = WriteReceipty(ins)
+        AppHost.Ui(Sub() IniB.S_YakkyokuName = name)
+        ' The voiced kana become one full-width character each.
+        Dim lines = IO.File.ReadAllLines(file.Replace("\", "/"), Text.Encoding.GetEncoding("shift_jis"))
+        Assert.Equal("ミドリ　パーク薬局", lines(0).Split(","c)(5))
+    End Sub
+
+    <Fact>
     Public Sub ReturnedFileIsReadAndItsReasonsShown()
         Dim ins = Claims()
         Dim lines = IO.File.ReadAllLines(WriteReceipty(ins).Replace("\", "/"), Text.Encoding.GetEncoding("shift_jis")).Where(Function(l) l.StartsWith("YK,") = False And l.StartsWith("GO,") = False).ToList()
@@ -190,6 +234,30 @@ Public Class ClaimsTests
         Assert.Equal("鈴木　花子", AppHost.Ui(Function() ins.detailsT0.Text))
         Assert.Equal("90", AppHost.Ui(Function() ins.insuranceT1.Text))
         Assert.Contains("保険者番号不備", AppHost.Ui(Function() F().MessageF.messageRT.Text))
+    End Sub
+
+    ''' <summary>
+    ''' Importing the working copy itself (返戻ファイルの読込み offered on HenOpe\RECEIPTY.HEN) keeps it
+    ''' and its backup.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportingTheWorkingCopyAgainKeepsTheReturnedFile()
+        Dim ins = Claims()
+        Dim sjis = Text.Encoding.GetEncoding("shift_jis")
+        Dim lines = {"HY,1,43003,9876543", "RE,1,1127,43003,鈴木　花子", "HR,1,,,A1,保険者番号不備"}
+        Dim dir = AppHost.Root & "henrei2"
+        IO.Directory.CreateDirectory(dir)
+        IO.File.WriteAllLines(dir & "/RECEIPTY.HEN", lines, sjis)
+        Dim work = AppHost.Ui(Function() mainB.SinfoDir.Replace("\", "/") & "/HenOpe")
+        For Each folder In {dir, work}
+            AppHost.Ui(Sub()
+                           ins.henRB0.Checked = True
+                           ins.fileOpenOFD.InitialDirectory = folder
+                           Click(ins, "henFileImportB_Click", ins.henFileImportB)
+                       End Sub)
+        Next
+        Assert.Equal(lines, IO.File.ReadAllLines(work & "/RECEIPTY.HEN", sjis))
+        Assert.Equal(lines, IO.File.ReadAllLines(work & "/HenBackup/RECEIPTY.HEN", sjis))
     End Sub
 
     <Fact>
@@ -236,6 +304,27 @@ Public Class ClaimsTests
         AppHost.ModalHandler = Nothing
         Assert.NotEqual("", code)
         Assert.Equal({code & ";残薬調整,"}, Rows("SELECT RE_tekiyou FROM recepts WHERE RE_ID=?", "201803_S_2").ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub MaintenanceRerunAfterADoubleClickedCellLeftAsItWasAsksNothing()
+        Dim main = Month()
+        Claims()
+        AppHost.Ui(Sub() main.rece_mainteM_Click(main.rece_mainteM, EventArgs.Empty))
+        Dim mt = AppHost.Ui(Function() F().ReseMainteF)
+        Dim before = AppHost.Messages.Count
+        AppHost.Ui(Sub()
+                       mt.yearCO.Text = "2018"
+                       mt.monthCO.Text = "03"
+                       mt.modeRB0.Checked = True
+                       mt.showRB0.Checked = True
+                       mt.noCO0.Text = "01"
+                       Click(mt, "practiceB_Click", mt.practiceB)
+                       mt.mainteDGV.CurrentCell = mt.mainteDGV(3, 0)
+                       Click(mt, "mainteDGV_CellDoubleClick", mt.mainteDGV)
+                       Click(mt, "practiceB_Click", mt.practiceB)
+                   End Sub)
+        Assert.DoesNotContain(AppHost.Messages.Skip(before), Function(m) m.Contains("変更を保存"))
     End Sub
 
     <Fact>
@@ -322,6 +411,22 @@ Public Class ClaimsTests
     End Function
 
     <Fact>
+    Public Sub QueryMonthWithoutAYearChoosesNoPeriod()
+        Dim main = Month()
+        AppHost.Ui(Sub()
+                       If FormLoad("QueryF") Then F().QueryF.Close()
+                       Click(main, "queryM_Click", main.queryM)
+                   End Sub)
+        Dim q = AppHost.Ui(Function() F().QueryF)
+        AppHost.Ui(Sub()
+                       q.date_yearCO.Text = ""
+                       q.date_monthCO.Text = "03"
+                       Click(q, "monthB_Click", q.monthB)
+                   End Sub)
+        Assert.False(AppHost.Ui(Function() q.monthPA.Enabled))
+    End Sub
+
+    <Fact>
     Public Sub QueryBillingAndCrossTablesTotalTheStoredPrescriptions()
         Dim q = Query()
         Assert.Contains("|||医療保険　合 計|2|2|56|236|710", Run(q, "insuRB_Click", "moSyaRB", "formRB_Click", "moDetailsRB"))
@@ -353,6 +458,58 @@ Public Class ClaimsTests
         Assert.Equal({"1|1|D001|0311112222|901"}, Run(q, "masterRB_Click", "maJoinRB").ToArray())
     End Sub
 
+    ''' <summary>
+    ''' 山田　太郎 twice in February 2018 at テスト医院: on 2/5 テスト錠 3錠 14日分 with the 時間外加算
+    ''' (450000470), on 2/19 テスト錠 2錠 7日分 entered with no dosage form. Removed again after the check.
+    ''' </summary>
+    Private Shared Sub February(check As Action(Of QueryF))
+        Month()
+        Dim visits = {"2018/02/05/10/0000", "2018/02/19/10/0000"}
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewTyouzaiCON()
+                       Dim r As Object = Cmd(con, "SELECT DHD_ID FROM DHDs WHERE DO_kID=?", {"D001"}).ExecuteReader()
+                       r.Read() : Dim dhd = CInt(r("DHD_ID")) : r.Close()
+                       For i = 0 To 1
+                           Dim day = visits(i).Substring(0, 10), tablets = 3 - i, days = 14 - 7 * i
+                           Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,CO_bas_add,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,CO_reserve,RE_ID,CO_data) VALUES (?,'0311110001','0311112222',?,1,0,0,30,'1','410000110',0,0,?,0,?,'',?,30,0,0,0,'12','',0,'','','','')",
+                               visits(i), day, tablets * days, If(i = 0, "450000470", ""), tablets * days)
+                           Sql(con, "INSERT INTO cons_regis (CO_ID,CR_CD_index,CR_C_index,CR_dhdID,CR_presdate,CR_consdate,CR_duringday,CR_kata,CR_nomikata,CR_kaisuu,CR_C_kubun,CR_C_charge,CR_D_charge,CR_add,CR_kouhi1,CR_kouhi2,CR_kouhi3,CR_kouhi4,CR_hoken,CR_bunkatu,CR_reserve) VALUES (?,'1','1',?,?,?,?,?,'1日3回毎食後',3,'11',0,?,'','','','','','1','','')",
+                               visits(i), dhd, day, day, days, If(i = 0, "内服", ""), tablets * days)
+                           r = Cmd(con, "SELECT MAX(CR_ID) AS M FROM cons_regis", {}).ExecuteReader()
+                           r.Read() : Dim crId = CInt(r("M")) : r.Close()
+                           Sql(con, "INSERT INTO drug_regis (CR_ID,D_ID,DR_yakka,DR_kosuu,DR_futan,DR_data,DR_asa,DR_syohou) VALUES (?,'620000001',10,?,'1','000','','')", crId, tablets)
+                       Next
+                       mainB.CloseNewTyouzaiCON(con)
+                   End Sub)
+        Dim q = Query()
+        Try
+            AppHost.Ui(Sub()
+                           q.date_monthCO.Text = "02"
+                           Click(q, "monthB_Click", q.monthB)
+                       End Sub)
+            check(q)
+        Finally
+            AppHost.Ui(Sub()
+                           Dim con As Object = mainB.OpenNewTyouzaiCON()
+                           Sql(con, "DELETE FROM cons_regis WHERE CO_ID IN (?,?)", visits(0), visits(1))
+                           Sql(con, "DELETE FROM considerations WHERE CO_ID IN (?,?)", visits(0), visits(1))
+                           mainB.CloseNewTyouzaiCON(con)
+                       End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub QueryCountsEachVisitOnceAndARowWithNoFormAsNothing()
+        February(Sub(q)
+                     ' 時間外加算等 in input order: a row for each visit, its own count and add-ons.
+                     Dim rows = Run(q, "detailsRB_Click", "deCustRB", "indicateRB_Click", "indiKouhatuRB", "deCuSortRB_Click", "deCuInpRB")
+                     Assert.Equal("||||||   合    計|56||2|1||||1", rows.Last())
+                     ' 使用医薬品 of 医師　一郎: the row with no dosage form adds no quantity (42 = 3 x 14).
+                     AppHost.Ui(Sub() q.quDoctCO0.Text = "医師　一郎")
+                     Assert.Contains(Run(q, "queryRB_Click", "quDoctRB", "quDoctRB_Click", "quDoctDrugRB"), Function(r) r.StartsWith("テスト錠５ｍｇ|") And r.EndsWith("|42.00|420.00"))
+                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub MeisaiLongerThanAPageGoesOnToMorePages()
         Dim ins = Inspect(Claims(), "山田　太郎")
@@ -376,5 +533,12 @@ Public Class ClaimsTests
         ' 職務上の事由 1 (職上) in field 7 of a HO record.
         AppHost.Ui(Sub() ReseB.Read_HO("HO,01130012,1234,567,1,146,,1,,,,,,"))
         Assert.Equal("1", AppHost.Ui(Function() InsuDataB.Sinsu_pres_syoku(InsuDataB.IpresNo)))
+    End Sub
+
+    <Fact>
+    Public Sub EraDigitsOfAnUnreadableDateAreEmpty()
+        AppHost.Start()
+        ' The 対象調剤日 box's own text, confirmed as it stands.
+        Assert.Equal("", AppHost.Ui(Function() MG_reseB7.ConvNengetuMG(True, "平成 年 月 日", 2)))
     End Sub
 End Class

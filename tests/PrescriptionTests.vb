@@ -321,6 +321,63 @@ Public Class PrescriptionTests
         Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
     End Sub
 
+    ''' <summary>The prescription form filled from QR text, as 処方箋様入力's QR読込 does.</summary>
+    Private Shared Function QrForm(m As mainF, qr As String) As PrescriptionF
+        If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
+        IniB.Binput_style = False
+        Click(m, "QRcodeM_Click", m.QRcodeM)
+        Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
+        f.qrT.Text = qr
+        Click(f, "qrReadB_Click", f.qrReadB)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub AnUnreadableDateInThePrescriptionFormIsReportedAndTheFormStaysInUse()
+        Dim m = Main()
+        Dim qr = String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,処方 テスト,ｼｮﾎｳ ﾃｽﾄ", "12,1", "13,19600510",
+                                     "22,01130012", "23,1234,568,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"})
+        Dim usable = AppHost.Ui(Function()
+                                    Dim f = QrForm(m, qr)
+                                    ' 4月31日 is no date; leaving the box keeps the text.
+                                    f.datePresT.Text = "2018年4月31日"
+                                    Click(f, "datePresT_Leave", f.datePresT)
+                                    AppHost.Messages.Clear()
+                                    Click(f, "inputSyuB_Click", f.inputSyuB)
+                                    Dim r = f.inputSyuB.Enabled And InsuDataB.IpresNo = 3
+                                    f.Close()
+                                    Return r
+                                End Function)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("日付が認識できません"))
+        Assert.True(usable)
+    End Sub
+
+    <Fact>
+    Public Sub AStoredThirdPublicSubsidyKeepsItsOwnFlagWhenThePrescriptionFormSavesThePatient()
+        Dim m = Main()
+        Const tel3 = "0399990003"
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewTyouzaiCON()
+                       Sql(con, "INSERT INTO insurances (IN_insurance,IN_kigou,IN_bangou,IN_rate,IN_syokumu,IN_koufu_date,IN_yuukou_date,IN_recerve) VALUES ('01130012','1234','569',30,'','','','')")
+                       Dim ids As New List(Of Integer)
+                       For Each p In {"10131019|1", "12131018|0", "15131017|0"}
+                           Sql(con, "INSERT INTO publics (PU_No,PU_bangou,PU_rate,PU_nini,PU_itibu,PU_recerve) VALUES (?,'1234567',0,?,0,'')", Split(p, "|")(0), Split(p, "|")(1))
+                       Next
+                       Dim r As Object = Cmd(con, "SELECT MAX(IN_ID) AS M FROM insurances", {}).ExecuteReader()
+                       r.Read() : Dim inId = CInt(r("M")) : r.Close()
+                       r = Cmd(con, "SELECT MAX(PU_ID) AS M FROM publics", {}).ExecuteReader()
+                       r.Read() : Dim pu = CInt(r("M")) : r.Close()
+                       Sql(con, "INSERT INTO insu_custs (IC_custTelID,IC_customer,IC_furigana,IC_distinction,IC_birthdate,IC_kind,IC_kubun,IN_ID,PU_1ID,PU_2ID,PU_3ID,PU_4ID,LO_ID,IC_mode,IC_flugs) VALUES (?,'公費　テスト','ｺｳﾋ ﾃｽﾄ','1','1950/02/03','2','0',?,?,?,?,0,0,'0000000000',0)", tel3, inId, pu - 2, pu - 1, pu)
+                       mainB.CloseNewTyouzaiCON(con)
+                       ' The QR text names no public subsidy, so the stored ones are written back.
+                       Dim f = QrForm(m, String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,公費 テスト,ｺｳﾋ ﾃｽﾄ", "12,1", "13,19500203",
+                                     "22,01130012", "23,1234,569,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"}))
+                       f.dateConsT.Text = "2018年4月12日"
+                       Click(f, "inputSyuB_Click", f.inputSyuB)
+                   End Sub)
+        Assert.Equal({"15131017|0"}, Rows("SELECT PU_No,PU_nini FROM publics WHERE PU_ID IN (SELECT PU_3ID FROM insu_custs WHERE IC_custTelID=?)", tel3).ToArray())
+    End Sub
+
     <Fact>
     Public Sub HospitalSearchInThePrescriptionFormFillsInItsOneDoctor()
         Dim m = Main()
@@ -352,6 +409,23 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub TaperingTakesNoGroupAboveTheOneBefore()
+        Dim m = Main()
+        Start(m, "2018/03/30")
+        DrugLine(m, "14", "3")
+        DrugLine(m, "7", "2")
+        AppHost.Ui(Sub()
+                       ' 漸減療法開始: the second group first, then the first one; the warning is answered No.
+                       For Each a In {"2", "1", "No"}
+                           AppHost.Answers.Enqueue(a)
+                       Next
+                       Click(m, "zengenB_Click", m.zengenB)
+                   End Sub)
+        Assert.Equal("", AppHost.Ui(Function() InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, 0)))
+        Assert.StartsWith("3t_", AppHost.Ui(Function() InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, 1)))
+    End Sub
+
+    <Fact>
     Public Sub SaveOfATakenIdFailsAndLeavesNoPartOfThePrescription()
         Dim m = Main()
         Start(m, "2018/04/14")
@@ -378,6 +452,42 @@ Public Class PrescriptionTests
         DrugLine(m, "14", "3", Drug, "430004770")
         Assert.Equal("41,0,64,42,63,210,630,0,630", Calculate(m))
         Assert.Equal("1x430004770y64,", AppHost.Ui(Function() InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, 0)))
+    End Sub
+
+    <Fact>
+    Public Sub AFeeThatTheComprehensiveFeeIncludesAddsNoPoints()
+        Dim m = Main()
+        Start(m, "2018/03/20")
+        DrugLine(m, "14", "3")
+        AppHost.Ui(Sub()
+                       ' かかりつけ薬剤師包括管理料 (270点, with 基本料 and 調剤料 in it) and 薬剤服用歴管理指導料１, which it
+                       ' includes too, clicked in 薬学管理料: 270点 in all.
+                       Click(m, "co_addLI_Enter", m.co_addLI)
+                       For Each code In {"440004510", "440000110"}
+                           Dim i = m.co_addLI.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CStr(d.Value) = code)
+                           m.co_addLI.TopIndex = i
+                           m.co_addLI.SetSelected(i, True)
+                           Dim r = m.co_addLI.GetItemRectangle(i)
+                           m.GetType().GetMethod("co_addLI_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.co_addLI, New MouseEventArgs(MouseButtons.Left, 1, r.X + 1, r.Y + 1, 0)})
+                       Next
+                   End Sub)
+        Assert.Equal("0,270,0,42,0,312,940,0,940", Calculate(m))
+    End Sub
+
+    <Fact>
+    Public Sub PrintOnTheAccountPanelBeforeTheCalculationLeavesTheOutputButtonsOn()
+        Dim m = Main()
+        Start(m, "2018/03/21")
+        DrugLine(m, "14", "3")
+        Dim buttons = AppHost.Ui(Function()
+                                     ' 会計 during the entry, then 印刷 with no payment yet.
+                                     Click(m, "pre_accoB_Click", m.pre_accoB)
+                                     AppHost.Messages.Clear()
+                                     Click(m, "printB_Click", m.printB)
+                                     Return {m.printB.Enabled, m.medi_receiveB.Enabled, m.yakurekiB.Enabled}
+                                 End Function)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("患者支払金額を決定してください"))
+        Assert.Equal({True, True, True}, buttons)
     End Sub
 
     <Fact>
