@@ -1138,12 +1138,7 @@ Module PrintB
 
         Next SHcount
 
-        PenGrid.Dispose()
-        PenGridM.Dispose()
-        StrGridPrint.Dispose()
-        StrGridInage.Dispose()
-        Sfont_MS.Dispose()
-        If Sfont IsNot Nothing Then Sfont.Dispose()
+        DisposeGridTools(PenGrid, PenGridM, StrGridPrint, StrGridInage, Sfont_MS, Sfont)
         G = Nothing
         PrintDataGridViewSetHirei = True
         Exit Function
@@ -1151,12 +1146,7 @@ Module PrintB
 ' Any runtime error lands here. Lines already drawn stay on the page, and e.HasMorePages keeps
 ' whatever it held.
 ErrorHandler:       'ゼロ除算のときにここに分岐する
-        PenGrid.Dispose()
-        PenGridM.Dispose()
-        StrGridPrint.Dispose()
-        StrGridInage.Dispose()
-        Sfont_MS.Dispose()
-        If Sfont IsNot Nothing Then Sfont.Dispose()
+        DisposeGridTools(PenGrid, PenGridM, StrGridPrint, StrGridInage, Sfont_MS, Sfont)
         PrintDataGridViewSetHirei = False
         Exit Function
     End Function
@@ -1619,12 +1609,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
 
         Next SHcount
 
-        PenGrid.Dispose()
-        PenGridM.Dispose()
-        StrGridPrint.Dispose()
-        StrGridInage.Dispose()
-        Sfont_MS.Dispose()
-        If Sfont IsNot Nothing Then Sfont.Dispose()
+        DisposeGridTools(PenGrid, PenGridM, StrGridPrint, StrGridInage, Sfont_MS, Sfont)
         G = Nothing
         ' When a totals row was printed, DSIenterY was moved to its bottom, so that is the value
         ' returned.
@@ -1632,12 +1617,7 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
         Exit Function
 
 ErrorHandler:       'ゼロ除算のときにここに分岐する
-        PenGrid.Dispose()
-        PenGridM.Dispose()
-        StrGridPrint.Dispose()
-        StrGridInage.Dispose()
-        Sfont_MS.Dispose()
-        If Sfont IsNot Nothing Then Sfont.Dispose()
+        DisposeGridTools(PenGrid, PenGridM, StrGridPrint, StrGridInage, Sfont_MS, Sfont)
         PrintDataGridViewSetHireiY = -1
         Exit Function
     End Function
@@ -1976,24 +1956,14 @@ ErrorHandler:       'ゼロ除算のときにここに分岐する
             e.HasMorePages = True
         End If
 
-        PenGrid.Dispose()
-        PenGridM.Dispose()
-        StrGridPrint.Dispose()
-        StrGridInage.Dispose()
-        Sfont_MS.Dispose()
-        If Sfont IsNot Nothing Then Sfont.Dispose()
+        DisposeGridTools(PenGrid, PenGridM, StrGridPrint, StrGridInage, Sfont_MS, Sfont)
         G = Nothing
 
         PrintDataGridViewSetHireiXY = DSIenterY
         Exit Function
 
 ErrorHandler:
-        PenGrid.Dispose()
-        PenGridM.Dispose()
-        StrGridPrint.Dispose()
-        StrGridInage.Dispose()
-        Sfont_MS.Dispose()
-        If Sfont IsNot Nothing Then Sfont.Dispose()
+        DisposeGridTools(PenGrid, PenGridM, StrGridPrint, StrGridInage, Sfont_MS, Sfont)
         PrintDataGridViewSetHireiXY = -1
         Exit Function
     End Function
@@ -2044,6 +2014,16 @@ ErrorHandler:
                 Fnt = New System.Drawing.Font(Fname, Fsize)
 
         End Select
+    End Sub
+
+    ' The pens, brushes and fonts of the three grid routines, released on each of their exits.
+    Private Sub DisposeGridTools(ByVal PenGrid As Pen, ByVal PenGridM As Pen, ByVal StrGridPrint As SolidBrush, ByVal StrGridInage As SolidBrush, ByVal Sfont_MS As Font, ByVal Sfont As Font)
+        PenGrid.Dispose()
+        PenGridM.Dispose()
+        StrGridPrint.Dispose()
+        StrGridInage.Dispose()
+        Sfont_MS.Dispose()
+        If Sfont IsNot Nothing Then Sfont.Dispose()
     End Sub
 
     Private Function LeftEdge(ByVal Dm() As Single, ByVal Idx As Integer) As Single
