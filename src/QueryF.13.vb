@@ -561,13 +561,13 @@ zyoken_err:
                 Resume
             Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-                CloseReaderIfOpen(KouhiRD)
-                CloseReaderIfOpen(Kouhi2RD)
-                CloseReaderIfOpen(LKDateRD)
-                CloseReaderIfOpen(DrugAdvanceRD)
-                CloseReaderIfOpen(DrugRD)
-                CloseReaderIfOpen(mkRDadvance)
-                CloseReaderIfOpen(Hosp1RD)
+                If KouhiRD IsNot Nothing AndAlso KouhiRD.IsClosed = False Then KouhiRD.Close()
+                If Kouhi2RD IsNot Nothing AndAlso Kouhi2RD.IsClosed = False Then Kouhi2RD.Close()
+                If LKDateRD IsNot Nothing AndAlso LKDateRD.IsClosed = False Then LKDateRD.Close()
+                If DrugAdvanceRD IsNot Nothing AndAlso DrugAdvanceRD.IsClosed = False Then DrugAdvanceRD.Close()
+                If DrugRD IsNot Nothing AndAlso DrugRD.IsClosed = False Then DrugRD.Close()
+                If mkRDadvance IsNot Nothing AndAlso mkRDadvance.IsClosed = False Then mkRDadvance.Close()
+                If Hosp1RD IsNot Nothing AndAlso Hosp1RD.IsClosed = False Then Hosp1RD.Close()
                 YR_deh1CMD.Dispose()
                 KouhiCMD.Dispose()
                 Kouhi2CMD.Dispose()
@@ -578,10 +578,6 @@ zyoken_err:
                 Me.queryDGV.Visible = True
         End Select
 
-    End Sub
-
-    Private Sub CloseReaderIfOpen(ByVal rd As OleDbDataReader)
-        If rd IsNot Nothing AndAlso Not rd.IsClosed Then rd.Close()
     End Sub
 
 
