@@ -260,21 +260,27 @@ Public Class ClaimsTests
         Assert.Equal(lines, IO.File.ReadAllLines(work & "/HenBackup/RECEIPTY.HEN", sjis))
     End Sub
 
-    <Fact>
-    Public Sub MaintenanceEditsTheInsurerAndTheRemarks()
+    ''' <summary>Opens レセプトメンテナンス and runs 実行 on March 2018's claims (mode 0, 表示 0, No 01).</summary>
+    Private Shared Function Mainte() As ReseMainteF
         Dim main = Month()
         Claims()
         AppHost.Ui(Sub() main.rece_mainteM_Click(main.rece_mainteM, EventArgs.Empty))
         Dim mt = AppHost.Ui(Function() F().ReseMainteF)
-        Dim grid = AppHost.Ui(Function()
-                                  mt.yearCO.Text = "2018"
-                                  mt.monthCO.Text = "03"
-                                  mt.modeRB0.Checked = True
-                                  mt.showRB0.Checked = True
-                                  mt.noCO0.Text = "01"
-                                  Click(mt, "practiceB_Click", mt.practiceB)
-                                  Return mt.mainteDGV
-                              End Function)
+        AppHost.Ui(Sub()
+                       mt.yearCO.Text = "2018"
+                       mt.monthCO.Text = "03"
+                       mt.modeRB0.Checked = True
+                       mt.showRB0.Checked = True
+                       mt.noCO0.Text = "01"
+                       Click(mt, "practiceB_Click", mt.practiceB)
+                   End Sub)
+        Return mt
+    End Function
+
+    <Fact>
+    Public Sub MaintenanceEditsTheInsurerAndTheRemarks()
+        Dim mt = Mainte()
+        Dim grid = AppHost.Ui(Function() mt.mainteDGV)
         Assert.Equal({"201803_S_2", "山田　太郎", "01130012"}, AppHost.Ui(Function() {CStr(grid(0, 0).Value), CStr(grid(1, 0).Value), CStr(grid(3, 0).Value)}))
         ' A new insurer number is typed into the double-clicked cell; the check digit and the
         ' save are confirmed.
@@ -308,18 +314,9 @@ Public Class ClaimsTests
 
     <Fact>
     Public Sub MaintenanceRerunAfterADoubleClickedCellLeftAsItWasAsksNothing()
-        Dim main = Month()
-        Claims()
-        AppHost.Ui(Sub() main.rece_mainteM_Click(main.rece_mainteM, EventArgs.Empty))
-        Dim mt = AppHost.Ui(Function() F().ReseMainteF)
         Dim before = AppHost.Messages.Count
+        Dim mt = Mainte()
         AppHost.Ui(Sub()
-                       mt.yearCO.Text = "2018"
-                       mt.monthCO.Text = "03"
-                       mt.modeRB0.Checked = True
-                       mt.showRB0.Checked = True
-                       mt.noCO0.Text = "01"
-                       Click(mt, "practiceB_Click", mt.practiceB)
                        mt.mainteDGV.CurrentCell = mt.mainteDGV(3, 0)
                        Click(mt, "mainteDGV_CellDoubleClick", mt.mainteDGV)
                        Click(mt, "practiceB_Click", mt.practiceB)
@@ -383,13 +380,18 @@ Public Class ClaimsTests
     Private Shared Function Query() As QueryF
         Dim main = Month()
         Claims()
+        Return QueryMonth(main, "2018")
+    End Function
+
+    ''' <summary>Opens 集計処理 and presses 月次 with the given year and month 03.</summary>
+    Private Shared Function QueryMonth(main As mainF, year As String) As QueryF
         AppHost.Ui(Sub()
                        If FormLoad("QueryF") Then F().QueryF.Close()
                        Click(main, "queryM_Click", main.queryM)
                    End Sub)
         Dim q = AppHost.Ui(Function() F().QueryF)
         AppHost.Ui(Sub()
-                       q.date_yearCO.Text = "2018"
+                       q.date_yearCO.Text = year
                        q.date_monthCO.Text = "03"
                        Click(q, "monthB_Click", q.monthB)
                    End Sub)
@@ -412,17 +414,7 @@ Public Class ClaimsTests
 
     <Fact>
     Public Sub QueryMonthWithoutAYearChoosesNoPeriod()
-        Dim main = Month()
-        AppHost.Ui(Sub()
-                       If FormLoad("QueryF") Then F().QueryF.Close()
-                       Click(main, "queryM_Click", main.queryM)
-                   End Sub)
-        Dim q = AppHost.Ui(Function() F().QueryF)
-        AppHost.Ui(Sub()
-                       q.date_yearCO.Text = ""
-                       q.date_monthCO.Text = "03"
-                       Click(q, "monthB_Click", q.monthB)
-                   End Sub)
+        Dim q = QueryMonth(Month(), "")
         Assert.False(AppHost.Ui(Function() q.monthPA.Enabled))
     End Sub
 

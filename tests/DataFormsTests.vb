@@ -380,15 +380,7 @@ Public Class DataFormsTests
         Dim main = AppHost.Start()
         Dim f = Opened(Of Drug_DataF)(main.data_drugM)
         EnterDrug(f, "620990201", "ケシテスト錠5mg", "ｹｼﾃｽﾄ", "12.5", "2149901F1010")
-        AppHost.Ui(Sub()
-                       f.drugnameCO0.Text = "ケシテスト"
-                       Key(f.drugnameCO0, ChrW(13))
-                       f.updateB.PerformClick()
-                       f.drugT1.Text = "11.2"
-                   End Sub)
-        AppHost.Answers.Enqueue("Yes")
-        AppHost.Ui(Sub() f.okB.PerformClick())
-        AppHost.Answers.Clear()
+        ChangePrice(f, "ケシテスト", "11.2")
         Assert.True(Exists("DrugDatas", "D_yakka", "11.2", True))
 
         AppHost.Ui(Sub()
@@ -401,6 +393,19 @@ Public Class DataFormsTests
         AppHost.Ui(Sub() f.okB.PerformClick())
         AppHost.Answers.Clear()
         Assert.False(Exists("DrugDatas", "D_name", "ケシテスト錠5mg", True))
+    End Sub
+
+    ''' <summary>Finds the drug by the name typed and saves it with a new price (変更, OK, Yes).</summary>
+    Private Shared Sub ChangePrice(f As Drug_DataF, name As String, price As String)
+        AppHost.Ui(Sub()
+                       f.drugnameCO0.Text = name
+                       Key(f.drugnameCO0, ChrW(13))
+                       f.updateB.PerformClick()
+                       f.drugT1.Text = price
+                   End Sub)
+        AppHost.Answers.Enqueue("Yes")
+        AppHost.Ui(Sub() f.okB.PerformClick())
+        AppHost.Answers.Clear()
     End Sub
 
     <Fact>
@@ -427,15 +432,7 @@ Public Class DataFormsTests
         Assert.False(Exists("DrugDatas", "D_ID", "620990501", True))
         AppHost.Ui(Sub() f.cancelB.PerformClick())
         EnterDrug(f, "620990502", "ムリョウテスト錠2mg", "ﾑﾘｮｳﾃｽﾄ", "7.25", "5149901F1020")
-        AppHost.Ui(Sub()
-                       f.drugnameCO0.Text = "ムリョウテスト錠2mg"
-                       Key(f.drugnameCO0, ChrW(13))
-                       f.updateB.PerformClick()
-                       f.drugT1.Text = "0"
-                   End Sub)
-        AppHost.Answers.Enqueue("Yes")
-        AppHost.Ui(Sub() f.okB.PerformClick())
-        AppHost.Answers.Clear()
+        ChangePrice(f, "ムリョウテスト錠2mg", "0")
         Assert.True(Exists("DrugDatas", "D_yakka", "7.25", True))
     End Sub
 

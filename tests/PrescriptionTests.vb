@@ -305,21 +305,18 @@ Public Class PrescriptionTests
     <Fact>
     Public Sub QrTextReadInThePrescriptionFormBringsTheDrugsToTheMainWindow()
         Dim m = Main()
-        Dim qr = String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,処方 テスト,ｼｮﾎｳ ﾃｽﾄ", "12,1", "13,19600510",
-                                     "22,01130012", "23,1234,568,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"})
         AppHost.Ui(Sub()
-                       If m.cancelB.Enabled Then AppHost.Answers.Enqueue("Yes") : Click(m, "cancelB_Click", m.cancelB)
-                       IniB.Binput_style = False
-                       Click(m, "QRcodeM_Click", m.QRcodeM)
-                       Dim f = Global.調剤支援v12.My.MyProject.Forms.PrescriptionF
-                       f.qrT.Text = qr
-                       Click(f, "qrReadB_Click", f.qrReadB)
+                       Dim f = QrForm(m, QrText)
                        f.dateConsT.Text = "2018年4月12日"
                        Click(f, "inputSyuB_Click", f.inputSyuB)
                    End Sub)
         Dim g = Grid(m)
         Assert.Equal("1|処方　医師|内服|テスト錠Ａ|3錠|||1|", g(1))
     End Sub
+
+    ''' <summary>A prescription of one drug for a stored patient, as its QR code reads.</summary>
+    Private Shared ReadOnly QrText As String = String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,処方 テスト,ｼｮﾎｳ ﾃｽﾄ", "12,1", "13,19600510",
+                                     "22,01130012", "23,1234,568,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"})
 
     ''' <summary>The prescription form filled from QR text, as 処方箋様入力's QR読込 does.</summary>
     Private Shared Function QrForm(m As mainF, qr As String) As PrescriptionF
@@ -335,10 +332,8 @@ Public Class PrescriptionTests
     <Fact>
     Public Sub AnUnreadableDateInThePrescriptionFormIsReportedAndTheFormStaysInUse()
         Dim m = Main()
-        Dim qr = String.Join(vbCrLf, {"JAHIS5", "1,1,7654321,13,処方テスト医院", "5,,,処方 医師", "11,,処方 テスト,ｼｮﾎｳ ﾃｽﾄ", "12,1", "13,19600510",
-                                     "22,01130012", "23,1234,568,1", "51,20180412", "101,1,1,,10", "111,1,,,１日３回毎食後", "201,1,1,1,2,620009901,テスト錠Ａ,3,1,錠"})
         Dim usable = AppHost.Ui(Function()
-                                    Dim f = QrForm(m, qr)
+                                    Dim f = QrForm(m, QrText)
                                     ' 4月31日 is no date; leaving the box keeps the text.
                                     f.datePresT.Text = "2018年4月31日"
                                     Click(f, "datePresT_Leave", f.datePresT)
