@@ -9,7 +9,7 @@ Partial Friend Class InsuranceF
         Dim T_cou, s_cou, st_co, h_cou As Integer
         Dim Brecum_id As Boolean
         Dim Neo_Color_b As Boolean
-        Dim k, Ipay_kubun, Irese_cnt, Ireturn As Integer
+        Dim k, Ipay_kubun, Irese_cnt, Ireturn, Isaved As Integer
         Dim Rese_a(,) As String
         Dim Tekiyou_a, tokki_a, tokki_b, tok_c, RE_ID_W, hoken_b, hoken_c, c_hoken, tokki_d As String
         Dim RE_hoken_W, RE_memo_W As String
@@ -254,7 +254,13 @@ Partial Friend Class InsuranceF
 
                 ' Saved remarks are kept for a claim whose RE_ID is among the saved ones. Any other
                 ' claim, including one that is new since the earlier run, has its remarks rebuilt.
-                If Ken_cou < 1 OrElse SavedRemarkIndex(Rese_a, Ken_cou, StrCheck(ReadReCom.Item("RE_ID"))) < 0 Then
+                ' ReadReCom still holds the RE_ID from the earlier run, because the UPDATE below runs
+                ' only after this lookup. Saved remarks therefore follow the old numbering.
+                Isaved = -1
+                For k = 0 To Ken_cou - 1
+                    If Rese_a(0, k) = StrCheck(ReadReCom.Item("RE_ID")) Then Isaved = k : Exit For
+                Next
+                If Isaved < 0 Then
                     ' Like the UPDATE below, this query also matches a null CO_memo.
                     TokkiTekiCom.CommandText = "SELECT CO_ID,CO_consdate,CO_bas_add,CO_add,CO_data FROM considerations" & _
                                      " WHERE IC_custTelID=? AND HO_telID=? AND CO_insu=? AND CO_kind=? AND (CO_memo=? OR IsNull(CO_memo)) AND left(CO_consdate,7)=?"
@@ -365,19 +371,9 @@ Partial Friend Class InsuranceF
                             ben_C = "04"
                         End If
                     End If
-                ElseIf Ken_cou > 0 Then
-                    Tekiyou_a = ""
-                    ben_C = ""
-                    For k = 0 To Ken_cou - 1
-                        ' ReadReCom still holds the RE_ID from the earlier run, because the UPDATE
-                        ' below runs only after this lookup. Saved remarks therefore follow the
-                        ' old numbering.
-                        If Rese_a(0, k) = StrCheck(ReadReCom.Item("RE_ID")) Then
-                            ben_C = Rese_a(1, k)
-                            Tekiyou_a = Rese_a(2, k)
-                            Exit For
-                        End If
-                    Next
+                Else
+                    ben_C = Rese_a(1, Isaved)
+                    Tekiyou_a = Rese_a(2, Isaved)
                 End If
 
                 ' Links the records to the new claim ID before the claim row is inserted. Null
@@ -475,13 +471,6 @@ Err1:
         End Select
 
     End Sub
-
-    Private Function SavedRemarkIndex(ByVal saved(,) As String, ByVal cnt As Integer, ByVal reId As String) As Integer
-        For i As Integer = 0 To cnt - 1
-            If saved(0, i) = reId Then Return i
-        Next
-        Return -1
-    End Function
 
     Private Sub mgRB_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mgRB1.CheckedChanged, mgRB0.CheckedChanged
 
