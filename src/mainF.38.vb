@@ -614,6 +614,7 @@ Partial Friend Class mainF
                             ' scaled.
                             rec2 = New System.Drawing.RectangleF(IniB.SIimg_iti(2), IniB.SIimg_iti(3), IniB.SIimg_iti(4), IniB.SIimg_iti(5))
                             e.Graphics.DrawImage(Img, rec1, rec2, System.Drawing.GraphicsUnit.Pixel)
+                            Img.Dispose()
 
                         Else
                             sendmes = Trim(Me.j_sikibetuT(Idrug_i).Text)
