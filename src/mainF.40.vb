@@ -96,6 +96,7 @@ Partial Friend Class mainF
         aw = aw + 0.6 * SIbairitu + SIy + ASize * SIbairitu
         If IsDate(Scons_pres_date(IpresNo)) Then
             CSolid.Color = CbackL(6)
+            meFont.Dispose()
             meFont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size)
             outstr = DateJapan(CDate(Scons_pres_date(IpresNo)), 1) & "　　" & SharpRemoveInsu(cons_hospT0.Text)
             aw = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 5 * SIbairitu + SIx, aw + 0.6 * SIbairitu, SIw * Cpw(2) * SIbairitu + SIx, 0.2, 0, 300)
@@ -175,6 +176,7 @@ Partial Friend Class mainF
                         ' 2 to 5.
                         StsrcRect = New RectangleF(IniB.SIimg_iti(2), IniB.SIimg_iti(3), IniB.SIimg_iti(4), IniB.SIimg_iti(5))
                         g.DrawImage(img, memeRect, StsrcRect, GraphicsUnit.Pixel)
+                        img.Dispose()
                     End If
 
                     ' Internal drugs that are not 屯服 get the internal colour. A group typed 屯服
@@ -229,7 +231,7 @@ Partial Friend Class mainF
             CSolid.Color = CbackL(6)
             outstr = Privat1 & "　" & Trim(j_youhouT(IkeepDX).Text)
             Lin_mae = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 30 * SIbairitu + SIx, Lin_mae, SIw * Cpw(2) * SIbairitu + SIx, 0.2, 0, 300)
-            If Z < Idrug_array_suu(IpresNo) Then g.DrawLine(Pn_size, SIw * 20 * SIbairitu + SIx, Lin_mae, SIw * Cpw(0) * SIbairitu + SIx, Lin_mae)
+            If Z < Izai_array_suu(IpresNo) Then g.DrawLine(Pn_size, SIw * 20 * SIbairitu + SIx, Lin_mae, SIw * Cpw(0) * SIbairitu + SIx, Lin_mae)
         Next Z
         CloseNewTyouzaiCON(con4main)
         CloseNewDrugCON(con3main)
@@ -253,6 +255,7 @@ Partial Friend Class mainF
         ' The family pharmacist line is printed only when a pharmacist is set and the yakkyoku
         ' field is empty.
         If Len(Scust_pres_kakari_ya(IpresNo)) > 0 AndAlso Len(Scust_pres_yakkyoku(IpresNo)) < 1 Then
+            meFont.Dispose()
             meFont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1, FontStyle.Bold)
             CSolid.Color = CbackL(1)
             outstr = "かかりつけ薬剤師 " & Scust_pres_kakari_ya(IpresNo)
@@ -260,6 +263,7 @@ Partial Friend Class mainF
             Lin_mae = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 20 * SIbairitu + SIx, Lin_mae + 0.8 * SIbairitu, SIw * Cpw(2) * SIbairitu + SIx, 0.2, 0, 300)
         End If
 
+        meFont.Dispose()
         meFont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1)
         CSolid.Color = CbackL(7)
         outstr = C_tenmei & "　　" & C_tel
@@ -273,6 +277,7 @@ Partial Friend Class mainF
         ' The sample mark is drawn twice, offset by 10 and 20, over the page top.
         If NoPrivate Then
             outstr = "見本です"
+            meFont.Dispose()
             meFont = New System.Drawing.Font(IniB.Spr_font(1), 15, FontStyle.Bold)
             Lxokk = SIx
             posymed = SIy
@@ -282,6 +287,9 @@ Partial Friend Class mainF
             g.DrawString(outstr, meFont, CSolid, Lxokk, posymed)
         End If
 
+        meFont.Dispose()
+        CSolid.Dispose()
+        Pn_size.Dispose()
         g = Nothing
         ' The caller gets the Y position below the pharmacist line and continues drawing from
         ' there.
@@ -289,7 +297,12 @@ Partial Friend Class mainF
         Exit Function
 ' Error 9 (subscript out of range) ends the page at once and returns 0, because the return value
 ' is only set below. Any other error skips the failing statement and drawing goes on.
-err_PriPrint: If Err.Number = 9 Then Exit Function
+err_PriPrint:
+        If Err.Number = 9 Then
+            CloseNewTyouzaiCON(con4main)
+            CloseNewDrugCON(con3main)
+            Exit Function
+        End If
         Resume Next
     End Function
 
