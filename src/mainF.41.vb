@@ -83,7 +83,7 @@ Partial Friend Class mainF
         ' When the date does not parse, the hospital name is not printed either.
         If IsDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)) = True Then
             SPblue_br.Color = Sbrush(6)
-            Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size)         'Item Printing 2005.09.20
+            Sfont.Dispose() : Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size)         'Item Printing 2005.09.20
             StateSGra = Usefle.DateJapan(CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)), 1) & "　　" & InsuB.SharpRemoveInsu(cons_hospT0.Text)
             BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 5 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
         End If
@@ -158,6 +158,7 @@ Partial Friend Class mainF
                         Dim rect2 As System.Drawing.RectangleF = _
                             New System.Drawing.RectangleF(IniB.SIimg_iti(2), IniB.SIimg_iti(3), IniB.SIimg_iti(4), IniB.SIimg_iti(5))
                         gra.DrawImage(Himage, rect, rect2, GraphicsUnit.Pixel)
+                        Himage.Dispose()
                     End If
 
                     ' Internal medicine that is not 屯服 prints in blue, 屯服 groups in green, and
@@ -253,14 +254,14 @@ Partial Friend Class mainF
         ' The regular pharmacist prints only when a name is set and the pharmacy field is empty.
         If Len(InsuDataB.Scust_pres_kakari_ya(InsuDataB.IpresNo)) > 0 Then
             If Len(InsuDataB.Scust_pres_yakkyoku(InsuDataB.IpresNo)) < 1 Then
-                Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1, FontStyle.Bold)  'Item Printing 2005.09.20
+                Sfont.Dispose() : Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1, FontStyle.Bold)  'Item Printing 2005.09.20
                 SPblue_br.Color = Sbrush(1)     'Item Final Red
                 StateSGra = "かかりつけ薬剤師 " & InsuDataB.Scust_pres_kakari_ya(InsuDataB.IpresNo)
                 BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.8 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
             End If
         End If
 
-        Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1)  'Item Printing 2005.09.20
+        Sfont.Dispose() : Sfont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1)  'Item Printing 2005.09.20
         SPblue_br.Color = Sbrush(7)
         StateSGra = PrivateB7.C_tenmei & "　　" & PrivateB7.C_tel
         BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 5 * SIbairitu + SIx, BaseYw + 1.5 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
@@ -272,7 +273,7 @@ Partial Friend Class mainF
 
         If mainB.NoPrivate = True Then
             StateSGra = "見本です"
-            Sfont = New System.Drawing.Font(IniB.Spr_font(1), 15, FontStyle.Bold)
+            Sfont.Dispose() : Sfont = New System.Drawing.Font(IniB.Spr_font(1), 15, FontStyle.Bold)
             SsX = SIx : SsY = SIy
             gra.DrawString(StateSGra, Sfont, SPblue_br, SsX, SsY)
             SsX = SIx + 10 : SsY = SIy + 20
@@ -281,11 +282,17 @@ Partial Friend Class mainF
 
         ' Only the local reference is dropped; the Graphics belongs to e and is not disposed here.
         gra = Nothing
+        Sfont.Dispose() : SPblue_br.Dispose() : Spen1.Dispose()
         Exit Function
 Err_CP:
         ' Error 9 (subscript out of range) leaves at once. If this happens before the return value
         ' is set below, the function returns 0 and the footer is not drawn.
-        If Err.Number = 9 Then Exit Function
+        If Err.Number = 9 Then
+            mainB.CloseNewTyouzaiCON(CADC) : mainB.CloseNewDrugCON(MKYC)
+            If Sfont IsNot Nothing Then Sfont.Dispose()
+            SPblue_br.Dispose() : Spen1.Dispose()
+            Exit Function
+        End If
         Resume Next
     End Function
 
@@ -318,6 +325,7 @@ Err_CP:
             For ii = UBound(acc_bas_addL) To 0 Step -1
                 bas_addGB.Controls.Remove(acc_bas_addL(ii))
                 bas_addGB.Controls.Remove(acc_bas_addT(ii))
+                If acc_bas_addT(ii) IsNot Nothing Then acc_bas_addL(ii).Dispose() : acc_bas_addT(ii).Dispose()
             Next
         End If
         acc_bas_addL = Nothing : acc_bas_addT = Nothing
@@ -376,6 +384,7 @@ Err_CP:
             For ii = UBound(acc_co_addL) To 0 Step -1
                 co_addGB.Controls.Remove(acc_co_addL(ii))
                 co_addGB.Controls.Remove(acc_co_addT(ii))
+                If acc_co_addT(ii) IsNot Nothing Then acc_co_addL(ii).Dispose() : acc_co_addT(ii).Dispose()
             Next
         End If
         acc_co_addL = Nothing : acc_co_addT = Nothing
