@@ -483,6 +483,8 @@ Jump1:
                 Ii = Ie + 1
                 e.HasMorePages = True
                 AccountKirokuPrint = True
+                CloseNewTyouzaiCON(tyouCon)
+                CloseNewDrugCON(drugCon)
                 Exit Function
             End If
 
@@ -619,6 +621,8 @@ Jump2:
                 Ii = Ie + 1
                 e.HasMorePages = True
                 AccountKirokuPrint = True
+                CloseNewTyouzaiCON(tyouCon)
+                CloseNewDrugCON(drugCon)
                 Exit Function
             End If
 
@@ -658,6 +662,8 @@ Jump2:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
@@ -710,6 +716,8 @@ Jump2:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
@@ -749,6 +757,8 @@ Jump2:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 Jump5:
@@ -787,6 +797,8 @@ Jump5:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
@@ -855,6 +867,8 @@ Jump6:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
@@ -925,6 +939,8 @@ Jump7:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
@@ -995,6 +1011,8 @@ Jump8:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
@@ -1065,6 +1083,8 @@ Jump9:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
@@ -1134,6 +1154,8 @@ Jump10:
             Ii = Ie
             e.HasMorePages = True
             AccountKirokuPrint = True
+            CloseNewTyouzaiCON(tyouCon)
+            CloseNewDrugCON(drugCon)
             Exit Function
         End If
 
