@@ -83,6 +83,7 @@ Partial Friend Class mainF
                         ' attaching it again, which would run the page routine more than once per
                         ' page.
                         RemoveHandler PrinDocu.PrintPage, AddressOf ReceiveSparePrint
+                        Pre_obj.Dispose()
 
 
                     Else
