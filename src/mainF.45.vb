@@ -41,14 +41,14 @@ Partial Friend Class mainF
 
         MojiW = "調剤明細書 兼 領収証"
         Font1 = New System.Drawing.Font(IniB.Spr_font(3), 17 * SIbairitu)
-        Px = 50 * SIbairitu
-        Py = 5 * SIbairitu
+        Px = (50 + Xpos) * SIbairitu
+        Py = (5 + Ypos) * SIbairitu
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
         MojiW = dateT.Text
         Font1 = New System.Drawing.Font(IniB.Spr_font(3), 12 * SIbairitu)
-        Px = 130 * SIbairitu
-        Py = 7 * SIbairitu
+        Px = (130 + Xpos) * SIbairitu
+        Py = (7 + Ypos) * SIbairitu
         G.DrawString(MojiW, Font1, Brs, Px, Py)
 
         Ypos = SIy + 11
@@ -739,6 +739,7 @@ ErrorHandler:
         Select Case j
             Case 3 'Abort ボタン
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                mainB.CloseNewDrugCON(yCON)
                 Exit Function
             Case 4 'Retry ボタン
                 ' This re-runs the failing statement. A persistent failure brings the dialog back
