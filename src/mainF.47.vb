@@ -51,6 +51,7 @@ Partial Class mainF
         gr.DrawLine(linePen, (32 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (32 + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
         linePen.Width = 0.1F
         gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (5 + baseY) * SIbairitu, (113 + baseX) * SIbairitu, (5 + baseY) * SIbairitu)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "患者番号"
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
@@ -60,11 +61,13 @@ Partial Class mainF
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (113 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 13 * SIbairitu)
         str = "様"
         x = (106 + baseX) * SIbairitu
         y = (7 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         ' The 患者番号 cell shows custT1, while the name cell below shows what InsuB.AcquNameInsu
         ' returns for custT0.
@@ -76,10 +79,12 @@ Partial Class mainF
         ' The name is centred in the 32–113 cell, which is 81 units wide. PrintFontLen is given
         ' the text, a 13-point start size and a 60-unit width to choose the font.
         fontLen = New PrintFontLen(str, IniB.Spr_font(3), CInt(13 * SIbairitu), 60 * SIbairitu)
+        prFont.Dispose()
         prFont = fontLen.ChSiseFont(e)
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (113 + baseX) * SIbairitu)
         y = (6.7F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "処方医療機関"
         x = (116 + baseX) * SIbairitu
@@ -87,6 +92,7 @@ Partial Class mainF
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = InsuB.SharpRemoveInsu(cons_hospT0.Text)
         fontLen = New PrintFontLen(str, IniB.Spr_font(3), CInt(12 * SIbairitu), 60 * SIbairitu)
+        prFont.Dispose()
         prFont = fontLen.ChSiseFont(e)
         x = (116 + baseX) * SIbairitu
         y = (10 + baseY) * SIbairitu
@@ -103,6 +109,7 @@ Partial Class mainF
         gr.DrawLine(linePen, (155 + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (155 + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
         linePen.Width = 0.1F
         gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (5 + baseY) * SIbairitu, (172 + baseX) * SIbairitu, (5 + baseY) * SIbairitu)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "領収証 No"
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (32 + baseX) * SIbairitu)
@@ -124,6 +131,7 @@ Partial Class mainF
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (155 + baseX) * SIbairitu, (172 + baseX) * SIbairitu)
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         ' The receipt number is built from parts of the prescription ID. It keeps characters 3–4,
         ' 6–7, 9–10 and 12–13, plus everything from 15 on. Characters 1–2, 5, 8, 11 and 14 are
@@ -135,6 +143,7 @@ Partial Class mainF
         ' An unreadable date shows a message but does not stop printing. The issue date cell is
         ' simply left empty.
         If IsDate(Trim(dateT.Text)) Then
+            prFont.Dispose()
             prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
             str = Usefle.DateJapan(CDate(dateT.Text), 1)
             x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (32 + baseX) * SIbairitu, (80 + baseX) * SIbairitu)
@@ -193,11 +202,13 @@ Partial Class mainF
         gr.DrawLine(linePen, (112.5F + baseX) * SIbairitu, (0 + baseY) * SIbairitu, (112.5F + baseX) * SIbairitu, (13 + baseY) * SIbairitu)
         linePen.Width = 0.1F
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (5 + baseY) * SIbairitu, (145 + baseX) * SIbairitu, (5 + baseY) * SIbairitu)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         str = "保　険"
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
         y = (5.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "調剤技術料"
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (15 + baseX) * SIbairitu, (47.5F + baseX) * SIbairitu)
@@ -216,6 +227,7 @@ Partial Class mainF
         y = (0.8F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
         str = "点"
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
         ' The 点 marks sit just right of each column's right-aligned figure, whose edges are at 41,
         ' 73.5, 106 and 138.5.
@@ -231,6 +243,7 @@ Partial Class mainF
         x = (140.5F + baseX) * SIbairitu
         y = (7 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 12 * SIbairitu)
         ' The dispensing technique column adds three fields. Val turns blank or non-numeric text
         ' into 0, so an empty field adds nothing.
@@ -268,6 +281,7 @@ Partial Class mainF
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (21.25F + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (21.25F + baseY) * SIbairitu)
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu)
         gr.DrawLine(linePen, (15 + baseX) * SIbairitu, (29.75F + baseY) * SIbairitu, (80 + baseX) * SIbairitu, (29.75F + baseY) * SIbairitu)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         str = "保険外"
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
@@ -277,6 +291,7 @@ Partial Class mainF
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (15 + baseX) * SIbairitu)
         y = (17 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "保険外併用療養費"
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (15 + baseX) * SIbairitu, (47.5F + baseX) * SIbairitu)
@@ -309,6 +324,7 @@ Partial Class mainF
         linePen.Width = 0.2F
         ' The heavier line sets the received amount apart from the rows above.
         gr.DrawLine(linePen, (0 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu, (90 + baseX) * SIbairitu, (25.5F + baseY) * SIbairitu)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 11 * SIbairitu)
         str = "保  険"
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (24 + baseX) * SIbairitu, (57 + baseX) * SIbairitu)
@@ -334,6 +350,7 @@ Partial Class mainF
         x = 調剤支援v12.PrintB.CenterX(e, str, prFont, (0 + baseX) * SIbairitu, (24 + baseX) * SIbairitu)
         y = (30 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
         str = "円"
         x = (52.5F + baseX) * SIbairitu
@@ -351,6 +368,7 @@ Partial Class mainF
         x = (85.5F + baseX) * SIbairitu
         y = (28 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 12 * SIbairitu)
         ' considerationT5 holds points and is multiplied by 10 for the yen total. Example: 1,234
         ' points prints as 12,340.
@@ -378,6 +396,7 @@ Partial Class mainF
             gr.DrawString(str, prFont, blackBrush, x, y)
         End If
         ' The received amount is bold at 15 points and right-aligned at 82, left of the 円 at 85.5.
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 15 * SIbairitu, FontStyle.Bold)
         str = Format(Val(considerationT8.Text), "###,###,##0")
         x = 調剤支援v12.PrintB.RightX(e, str, prFont, (82 + baseX) * SIbairitu)
@@ -385,6 +404,7 @@ Partial Class mainF
         gr.DrawString(str, prFont, blackBrush, x, y)
 
         str = "※厚生労働省が定める診療報酬や薬価等には、医療機関等が仕入れ時に負担する消費税が反映されています。"
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         ' The pharmacy block below starts at SIx + 82, to the right of the 80 + SIx bound passed
         ' here for the note.
@@ -392,6 +412,7 @@ Partial Class mainF
 
         baseX = SIx + 82
         baseY = SIy + 97
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
         str = PrivateB7.C_addres
         x = (1 + baseX) * SIbairitu
@@ -400,15 +421,18 @@ Partial Class mainF
         str = PrivateB7.C_tenmei
         ' The store name is fitted with PrintFontLen, from a 14-point start and a 65-unit width.
         fontLen = New PrintFontLen(str, IniB.Spr_font(3), CInt(14 * SIbairitu), 65 * SIbairitu)
+        prFont.Dispose()
         prFont = fontLen.ChSiseFont(e)
         x = (3 + baseX) * SIbairitu
         y = (5 + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 10 * SIbairitu)
         str = PrivateB7.C_tel
         x = (3 + baseX) * SIbairitu
         y = (11.5F + baseY) * SIbairitu
         gr.DrawString(str, prFont, blackBrush, x, y)
+        prFont.Dispose()
         prFont = New System.Drawing.Font(IniB.Spr_font(3), 9 * SIbairitu)
         str = "領収印"
         x = (70 + baseX) * SIbairitu
@@ -417,6 +441,7 @@ Partial Class mainF
         ' The watermark uses fixed page positions and a fixed size of 30. It ignores SIx, SIy and
         ' SIbairitu, so it lands in the same place whatever the receipt offset or scale.
         If mainB.NoPrivate Then
+            prFont.Dispose()
             prFont = New System.Drawing.Font(IniB.Spr_font(3), 30, FontStyle.Bold)
             str = "見本です"
             x = 10
@@ -432,6 +457,9 @@ Partial Class mainF
         ' This only drops the local reference. The Graphics belongs to the print event and is left
         ' for it to release.
         gr = Nothing
+        prFont.Dispose()
+        blackBrush.Dispose()
+        linePen.Dispose()
         ReceiveCommon2Print = True
         Exit Function
 
@@ -446,6 +474,9 @@ ErrHandler:
         answer = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case answer
             Case 3
+                If prFont IsNot Nothing Then prFont.Dispose()
+                blackBrush.Dispose()
+                linePen.Dispose()
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Exit Function
             Case 4
