@@ -459,7 +459,8 @@ Err_L:
                     Exit Sub
                 ElseIf tato_custCO1.Items.Count = 1 Then
                     tato_custCO0.Text = tato_custCO1.Items(0)
-                    Call TaTo_ClickCustCO(CType(sender, ComboBox))
+                    tato_custCO1.SelectedIndex = 0
+                    Call TaTo_ClickCustCO(tato_custCO1)
                     Exit Sub
                 ElseIf tato_custCO1.Items.Count > 1 Then
                     tato_custCO0.Text = ""
@@ -547,6 +548,9 @@ Err_L:
         cons_idT.Text = Scons_pres_ID(IpresNo)
 
         If TaTo_CUST_YOMIKOMI(CTS, objCO.Items(objCO.SelectedIndex)) = False Then
+            Call CloseNewTyouzaiCON(CTS)
+            Call CloseNewDrugCON(CS)
+            Call CloseNewStockCON(STS)
             Cursor.Current = Cursors.Default
             Call Focus_cons_custCO()
             Exit Sub
