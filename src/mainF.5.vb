@@ -16,8 +16,7 @@ Partial Friend Class mainF
 
         On Error GoTo ErrorHandle
 
-        ' Bpres_change stays False while the files are copied. It returns to True on normal
-        ' completion and in the handler's Case Else.
+        ' Bpres_change stays False while the files are copied. It returns to True at every exit.
         Bpres_change = False
 
         If Len(Sback_dir) > 0 Then
@@ -25,6 +24,7 @@ Partial Friend Class mainF
             ' Both confirmations must be accepted. Answering No to either one leaves every
             ' database untouched.
             If (MsgBox("データベースの復帰を行うと、データは、直前にバックアップしたデータに戻ります。よろしいですか?", MsgBoxStyle.YesNo) = MsgBoxResult.No) Then
+                Bpres_change = True
                 Exit Sub
             End If
 
@@ -79,6 +79,7 @@ ErrorHandle:
         Select Case MsgBox(Err().Number & " - " & ErrorToString(Err().Number), MsgBoxStyle.AbortRetryIgnore)
             Case MsgBoxResult.Abort
                 ENABLED_Control(IpresNo, 0)
+                Bpres_change = True
                 Cursor.Current = Cursors.Default
                 Exit Sub
             Case MsgBoxResult.Retry
@@ -110,6 +111,8 @@ ErrorHandle:
 
         If BLANK_SELECT() = False Then                 '空いている枠があるかどうかを調べる
             MsgBox("処方入力枠がいっぱいです。いずれかの処方を終了してから、入力してください。")
+            Binput_style = Bqr_input_style
+            Bqr_code = False
             Exit Sub
         End If
 
