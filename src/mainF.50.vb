@@ -16,8 +16,9 @@ Partial Friend Class mainF
     ''' </summary>
     Public Function TaTo_CUST_YOMIKOMI(ByRef yr_tcyCON As OleDbConnection, ByRef Scu_name As String) As Boolean
         Dim yr_tcyCOMMAND As New OleDbCommand
-        Dim yr_tcyREADER As OleDb.OleDbDataReader
+        Dim yr_tcyREADER As OleDb.OleDbDataReader = Nothing
         TaTo_CUST_YOMIKOMI = False
+        Try
         yr_tcyCOMMAND.Connection = yr_tcyCON
         yr_tcyCOMMAND.CommandText = "SELECT * FROM insu_custs WHERE IC_customer=?"
         yr_tcyCOMMAND.Parameters.AddWithValue("@IC_customer", If(Scu_name, ""))
@@ -29,7 +30,10 @@ Partial Friend Class mainF
             InsuDataB.Scust_pres_disti(InsuDataB.IpresNo) = StrCheck(yr_tcyREADER("IC_distinction"))
             InsuDataB.Scust_pres_birth(InsuDataB.IpresNo) = StrCheck(yr_tcyREADER("IC_birthdate"))
         Loop
-        If yr_tcyREADER.IsClosed = False Then yr_tcyREADER.Close()
+        Finally
+            If yr_tcyREADER IsNot Nothing AndAlso yr_tcyREADER.IsClosed = False Then yr_tcyREADER.Close()
+            yr_tcyCOMMAND.Dispose()
+        End Try
     End Function
 
     Private Sub TaTo_ReadTI_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TaToReadB.Click
@@ -69,12 +73,15 @@ Partial Friend Class mainF
             ' another Tick run partway through.
             If TaToReadTI.Enabled = True Then TaToReadTI.Enabled = False
             Dim yr_ttritCON As OleDbConnection = OpenNewTyouzaiCON()
-            TaTo_ReadFile(yr_ttritCON)
-            CloseNewTyouzaiCON(yr_ttritCON)
-            TT_insu.Btimer = False
-            ' Timer state is restored from BconnectAuto, so a setting changed during processing
-            ' takes effect here.
-            If TT_insu.BconnectAuto AndAlso Not TaToReadTI.Enabled Then TaToReadTI.Enabled = True Else If TT_insu.BconnectAuto = False AndAlso TaToReadTI.Enabled Then TaToReadTI.Enabled = False
+            Try
+                TaTo_ReadFile(yr_ttritCON)
+            Finally
+                CloseNewTyouzaiCON(yr_ttritCON)
+                TT_insu.Btimer = False
+                ' Timer state is restored from BconnectAuto, so a setting changed during processing
+                ' takes effect here.
+                If TT_insu.BconnectAuto AndAlso Not TaToReadTI.Enabled Then TaToReadTI.Enabled = True Else If TT_insu.BconnectAuto = False AndAlso TaToReadTI.Enabled Then TaToReadTI.Enabled = False
+            End Try
         End If
     End Sub
 
@@ -92,6 +99,9 @@ Partial Friend Class mainF
                 ' Failure covers both a False return and a read that produced no first drug.
                 If TaTo_ReadGaibu(yr_ttrfCON) = False OrElse Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0)) < 1 Then
                     If IniB.Bmsgbox Then MsgBox("連動ファイル読込に失敗しました。")
+                    CloseNewTyouzaiCON(yr_ttrfCON1)
+                    CloseNewDrugCON(dr_ttrfCON)
+                    CloseNewStockCON(st_ttrfCON)
                     ' On failure the sub exits before the copy and delete below, so the source
                     ' file stays in the folder.
                     If FormLoad("progressF") = False Then GoTo L0
@@ -101,6 +111,9 @@ Partial Friend Class mainF
             Case 2
                 If TaTo_ReadRendou(yr_ttrfCON1, dr_ttrfCON, st_ttrfCON, GetOneFileName(TT_insu.SconnectName)) = False OrElse Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0)) < 1 Then
                     If IniB.Bmsgbox Then MsgBox("連動ファイル読込に失敗しました。")
+                    CloseNewTyouzaiCON(yr_ttrfCON1)
+                    CloseNewDrugCON(dr_ttrfCON)
+                    CloseNewStockCON(st_ttrfCON)
                     If FormLoad("progressF") = False Then GoTo L0
                     progressF.Close()
                     Exit Sub
@@ -244,7 +257,7 @@ L0:
 
                             If TT_insu.Bauto_PT = True Then
                                 Sdrgen = SeekStrRight(Sline, vbTab, 4)
-                                Dim dr_syo As Integer, dr_tai As Integer
+                                Dim dr_syo As Integer, dr_tai As Integer = -1
                                 ' The usage code in field 4 is looked up in row 0 of Syouhou_Ren.
                                 ' The usage text comes from row 2 of the same column.
                                 For dr_syo = 0 To UBound(TT_insu.Syouhou_Ren, 2)
@@ -254,9 +267,9 @@ L0:
                                     End If
                                 Next
                                 '屯服にする
-                                If cons_dr_zaiCO.Text = "内服" And InStr(TT_insu.Syouhou_Ren(2, dr_tai), "時間") < 1 And InStr(TT_insu.Syouhou_Ren(2, dr_tai), "起床時") < 1 And (InStr(TT_insu.Syouhou_Ren(2, dr_tai), "時") > 0 Or InStr(TT_insu.Syouhou_Ren(2, dr_tai), "とき") > 0) Then cons_dr_zaiCO.Text = "屯服"
+                                If dr_tai >= 0 Then If cons_dr_zaiCO.Text = "内服" And InStr(TT_insu.Syouhou_Ren(2, dr_tai), "時間") < 1 And InStr(TT_insu.Syouhou_Ren(2, dr_tai), "起床時") < 1 And (InStr(TT_insu.Syouhou_Ren(2, dr_tai), "時") > 0 Or InStr(TT_insu.Syouhou_Ren(2, dr_tai), "とき") > 0) Then cons_dr_zaiCO.Text = "屯服"
                                 cons_dr_suuT.Text = SeekStrRight(Sline, vbTab, 5)
-                                cons_dr_youhouT.Text = TT_insu.Syouhou_Ren(2, dr_tai)
+                                cons_dr_youhouT.Text = If(dr_tai >= 0, TT_insu.Syouhou_Ren(2, dr_tai), "")
                             Else
                                 '屯服にする
                                 If cons_dr_zaiCO.Text = "内服" And InStr(SeekStrRight(Sline, vbTab, 8), "時間") < 1 And InStr(SeekStrRight(Sline, vbTab, 8), "起床時") < 1 And (InStr(SeekStrRight(Sline, vbTab, 8), "時") > 0 Or InStr(SeekStrRight(Sline, vbTab, 8), "とき") > 0) Then cons_dr_zaiCO.Text = "屯服"
