@@ -207,7 +207,7 @@ Partial Class mainF
                                 '//--- コース情報セット
                                 If Len(SconnectSign(1)) > 0 AndAlso LeftStr(Sline(Ivar), Sdivide) = SconnectSign(1) Then
                                     If Iarray(0) > 0 AndAlso Iarray(1) > 0 AndAlso Iarray(2) > 0 Then
-                                        If Iarray(1) < Iarray(0) And Iarray(1) < Iarray(0) Then
+                                        If Iarray(1) < Iarray(0) And Iarray(1) < Iarray(2) Then
                                             For Iloopcount = 0 To Sconnected.GetUpperBound(1)
                                                 Call TaTo_REN_Drug_Out(yr_ttrgCON, Sconnected, Iloopcount)
                                             Next
@@ -337,6 +337,9 @@ Partial Class mainF
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            If Not dCON Is Nothing Then CloseNewTyouzaiCON(dCON)
+            If Not drCON Is Nothing Then CloseNewDrugCON(drCON)
+            If Not stCON Is Nothing Then CloseNewStockCON(stCON)
             Return False
         Finally
 
@@ -376,10 +379,10 @@ Partial Class mainF
     ''' quantity, dosage count, usage and amount.
     ''' </summary>
     Public Sub TaTo_REN_Drug_Out(ByRef dr_ttrdCON As OleDbConnection, ByVal Sdata(,) As String, ByVal Iarray As Integer)
+        Dim dr_ttrdCMD As OleDbCommand = Nothing
+        Dim dr_ttrdDR As OleDbDataReader = Nothing
         Try
-            Dim dr_ttrdCMD As OleDbCommand
-            Dim dr_ttrdDR As OleDbDataReader
-            Dim Sbun As String
+            Dim Sbun As String, Syou As String
             Dim Icount As Integer
 
             ' Rows without a drug code in column 4 produce nothing.
@@ -397,13 +400,13 @@ Partial Class mainF
                     dr_ttrdCMD.CommandText = "SELECT * FROM DrugDatas WHERE D_ID=?"
                 Case 2
                     dr_ttrdCMD.CommandText = "SELECT * FROM DrugDatas WHERE D_kizyunCode=?"
-                ' With 3 the value is first tried against D_picture. If that finds rows, the final
+                ' With 3 the value is first tried against D_picture. If that finds no rows, the final
                 ' query matches D_kizyunCode with the same value; otherwise D_picture is queried
                 ' again.
                 Case 3
                     dr_ttrdCMD.CommandText = "SELECT * FROM DrugDatas WHERE D_picture=?"
                     dr_ttrdDR = dr_ttrdCMD.ExecuteReader
-                    If dr_ttrdDR.HasRows Then
+                    If Not dr_ttrdDR.HasRows Then
                         dr_ttrdCMD.CommandText = "SELECT * FROM DrugDatas WHERE D_kizyunCode=?"
                     End If
                     If Not dr_ttrdDR.IsClosed Then dr_ttrdDR.Close()
@@ -417,10 +420,28 @@ Partial Class mainF
                     cons_dr_zaiCO.Text = ZAIGATA_DrData("内服", StrCheck(dr_ttrdDR("D_data")))
                     cons_drugCO0.Text = StrCheck(dr_ttrdDR("D_name"))
 
+                    '//--- 用法をセット
+                    If Len(Sdata(3, Iarray)) > 0 AndAlso SHconnectYouhou = 2 Then
+                        For Icount = 0 To UBound(Syouhou_Ren, 2)
+                            If Sdata(3, Iarray) = Syouhou_Ren(0, Icount) Then
+                                cons_dr_youhouT.Text = Syouhou_Ren(2, Icount)
+                                Exit For
+                            End If
+                        Next
+                    Else
+                        ' An empty usage text ends this row here, so the amount and timing are not
+                        ' set.
+                        If Len(Sdata(2, Iarray)) < 1 Then Exit Sub
+                        cons_dr_youhouT.Text = Sdata(2, Iarray)
+                    End If
+
                     '//--- 屯服の判定
                     If cons_dr_zaiCO.Text = "内服" And InStr(cons_dr_youhouT.Text, "時間") < 1 And InStr(cons_dr_youhouT.Text, "起床時") < 1 And _
                        (InStr(cons_dr_youhouT.Text, "時") > 0 Or InStr(cons_dr_youhouT.Text, "とき") > 0) Then
+                        ' The form's change empties the usage and count boxes, so the usage is put back.
+                        Syou = cons_dr_youhouT.Text
                         cons_dr_zaiCO.Text = "屯服"
+                        cons_dr_youhouT.Text = Syou
                     End If
 
                     '//--- 数をセット
@@ -441,21 +462,6 @@ Partial Class mainF
                             Sbun = StrConv(RightStr(cons_dr_youhouT.Text, "分"), VbStrConv.Narrow)
                             cons_dr_bunT.Text = Format(Val(Sbun), "")
                         End If
-                    End If
-
-                    '//--- 用法をセット
-                    If Len(Sdata(3, Iarray)) > 0 AndAlso SHconnectYouhou = 2 Then
-                        For Icount = 0 To UBound(Syouhou_Ren, 2)
-                            If Sdata(3, Iarray) = Syouhou_Ren(0, Icount) Then
-                                cons_dr_youhouT.Text = Syouhou_Ren(2, Icount)
-                                Exit For
-                            End If
-                        Next
-                    Else
-                        ' An empty usage text ends this row here, so the amount and timing are not
-                        ' set.
-                        If Len(Sdata(2, Iarray)) < 1 Then Exit Sub
-                        cons_dr_youhouT.Text = Sdata(2, Iarray)
                     End If
 
                     '//--- 量をセット
@@ -482,13 +488,11 @@ Partial Class mainF
                 Loop
             End If
 
-            If Not dr_ttrdDR.IsClosed Then dr_ttrdDR.Close()
-            If Not dr_ttrdCMD Is Nothing Then dr_ttrdCMD.Dispose()
-
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         Finally
-
+            If Not dr_ttrdDR Is Nothing AndAlso Not dr_ttrdDR.IsClosed Then dr_ttrdDR.Close()
+            If Not dr_ttrdCMD Is Nothing Then dr_ttrdCMD.Dispose()
         End Try
     End Sub
 
@@ -540,15 +544,19 @@ Partial Class mainF
                 Dim cmCON As OleDbConnection = OpenNewTyouzaiCON()
                 Dim cmCMD As New OleDbCommand
 
-                cmCMD.Connection = cmCON
-                With cmCMD
-                    .CommandText = "UPDATE insu_custs SET IC_comment=? WHERE IC_custTelID=?"
-                    .Parameters.AddWithValue("@comment", Trim(commentT.Text))
-                    ' If(...) sends an empty string when the phone ID is Nothing.
-                    .Parameters.AddWithValue("@tel", If(Scust_pres_tel(IpresNo), ""))
-                End With
-                Iresult = cmCMD.ExecuteNonQuery()
-                CloseNewTyouzaiCON(cmCON)
+                Try
+                    cmCMD.Connection = cmCON
+                    With cmCMD
+                        .CommandText = "UPDATE insu_custs SET IC_comment=? WHERE IC_custTelID=?"
+                        .Parameters.AddWithValue("@comment", Trim(commentT.Text))
+                        ' If(...) sends an empty string when the phone ID is Nothing.
+                        .Parameters.AddWithValue("@tel", If(Scust_pres_tel(IpresNo), ""))
+                    End With
+                    Iresult = cmCMD.ExecuteNonQuery()
+                Finally
+                    cmCMD.Dispose()
+                    CloseNewTyouzaiCON(cmCON)
+                End Try
 
                 Scust_pres_comment(IpresNo) = Trim(commentT.Text)
             End If
