@@ -60,6 +60,7 @@ Partial Friend Class mainF
                             PrinPreviDlg.Document = PrinDocu
                             PrinPreviDlg.ShowDialog()
                             RemoveHandler PrinDocu.PrintPage, AddressOf KouhatuSparePrint
+                            PrinPreviDlg.Dispose()
                         Else
                             AddHandler PrinDocu.PrintPage, AddressOf KouhatuSparePrint '印刷を実行
                             PrinDocu.Print() 'Bpreview: True:プレビュー表示 False:印刷実行
@@ -384,15 +385,8 @@ ErrHand:
                     ' row 1 is at 10.4, just under the header line at 8. Row 11 would be at 94.4,
                     ' near the bottom of the 100 mm box.
                     If IDrugCount > 10 Then
-                        ' The summary goes in the eleventh row slot. It is written only when the
-                        ' last index is reached, and it counts the entries after the tenth.
-                        If i = Idrug_array_suu(IpresNo) Then
-                            Istr = "その他、" & "医薬品 " & (IDrugCount - 10) & " 種類、変更"
-
-                            drawFont = New Font(Spr_font(3), 10 * SIbairitu)
-                            .DrawString(Istr, drawFont, B, (3 + px) * SIbairitu, (SIlastY * IDrugCount + (py + 2)) * SIbairitu) '行間
-                            Exit For    '対象数以上のため終了
-                        End If
+                        ' Entries after the tenth are only counted here. The summary is written
+                        ' after the loop.
                         Continue For
                     End If
 
@@ -431,9 +425,15 @@ ErrHand:
                 End If
             Next i
 
+            ' The summary goes in the eleventh row slot, and it counts the entries after the tenth.
+            If IDrugCount > 10 Then
+                Istr = "その他、" & "医薬品 " & (IDrugCount - 10) & " 種類、変更"
 
-            ' The connection is closed only after the whole loop. The early Exit For still reaches
-            ' this line.
+                drawFont = New Font(Spr_font(3), 10 * SIbairitu)
+                .DrawString(Istr, drawFont, B, (3 + px) * SIbairitu, (SIlastY * 11 + (py + 2)) * SIbairitu) '行間
+            End If
+
+            ' The connection is closed only after the whole loop.
             CloseNewDrugCON(cnn)    '処方箋の記載薬リスト.mdb
 
             ' Having no drugs only shows a message. The function still returns True, so the page
@@ -456,6 +456,7 @@ ErrHand:
         Select Case intresult
             Case 3
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                CloseNewDrugCON(cnn)
                 Exit Function
             Case 4
                 Resume
