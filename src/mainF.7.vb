@@ -618,6 +618,7 @@ err_:
         Dim rowsAffected_pre2 As Integer
 
         objCon.ConnectionString = ReadConnectDbMain(StyouDB_Sien, "")
+        Try
 
         objCon.Open()
 
@@ -764,7 +765,9 @@ err_:
         End Try
 
 
-        If objCon IsNot Nothing Then objCon.Close()
+        Finally
+            If objCon IsNot Nothing Then objCon.Close()
+        End Try
 
 
     End Sub
