@@ -68,6 +68,12 @@ Partial Friend Class mainF
         ' added.
         moto_CMD.CommandText = "SELECT * FROM DrugGenerals ORDER BY G_ID"
         moto_reader = moto_CMD.ExecuteReader()
+        If moto_reader Is Nothing Then
+            MsgBox("v11 の医薬品データベースを読み込めませんでした。")
+            savesyouhinCON.Close()
+            moto_CON.Close()
+            Exit Sub
+        End If
         Do While moto_reader.Read
             savesyouhinCMD.CommandText = "UPDATE DrugGenerals SET G_choiceDr=? WHERE G_ID=?"
             savesyouhinCMD.Parameters.Clear()
@@ -309,11 +315,14 @@ Partial Friend Class mainF
             End If
         End If
 
-        ' SKs is emptied first and then refilled only with the v11 rows. SK_ID is not copied.
-        savesyouhinCMD.CommandText = "DELETE FROM SKs"
-        count = savesyouhinCMD.ExecuteNonQuery
+        ' When the v11 SKs table can be read, SKs is emptied and then refilled only with the v11
+        ' rows. SK_ID is not copied.
+        kako_reader = Nothing
         moto_CMD.CommandText = "SELECT * FROM SKs ORDER BY SK_ID"
         kako_reader = moto_CMD.ExecuteReader()
+        If kako_reader IsNot Nothing Then
+        savesyouhinCMD.CommandText = "DELETE FROM SKs"
+        count = savesyouhinCMD.ExecuteNonQuery
         Do While kako_reader.Read = True
             savesyouhinCMD.CommandText = "INSERT INTO SKs " &
                                             "(SK_sID,SK_kID,SK_kNo) " &
@@ -325,6 +334,7 @@ Partial Friend Class mainF
         Loop
         If kako_reader.IsClosed = False Then
             kako_reader.Close()
+        End If
         End If
 
         ' 後処理
@@ -365,10 +375,10 @@ Partial Friend Class mainF
         ' Errors 9 (subscript out of range), 58 (file already exists) and 75 (path/file access
         ' error) resume silently. Any other error asks Abort/Retry/Ignore.
         On Error GoTo err_
-        ' insertFLUG becomes True when the entry at IpresNo is nonzero. It drives the unsaved-data
+        ' insertFLUG becomes True when any of entries 0 to 2 is nonzero. It drives the unsaved-data
         ' warning below.
         For kaunt = 0 To 2
-            If I_ii_continue(IpresNo) <> 0 Then
+            If I_ii_continue(kaunt) <> 0 Then
                 insertFLUG = True
             End If
         Next kaunt
