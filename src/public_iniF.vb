@@ -209,7 +209,7 @@ Public Class public_iniF
 								pubLI.Items.Add(Listtext)
 							End If
 						Case 2
-							If UseFle.SeekStrLeft(StrRead, ",", 1) = Microsoft.VisualBasic.Left(areaCO.Text, 2) And UseFle.SeekStrLeft(StrRead, ",", 2) = UseFle.SeekStrLeft(CType(pubLI.Items.Item(pubLI.SelectedIndex), String), "_", 1) Then
+							If UseFle.SeekStrLeft(StrRead, ",", 1) = Microsoft.VisualBasic.Left(areaCO.Text, 2) AndAlso pubLI.SelectedIndex >= 0 AndAlso UseFle.SeekStrLeft(StrRead, ",", 2) = UseFle.SeekStrLeft(CType(pubLI.Items.Item(pubLI.SelectedIndex), String), "_", 1) Then
 								For Iindex = 0 To 16
 									If Iindex = 16 Then
 										SpubRead(Iindex) = UseFle.SeekStrRight(StrRead, ",", 16)
@@ -228,6 +228,7 @@ Public Class public_iniF
 			Return False
 		End If
 L0:
+		If Ifile <> 0 Then FileClose(Ifile)
 		Return False
 	End Function
 
@@ -532,6 +533,10 @@ L0:
 				MsgBox("入力不足箇所があります。")
 				Exit Sub
 			End If
+			If InStr(SpubWrite(Iindex), ",") > 0 Then
+				MsgBox("カンマ(,)は入力できません。")
+				Exit Sub
+			End If
 		Next
 
 		'データ読込み
@@ -557,6 +562,10 @@ L0:
 							Next
 							stleran = stleran & stlindex(0) & vbNewLine
 							Iwriteflug = True
+						ElseIf UseFle.SeekStrLeft(StrRead, ",", 1) = SpubWrite(0) And UseFle.SeekStrLeft(StrRead, ",", 2) = SpubWrite(1) Then
+							MsgBox("同じ法別番号が存在します。")
+							FileClose(Ifile)
+							Exit Sub
 						End If
 					Case 1 '追加の時
 						' Within a region, a duplicate number or a duplicate priority No aborts
@@ -576,7 +585,7 @@ L0:
 						' (next region begins), or between two numbers. Numbers compare as text,
 						' so "12" sorts before "9". Before the first line stlindex is Nothing and
 						' compares as an empty string.
-						If ((UseFle.SeekStrLeft(StrRead, ",", 1) = SpubWrite(0) And stlindex(0) < SpubWrite(0) And UseFle.SeekStrLeft(StrRead, ",", 2) > SpubWrite(1)) Or (UseFle.SeekStrLeft(StrRead, ",", 1) > SpubWrite(0) And stlindex(0) = SpubWrite(0) And UseFle.SeekStrLeft(StrRead, ",", 2) < SpubWrite(1)) Or (UseFle.SeekStrLeft(StrRead, ",", 1) = SpubWrite(0) And stlindex(0) = SpubWrite(0) And stlindex(1) < SpubWrite(1) And UseFle.SeekStrLeft(StrRead, ",", 2) > SpubWrite(1))) And searchflug = False Then '追加データ書込み
+						If ((UseFle.SeekStrLeft(StrRead, ",", 1) = SpubWrite(0) And stlindex(0) < SpubWrite(0) And UseFle.SeekStrLeft(StrRead, ",", 2) > SpubWrite(1)) Or (UseFle.SeekStrLeft(StrRead, ",", 1) > SpubWrite(0) And stlindex(0) = SpubWrite(0) And stlindex(1) < SpubWrite(1)) Or (UseFle.SeekStrLeft(StrRead, ",", 1) = SpubWrite(0) And stlindex(0) = SpubWrite(0) And stlindex(1) < SpubWrite(1) And UseFle.SeekStrLeft(StrRead, ",", 2) > SpubWrite(1))) And searchflug = False Then '追加データ書込み
 							stlindex(0) = ""
 							For Iindex = 0 To 16
 								If Iindex = 16 Then
