@@ -285,6 +285,7 @@ Public Class sentenceF
         ' and the list emptied. A subject must be chosen again before further edits.
         Imode = 0
         Iindex = 0
+        I_i_continue = 0
         Me.Text = "用法の編集"
 
         EnebledC_1(3)
