@@ -16,8 +16,8 @@ Public Class synchroF
 	End Sub
 
 	Private Sub synchroF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		Dim DataCMD As OleDbCommand
-		Dim DataREA As OleDbDataReader
+		Dim DataCMD As OleDbCommand = Nothing
+		Dim DataREA As OleDbDataReader = Nothing
 		Dim zaikosu As String
 		Dim DataCON As OleDbConnection
 
@@ -27,6 +27,7 @@ Public Class synchroF
 		' This connection is used only for the per-row stock lookups and is closed after the
 		' Select, whatever the mode.
 		DataCON = mainB.OpenNewStockCON
+		Try
 		' Only modes 1 to 3 clear the list, so any other value leaves the designer's placeholder
 		' item in place.
 		Select Case InsuDataB.IsynchroFlug
@@ -156,7 +157,11 @@ Public Class synchroF
 					"|" & Usefle.StrBL(Usefle.StrCheck(mainB.synchroREA("D_keikaDate")), 15) & "|" & Usefle.StrBL(zaikosu, 10))              'Doシンクロ
 				Loop
 		End Select
-		mainB.CloseNewStockCON(DataCON)
+		Finally
+			If Not DataREA Is Nothing AndAlso DataREA.IsClosed = False Then DataREA.Close()
+			If Not DataCMD Is Nothing Then DataCMD.Dispose()
+			mainB.CloseNewStockCON(DataCON)
+		End Try
 
 		GuideB7.GuideIndicateGu("Useful7", InsuDataB.IsynchroFlug)
 		Cursor.Current = System.Windows.Forms.Cursors.Default
