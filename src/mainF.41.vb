@@ -225,7 +225,7 @@ Partial Friend Class mainF
             StateSGra = Q_by_ku & "　" & Trim(j_youhouT(Mi).Text)
             BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 30 * SIbairitu + SIx, BaseYw, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
             'next line
-            If Qii < InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) Then
+            If Qii < InsuDataB.Izai_array_suu(InsuDataB.IpresNo) Then
                 gra.DrawLine(Spen1, (SIw * 20 * SIbairitu) + SIx, BaseYw, SIw * Gyou_spaces(0) * SIbairitu + SIx, BaseYw)
             End If
         Next
