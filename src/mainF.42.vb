@@ -195,6 +195,7 @@ Partial Friend Class mainF
                         ' ShowDialog is modal, so the handler stays attached until the preview is
                         ' closed.
                         RemoveHandler PrinDocu.PrintPage, AddressOf AccountKirokuSparePrint
+                        Pre.Dispose()
                     Else
                         AddHandler PrinDocu.PrintPage, AddressOf AccountKirokuSparePrint
                         PrinDocu.Print()
