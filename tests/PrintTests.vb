@@ -232,6 +232,28 @@ Public Class PrintTests
                       ""}, lines.Skip(lines.Length - 7).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub ChangeReportSumsUpTheDrugsPastTheTenthWhenTheLastIsUnchanged()
+        Dim main = Prescription()
+        Dim dark = AppHost.Ui(Function()
+                                  ' Eleven changed drugs, then one unchanged: the eleventh is counted on the summary line.
+                                  Dim n = InsuDataB.IpresNo
+                                  InsuDataB.Idrug_array_suu(n) = 11
+                                  For i = 0 To 11
+                                      InsuDataB.Spres_drug(n, 1, i) = "620000011"
+                                      InsuDataB.Spres_drug(n, 12, i) = If(i < 11, "620000012", "")
+                                  Next
+                                  Using bmp As New Bitmap(827, 1169), g = Graphics.FromImage(bmp)
+                                      g.Clear(Color.White)
+                                      g.PageUnit = GraphicsUnit.Millimeter
+                                      main.KouhatuHenkouDrugPrint(Page(g), 15, 4, 1)
+                                      ' The eleventh slot, 94.4 mm into the drug box 106 mm down, at 96 dpi.
+                                      Return Ink(bmp.Clone(New Rectangle(64, 750, 180, 24), bmp.PixelFormat))
+                                  End Using
+                              End Function)
+        Assert.True(dark > 0, "the drugs past the tenth are not on the report")
+    End Sub
+
     ''' <summary>An A4 page of 827 × 1169 pixels, for the routines that draw on any page.</summary>
     Private Shared Function Page(g As Graphics) As PrintPageEventArgs
         Return New PrintPageEventArgs(g, New Rectangle(0, 0, 748, 1090), New Rectangle(0, 0, 827, 1169), Nothing)
