@@ -61,8 +61,8 @@ Partial Class mainF
         IsiteiR = 0
         '//-----------コネクションIN
         Try
-            ' These three connections serve only the grid. The ID check and drug lookups use
-            ' yr_ttrgCON.
+            ' The ID check uses yr_ttrgCON; the drug lookups use drCON, as DrugDatas is in the
+            ' drug database.
             dCON = OpenNewTyouzaiCON()
             drCON = OpenNewDrugCON()
             stCON = OpenNewStockCON()
@@ -170,7 +170,7 @@ Partial Class mainF
                                     If Iarray(0) > 0 AndAlso Iarray(1) > 0 AndAlso Iarray(2) > 0 Then
                                         If Iarray(0) < Iarray(1) And Iarray(0) < Iarray(2) Then
                                             For Iloopcount = 0 To Sconnected.GetUpperBound(1)
-                                                Call TaTo_REN_Drug_Out(yr_ttrgCON, Sconnected, Iloopcount)
+                                                Call TaTo_REN_Drug_Out(drCON, Sconnected, Iloopcount)
                                             Next
                                             For Ire = 0 To 3
                                                 Iarray(Ire) = 0
@@ -209,7 +209,7 @@ Partial Class mainF
                                     If Iarray(0) > 0 AndAlso Iarray(1) > 0 AndAlso Iarray(2) > 0 Then
                                         If Iarray(1) < Iarray(0) And Iarray(1) < Iarray(2) Then
                                             For Iloopcount = 0 To Sconnected.GetUpperBound(1)
-                                                Call TaTo_REN_Drug_Out(yr_ttrgCON, Sconnected, Iloopcount)
+                                                Call TaTo_REN_Drug_Out(drCON, Sconnected, Iloopcount)
                                             Next
                                             For Ire = 0 To 3
                                                 Iarray(Ire) = 0
@@ -262,7 +262,7 @@ Partial Class mainF
                                             If Iarray(0) > 0 AndAlso Iarray(1) > 0 AndAlso Iarray(2) > 0 Then
                                                 If Iarray(2) < Iarray(0) And Iarray(2) < Iarray(1) Then
                                                     For Iloopcount = 0 To Sconnected.GetUpperBound(1)
-                                                        Call TaTo_REN_Drug_Out(yr_ttrgCON, Sconnected, Iloopcount)
+                                                        Call TaTo_REN_Drug_Out(drCON, Sconnected, Iloopcount)
                                                     Next
                                                     For Ire = 0 To 3
                                                         Iarray(Ire) = 0
@@ -318,7 +318,7 @@ Partial Class mainF
                 ' dropped.
                 If Iarray(0) > 0 AndAlso Iarray(1) > 0 AndAlso Iarray(2) > 0 Then
                     For Ire = 0 To Sconnected.GetUpperBound(1)
-                        Call TaTo_REN_Drug_Out(yr_ttrgCON, Sconnected, Ire)
+                        Call TaTo_REN_Drug_Out(drCON, Sconnected, Ire)
                     Next
                 End If
             Else
@@ -422,6 +422,7 @@ Partial Class mainF
 
                     '//--- 用法をセット
                     If Len(Sdata(3, Iarray)) > 0 AndAlso SHconnectYouhou = 2 Then
+                        cons_dr_youhouT.Text = ""
                         For Icount = 0 To UBound(Syouhou_Ren, 2)
                             If Sdata(3, Iarray) = Syouhou_Ren(0, Icount) Then
                                 cons_dr_youhouT.Text = Syouhou_Ren(2, Icount)
