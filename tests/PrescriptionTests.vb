@@ -537,4 +537,25 @@ Public Class PrescriptionTests
         Assert.Equal("620009904", AppHost.Ui(Function() InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0)))
         Assert.Equal("1|処方　医師|内服|テスト錠Ｅ|3錠|||1|", Grid(m)(1))
     End Sub
+
+    <Fact>
+    Public Sub ALinkedFileFindsItsDrugsByYjCodeAndEachGroupTakesItsOwnUsage()
+        Dim m = Main()
+        Start(m, "2018/03/22")
+        AppHost.Ui(Sub()
+                       ' Lines RP (days), YO (usage) and DR (YJ code, amount); both drugs are made 内服 (14th D_data character 1) meanwhile.
+                       TT_insu.SHconnectCode = 3 : TT_insu.SHconnectDivide = 1 : TT_insu.SHconnectYouhou = 1
+                       TT_insu.SconnectSign = {"RP", "YO", "DR", ""}
+                       TT_insu.SHconnectSuuIti = 1 : TT_insu.SHconnectYouIti = 1 : TT_insu.SHconnectDrCodeIti = 1 : TT_insu.SHconnectDrRyouIti = 2
+                       TT_insu.SconnectName = AppHost.Root & "link.csv"
+                       IO.File.WriteAllLines(TT_insu.SconnectName, {"RP,14", "YO,1日3回毎食後", "DR,1149019F9020,3", "RP,3", "YO,頭痛時", "DR,2149001F9020,1"}, Text.Encoding.GetEncoding("shift_jis"))
+                       Dim dcon As Object = mainB.OpenNewDrugCON(), con = mainB.OpenNewTyouzaiCON()
+                       Sql(dcon, "UPDATE DrugDatas SET D_data='00000000000001' WHERE D_ID IN ('620009901','620009902')")
+                       m.TaTo_ReadGaibu(con)
+                       Sql(dcon, "UPDATE DrugDatas SET D_data='' WHERE D_ID IN ('620009901','620009902')")
+                       mainB.CloseNewTyouzaiCON(con) : mainB.CloseNewDrugCON(dcon)
+                   End Sub)
+        Dim g = Grid(m)
+        Assert.Equal({"1|処方　医師|1日3回毎食後|3回|14日分|||", "2|処方　医師|屯服|テスト錠Ｂ|1錠|||1|", "2|処方　医師|頭痛時|1回|3回分|||"}, g.Skip(2).Take(3).ToArray())
+    End Sub
 End Class
