@@ -168,16 +168,24 @@ Public Class SettingsTests
         Assert.Contains(AppHost.Messages.Skip(before), Function(m) m.Contains("データベースパスワード・・・dbpass1"))
     End Sub
 
-    <Fact>
-    Public Sub PublicExpenseEntryIsAddedAndReachesThePatientWindow()
+    ''' <summary>Opens 公費マスタの編集 and chooses its first region.</summary>
+    Private Shared Function PublicExpensesOfTheFirstRegion() As public_iniF
         Dim main = AppHost.Start()
-        Dim file = AppHost.Root & "norvinex/tyouV12/TaData/public.dat"
-        Dim original = IO.File.ReadAllBytes(file)
         AppHost.Ui(Sub() main.mainte_publicM.PerformClick())
         Dim f = Opened(Of public_iniF)()
         AppHost.Ui(Sub()
                        f.areaCO.SelectedIndex = 0
                        Run(f, "areaCO_SelectionChangeCommitted", f.areaCO, EventArgs.Empty)
+                   End Sub)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub PublicExpenseEntryIsAddedAndReachesThePatientWindow()
+        Dim f = PublicExpensesOfTheFirstRegion()
+        Dim file = AppHost.Root & "norvinex/tyouV12/TaData/public.dat"
+        Dim original = IO.File.ReadAllBytes(file)
+        AppHost.Ui(Sub()
                        f.addB.PerformClick()
                        f.bangouT.Text = "51"
                        f.orderT.Text = "9"
@@ -203,6 +211,24 @@ Public Class SettingsTests
         Assert.Equal("2500", AppHost.Ui(Function() InsuB.AcquKouhiDataInsu("51136018", 13)))
         IO.File.WriteAllBytes(file, original)
         AppHost.Ui(Sub() ReseB.ReadLocalMasterRese())
+    End Sub
+
+    <Fact>
+    Public Sub PublicExpenseNameWithACommaLeavesTheFileWhole()
+        Dim f = PublicExpensesOfTheFirstRegion()
+        Dim file = AppHost.Root & "norvinex/tyouV12/TaData/public.dat"
+        Dim original = IO.File.ReadAllBytes(file)
+        AppHost.Ui(Sub()
+                       f.pubLI.SelectedIndex = 0
+                       f.updateB.PerformClick()
+                       f.nameT.Text = "感染症法（結核,一般）"
+                       f.okB.PerformClick()
+                       f.syuryouB.PerformClick()
+                   End Sub)
+        Dim saved = IO.File.ReadAllBytes(file)
+        IO.File.WriteAllBytes(file, original)
+        AppHost.Ui(Sub() ReseB.ReadLocalMasterRese())
+        Assert.Equal(original, saved)
     End Sub
 
     <Fact>
