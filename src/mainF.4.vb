@@ -118,8 +118,7 @@ Partial Class mainF
 
         On Error GoTo ErrorHandler
 
-        ' Bpres_change stays False while the backup runs and is set True again only at the normal
-        ' exit or in the error handler's Case Else.
+        ' Bpres_change stays False while the backup runs and is set True again at every exit.
         Bpres_change = False
         ' An empty backup folder setting skips all copies and asks the user to set the folder.
         If Len(IniB.Sback_dir) > 0 Then
@@ -181,12 +180,13 @@ Partial Class mainF
 ErrorHandler:
         ' Retry re-runs the statement that failed and Ignore continues at the next one, so one
         ' failed copy does not stop the remaining backups. Abort calls ENABLED_Control and resets
-        ' the cursor but leaves Bpres_change False.
+        ' the cursor.
         Dim ErrorInt As Short = MsgBox(CStr(Err().Number) & " - " + ErrorToString(Err().Number), MsgBoxStyle.AbortRetryIgnore)
 
         Select Case ErrorInt
             Case MsgBoxResult.Abort
                 Call ENABLED_Control(InsuDataB.IpresNo, 0)
+                Bpres_change = True
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Case MsgBoxResult.Retry
                 Resume
