@@ -337,9 +337,9 @@ Partial Class mainF
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
-            If Not dCON Is Nothing Then CloseNewTyouzaiCON(dCON)
-            If Not drCON Is Nothing Then CloseNewDrugCON(drCON)
-            If Not stCON Is Nothing Then CloseNewStockCON(stCON)
+            CloseNewTyouzaiCON(dCON)
+            CloseNewDrugCON(drCON)
+            CloseNewStockCON(stCON)
             Return False
         Finally
 
