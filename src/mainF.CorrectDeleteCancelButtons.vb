@@ -151,7 +151,7 @@ Partial Friend Class mainF
             Sadd_seizai(IpresNo) = ""
             ' Lpres_except is reset only when the correction is not of a saved record.
             If Bteisei_kako(IpresNo) = False Then
-                Lpres_except(IpresNo) = CInt("0")
+                Lpres_except(IpresNo) = 0
             End If
             futan_drB.Visible = False
 
