@@ -589,23 +589,23 @@ skipcopy:
         If Igrade > 1 Then
             ' The stock database is used only when its path contains "Stock.mdb".
             If FileIO.FileSystem.FileExists(SstockFile) And InStr(SstockFile, "Stock.mdb") > 0 Then
-                Dim Nrose As OleDb.OleDbConnection
-                Dim Tstock As OleDb.OleDbConnection
-                Nrose = OpenNewDrugCON()
-                Tstock = OpenNewStockCON()
+                Dim OleDbDrugCON As OleDb.OleDbConnection
+                Dim OleDbStockCON As OleDb.OleDbConnection
+                OleDbDrugCON = OpenNewDrugCON()
+                OleDbStockCON = OpenNewStockCON()
                 ' BdbStock is set only when the stock connection opened; otherwise it keeps
                 ' its earlier value.
-                If Tstock IsNot Nothing Then
+                If OleDbStockCON IsNot Nothing Then
                     BdbStock = True
-                    ReadAdoptDX(Nrose, Tstock)
+                    ReadAdoptDX(OleDbDrugCON, OleDbStockCON)
                     If Igrade > 3 Then
-                        If Stock_Reflect_No_Entry(Tstock) = False Then
+                        If Stock_Reflect_No_Entry(OleDbStockCON) = False Then
                             MsgBox("在庫未登録医薬品ファイルの更新ができませんでした。")
                         End If
                     End If
                 End If
-                CloseNewDrugCON(Nrose)
-                CloseNewStockCON(Tstock)
+                CloseNewDrugCON(OleDbDrugCON)
+                CloseNewStockCON(OleDbStockCON)
             End If
         End If
         'ドラッグチェック
