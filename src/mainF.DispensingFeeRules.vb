@@ -206,27 +206,27 @@ Partial Friend Class mainF
 
         Dim i As Integer
         Dim j As Integer
-        Dim Ameari As Integer
+        Dim Itotal As Integer
 
-        Dim Zenhari As Integer
-        For Zenhari = 1 To 10
+        Dim Itag_no As Integer
+        For Itag_no = 1 To 10
 
             For i = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
                 ' The "|" test skips a "3_N" row that already has a total. The sum below adds only
                 ' "3_N" rows that come after row i.
-                If ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3t_" & Format(Zenhari, "")) Or (ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3_" & Format(Zenhari, "")) And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i), "|") = 0) Then
+                If ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3t_" & Format(Itag_no, "")) Or (ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i), "3_" & Format(Itag_no, "")) And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i), "|") = 0) Then
 
-                    Ameari = Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))
+                    Itotal = Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))
 
                     For j = i + 1 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
-                        If ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "3_" & Format(Zenhari, "")) Then
-                            Ameari = Ameari + CInt(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, j)))
+                        If ZenTagHit(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "3_" & Format(Itag_no, "")) Then
+                            Itotal = Itotal + CInt(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, j)))
                         End If
                     Next
                     ' Each matching row gets the sum of itself and the later "3_N" rows. For
                     ' example, three "3_2" rows of 10, 20 and 30 become "60|10", "50|20" and
                     ' "30|30". A later Val on column 5 stops at "|" and reads the total.
-                    InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i) = Format(Ameari, "") & "|" & InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i)
+                    InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i) = Format(Itotal, "") & "|" & InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i)
 
                 End If
             Next
@@ -258,28 +258,28 @@ Partial Friend Class mainF
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim Ameari As Integer
-        Dim Ahimania As Integer
+        Dim Imax_tensuu As Integer
+        Dim Imax_row As Integer
 
         k = 0
 
         ' Each pass flags at most one row, so one pass per row is enough to rank them all.
         For i = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
-            Ameari = 0
+            Imax_tensuu = 0
 
             For j = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
                 If Szai = InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, j) Then
                     ' Strict < keeps the lowest index among rows with equal points.
-                    If Ameari < Itensuu(j) And Iflug(j) = 0 Then
-                        Ameari = Itensuu(j)
-                        Ahimania = j
+                    If Imax_tensuu < Itensuu(j) And Iflug(j) = 0 Then
+                        Imax_tensuu = Itensuu(j)
+                        Imax_row = j
                     End If
                 End If
             Next
-            If Ameari > 0 And k < Val(ReseB.AcquTyouMastRese(InsuB.AcquTyouzaiCoodInsu(Szai, 0), 49)) Then
+            If Imax_tensuu > 0 And k < Val(ReseB.AcquTyouMastRese(InsuB.AcquTyouzaiCoodInsu(Szai, 0), 49)) Then
                 k = k + 1
-                Bsantei(Ahimania) = True
-                Iflug(Ahimania) = k
+                Bsantei(Imax_row) = True
+                Iflug(Imax_row) = k
             End If
         Next
 
@@ -289,7 +289,7 @@ Partial Friend Class mainF
         Dim i As Integer
         Dim Kohi_sutesuu As Integer
         Dim Sfutan_ku As String
-        Dim Meter As Integer
+        Dim Itensuu As Integer
 
         Sfutan_ku = InsuB.AcquFutanKuHeiInsu(Izai_id, Kohi_sutesuu)
 
@@ -318,28 +318,28 @@ Partial Friend Class mainF
             ' A positive Steisei replaces the table points. A negative or non-numeric value falls
             ' through to the table lookup.
             If Val(Steisei) > 0 Then
-                Meter = Val(Steisei)
+                Itensuu = Val(Steisei)
             Else
                 If Ibunkatu(InsuDataB.IpresNo) > 1 AndAlso InsuDataB.Ipres_bunkatu(InsuDataB.IpresNo) > 1 AndAlso InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 18, Izai_id), Sbunkatu(InsuDataB.IpresNo)) > 0 Then
                     ' For a split dispensing only the increase is charged: points for the column
                     ' 18 quantity plus this one, minus points for the column 18 quantity alone.
                     ' For example, if the table gives 40 at 10 and 60 at 15, a quantity of 5 after
                     ' 10 gives 20.
-                    Meter = InsuB.AcquTyouzaiPointInsu(Szai, (InsuB.AcquBunkatuInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 18, Izai_id), 2) + Isuuryou)) - InsuB.AcquTyouzaiPointInsu(Szai, InsuB.AcquBunkatuInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 18, Izai_id), 2))
+                    Itensuu = InsuB.AcquTyouzaiPointInsu(Szai, (InsuB.AcquBunkatuInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 18, Izai_id), 2) + Isuuryou)) - InsuB.AcquTyouzaiPointInsu(Szai, InsuB.AcquBunkatuInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 18, Izai_id), 2))
                 Else
-                    Meter = InsuB.AcquTyouzaiPointInsu(Szai, (Isuuryou))
+                    Itensuu = InsuB.AcquTyouzaiPointInsu(Szai, (Isuuryou))
                 End If
             End If
         Else
-            Meter = 0
+            Itensuu = 0
         End If
 
-        Call InsuB.FutanTaisyouInsu(InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 0), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 1), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 2), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 3), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 4), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 5), Meter, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
+        Call InsuB.FutanTaisyouInsu(InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 0), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 1), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 2), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 3), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 4), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 5), Itensuu, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
 
-        Call InsuB.DivaidFutanKuNoInsu(InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 0, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 1, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 2, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 3, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 4, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 5, Izai_id), Meter, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
+        Call InsuB.DivaidFutanKuNoInsu(InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 0, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 1, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 2, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 3, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 4, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 5, Izai_id), Itensuu, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
 
         ' Column 11 is "1" when points were charged and "2" when none were.
-        If Meter > 0 Then
+        If Itensuu > 0 Then
             For i = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
                 If Format(Izai_id, "") = InsuDataB.Spres_zai(InsuDataB.IpresNo, 0, i) Then
                     InsuDataB.Spres_zai(InsuDataB.IpresNo, 10, i) = Sfutan_ku
@@ -365,7 +365,7 @@ Partial Friend Class mainF
         Dim i As Integer
         Dim Kohi_sutesuu As Integer
         Dim Sfutan_ku As String
-        Dim Meter As Integer
+        Dim Itensuu As Integer
 
         Sfutan_ku = InsuB.AcquFutanKuHeiInsu(Izai_id, Kohi_sutesuu)
 
@@ -390,17 +390,17 @@ Partial Friend Class mainF
             End If
         End If
 
-        Meter = 0
+        Itensuu = 0
 
         ' Points are charged only for "一包" with Inai_zai below 4, and Iihhou_date is used as the
         ' quantity.
         If Bsantei = True AndAlso (Szai = "一包" And Inai_zai < 4) Then
-            Meter = InsuB.AcquTyouzaiPointInsu(Szai, InsuDataB.Iihhou_date(InsuDataB.IpresNo))
+            Itensuu = InsuB.AcquTyouzaiPointInsu(Szai, InsuDataB.Iihhou_date(InsuDataB.IpresNo))
         End If
 
-        Call InsuB.FutanTaisyouInsu(InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 0), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 1), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 2), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 3), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 4), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 5), Meter, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
+        Call InsuB.FutanTaisyouInsu(InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 0), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 1), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 2), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 3), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 4), InsuDataB.Lpres_point(InsuDataB.IpresNo, 5, 5), Itensuu, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
 
-        Call InsuB.DivaidFutanKuNoInsu(InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 0, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 1, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 2, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 3, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 4, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 5, Izai_id), Meter, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
+        Call InsuB.DivaidFutanKuNoInsu(InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 0, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 1, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 2, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 3, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 4, Izai_id), InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 5, Izai_id), Itensuu, Sfutan_ku, InsuDataB.Icust_aged(InsuDataB.IpresNo), 1)
 
         ' "一包" rows always get "5", even when no points were charged.
         If Szai = "一包" Then
@@ -411,7 +411,7 @@ Partial Friend Class mainF
                     InsuDataB.Spres_zai(InsuDataB.IpresNo, 12, i) = VB.Right("0" & Format(InsuDataB.Spres_zai(InsuDataB.IpresNo, 0, i), ""), 2)
                 End If
             Next
-        ElseIf Meter > 0 Then
+        ElseIf Itensuu > 0 Then
             For i = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
                 If Format(Izai_id, "") = InsuDataB.Spres_zai(InsuDataB.IpresNo, 0, i) Then
                     InsuDataB.Spres_zai(InsuDataB.IpresNo, 10, i) = Sfutan_ku
