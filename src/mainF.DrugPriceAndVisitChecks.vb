@@ -239,7 +239,7 @@ Partial Friend Class mainF
 
         Dim Sresult As String
         Dim Irow As Integer
-        Dim Itumeai As Integer
+        Dim Itensuu_1 As Integer
 
         Sresult = ""
         For Irow = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
@@ -249,8 +249,8 @@ Partial Friend Class mainF
                     GoTo NextLoop1
             End Select
 
-            Itumeai = InsuB.AcquTyouzaiPointInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, Irow), 1)
-            If InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 0, Irow) <> Itumeai And _
+            Itensuu_1 = InsuB.AcquTyouzaiPointInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, Irow), 1)
+            If InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 0, Irow) <> Itensuu_1 And _
             InsuDataB.Lpres_tyouzairyou(InsuDataB.IpresNo, 0, Irow) <> 0 Then
                 ' Rows are numbered from 1 in the message.
                 Sresult = Sresult & "No" & Format(Irow + 1, "") & "   " & InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, Irow) & "   " & InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, Irow) & vbNewLine
@@ -326,7 +326,7 @@ ERROR_EXIT:
         Dim j As Integer
         Dim k As Integer
 
-        Dim Imintumeai As Integer
+        Dim Imax_days As Integer
         Dim Irow As Integer
 
         Dim Sallrec(InsuDataB.Izai_array_suu(InsuDataB.IpresNo), UBound(InsuDataB.Spres_zai, 2)) As String
@@ -341,14 +341,13 @@ ERROR_EXIT:
         j = Irow_start
         For Irow = Irow_start To Irow_end
             If Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, Irow)) <> 3 And (Sresult(Irow) = "内服" Or Sresult(Irow) = "一包") Then
-                ' Whatever its name says, this ends as the largest day count among the rows not
-                ' yet moved.
-                Imintumeai = 0
+                ' This ends as the largest day count among the rows not yet moved.
+                Imax_days = 0
                 For i = Irow_start To Irow_end
                     If Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i)) <> 3 And _
-                       Imintumeai < Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i)) And _
+                       Imax_days < Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i)) And _
                        (InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "内服" Or InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "一包") Then
-                        Imintumeai = Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))
+                        Imax_days = Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))
                     End If
                 Next
                 j += 1
@@ -356,7 +355,7 @@ ERROR_EXIT:
                     ' Takes the first remaining row with that day count, so equal counts keep
                     ' their order. Its source is blanked, and a blanked row has an empty form, so
                     ' it is never picked twice.
-                    If Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i)) <> 3 And Imintumeai = CInt(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))) And (InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "内服" Or InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "一包") Then
+                    If Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, i)) <> 3 And Imax_days = CInt(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, i))) And (InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "内服" Or InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, i) = "一包") Then
                         For k = 0 To UBound(InsuDataB.Spres_zai, 2)
                             Sallrec(j - 1, k) = InsuDataB.Spres_zai(InsuDataB.IpresNo, k, i)
                             InsuDataB.Spres_zai(InsuDataB.IpresNo, k, i) = ""
