@@ -15,8 +15,8 @@ Partial Friend Class mainF
 		Dim Bkazu(1, 0) As Boolean
 		
 		Dim Bsyorizumi As Boolean
-        Dim Biauto As Boolean
-		Dim Biarigatou As Boolean
+        Dim Bpair As Boolean
+		Dim Bnaihuku_hou As Boolean
 		Dim Bhukusyo As Boolean
 		
 		Dim BCDS_IHHOU_SYORI, BCDS_IHHOU_SYORIt As Integer
@@ -24,7 +24,7 @@ Partial Friend Class mainF
 		Dim j, k, n As Integer
 		
 		Dim B1packadoukyuu As Boolean
-		Dim Ninatterut, Maxninatteru, Neknbns, Decnenbns, Iihhou_date_saikyousizeAT, Iihhou_date_saikyousizeZAIKO, Iihhou_date_saizensizeAT, Iihhou_date_saizensizeZAIKO As Integer
+		Dim Ninatterut, Maxninatteru, Ipat_no, Iasahiru_no, Iihhou_date_saikyousizeAT, Iihhou_date_saikyousizeZAIKO, Iihhou_date_saizensizeAT, Iihhou_date_saizensizeZAIKO As Integer
 		Dim Biknpve As Boolean
 		Dim Dmin As Integer
 		Dim Biknplace As Integer
@@ -34,7 +34,7 @@ Partial Friend Class mainF
 		Bkazu(0, 0) = False
 		Bkazu(1, 0) = False
 		Bsyorizumi = False
-		Biarigatou = False
+		Bnaihuku_hou = False
 		Bhukusyo = False
 		
 		Dim Biknpat(0) As Integer
@@ -111,9 +111,9 @@ Partial Friend Class mainF
 					
 					If (InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "t") > 0) Then
 						
-						' Neknbns keeps an earlier group's value when the current group has no
+						' Ipat_no keeps an earlier group's value when the current group has no
 						' "t".
-						Neknbns = Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "_"))
+						Ipat_no = Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "_"))
 						' The array is grown before the counter moves, so after m "t" groups
 						' Biknpat holds m slots and Biknpatk - 1 is the newest one.
 						ReDim Preserve Biknpat(Biknpatk)
@@ -122,14 +122,14 @@ Partial Friend Class mainF
 					End If
 					
 					' Slots 0 and 4 match on AsaHiruBanF alone. The other slots also need ZenGoF
-					' for the Ninatterutt pass.
-					For Decnenbns = 0 To 4
-						For Ninatterutt As Integer = 0 To 3
+					' for the Izengo_no pass.
+					For Iasahiru_no = 0 To 4
+						For Izengo_no As Integer = 0 To 3
 							
 							Ninatterut = 0
 							
 							If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, j) = "一包" And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "3") > 0 Then
-                                If (Decnenbns = 0 Or Decnenbns = 4) And Ninatterutt = 0 And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) Or Decnenbns > 0 And Decnenbns < 4 And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Ninatterutt) Then
+                                If (Iasahiru_no = 0 Or Iasahiru_no = 4) And Izengo_no = 0 And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Iasahiru_no) Or Iasahiru_no > 0 And Iasahiru_no < 4 And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Iasahiru_no) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Izengo_no) Then
 									Ninatterut = Ninatterut + 1
 									For k = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
 										If j <> k And InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j) <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k) And Len(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, k)) < 1 Then
@@ -137,35 +137,35 @@ Partial Friend Class mainF
 										Else
 											Biknpve = False
 										End If
-										If j <> k And InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j) <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k) And Neknbns > 0 And Neknbns <> Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, k), "_")) Then
+										If j <> k And InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j) <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k) And Ipat_no > 0 And Ipat_no <> Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, k), "_")) Then
 											Biknplace = True
 										Else
 											Biknplace = False
 										End If
 										If Biknpve Or Biknplace Then
 											If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "一包" And InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, k), "3") > 0 Or InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "一包" And Len(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, k)) < 1 Then
-												If (Decnenbns = 0 Or Decnenbns = 4) And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Decnenbns) Or DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Decnenbns) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Ninatterutt) Then
+												If (Iasahiru_no = 0 Or Iasahiru_no = 4) And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Iasahiru_no) Or DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Iasahiru_no) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Izengo_no) Then
 													Ninatterut = Ninatterut + 1
 													' The second hit means another group shares this
 													' slot, so this group's days after "|" are added to
 													' the current pattern total when the group is of that
 													' pattern (its number after "_").
 													If Ninatterut > 1 Then
-														If Neknbns > 0 And Neknbns = Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "_")) Then Biknpat(Biknpatk - 1) = Biknpat(Biknpatk - 1) + CInt(Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, j), "|")))
+														If Ipat_no > 0 And Ipat_no = Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j), "_")) Then Biknpat(Biknpatk - 1) = Biknpat(Biknpatk - 1) + CInt(Val(Usefle.RightStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, j), "|")))
 														If Not Bhukusyo And InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "内服" Then
                                                             ' Bhukusyo makes this question appear at most once
-                                                            ' per call. The answer, kept in Biarigatou, decides
+                                                            ' per call. The answer, kept in Bnaihuku_hou, decides
                                                             ' for every later 内服 match whether the pair is
                                                             ' marked.
                                                             If MsgBox("一包化薬と、同じ時点で服用する内服薬が存在します。" & vbCrLf & "レセプト発行時、一包化薬と同じ時点で服用する内服薬に「包」の文字を付加しますか?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                                                                Biarigatou = True
+                                                                Bnaihuku_hou = True
                                                             End If
                                                             Bhukusyo = True
                                                         End If
                                                         If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "一包" Then
                                                             Bkazu(j, k) = True
                                                         ElseIf InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "内服" Then 
-                                                            If Biarigatou Then
+                                                            If Bnaihuku_hou Then
                                                                 Bkazu(j, k) = True
                                                             End If
                                                         End If
@@ -183,28 +183,28 @@ Partial Friend Class mainF
 		End If
 		For j = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
 			If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, j) = "一包" And Len(InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, j)) < 1 Then
-                For Decnenbns = 0 To 4
-					For Ninatterutt As Integer = 0 To 3
+                For Iasahiru_no = 0 To 4
+					For Izengo_no As Integer = 0 To 3
 						Ninatterut = 0
-						If (Decnenbns = 0 Or Decnenbns = 4) And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) Or DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Decnenbns) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Ninatterutt) Then
+						If (Iasahiru_no = 0 Or Iasahiru_no = 4) And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Iasahiru_no) Or DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Iasahiru_no) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j), Izengo_no) Then
 							Ninatterut = Ninatterut + 1
 							
 							For k = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
                                 ' Different timing text also guarantees k <> j, so this loop needs
                                 ' no separate index test.
-                                If InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j) <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k) AndAlso ((Decnenbns = 0 Or Decnenbns = 4) And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Decnenbns) Or DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Decnenbns) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Ninatterutt)) Then
+                                If InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, j) <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k) AndAlso ((Iasahiru_no = 0 Or Iasahiru_no = 4) And DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Iasahiru_no) Or DX_BasB.AsaHiruBanF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Iasahiru_no) And DX_BasB.ZenGoF(InsuDataB.Spres_zai(InsuDataB.IpresNo, 7, k), Izengo_no)) Then
                                     Ninatterut = Ninatterut + 1
                                     If Ninatterut > 1 Then
                                         If Not Bhukusyo And InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "内服" Then
                                             If MsgBox("一包化薬と、同じ時点で服用する内服薬が存在します。" & vbCrLf & "レセプト発行時、一包化薬と同じ時点で服用する内服薬に「包」の文字を付加しますか?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                                                Biarigatou = True
+                                                Bnaihuku_hou = True
                                             End If
                                             Bhukusyo = True
                                         End If
                                         If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "一包" Then
                                             Bkazu(j, k) = True
                                         ElseIf InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, k) = "内服" Then 
-                                            If Biarigatou Then
+                                            If Bnaihuku_hou Then
                                                 Bkazu(j, k) = True
                                             End If
                                         End If
@@ -282,14 +282,14 @@ Partial Friend Class mainF
 		' Only row j is scanned, so a group counts here when it was the first index of a marked
 		' pair.
 		For j = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
-			Biauto = False
+			Bpair = False
 			For k = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
 				If Bkazu(j, k) Then
-					Biauto = True
+					Bpair = True
 					Exit For
 				End If
 			Next 
-            If Biauto Or Bkousin(j) Then
+            If Bpair Or Bkousin(j) Then
 				If InsuB.AcquBunkatuInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 18, j), 3) > 0 Then
 					' The prompt guard is the entered value itself, so entering 0 brings the
 					' prompt back at the next such group.
