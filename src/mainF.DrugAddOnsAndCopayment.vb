@@ -15,7 +15,7 @@ Partial Friend Class mainF
         Dim Brecedupli As Boolean
         Dim Bkasandupli As Boolean
         Dim kasan_gyousu As String = ""
-        Dim Bhananteusyo As Boolean
+        Dim Bihhou_date_zai As Boolean
         Dim Bfst As Boolean
         Dim kasan_rec As Integer
         Dim i, ii As Integer
@@ -29,7 +29,7 @@ Partial Friend Class mainF
         ' group in field 1, so flags set for an earlier group do not apply to later ones.
         Dim Bzai_can_kasan_tt() As Boolean
         Dim Mkasan_drug(,) As String
-        Bhananteusyo = False
+        Bihhou_date_zai = False
         Bfst = False
         ReDim Makugiri_barcode(I_co_max)
         ReDim Bzai_can_kasan_tt(InsuDataB.Izai_array_suu(InsuDataB.IpresNo))
@@ -210,12 +210,12 @@ Partial Friend Class mainF
                 End If
             End If
         Next Irrec
-        ' Irrec is reused here as a zai index. Bhananteusyo is set when any zai carrying 430004770
+        ' Irrec is reused here as a zai index. Bihhou_date_zai is set when any zai carrying 430004770
         ' or 430004870 has field 5 equal to Iihhou_date.
         For Irrec = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
             If InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Irrec), "430004770") > 0 Or InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Irrec), "430004870") > 0 Then
                 If Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, Irrec)) = InsuDataB.Iihhou_date(InsuDataB.IpresNo) Then
-                    Bhananteusyo = True
+                    Bihhou_date_zai = True
                     Exit For
                 End If
             End If
@@ -225,7 +225,7 @@ Partial Friend Class mainF
             ' With such a zai present, codes on zai with a different field 5 are removed. After
             ' the first zai that still carries one (Bfst), later zai lose theirs too. Only one
             ' code per zai is handled, with 430004770 checked first.
-            If Bhananteusyo Then
+            If Bihhou_date_zai Then
                 If InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Irrec), "430004770") > 0 AndAlso (Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, Irrec)) <> InsuDataB.Iihhou_date(InsuDataB.IpresNo) Or Bfst) Then
                     InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Irrec) = AcquKanriUpdateInsu(InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Irrec), "430004770", "", 3)
                 ElseIf InStr(InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Irrec), "430004870") > 0 AndAlso (Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, 5, Irrec)) <> InsuDataB.Iihhou_date(InsuDataB.IpresNo) Or Bfst) Then
