@@ -130,7 +130,7 @@ Partial Friend Class mainF
 
             ' Slots 0 to 79 are cleared whatever the current row count is, so this assumes 80
             ' slots per prescription.
-            For j = 0 To 79
+            For j = 0 To Cmax_drug
                 Spres_zai(IpresNo, 11, j) = ""
                 Spres_zai(IpresNo, 12, j) = ""
             Next
@@ -192,7 +192,7 @@ Partial Friend Class mainF
             I_ii_continue(IpresNo) = 1
             Call ENABLED_Control(IpresNo, 1)
 
-            For i = 0 To 79
+            For i = 0 To Cmax_drug
                 Spres_zai(IpresNo, 10, i) = "" 'ロット番号
                 Spres_zai(IpresNo, 11, i) = ""
                 Spres_zai(IpresNo, 12, i) = ""
