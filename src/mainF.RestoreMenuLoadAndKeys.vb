@@ -156,14 +156,14 @@ ErrorHandle:
         mutexTarget.Close()
 
         ' Title bar height is the caption height (metric 4) plus one 3D edge height (metric 46).
-        SItitle_height = GetSystemMetrics(4) + GetSystemMetrics(46)      'タイトルバーの高さを求める
-        SImenue_height = GetSystemMetrics(15)                                        'メニュバーの高さを求める
+        SItitle_height = GetSystemMetrics(SM_CYCAPTION) + GetSystemMetrics(SM_CYEDGE)      'タイトルバーの高さを求める
+        SImenue_height = GetSystemMetrics(SM_CYMENU)                                        'メニュバーの高さを求める
 
-        SIsen_X = GetSystemMetrics(32)                                             '縦の境界線の幅 転写
-        SIsen_Y = GetSystemMetrics(33)                                             '横の境界線の高さ 転写
-        SIscroll_Y = GetSystemMetrics(21)                                         '横スクロールバーの高さ
-        SIedge_X = GetSystemMetrics(45)                                              '縦のエッジの幅 "3D
-        SIedge_Y = GetSystemMetrics(46)                                              '横のエッジの高さ "3D
+        SIsen_X = GetSystemMetrics(SM_CXFRAME)                                             '縦の境界線の幅 転写
+        SIsen_Y = GetSystemMetrics(SM_CYFRAME)                                             '横の境界線の高さ 転写
+        SIscroll_Y = GetSystemMetrics(SM_CXHSCROLL)                                         '横スクロールバーの高さ
+        SIedge_X = GetSystemMetrics(SM_CXEDGE)                                              '縦のエッジの幅 "3D
+        SIedge_Y = GetSystemMetrics(SM_CYEDGE)                                              '横のエッジの高さ "3D
 
         Width = 1350
         Height = 765
