@@ -608,12 +608,12 @@ err_:
 
 
         Dim curren As Integer
-        Dim KOUHI1_TAB As Boolean
+        Dim DISPENSINGS_TAB As Boolean
 
         Dim objCon As New OleDbConnection
         Dim RR As DataTable
 
-        Dim objCmd2As As OleDbCommand
+        Dim objCmd2 As OleDbCommand
         Dim objCmd_pre2 As OleDbCommand
         Dim rowsAffected_pre2 As Integer
 
@@ -626,39 +626,39 @@ err_:
 
 
         RR = objCon.GetSchema("Columns", New String() {Nothing, Nothing, "insu_custs"})
-        KOUHI1_TAB = False
+        DISPENSINGS_TAB = False
 
         For curren = 0 To schemaTable.Rows.Count - 1
 
-            ' KOUHI1_TAB records whether the dispensings table exists.
+            ' DISPENSINGS_TAB records whether the dispensings table exists.
             If schemaTable.Rows(curren).Item("TABLE_NAME").ToString = "dispensings" Then
-                KOUHI1_TAB = True
+                DISPENSINGS_TAB = True
                 Exit For
             End If
 
         Next
 
 
-        If KOUHI1_TAB = False Then
+        If DISPENSINGS_TAB = False Then
 
             If Not UsefulDB.TableAdd(objCon, "dispensings") Then
                 MsgBox("dispensingsテーブルの作成に失敗しました。")
             End If
 
         End If
-        Dim KOUHI4_FIELD As Boolean = False
+        Dim YAKKYOKU_FIELD As Boolean = False
         RR = objCon.GetSchema("Columns", New String() {Nothing, Nothing, "insu_custs"})
 
 
         For curren = 0 To RR.Rows.Count - 1
 
             If RR.Rows(curren).Item("COLUMN_NAME").ToString = "IC_yakkyoku" Then
-                KOUHI4_FIELD = True
+                YAKKYOKU_FIELD = True
                 Exit For
             End If
         Next
 
-        If KOUHI4_FIELD = False Then
+        If YAKKYOKU_FIELD = False Then
 
 
             If Not UsefulDB.FieldAdd(objCon, "insu_custs", "IC_yakkyoku", True, 202, 50, True, False) Then
@@ -666,48 +666,48 @@ err_:
                 MsgBox("IC_yakkyokuフィールドの作成に失敗しました。")
             Else
 
-                objCmd2As = New OleDbCommand
+                objCmd2 = New OleDbCommand
                 Dim rowsaffected2 As Integer = 0
 
-                objCmd2As.Connection = objCon
+                objCmd2.Connection = objCon
                 ' Existing rows get an empty string in the new column instead of Null. The two
                 ' columns added below are back-filled the same way.
-                objCmd2As.CommandText = "UPDATE insu_custs SET IC_yakkyoku=''"
-                rowsaffected2 = objCmd2As.ExecuteNonQuery()
+                objCmd2.CommandText = "UPDATE insu_custs SET IC_yakkyoku=''"
+                rowsaffected2 = objCmd2.ExecuteNonQuery()
 
-                If objCmd2As IsNot Nothing Then objCmd2As.Dispose()
+                If objCmd2 IsNot Nothing Then objCmd2.Dispose()
 
             End If
 
         End If
 
-        Dim KOUHI3_FIELD As Boolean = False
+        Dim KAKARI_YA_FIELD As Boolean = False
 
         RR = objCon.GetSchema("Columns", New String() {Nothing, Nothing, "insu_custs"})
 
         For curren = 0 To RR.Rows.Count - 1
 
             If RR.Rows(curren).Item("COLUMN_NAME").ToString = "IC_kakari_ya" Then
-                KOUHI3_FIELD = True
+                KAKARI_YA_FIELD = True
                 Exit For
             End If
         Next
 
-        If KOUHI3_FIELD = False Then
+        If KAKARI_YA_FIELD = False Then
 
 
             If Not UsefulDB.FieldAdd(objCon, "insu_custs", "IC_kakari_ya", True, 202, 30, True, False) Then
                 MsgBox("IC_kakari_yaフィールドの作成に失敗しました。")
             Else
 
-                objCmd2As = New OleDbCommand
+                objCmd2 = New OleDbCommand
                 Dim rowsaffected2 As Integer = 0
 
-                objCmd2As.Connection = objCon
-                objCmd2As.CommandText = "UPDATE insu_custs SET IC_kakari_ya=''"
-                rowsaffected2 = objCmd2As.ExecuteNonQuery()
+                objCmd2.Connection = objCon
+                objCmd2.CommandText = "UPDATE insu_custs SET IC_kakari_ya=''"
+                rowsaffected2 = objCmd2.ExecuteNonQuery()
 
-                If objCmd2As IsNot Nothing Then objCmd2As.Dispose()
+                If objCmd2 IsNot Nothing Then objCmd2.Dispose()
 
             End If
         End If
@@ -735,14 +735,14 @@ err_:
                 MsgBox("CO_dataフィールドの作成に失敗しました。")
             Else
 
-                objCmd2As = New OleDbCommand
+                objCmd2 = New OleDbCommand
                 Dim rowsaffected2 As Integer = 0
 
-                objCmd2As.Connection = objCon
-                objCmd2As.CommandText = "UPDATE considerations SET CO_data=''"
-                rowsaffected2 = objCmd2As.ExecuteNonQuery()
+                objCmd2.Connection = objCon
+                objCmd2.CommandText = "UPDATE considerations SET CO_data=''"
+                rowsaffected2 = objCmd2.ExecuteNonQuery()
 
-                If objCmd2As IsNot Nothing Then objCmd2As.Dispose()
+                If objCmd2 IsNot Nothing Then objCmd2.Dispose()
 
             End If
         End If
