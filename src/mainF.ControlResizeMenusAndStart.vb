@@ -99,14 +99,13 @@ ErrorHandle:
         If Err.Number = 384 Then Resume Next
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         ReturnStr = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
-        ' 3, 4 and 5 are the Abort, Retry and Ignore results of MsgBox. Retry runs the failing
-        ' statement again.
+        ' Retry runs the failing statement again.
         Select Case ReturnStr
-            Case 3 ' Abort
+            Case MsgBoxResult.Abort
                 Exit Sub
-            Case 4 ' Retry
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5 ' Ignore
+            Case MsgBoxResult.Ignore
                 Resume Next
             Case Else
                 If progressF IsNot Nothing Then progressF.Close()
@@ -393,13 +392,13 @@ ErrorHandle:
         ReturnStr = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case ReturnStr
             ' Abort ends the whole application, not just this handler.
-            Case 3 ' Abort
+            Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 End
                 Exit Sub
-            Case 4 ' Retry
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5 ' Ignore
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Sub
@@ -420,13 +419,13 @@ ErrorHandle:
 ErrorHandle:
         ReturnStr = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case ReturnStr
-            Case 3 ' Abort
+            Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 End
                 Exit Sub
-            Case 4 ' Retry
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5 ' Ignore
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Sub
