@@ -2,7 +2,7 @@ Partial Class mainF
     Inherits System.Windows.Forms.Form
 
 #Region "フィールド宣言"
-    Private af As Integer
+    Private Iyakutai_prpare_count As Integer
 
 #End Region
 
@@ -357,13 +357,13 @@ Partial Class mainF
         Cursor.Current = Cursors.WaitCursor
 
 
-        ' af holds the Lprpare_count from the last opening. If it has changed, the open drug bag
-        ' form is closed so that Show creates it again with current data.
-        If Lprpare_count <> af Then
+        ' Iyakutai_prpare_count holds the Lprpare_count from the last opening. If it has changed,
+        ' the open drug bag form is closed so that Show creates it again with current data.
+        If Lprpare_count <> Iyakutai_prpare_count Then
             If FormLoad("DX_yakutaiF") Then DX_yakutaiF.Close()
         End If
 
-        af = Lprpare_count
+        Iyakutai_prpare_count = Lprpare_count
 
         DX_yakutaiF.Show()
         DX_yakutaiF.BringToFront()
