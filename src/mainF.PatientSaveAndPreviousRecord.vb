@@ -9,7 +9,7 @@ Partial Class mainF
     ''' any error reaches Err_Renamed.
     ''' </summary>
     Private Function CustDxUpdate(ByRef yr_cduCON As OleDbConnection, ByRef dr_cduCON As OleDbConnection, ByVal Sdata As String, ByVal Ino As Integer) As Boolean
-        Dim customer_updateB As Boolean
+        Dim Bcustomer_update As Boolean
         Dim mr_cduCON As OleDbConnection = Nothing
         Dim Supdateda(3) As String, Iinsu_futan(4) As Integer
 
@@ -23,57 +23,57 @@ Partial Class mainF
         custT11.Text = Usefle.ChrCndA(custT11.Text)
         custT14.Text = Usefle.ChrCndA(custT14.Text)
         custT17.Text = Usefle.ChrCndA(custT17.Text)
-        If custT0.Text <> InsuDataB.Scust_pres_name(Ino) Then customer_updateB = True
+        If custT0.Text <> InsuDataB.Scust_pres_name(Ino) Then Bcustomer_update = True
 
         Supdateda(0) = MG_reseB7.ConvSeibetuMG(True, custT4.Text)
-        If cust_kindCO.Text <> InsuDataB.Scust_pres_kind(Ino) Then customer_updateB = True
+        If cust_kindCO.Text <> InsuDataB.Scust_pres_kind(Ino) Then Bcustomer_update = True
 
         ' Supdateda(1) is derived from the stored kubun, inverted: stored "0" gives "1" and stored
         ' "1" gives "0". Any other stored value leaves it Nothing for the save call.
         If InsuDataB.Scust_pres_kubun(Ino) = "0" Then
-            If kubunOP0.Checked <> True Then customer_updateB = True
+            If kubunOP0.Checked <> True Then Bcustomer_update = True
             Supdateda(1) = "1"
         ElseIf InsuDataB.Scust_pres_kubun(Ino) = "1" Then
-            If kubunOP1.Checked <> True Then customer_updateB = True
+            If kubunOP1.Checked <> True Then Bcustomer_update = True
             Supdateda(1) = "0"
         End If
 
-        If custT5.Text <> InsuDataB.Sinsu_pres_no(Ino) Then customer_updateB = True
-        If custT6k.Text <> InsuDataB.Sinsu_pres_kigou(Ino) Then customer_updateB = True
-        If custT6b.Text <> InsuDataB.Sinsu_pres_bangou(Ino) Then customer_updateB = True
+        If custT5.Text <> InsuDataB.Sinsu_pres_no(Ino) Then Bcustomer_update = True
+        If custT6k.Text <> InsuDataB.Sinsu_pres_kigou(Ino) Then Bcustomer_update = True
+        If custT6b.Text <> InsuDataB.Sinsu_pres_bangou(Ino) Then Bcustomer_update = True
         ' The expected text is "" when no insurer number is stored. That way an empty burden box
         ' matches. Otherwise it must equal the stored number's string form, e.g. stored 30 matches
         ' "30" but not "030".
-        If custT7.Text <> CStr(IIf(Len(InsuDataB.Sinsu_pres_no(Ino)) > 0, InsuDataB.Iinsu_pres_futan(Ino), "")) Then customer_updateB = True
+        If custT7.Text <> CStr(IIf(Len(InsuDataB.Sinsu_pres_no(Ino)) > 0, InsuDataB.Iinsu_pres_futan(Ino), "")) Then Bcustomer_update = True
         ' Val reads leading digits only: "" gives 0 and "30%" gives 30.
         Iinsu_futan(0) = Val(custT7.Text)
 
-        If custT8.Text <> InsuDataB.Spub1_pres_No(Ino) Then customer_updateB = True
-        If custT9.Text <> InsuDataB.Spub1_pres_zyukyu(Ino) Then customer_updateB = True
-        If custT10.Text <> CStr(IIf(Len(InsuDataB.Spub1_pres_No(Ino)) > 0, InsuDataB.Ipub1_pres_futan(Ino), "")) Then customer_updateB = True
+        If custT8.Text <> InsuDataB.Spub1_pres_No(Ino) Then Bcustomer_update = True
+        If custT9.Text <> InsuDataB.Spub1_pres_zyukyu(Ino) Then Bcustomer_update = True
+        If custT10.Text <> CStr(IIf(Len(InsuDataB.Spub1_pres_No(Ino)) > 0, InsuDataB.Ipub1_pres_futan(Ino), "")) Then Bcustomer_update = True
         Iinsu_futan(1) = Val(custT10.Text)
 
-        If custT11.Text <> InsuDataB.Spub2_pres_No(Ino) Then customer_updateB = True
-        If custT12.Text <> InsuDataB.Spub2_pres_zyukyu(Ino) Then customer_updateB = True
-        If custT13.Text <> CStr(IIf(Len(InsuDataB.Spub2_pres_No(Ino)) > 0, InsuDataB.Ipub2_pres_futan(Ino), "")) Then customer_updateB = True
+        If custT11.Text <> InsuDataB.Spub2_pres_No(Ino) Then Bcustomer_update = True
+        If custT12.Text <> InsuDataB.Spub2_pres_zyukyu(Ino) Then Bcustomer_update = True
+        If custT13.Text <> CStr(IIf(Len(InsuDataB.Spub2_pres_No(Ino)) > 0, InsuDataB.Ipub2_pres_futan(Ino), "")) Then Bcustomer_update = True
         Iinsu_futan(2) = Val(custT13.Text)
 
-        If custT14.Text <> InsuDataB.Spub3_pres_No(Ino) Then customer_updateB = True
-        If custT15.Text <> InsuDataB.Spub3_pres_zyukyu(Ino) Then customer_updateB = True
-        If custT16.Text <> CStr(IIf(Len(InsuDataB.Spub3_pres_No(Ino)) > 0, InsuDataB.Ipub3_pres_futan(Ino), "")) Then customer_updateB = True
+        If custT14.Text <> InsuDataB.Spub3_pres_No(Ino) Then Bcustomer_update = True
+        If custT15.Text <> InsuDataB.Spub3_pres_zyukyu(Ino) Then Bcustomer_update = True
+        If custT16.Text <> CStr(IIf(Len(InsuDataB.Spub3_pres_No(Ino)) > 0, InsuDataB.Ipub3_pres_futan(Ino), "")) Then Bcustomer_update = True
         Iinsu_futan(3) = Val(custT16.Text)
 
-        If custT17.Text <> InsuDataB.Spub4_pres_No(Ino) Then customer_updateB = True
-        If custT18.Text <> InsuDataB.Spub4_pres_zyukyu(Ino) Then customer_updateB = True
-        If custT19.Text <> CStr(IIf(Len(InsuDataB.Spub4_pres_No(Ino)) > 0, InsuDataB.Ipub4_pres_futan(Ino), "")) Then customer_updateB = True
+        If custT17.Text <> InsuDataB.Spub4_pres_No(Ino) Then Bcustomer_update = True
+        If custT18.Text <> InsuDataB.Spub4_pres_zyukyu(Ino) Then Bcustomer_update = True
+        If custT19.Text <> CStr(IIf(Len(InsuDataB.Spub4_pres_No(Ino)) > 0, InsuDataB.Ipub4_pres_futan(Ino), "")) Then Bcustomer_update = True
         Iinsu_futan(4) = Val(custT19.Text)
 
-        If commentT.Text <> InsuDataB.Scust_pres_comment(Ino) Then customer_updateB = True
+        If commentT.Text <> InsuDataB.Scust_pres_comment(Ino) Then Bcustomer_update = True
         ' Heiyou is compared in its ConvDrugComRetInsu form, the same form that is saved below.
-        If InsuB.ConvDrugComRetInsu(dr_cduCON, heiyouT.Text) <> InsuDataB.Scust_pres_heiyou(Ino) Then customer_updateB = True
-        If allergyT.Text <> InsuDataB.Scust_pres_allergy(Ino) Then customer_updateB = True
+        If InsuB.ConvDrugComRetInsu(dr_cduCON, heiyouT.Text) <> InsuDataB.Scust_pres_heiyou(Ino) Then Bcustomer_update = True
+        If allergyT.Text <> InsuDataB.Scust_pres_allergy(Ino) Then Bcustomer_update = True
 
-        If customer_updateB Then
+        If Bcustomer_update Then
             If MsgBox("患者データが変更されています。変更を保存しますか。", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Return True
             ' An unrecognizable birth date in custT2 makes DateValue raise error 13, which
             ' Err_Renamed reports.
