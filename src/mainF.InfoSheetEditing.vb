@@ -334,10 +334,10 @@ Err_J_Data_Update:
     Private Sub j_kaisibiT_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim index As Integer = Usefle.GetIndex(sender, j_kaisibiT)
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         CALENDAR_SHOW(index)
         Exit Sub
-Err_Renamed:
+ErrHand:
         ' Error 13 (type mismatch) is reported as a date that could not be read.
         If Err.Number = 13 Then
             MsgBox("月日が認識できません。")

@@ -6,14 +6,14 @@ Partial Class mainF
     ''' <summary>
     ''' Returns True when nothing changed or the user declines to save. It also returns True after a
     ''' full save, reload and redisplay. It returns False when a save or the reload fails, or when
-    ''' any error reaches Err_Renamed.
+    ''' any error reaches ErrHand.
     ''' </summary>
     Private Function CustDxUpdate(ByRef yr_cduCON As OleDbConnection, ByRef dr_cduCON As OleDbConnection, ByVal Sdata As String, ByVal Ino As Integer) As Boolean
         Dim Bcustomer_update As Boolean
         Dim mr_cduCON As OleDbConnection = Nothing
         Dim Supdateda(3) As String, Iinsu_futan(4) As Integer
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
 
         CustDxUpdate = False
         ' These fields go through Usefle.ChrCndA before the comparisons below. The converted text
@@ -76,7 +76,7 @@ Partial Class mainF
         If Bcustomer_update Then
             If MsgBox("患者データが変更されています。変更を保存しますか。", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Return True
             ' An unrecognizable birth date in custT2 makes DateValue raise error 13, which
-            ' Err_Renamed reports.
+            ' ErrHand reports.
             If DBin_outB.UpdateCustInOut(yr_cduCON, Trim(custT1.Text), Trim(custT0.Text), "", Supdateda(0),
                    Format(DateValue(Trim(custT2.Text)), "yyyy/MM/dd"), Strings.Left(Trim(cust_kindCO.Text), 1), Supdateda(1), "",
                    Trim(allergyT.Text), "", InsuB.ConvDrugComRetInsu(dr_cduCON, heiyouT.Text), "", "", "", Trim(commentT.Text), "", "", "", "", "",
@@ -123,13 +123,13 @@ Partial Class mainF
             InsuDataB.ReplaceCustPresDataInDa(Ino)
             DataHyouziB.HyouziCustDaHy(dr_cduCON, Ino)
             ' A label named cust_selectL followed by Ino, e.g. cust_selectL2, must exist on the
-            ' form. Otherwise the Text assignment fails into Err_Renamed.
+            ' form. Otherwise the Text assignment fails into ErrHand.
             DirectCast(Controls("cust_selectL" & Ino.ToString), Label).Text = InsuDataB.Scust_pres_name(Ino)
 
         End If
         Return True
 
-Err_Renamed:
+ErrHand:
         If mr_cduCON IsNot Nothing Then mr_cduCON.Close()
         If Err.Number = 13 Then MsgBox("生年月日が認識できません。") : custT2.Focus() : Exit Function
         MsgBox(ErrorToString)

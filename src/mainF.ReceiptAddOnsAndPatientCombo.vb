@@ -284,7 +284,7 @@ Partial Friend Class mainF
 
         Dim ascW As Integer = Asc(e.KeyChar)
 
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
         ' Asc of the Enter key char is 13, the same value as Keys.Enter.
         If ascW = Keys.Enter Then
             ascW = 0
@@ -307,7 +307,7 @@ Partial Friend Class mainF
         End If
 
         Exit Sub
-ERR_Renamed:
+ErrHand:
         ' Error 13 is the type mismatch DateValue raises on text it cannot parse.
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
@@ -318,7 +318,7 @@ ERR_Renamed:
     End Sub
 
     Private Sub cons_co_dateT_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_co_dateT.Leave
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
         If TaTo = True Then
             Exit Sub
         End If
@@ -343,7 +343,7 @@ ERR_Renamed:
         End If
         Exit Sub
 
-ERR_Renamed:
+ErrHand:
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
             Bdate_flug = True
@@ -387,7 +387,7 @@ ERR_Renamed:
         ' control name.
         Itemp = CShort(Mid(WCcb.Name, 12))
 
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
 
         If ascW = Keys.Enter Then
             ascW = 0
@@ -453,7 +453,7 @@ ERR_Renamed:
 
         Exit Sub
 
-ERR_Renamed:
+ErrHand:
         ' Parse errors are ignored silently here.
         If Err.Number = 13 Then
             Exit Sub
@@ -509,7 +509,7 @@ ERR_Renamed:
         Dim Iresult1 As Short = 0
         Dim Itemp As Integer = 0
 
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
         If objCO.SelectedIndex < 0 Then
             Exit Sub
         End If
@@ -616,7 +616,7 @@ ERR_Renamed:
         Cursor.Current = Cursors.Default
         Exit Sub
 
-ERR_Renamed:
+ErrHand:
         ' Retry re-runs the failing statement, Ignore continues after it, and Abort leaves the
         ' method.
         Iresult1 = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
