@@ -85,7 +85,7 @@ Partial Friend Class mainF
         If Bmsgbox = False Then Exit Sub
 
         If TypeOf oCtl Is ListBox Then
-            With DirectCast(oCtl, ListBox)
+            With oCtl
                 ' Needs a selected item holding a DictionaryEntry; the entry's Value is the master
                 ' key.
                 DE = CType(.Items(.SelectedIndex), DictionaryEntry)
