@@ -384,23 +384,23 @@ Partial Friend Class mainF
     ''' </summary>
     Private Function CHECK_cons_drT(ByRef yr_ccdtCON As OleDbConnection, ByRef dr_ccdtCON As OleDbConnection, ByRef obj As Object) As String
 
-        Dim Bcansel As Boolean = False
+        Dim Bfound_drug As Boolean = False
         CHECK_cons_drT = ""
         Try
-            Dim cmd99 As New OleDbCommand()
-            cmd99.Connection = dr_ccdtCON
+            Dim dr_ccdtCOM As New OleDbCommand()
+            dr_ccdtCOM.Connection = dr_ccdtCON
             ' Counts only drugs whose D_keikaDate is below 1 or on or after today. The yyyyMMdd
             ' text compares in date order, and quotes in the name are doubled before it goes into
             ' the SQL.
-            cmd99.CommandText = DrugSQL("D_name", "'" & Replace(Trim(Me.cons_drugCO0.Text), "'", "''") & "' AND (val(D_keikaDate)<1 OR D_keikaDate >='" & Format(Now, "yyyyMMdd") & "')", 2)
-            Dim dr99 As OleDbDataReader = cmd99.ExecuteReader()
+            dr_ccdtCOM.CommandText = DrugSQL("D_name", "'" & Replace(Trim(Me.cons_drugCO0.Text), "'", "''") & "' AND (val(D_keikaDate)<1 OR D_keikaDate >='" & Format(Now, "yyyyMMdd") & "')", 2)
+            Dim dr_ccdtDR As OleDbDataReader = dr_ccdtCOM.ExecuteReader()
             ' The rows themselves are never used; any row at all means the drug name exists.
-            While dr99.Read()
-                Bcansel = True
+            While dr_ccdtDR.Read()
+                Bfound_drug = True
             End While
-            If dr99.IsClosed = False Then dr99.Close()
-            If Not cmd99 Is Nothing Then cmd99.Dispose()
-            If Bcansel = False Then
+            If dr_ccdtDR.IsClosed = False Then dr_ccdtDR.Close()
+            If Not dr_ccdtCOM Is Nothing Then dr_ccdtCOM.Dispose()
+            If Bfound_drug = False Then
                 obj = cons_drugCO0
                 CHECK_cons_drT = CHECK_cons_drT & Me.cons_drugCO0.Text & "は、見つかりませんでした。「経過措置」となっている可能性があります。" & vbCrLf
             End If
