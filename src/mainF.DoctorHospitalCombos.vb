@@ -16,7 +16,6 @@ Partial Friend Class mainF
 
         I_keycod = Asc(e.KeyChar)
         Kstr03 = ""
-        Hdset_DoCoCO = New System.Windows.Forms.ComboBox
 
         Hdset_DoCoCO = CType(sender, System.Windows.Forms.ComboBox)
         Ipoint = CShort(Mid(Hdset_DoCoCO.Name, 12))
@@ -109,7 +108,6 @@ Partial Friend Class mainF
         Dim Scon_doctCO As System.Windows.Forms.ComboBox
         Dim Ipoint As Integer
 
-        Scon_doctCO = New System.Windows.Forms.ComboBox
         Scon_doctCO = CType(sender, System.Windows.Forms.ComboBox)
         ' The digit after "cons_doctCO" is read from the 12th character of the control name,
         ' so 0 is the entry combo and 1 is the match list; renaming either control breaks

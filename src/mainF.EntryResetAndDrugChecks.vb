@@ -21,14 +21,14 @@ Partial Friend Class mainF
             Me.futan_drB.Visible = True
             Me.futan_drB.Text = "負担区分の設定(F11)"
             For II = 0 To 6
-                Dim PO As Label = New Label
+                Dim PO As Label
                 ' Looks up controls by name (kouhiL0..kouhiL6, kouhiT0..kouhiT19). A renamed
                 ' control makes the cast yield Nothing, and the next line then throws.
                 PO = CType(Me.preparePA.Controls("kouhiL" + II.ToString), Label)
                 PO.Visible = True
             Next
             For II = 0 To 19
-                Dim PO As TextBox = New TextBox
+                Dim PO As TextBox
                 PO = CType(Me.preparePA.Controls("kouhiT" + II.ToString), TextBox)
                 PO.Visible = True
                 PO.Text = ""
@@ -45,7 +45,7 @@ Partial Friend Class mainF
         ' All five checkboxes are disabled first, so only slots with a number and a class other
         ' than "0" become usable again.
         For II = 0 To 4
-            Dim WORK As CheckBox = New CheckBox
+            Dim WORK As CheckBox
             WORK = CType(Me.futanFR.Controls("futanCH" + II.ToString), CheckBox)
             WORK.Enabled = False
         Next

@@ -267,7 +267,7 @@ ErrHand:
         Resume Next
     End Sub
     Private Sub cons_drugCO_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_drugCO0.Enter, cons_drugCO1.Enter, cons_drugCO2.Enter, cons_drugCO3.Enter
-        Dim drug_CO As New System.Windows.Forms.ComboBox
+        Dim drug_CO As System.Windows.Forms.ComboBox
         Dim Ivcrnt As Integer
         drug_CO = sender
         ' The name prefix "cons_drugCO" is 11 characters, so the digit that follows is the combo
@@ -328,7 +328,7 @@ ErrHand:
         Dim Icount As Integer
 
         Dim KeyAsciiCopy As Integer
-        Dim drug_CO As New System.Windows.Forms.ComboBox
+        Dim drug_CO As System.Windows.Forms.ComboBox
         Dim Ivcrnt As Integer
 
         KeyAsciiCopy = Asc(e.KeyChar)
@@ -511,7 +511,7 @@ ErrHand:
 
     End Sub
     Private Sub cons_drugCO_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_drugCO0.Leave, cons_drugCO1.Leave, cons_drugCO2.Leave, cons_drugCO3.Leave
-        Dim drug_CO As New System.Windows.Forms.ComboBox
+        Dim drug_CO As System.Windows.Forms.ComboBox
         Dim Ivcrnt As Integer
         drug_CO = sender
         Ivcrnt = CShort(Mid(drug_CO.Name, 12))

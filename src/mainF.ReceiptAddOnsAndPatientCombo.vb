@@ -355,7 +355,7 @@ ErrHand:
     End Sub
 
     Private Sub cons_custCO_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_custCO1.Enter, cons_custCO0.Enter
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
         WCcb = sender
 
         Call SelCtlCo(WCcb)
@@ -380,7 +380,7 @@ ErrHand:
 
         Dim Itemp As Integer
         Dim ascW As Integer = Asc(e.KeyChar)
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
 
         WCcb = sender
         ' "cons_custCO" is 11 characters, so character 12 onward is the trailing 0 or 1 of the
@@ -395,7 +395,7 @@ ErrHand:
             Dim Yr_mcpCON, Dr_mcpCON As OleDbConnection
             Dim strMoji As String
             Dim CustI As Integer
-            Dim WCcb0 As New ComboBox
+            Dim WCcb0 As ComboBox
 
             Yr_mcpCON = OpenNewTyouzaiCON()
             Dr_mcpCON = OpenNewDrugCON()
@@ -463,7 +463,7 @@ ErrHand:
     End Sub
 
     Private Sub cons_custCO_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_custCO1.Leave, cons_custCO0.Leave
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
 
         WCcb = sender
         Dim Itemp As Integer = CShort(Mid(WCcb.Name, 12))
@@ -633,7 +633,7 @@ ErrHand:
 
     Private Sub cons_doctCO_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_doctCO1.Enter, cons_doctCO0.Enter
 
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
 
         WCcb = sender
 
