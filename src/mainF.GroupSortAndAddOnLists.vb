@@ -219,29 +219,29 @@ Partial Class mainF
                 ByRef st_cbaCON As System.Data.OleDb.OleDbConnection, ByVal Iclick_id As Integer)
 
 
-        Dim Litem_cop As DictionaryEntry, Ibboo As Boolean
-        Dim SpluDric As System.Windows.Forms.ListBox, Iforlop2 As Integer, Swork_str As String = ""
+        Dim Litem_cop As DictionaryEntry, Btyukasan_ok As Boolean
+        Dim objLI As System.Windows.Forms.ListBox, Iforlop2 As Integer, Swork_str As String = ""
         ' Returns before Sbas_add_keep is saved.
         If Iclick_id < 0 Then Exit Sub
         Try
             If mainB.Bkaisei Then
-                SpluDric = bas_addLI
+                objLI = bas_addLI
 
                 ' These early exits sit inside the Try, so they also skip the Sbas_add_keep update
                 ' and the cursor reset.
                 If I_ii_continue(InsuDataB.IpresNo) = 0 Then Exit Sub
                 If Badd_forcus = False Then Exit Sub
-                Litem_cop = SpluDric.Items(Iclick_id)
-                If SpluDric.GetSelected(Iclick_id) Then
-                    For Iforlop2 = 0 To SpluDric.Items.Count - 1
-                        If SpluDric.GetSelected(Iforlop2) Then
+                Litem_cop = objLI.Items(Iclick_id)
+                If objLI.GetSelected(Iclick_id) Then
+                    For Iforlop2 = 0 To objLI.Items.Count - 1
+                        If objLI.GetSelected(Iforlop2) Then
                             ' The check is always made for the clicked entry. If it fails, that
                             ' entry is deselected and no drug rows or grid are touched.
-                            Ibboo = ReseB.BoolTyukasanRese(bas_addLI, CStr(Litem_cop.Value), Iclick_id)
-                            If (Ibboo = False) Then
-                                If SpluDric.Enabled Then
-                                    SpluDric.SetSelected(Iclick_id, False)
-                                    SpluDric.Focus()
+                            Btyukasan_ok = ReseB.BoolTyukasanRese(bas_addLI, CStr(Litem_cop.Value), Iclick_id)
+                            If (Btyukasan_ok = False) Then
+                                If objLI.Enabled Then
+                                    objLI.SetSelected(Iclick_id, False)
+                                    objLI.Focus()
                                 End If
                                 Exit Sub
                             End If
@@ -256,7 +256,7 @@ Partial Class mainF
                     ' Drug rows are changed only when row 0 of column 1 is filled and
                     ' I_ii_continue is 1 or 2.
                     If Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0)) > 0 And (I_ii_continue(InsuDataB.IpresNo) = 1 Or I_ii_continue(InsuDataB.IpresNo) = 2) Then
-                        If SpluDric.GetSelected(Iclick_id) Then
+                        If objLI.GetSelected(Iclick_id) Then
                             ' The upper bound is inclusive. Rows lacking the code get mode 1 when
                             ' the entry is selected; rows holding it get mode 2 when it is
                             ' deselected.
@@ -277,7 +277,7 @@ Partial Class mainF
                     ' Redrawn whenever the master field is "5", even when no drug rows changed.
                     DataHyouziB.GridShowConsDaHy(yr_cbaCON, dr_cbaCON, st_cbaCON, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
                 End If
-                SpluDric = Nothing
+                objLI = Nothing
             End If
             ' Also reached when mainB.Bkaisei is False.
             Sbas_add_keep(InsuDataB.IpresNo) = Bas_Co_Hensyuu(bas_addLI, "", 2, ",")
