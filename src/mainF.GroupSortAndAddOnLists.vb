@@ -289,10 +289,7 @@ Partial Class mainF
         End Try
     End Sub
     Private Sub bas_addLI_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles bas_addLI.Validating
-        Dim Cancel As Boolean = e.Cancel
         Badd_forcus = False
-        ' Cancel is passed back unchanged, so validation never blocks leaving the list.
-        e.Cancel = Cancel
     End Sub
 
     Private Sub baseCH_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles santei_baseCH.CheckStateChanged
@@ -341,9 +338,7 @@ Partial Class mainF
 
 
     Private Sub co_addLI_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles co_addLI.Validating
-        Dim Cancel As Boolean = e.Cancel
         Badd_forcus = False
-        e.Cancel = Cancel
 
     End Sub
 
