@@ -27,7 +27,6 @@ Partial Friend Class mainF
         Dim RSsel, RSmozi, RSkasan, RSkacode() As String
         Dim MDitem, MDmozi As DictionaryEntry
 
-        Dim NWdi As DictionaryEntry
         Dim MLstrL As ListBox
 
         If Iclick_id < 0 Then Exit Sub
@@ -100,8 +99,7 @@ Partial Friend Class mainF
                     For Iwork = 0 To MLstrL.Items.Count - 1
                         If MLstrL.GetSelected(Iwork) = True Then
 
-                            NWdi = co_addLI.Items(Iwork)
-                            MDmozi = NWdi
+                            MDmozi = co_addLI.Items(Iwork)
 
                             ' The match is by value, so every selected entry with the same code as
                             ' the clicked one is left out.
