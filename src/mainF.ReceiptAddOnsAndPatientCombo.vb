@@ -143,7 +143,7 @@ Partial Friend Class mainF
                                 ElseIf Bteishutu_flug = True And ReseB.AcquTyouMastRese(CStr(MDitem.Value), 51) <> "0" And _
                                     ReseB.AcquTyouMastRese(CStr(MDitem.Value), 51) = ReseB.AcquTyouMastRese(RSkacode(Iwork), 51) And _
                                     ReseB.AcquTyouMastRese(CStr(MDitem.Value), 52) = ReseB.AcquTyouMastRese(RSkacode(Iwork), 52) And _
-                                    CStr(RSkacode(Iwork)) <> CStr(MDitem.Value) Then       '今回クリックした項目はOK
+                                    RSkacode(Iwork) <> CStr(MDitem.Value) Then       '今回クリックした項目はOK
 
                                     MsgBox(ReseB.AcquTyouMastRese(RSkacode(Iwork), 5) & "が、すでに算定されています。" & vbNewLine & ReseB.AcquTyouMastRese(MDitem.Value, 5) & "は算定できません。", MsgBoxStyle.OkOnly)
                                     Exit For
