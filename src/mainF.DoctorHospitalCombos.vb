@@ -312,12 +312,12 @@ ERR_Vb:
         ' line.
         Ievent_rec = MsgBox(Err.Number & " - " & Err.Description, MsgBoxStyle.AbortRetryIgnore)
         Select Case Ievent_rec
-            Case 3
+            Case MsgBoxResult.Abort
                 CursorWaitB1.CursorSet(False)
                 If vbYes Then Exit Sub
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Sub

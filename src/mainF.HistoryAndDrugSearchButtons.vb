@@ -228,14 +228,14 @@ ERR_GoTo:
         ' AbortRetryIgnore returns 3 for Abort, 4 for Retry and 5 for Ignore. Retry runs the
         ' failing line again, and Ignore skips it.
         Dim er As Short = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
-        If er = 3 Then
+        If er = MsgBoxResult.Abort Then
             Cursor.Current = Cursors.Default
             If ICONREA IsNot Nothing AndAlso ICONREA.IsClosed = False Then ICONREA.Close()
             CloseNewTyouzaiCON(ORECON) : CloseNewDrugCON(EORECON) : CloseNewStockCON(DORECON)
             Exit Sub
-        ElseIf er = 4 Then
+        ElseIf er = MsgBoxResult.Retry Then
             Resume
-        ElseIf er = 5 Then
+        ElseIf er = MsgBoxResult.Ignore Then
             Resume Next
         End If
     End Sub
@@ -409,14 +409,14 @@ ERR_GoTo:
         Exit Sub
 ERR_GoTo:
         Dim er As Short = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
-        If er = 3 Then
+        If er = MsgBoxResult.Abort Then
             Cursor.Current = Cursors.Default
             CloseNewTyouzaiCON(RECON)
             CloseNewDrugCON(EORECON)
             Exit Sub
-        ElseIf er = 4 Then
+        ElseIf er = MsgBoxResult.Retry Then
             Resume
-        ElseIf er = 5 Then
+        ElseIf er = MsgBoxResult.Ignore Then
             Resume Next
         Else
             doB.Visible = False
