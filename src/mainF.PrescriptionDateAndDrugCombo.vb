@@ -11,7 +11,7 @@ Partial Friend Class mainF
 
         Dim Ilendgts As Integer
 
-        Dim DrugCon0 As OleDb.OleDbConnection = Nothing
+        Dim TyouzaiCon As OleDb.OleDbConnection = Nothing
         Dim DrugCon As OleDb.OleDbConnection = Nothing
         Dim StockCon As OleDb.OleDbConnection = Nothing
 
@@ -99,13 +99,13 @@ Partial Friend Class mainF
                                     "このまま処理を続け、後日医療機関コードを入力してください。")
             End If
 
-            DrugCon0 = OpenNewTyouzaiCON()
+            TyouzaiCon = OpenNewTyouzaiCON()
             DrugCon = OpenNewDrugCON()
             StockCon = OpenNewStockCON()
 
-            If Not CustDxUpdate(DrugCon0, DrugCon, _
+            If Not CustDxUpdate(TyouzaiCon, DrugCon, _
                 Scust_pres_tel(IpresNo), IpresNo) Then
-                CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
+                CloseNewTyouzaiCON(TyouzaiCon) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
                 Exit Sub
             End If
 
@@ -124,14 +124,14 @@ Partial Friend Class mainF
                         kubunCO.Text = "4-自費"
                     Else
                         If MsgBox("このまま続けますか?", vbYesNo) = vbNo Then
-                            CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
+                            CloseNewTyouzaiCON(TyouzaiCon) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
                             Exit Sub
                         End If
                     End If
                 End If
             ElseIf Ipres_kubun(IpresNo) = 4 Then
                 If MsgBox("支払区分が「自費」となっています。" & vbCrLf & "このまま続けますか?", vbYesNo) = vbNo Then
-                    CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
+                    CloseNewTyouzaiCON(TyouzaiCon) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
                     Exit Sub
                 End If
             End If
@@ -167,7 +167,7 @@ Partial Friend Class mainF
 
             Dim command As New OleDb.OleDbCommand()
             With command
-                .Connection = DrugCon0  '調剤記録台帳
+                .Connection = TyouzaiCon  '調剤記録台帳
                 ' MAX returns one row even when no visits match. Its value is then not a date and
                 ' the last visit is cleared.
                 .CommandText = "SELECT MAX(CO_consdate) AS max_date " & _
@@ -197,10 +197,10 @@ Partial Friend Class mainF
             Else
                 raikyokuL.Text = ""
             End If
-            Call GridShowConsDaHy(DrugCon0, DrugCon, StockCon, Me, _
+            Call GridShowConsDaHy(TyouzaiCon, DrugCon, StockCon, Me, _
                 prepareDGV, _
                 4, Izai_array_suu(IpresNo), Idrug_array_suu(IpresNo))
-            CloseNewTyouzaiCON(DrugCon0)
+            CloseNewTyouzaiCON(TyouzaiCon)
             CloseNewDrugCON(DrugCon)
             CloseNewStockCON(StockCon)
 
@@ -225,7 +225,7 @@ ErrHand:
         If Err.Number = 5 Then Resume Next
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
-            CloseNewTyouzaiCON(DrugCon0) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
+            CloseNewTyouzaiCON(TyouzaiCon) : CloseNewDrugCON(DrugCon) : CloseNewStockCON(StockCon)
             Exit Sub
         End If
         MsgBox(ErrorToString())
