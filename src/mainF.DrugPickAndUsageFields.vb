@@ -193,7 +193,7 @@ Partial Friend Class mainF
     Public Sub DrugAddList(ByRef dr_dalCON As OleDbConnection, ByRef dr_dalREA As OleDbDataReader)
         Dim Iadd, irea As Integer
         Dim Csdrug As String
-        Dim cals, alsb, bandsl, kireisb As System.Collections.DictionaryEntry
+        Dim DEdr_keep, DEdr_code, DEbas_add, DEdr_add As System.Collections.DictionaryEntry
 
         Csdrug = ""
         ' The allergy check runs only for Igrade above 2.
@@ -214,8 +214,8 @@ Partial Friend Class mainF
             ' is cleared just after.
             For Iadd = 0 To dr_addLI.Items.Count - 1
                 If Bkon_yaku Then
-                    cals = dr_addLI.Items(Iadd)
-                    If dr_addLI.GetSelected(Iadd) And Not ((CInt(Val(cals.Value)) >= 430001070 And CInt(Val(cals.Value)) <= 430004170) Or (CInt(Val(cals.Value)) = 430003170)) Then
+                    DEdr_keep = dr_addLI.Items(Iadd)
+                    If dr_addLI.GetSelected(Iadd) And Not ((CInt(Val(DEdr_keep.Value)) >= 430001070 And CInt(Val(DEdr_keep.Value)) <= 430004170) Or (CInt(Val(DEdr_keep.Value)) = 430003170)) Then
                         dr_addLI.SetSelected(Iadd, False)
                     End If
                 Else
@@ -241,20 +241,20 @@ Partial Friend Class mainF
                     Csdrug = 430000370
                 End If
                 For Iadd = 0 To dr_addLI.Items.Count - 1
-                    alsb = dr_addLI.Items(Iadd)
-                    If CStr(alsb.Value) = Csdrug And Not (dr_addLI.GetSelected(Iadd)) Then
+                    DEdr_code = dr_addLI.Items(Iadd)
+                    If CStr(DEdr_code.Value) = Csdrug And Not (dr_addLI.GetSelected(Iadd)) Then
                         dr_addLI.SetSelected(Iadd, True)
                     End If
                 Next Iadd
                 For Iadd = 0 To bas_addLI.Items.Count - 1
-                    bandsl = bas_addLI.Items(Iadd)
-                    If bas_addLI.GetSelected(Iadd) And AcquTyouMastRese(bandsl.Value, 10) = "5" Then
+                    DEbas_add = bas_addLI.Items(Iadd)
+                    If bas_addLI.GetSelected(Iadd) And AcquTyouMastRese(DEbas_add.Value, 10) = "5" Then
                         For irea = 0 To dr_addLI.Items.Count - 1
-                            kireisb = dr_addLI.Items(irea)
+                            DEdr_add = dr_addLI.Items(irea)
                             ' Base surcharge codes map to drug surcharge codes by subtracting
                             ' 19999800, compared as strings. For example, base 450000170 selects
                             ' drug surcharge 430000370.
-                            If CStr(kireisb.Value) = CStr(Val(CStr(bandsl.Value)) - 19999800) And Not (dr_addLI.GetSelected(irea)) Then
+                            If CStr(DEdr_add.Value) = CStr(Val(CStr(DEbas_add.Value)) - 19999800) And Not (dr_addLI.GetSelected(irea)) Then
                                 dr_addLI.SetSelected(irea, True)
                             End If
                         Next irea
