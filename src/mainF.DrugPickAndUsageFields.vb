@@ -279,20 +279,20 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_dr_zaiCO_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_dr_zaiCO.KeyPress
-        Dim Skey As Integer
+        Dim Ikey As Integer
         Dim mojiKey As Char = eventArgs.KeyChar
-        Skey = Asc(mojiKey)
-        Select Case Skey
+        Ikey = Asc(mojiKey)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Tab, System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 If cons_dr_suuT.Enabled Then
                     cons_dr_suuT.Focus()
                 End If
         End Select
         ' Tab and Enter become Chr(0) and are marked handled, so no character or beep reaches the
         ' combo box.
-        eventArgs.KeyChar = Chr(Skey)
-        If Skey = 0 Then eventArgs.Handled = True
+        eventArgs.KeyChar = Chr(Ikey)
+        If Ikey = 0 Then eventArgs.Handled = True
     End Sub
 
     Private Sub cons_dr_zaiCO_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cons_dr_zaiCO.Leave
@@ -321,12 +321,12 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_dr_suuT_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_dr_suuT.KeyPress
-        Dim Skey, Icheck As Integer
+        Dim Ikey, Icheck As Integer
         Dim mojiKey As Char = eventArgs.KeyChar
-        Skey = Asc(mojiKey)
-        Select Case Skey
+        Ikey = Asc(mojiKey)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 If I_ii_continue(IpresNo) = 0 Then
                     Exit Sub
                 End If
@@ -356,14 +356,14 @@ Partial Friend Class mainF
                 ' Backspace clears the whole field instead of deleting one character.
                 cons_dr_suuT.Text = ""
             Case System.Windows.Forms.Keys.Tab
-                Skey = 0
+                Ikey = 0
                 If cons_dr_youhouT.Enabled Then
                     Bcons_drT_Sel = True
                     cons_dr_youhouT.Focus()
                 End If
         End Select
-        eventArgs.KeyChar = Chr(Skey)
-        If Skey = 0 Then eventArgs.Handled = True
+        eventArgs.KeyChar = Chr(Ikey)
+        If Ikey = 0 Then eventArgs.Handled = True
     End Sub
 
     Private Sub cons_dr_suuT_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cons_dr_suuT.Leave
@@ -387,13 +387,13 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_dr_youhouT_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_dr_youhouT.KeyPress
-        Dim Skey, Iread As Integer
+        Dim Ikey, Iread As Integer
         Dim mojiKey As Char = eventArgs.KeyChar
         Dim adsc As DictionaryEntry
-        Skey = Asc(mojiKey)
-        Select Case Skey
+        Ikey = Asc(mojiKey)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 If I_ii_continue(IpresNo) = 0 Then
                     Exit Sub
                 End If
@@ -427,8 +427,8 @@ Partial Friend Class mainF
             Case System.Windows.Forms.Keys.Back
                 cons_dr_youhouT.Text = ""
         End Select
-        eventArgs.KeyChar = Chr(Skey)
-        If Skey = 0 Then
+        eventArgs.KeyChar = Chr(Ikey)
+        If Ikey = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
@@ -486,11 +486,11 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_nomikataLI_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_nomikataLI0.KeyPress, cons_nomikataLI5.KeyPress, cons_nomikataLI4.KeyPress, cons_nomikataLI2.KeyPress, cons_nomikataLI1.KeyPress, cons_nomikataLI3.KeyPress
-        Dim Skey As Integer
-        Skey = Asc(eventArgs.KeyChar)
-        Select Case Skey
+        Dim Ikey As Integer
+        Ikey = Asc(eventArgs.KeyChar)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 ClickMainNomikataLI(CType(eventSender, ListBox))
         End Select
     End Sub
