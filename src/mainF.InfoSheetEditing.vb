@@ -586,25 +586,25 @@ ErrHand:
         End If
     End Sub
     Private Sub AsaHiruColor(ByVal Iid As Integer)
-            j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-            j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer))
-            j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer))
-            j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(245, Byte), Integer), CType(CType(230, Byte), Integer))
-            j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer))
+            j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 230, 255, 255)
+            j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 230, 255, 230)
+            j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 230)
+            j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 245, 230)
+            j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 230, 230)
             ' All five boxes are first reset to their pale tint. Then only the box for Itouyo_time
             ' 0 to 4 is highlighted, and any other value leaves all five pale. These highlight
             ' colours must match the RGB values that j_updateB_Click tests.
             Select Case Itouyo_time(IpresNo)
                 Case 0
-                j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+                j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 100, 255, 255)
                 Case 1
-                    j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 100, 255, 100)
                 Case 2
-                    j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 100)
                 Case 3
-                    j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 185, 100)
                 Case 4
-                    j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 100, 100)
             End Select
     End Sub
     Private Sub j_previewB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles j_previewB.Click

@@ -341,8 +341,8 @@ Partial Friend Class mainF
 
         ' Color equality compares how a colour was created as well as its ARGB value. Only styles
         ' set with FromArgb to one of these two values pass.
-        If prepareDGV(e.ColumnIndex, e.RowIndex).Style.BackColor <> System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte), CType(200, Byte)) _
-        And prepareDGV(e.ColumnIndex, e.RowIndex).Style.BackColor <> System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte), CType(150, Byte)) Then
+        If prepareDGV(e.ColumnIndex, e.RowIndex).Style.BackColor <> System.Drawing.Color.FromArgb(255, 255, 255, 200) _
+        And prepareDGV(e.ColumnIndex, e.RowIndex).Style.BackColor <> System.Drawing.Color.FromArgb(255, 255, 255, 150) Then
             Exit Sub
         End If
 
