@@ -405,7 +405,7 @@ Partial Friend Class mainF
         ' dataGridViewComboBox.
         If TypeOf e.Control Is DataGridViewComboBoxEditingControl Then
 
-            Dim comboBox As DataGridView = CType(sender, DataGridView)
+            Dim senderDGV As DataGridView = CType(sender, DataGridView)
 
             dataGridViewComboBox = CType(e.Control, DataGridViewComboBoxEditingControl)
 
