@@ -7,12 +7,12 @@ Partial Friend Class mainF
 
 
     Private Sub zengenB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles zengenB.Click
-        Dim CONdr As OleDb.OleDbConnection = Nothing, CONpreP As OleDb.OleDbConnection = Nothing, CONstock As OleDb.OleDbConnection = Nothing
+        Dim CONtyouzai As OleDb.OleDbConnection = Nothing, CONdrug As OleDb.OleDbConnection = Nothing, CONstock As OleDb.OleDbConnection = Nothing
 
         If zengenB.Text = "漸減療法開始" Then
             Dim Ilast_no As Integer
             Dim Ifirst_No As Integer
-            CONdr = OpenNewTyouzaiCON() : CONpreP = OpenNewDrugCON() : CONstock = OpenNewStockCON()
+            CONtyouzai = OpenNewTyouzaiCON() : CONdrug = OpenNewDrugCON() : CONstock = OpenNewStockCON()
             ' Every path out of this branch, including a finished marking loop, falls through to
             ' 4567. So the button reads 漸減療法終了 only while the prompts are open.
             zengenB.Text = "漸減療法終了"
@@ -47,7 +47,7 @@ Partial Friend Class mainF
             ' group get "3_" plus the same N.
             InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, Ifirst_No) = "3t_" & Format(Itokusyu_suu(InsuDataB.IpresNo, 0), "")
             ' Redraws the grid so the marked row shows before the next prompt.
-            Call DataHyouziB.GridShowConsDaHy(CONdr, CONpreP, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
+            Call DataHyouziB.GridShowConsDaHy(CONtyouzai, CONdrug, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
             Ilast_no = Ifirst_No
             Do
                 Ifirst_No = Val(InputBox("次に服用する剤(前回入力した行より下部行)の行番号(緑色行のNo)を入力してください。", "漸減療法")) - 1
@@ -68,7 +68,7 @@ Partial Friend Class mainF
                 Else
                     InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, Ifirst_No) = "3_" & Format(Itokusyu_suu(InsuDataB.IpresNo, 0), "")
                     Ilast_no = Ifirst_No
-                    Call DataHyouziB.GridShowConsDaHy(CONdr, CONpreP, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
+                    Call DataHyouziB.GridShowConsDaHy(CONtyouzai, CONdrug, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
                     If MsgBox("漸減療法に関する入力を続けますか。", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Do
                 End If
             Loop
@@ -78,17 +78,17 @@ Partial Friend Class mainF
             Exit Sub
         End If
 4567:
-        CloseNewTyouzaiCON(CONdr) : CloseNewDrugCON(CONpreP) : CloseNewStockCON(CONstock)
+        CloseNewTyouzaiCON(CONtyouzai) : CloseNewDrugCON(CONdrug) : CloseNewStockCON(CONstock)
         zengenB.Text = "漸減療法開始"
         Call ENABLED_Control(InsuDataB.IpresNo, 2)
     End Sub
 
     Private Sub kakuzituB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kakuzituB.Click
-        Dim CONdr As OleDb.OleDbConnection = Nothing, CONpreP As OleDb.OleDbConnection = Nothing, CONstock As OleDb.OleDbConnection = Nothing
+        Dim CONtyouzai As OleDb.OleDbConnection = Nothing, CONdrug As OleDb.OleDbConnection = Nothing, CONstock As OleDb.OleDbConnection = Nothing
 
         If kakuzituB.Text = "隔日投与開始" Then
             Dim Iitem_no As Integer
-            CONdr = OpenNewTyouzaiCON() : CONpreP = OpenNewDrugCON() : CONstock = OpenNewStockCON()
+            CONtyouzai = OpenNewTyouzaiCON() : CONdrug = OpenNewDrugCON() : CONstock = OpenNewStockCON()
             kakuzituB.Text = "隔日投与終了"
             ' Column 1 counts alternate-day groups separately from the tapering groups in column
             ' 0.
@@ -115,7 +115,7 @@ Partial Friend Class mainF
             ' "4t_N" marks the row that carries the dispensing fee. Rows marked "4_N" share its
             ' dosing time and are not charged.
             InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, Iitem_no) = "4t_" & Format(Itokusyu_suu(InsuDataB.IpresNo, 1), "")
-            Call DataHyouziB.GridShowConsDaHy(CONdr, CONpreP, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
+            Call DataHyouziB.GridShowConsDaHy(CONtyouzai, CONdrug, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
             Do
                 Iitem_no = Val(InputBox("服用時点が同一のため調剤料を算定できない　剤の行番号(緑色行のNo)を入力してください。", "隔日投与(調剤料算定せず)")) - 1
                 If Iitem_no < 0 Or Iitem_no > InsuDataB.Izai_array_suu(InsuDataB.IpresNo) Then
@@ -129,7 +129,7 @@ Partial Friend Class mainF
                     End If
                 Else
                     InsuDataB.Spres_zai(InsuDataB.IpresNo, 11, Iitem_no) = "4_" & Format(Itokusyu_suu(InsuDataB.IpresNo, 1), "")
-                    Call DataHyouziB.GridShowConsDaHy(CONdr, CONpreP, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
+                    Call DataHyouziB.GridShowConsDaHy(CONtyouzai, CONdrug, CONstock, Me, prepareDGV, 1, InsuDataB.Izai_array_suu(InsuDataB.IpresNo), InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
                     If MsgBox("隔日投与に関する入力を続けますか。", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Do
                 End If
             Loop
@@ -139,7 +139,7 @@ Partial Friend Class mainF
             Exit Sub
         End If
 4567:
-        CloseNewTyouzaiCON(CONdr) : CloseNewDrugCON(CONpreP) : CloseNewStockCON(CONstock)
+        CloseNewTyouzaiCON(CONtyouzai) : CloseNewDrugCON(CONdrug) : CloseNewStockCON(CONstock)
         kakuzituB.Text = "隔日投与開始"
         Call ENABLED_Control(InsuDataB.IpresNo, 2)
     End Sub
