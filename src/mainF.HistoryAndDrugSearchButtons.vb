@@ -6,7 +6,7 @@ Partial Friend Class mainF
         Dim OCOM As New OleDbCommand
         Dim ORD_yomi As New OleDbCommand
         Dim CONREA As OleDbDataReader
-        Dim ORECON, EORECON, DORECON As OleDbConnection
+        Dim TyouzaiCON, DrugCON, StockCON As OleDbConnection
         Dim ICONREA As OleDbDataReader
         On Error GoTo ERR_GoTo
 
@@ -18,16 +18,16 @@ Partial Friend Class mainF
                 historyDGV.Focus()
                 Exit Sub
             End If
-            ORECON = OpenNewTyouzaiCON()
-            EORECON = OpenNewDrugCON()
-            DORECON = OpenNewStockCON()
+            TyouzaiCON = OpenNewTyouzaiCON()
+            DrugCON = OpenNewDrugCON()
+            StockCON = OpenNewStockCON()
 
             ' I_ii_continue selects the mode. 0 loads the whole past record into the slot. 1 keeps
             ' the current slot and takes only dates, additions and divided-dispensing state from
             ' the record. Any other value only closes the connections and hides the panel.
             If I_ii_continue(IpresNo) = 0 Then
-                OCOM.Connection = ORECON
-                ORD_yomi.Connection = ORECON
+                OCOM.Connection = TyouzaiCON
+                ORD_yomi.Connection = TyouzaiCON
                 ' Srow_ID is indexed by the grid row, so it must stay in the same order as the
                 ' rows of historyDGV.
                 OCOM.CommandText = ConsSQL("*", Srow_ID(historyDGV.CurrentCell.RowIndex), 1)
@@ -35,11 +35,11 @@ Partial Friend Class mainF
 
                 If ICONREA.HasRows Then
                     While ICONREA.Read
-                        DataCustInOut(ORECON, ICONREA("IC_custTelID"), "", ICONREA("CO_consdate"), 2)
+                        DataCustInOut(TyouzaiCON, ICONREA("IC_custTelID"), "", ICONREA("CO_consdate"), 2)
                         ' Insurance is loaded only for a positive ID. ValCheck turns a missing
                         ' value into something that fails this test.
                         If ValCheck(ICONREA("CO_insu")) > 0 Then
-                            DataInsuInOut(ORECON, ValCheck(ICONREA("CO_insu")))
+                            DataInsuInOut(TyouzaiCON, ValCheck(ICONREA("CO_insu")))
                         End If
                         ' The fourth argument picks public-expense slot 1 to 4, and each slot has
                         ' its own DataPubNInOut. Each reader is closed before ORD_yomi runs the
@@ -48,7 +48,7 @@ Partial Friend Class mainF
                         CONREA = ORD_yomi.ExecuteReader
                         If CONREA.HasRows Then
                             While CONREA.Read
-                                DataPub1InOut(ORECON, ValCheck(CONREA("PU_ID")))
+                                DataPub1InOut(TyouzaiCON, ValCheck(CONREA("PU_ID")))
                             End While
                         End If
                         If Not CONREA.IsClosed Then
@@ -58,7 +58,7 @@ Partial Friend Class mainF
                         CONREA = ORD_yomi.ExecuteReader
                         If CONREA.HasRows Then
                             While CONREA.Read
-                                DataPub2InOut(ORECON, ValCheck(CONREA("PU_ID")))
+                                DataPub2InOut(TyouzaiCON, ValCheck(CONREA("PU_ID")))
                             End While
                         End If
                         If Not CONREA.IsClosed Then
@@ -68,7 +68,7 @@ Partial Friend Class mainF
                         CONREA = ORD_yomi.ExecuteReader
                         If CONREA.HasRows Then
                             While CONREA.Read
-                                DataPub3InOut(ORECON, ValCheck(CONREA("PU_ID")))
+                                DataPub3InOut(TyouzaiCON, ValCheck(CONREA("PU_ID")))
                             End While
                         End If
                         If Not CONREA.IsClosed Then
@@ -78,7 +78,7 @@ Partial Friend Class mainF
                         CONREA = ORD_yomi.ExecuteReader
                         If CONREA.HasRows Then
                             While CONREA.Read
-                                DataPub4InOut(ORECON, ValCheck(CONREA("PU_ID")))
+                                DataPub4InOut(TyouzaiCON, ValCheck(CONREA("PU_ID")))
                             End While
                         End If
                         If Not CONREA.IsClosed Then
@@ -86,7 +86,7 @@ Partial Friend Class mainF
                         End If
                         ' A False result still leaves the fields that did load on screen, so the
                         ' load carries on after the message.
-                        If Cons_Text(ORECON, ICONREA) = False Then
+                        If Cons_Text(TyouzaiCON, ICONREA) = False Then
                             MsgBox("正確な検索が行われませんでした。データベースに異常があります。")
                         End If
                         ' Above grade 2, a free prescription slot is needed before the record is
@@ -95,27 +95,27 @@ Partial Friend Class mainF
                             If BLANK_SELECT() = False Then
                                 MsgBox("処方入力枠がいっぱいです。いずれかの処方を終了してから、入力してください。")
                                 ICONREA.Close()
-                                CloseNewTyouzaiCON(ORECON)
-                                CloseNewDrugCON(EORECON)
-                                CloseNewStockCON(DORECON)
+                                CloseNewTyouzaiCON(TyouzaiCON)
+                                CloseNewDrugCON(DrugCON)
+                                CloseNewStockCON(StockCON)
                                 Exit Sub
                             End If
                         End If
                         ReplaceCustPresDataInDa(IpresNo)
-                        HyouziCustDaHy(EORECON, IpresNo)
+                        HyouziCustDaHy(DrugCON, IpresNo)
                         ' The label name is built from the slot number, so a label "cust_selectL"
                         ' plus each possible IpresNo must exist on the form.
                         CType(Controls("cust_selectL" & IpresNo.ToString), Label).Text = Scust_pres_name(IpresNo)
-                        If PRES_DATA(ORECON, EORECON, DORECON, Srow_ID(historyDGV.CurrentCell.RowIndex), StrCheck(ICONREA("CO_bas_add")), StrCheck(ICONREA("CO_add")), "", "", "", True, I_ii_continue(IpresNo)) = False Then
+                        If PRES_DATA(TyouzaiCON, DrugCON, StockCON, Srow_ID(historyDGV.CurrentCell.RowIndex), StrCheck(ICONREA("CO_bas_add")), StrCheck(ICONREA("CO_add")), "", "", "", True, I_ii_continue(IpresNo)) = False Then
                             ICONREA.Close()
-                            CloseNewTyouzaiCON(ORECON)
-                            CloseNewDrugCON(EORECON)
-                            CloseNewStockCON(DORECON)
+                            CloseNewTyouzaiCON(TyouzaiCON)
+                            CloseNewDrugCON(DrugCON)
+                            CloseNewStockCON(StockCON)
                             Exit Sub
                         End If
                         ' Grid mode 2 is used for a full load. The continue mode below uses mode 4
                         ' once, after all rows.
-                        GridShowConsDaHy(ORECON, EORECON, DORECON, Me, prepareDGV, 2, Izai_array_suu(IpresNo), Idrug_array_suu(IpresNo))
+                        GridShowConsDaHy(TyouzaiCON, DrugCON, StockCON, Me, prepareDGV, 2, Izai_array_suu(IpresNo), Idrug_array_suu(IpresNo))
                     End While
                 Else
                     MsgBox("正確な検索が行われませんでした。データベースに異常があります。")
@@ -132,14 +132,14 @@ Partial Friend Class mainF
                 ENABLED_Control(IpresNo, 4)
                 ENABLED_InCmmand(IpresNo, 6)
                 GuideIndicateGu("PaDiRe1", 1)
-                CloseNewTyouzaiCON(ORECON)
-                CloseNewDrugCON(EORECON)
+                CloseNewTyouzaiCON(TyouzaiCON)
+                CloseNewDrugCON(DrugCON)
             ElseIf I_ii_continue(IpresNo) = 1 Then
                 bas_addLI.Enabled = True
                 co_addLI.Enabled = True
 
-                OCOM.Connection = ORECON
-                ORD_yomi.Connection = ORECON
+                OCOM.Connection = TyouzaiCON
+                ORD_yomi.Connection = TyouzaiCON
                 OCOM.CommandText = ConsSQL("CO_ID,CO_add,CO_consdate,CO_kind", Srow_ID(historyDGV.CurrentCell.RowIndex), 1)
                 ICONREA = OCOM.ExecuteReader
 
@@ -178,15 +178,15 @@ Partial Friend Class mainF
                         ' In continue mode the dates come from the text boxes. A non-date text
                         ' makes CDate raise error 13, which the handler reports with the
                         ' birth-date message.
-                        If PRES_DATA(ORECON, EORECON, DORECON, Srow_ID(historyDGV.CurrentCell.RowIndex), "", StrCheck(ICONREA("CO_add")), Format(CDate(cons_pr_dateT.Text), "yyyy/MM/dd"), Format(CDate(cons_co_dateT.Text), "yyyy/MM/dd"), (cons_doctT.Text), False, I_ii_continue(IpresNo)) = False Then
+                        If PRES_DATA(TyouzaiCON, DrugCON, StockCON, Srow_ID(historyDGV.CurrentCell.RowIndex), "", StrCheck(ICONREA("CO_add")), Format(CDate(cons_pr_dateT.Text), "yyyy/MM/dd"), Format(CDate(cons_co_dateT.Text), "yyyy/MM/dd"), (cons_doctT.Text), False, I_ii_continue(IpresNo)) = False Then
                             ICONREA.Close()
-                            CloseNewTyouzaiCON(ORECON)
-                            CloseNewDrugCON(EORECON)
-                            CloseNewStockCON(DORECON)
+                            CloseNewTyouzaiCON(TyouzaiCON)
+                            CloseNewDrugCON(DrugCON)
+                            CloseNewStockCON(StockCON)
                             Exit Sub
                         End If
                     End While
-                    GridShowConsDaHy(ORECON, EORECON, DORECON, Me, prepareDGV, 4, Izai_array_suu(IpresNo), Idrug_array_suu(IpresNo))
+                    GridShowConsDaHy(TyouzaiCON, DrugCON, StockCON, Me, prepareDGV, 4, Izai_array_suu(IpresNo), Idrug_array_suu(IpresNo))
                     GuideIndicateGu("PrIn4", 1)
                 End If
                 If Not ICONREA.IsClosed Then
@@ -201,9 +201,9 @@ Partial Friend Class mainF
 
             End If
 
-            CloseNewTyouzaiCON(ORECON)
-            CloseNewDrugCON(EORECON)
-            CloseNewStockCON(DORECON)
+            CloseNewTyouzaiCON(TyouzaiCON)
+            CloseNewDrugCON(DrugCON)
+            CloseNewStockCON(StockCON)
             ' The panel is hidden and the patient and doctor combos are locked, so the loaded
             ' record stays tied to one patient.
             historyPA.SendToBack()
@@ -221,7 +221,7 @@ ERR_GoTo:
         If Err.Number = 13 Then
             MsgBox("生年月日が認識できません。")
             If ICONREA IsNot Nothing AndAlso ICONREA.IsClosed = False Then ICONREA.Close()
-            CloseNewTyouzaiCON(ORECON) : CloseNewDrugCON(EORECON) : CloseNewStockCON(DORECON)
+            CloseNewTyouzaiCON(TyouzaiCON) : CloseNewDrugCON(DrugCON) : CloseNewStockCON(StockCON)
             Exit Sub
         End If
 
@@ -231,7 +231,7 @@ ERR_GoTo:
         If er = MsgBoxResult.Abort Then
             Cursor.Current = Cursors.Default
             If ICONREA IsNot Nothing AndAlso ICONREA.IsClosed = False Then ICONREA.Close()
-            CloseNewTyouzaiCON(ORECON) : CloseNewDrugCON(EORECON) : CloseNewStockCON(DORECON)
+            CloseNewTyouzaiCON(TyouzaiCON) : CloseNewDrugCON(DrugCON) : CloseNewStockCON(StockCON)
             Exit Sub
         ElseIf er = MsgBoxResult.Retry Then
             Resume
@@ -342,25 +342,25 @@ ERR_GoTo:
         On Error GoTo ERR_GoTo
         Cursor.Current = Cursors.WaitCursor
 
-        Dim RECON As OleDbConnection = OpenNewTyouzaiCON()
-        Dim EORECON As OleDbConnection = OpenNewDrugCON()
+        Dim TyouzaiCON As OleDbConnection = OpenNewTyouzaiCON()
+        Dim DrugCON As OleDbConnection = OpenNewDrugCON()
 
         If I_ii_continue(IpresNo) = 0 Then
             ' A patient name shorter than two characters counts as not selected.
             If Len(cons_custCO0.Text) < 2 Then
                 Cursor.Current = Cursors.Default
                 MsgBox("患者名が選択されていません。")
-                CloseNewTyouzaiCON(RECON)
-                CloseNewDrugCON(EORECON)
+                CloseNewTyouzaiCON(TyouzaiCON)
+                CloseNewDrugCON(DrugCON)
                 Exit Sub
             End If
             historyDGV.Visible = False
-            If CUST_YOMIKOMI(RECON, cons_custCO0.Text) = False Then
+            If CUST_YOMIKOMI(TyouzaiCON, cons_custCO0.Text) = False Then
                 Cursor.Current = Cursors.Default
                 MsgBox("患者レコードが見つかりません。")
                 Focus_cons_custCO()
-                CloseNewTyouzaiCON(RECON)
-                CloseNewDrugCON(EORECON)
+                CloseNewTyouzaiCON(TyouzaiCON)
+                CloseNewDrugCON(DrugCON)
                 Exit Sub
             End If
 
@@ -372,10 +372,10 @@ ERR_GoTo:
             ElseIf doB_button.Name = "do2B" Then
                 Syou_kubun = 500
             End If
-            If HyouziRekiDaHy(RECON, EORECON, historyDGV, Syou_kubun, 1, 7, 2, Scust_pres_tel(IpresNo), "") = False Then
+            If HyouziRekiDaHy(TyouzaiCON, DrugCON, historyDGV, Syou_kubun, 1, 7, 2, Scust_pres_tel(IpresNo), "") = False Then
                 Cursor.Current = Cursors.Default
-                CloseNewTyouzaiCON(RECON)
-                CloseNewDrugCON(EORECON)
+                CloseNewTyouzaiCON(TyouzaiCON)
+                CloseNewDrugCON(DrugCON)
                 Exit Sub
             End If
             historyDGV.Visible = True
@@ -388,10 +388,10 @@ ERR_GoTo:
                 Syou_kubun = 100
             End If
 
-            If HyouziRekiDaHy(RECON, EORECON, historyDGV, Syou_kubun, 1, 7, 2, Scust_pres_tel(IpresNo), "") = False Then
+            If HyouziRekiDaHy(TyouzaiCON, DrugCON, historyDGV, Syou_kubun, 1, 7, 2, Scust_pres_tel(IpresNo), "") = False Then
                 Cursor.Current = Cursors.Default
-                CloseNewTyouzaiCON(RECON)
-                CloseNewDrugCON(EORECON)
+                CloseNewTyouzaiCON(TyouzaiCON)
+                CloseNewDrugCON(DrugCON)
                 Exit Sub
             End If
             If Igrade > 1 And Icu_data_iti < 3 Then
@@ -404,15 +404,15 @@ ERR_GoTo:
         doB.Visible = False
         do2B.Visible = False
         GuideIndicateGu("PrInOt1", 1)
-        CloseNewTyouzaiCON(RECON)
-        CloseNewDrugCON(EORECON)
+        CloseNewTyouzaiCON(TyouzaiCON)
+        CloseNewDrugCON(DrugCON)
         Exit Sub
 ERR_GoTo:
         Dim er As Short = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         If er = MsgBoxResult.Abort Then
             Cursor.Current = Cursors.Default
-            CloseNewTyouzaiCON(RECON)
-            CloseNewDrugCON(EORECON)
+            CloseNewTyouzaiCON(TyouzaiCON)
+            CloseNewDrugCON(DrugCON)
             Exit Sub
         ElseIf er = MsgBoxResult.Retry Then
             Resume
@@ -429,9 +429,9 @@ ERR_GoTo:
         Drug_DataF.Show()
         dr_dataB.Visible = False
         If Len(Schoice_dr) > 1 Then
-            Dim EORECON As OleDbConnection = OpenNewDrugCON()
-            Drug_DataF.IN_DrugText(EORECON, Schoice_dr)
-            CloseNewDrugCON(EORECON)
+            Dim DrugCON As OleDbConnection = OpenNewDrugCON()
+            Drug_DataF.IN_DrugText(DrugCON, Schoice_dr)
+            CloseNewDrugCON(DrugCON)
         End If
     End Sub
 
@@ -459,28 +459,28 @@ ERR_GoTo:
     Private Sub dr_sameB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dr_sameB.Click
         Try
             If dr_sameB.Text = "同規格" Then
-                Dim EORECON As OleDbConnection = OpenNewDrugCON()
-                Dim EORCOM As New OleDbCommand
-                Dim EORECO As OleDbDataReader
+                Dim DrugCON As OleDbConnection = OpenNewDrugCON()
+                Dim DrugCOM As New OleDbCommand
+                Dim DrugREA As OleDbDataReader
 
-                EORCOM.Connection = EORECON
+                DrugCOM.Connection = DrugCON
                 ' DrugSQL gets a quoted literal, so single quotes in the code are doubled.
-                EORCOM.CommandText = DrugSQL("D_kizyunCode", "'" & Replace(Schoice_dr, "'", "''") & "'", 2)
-                EORECO = EORCOM.ExecuteReader
-                If EORECO.HasRows Then
-                    While EORECO.Read
-                        SetDrugComboDaHy(cons_drugCO1, False, False, True, False, 6, False, False, False, StrCheck(EORECO("D_kizyunCode")))
+                DrugCOM.CommandText = DrugSQL("D_kizyunCode", "'" & Replace(Schoice_dr, "'", "''") & "'", 2)
+                DrugREA = DrugCOM.ExecuteReader
+                If DrugREA.HasRows Then
+                    While DrugREA.Read
+                        SetDrugComboDaHy(cons_drugCO1, False, False, True, False, 6, False, False, False, StrCheck(DrugREA("D_kizyunCode")))
                         cons_drugCO1.BringToFront()
                     End While
                 End If
-                If Not EORECO.IsClosed Then
-                    EORECO.Close()
+                If Not DrugREA.IsClosed Then
+                    DrugREA.Close()
                 End If
 
-                If EORCOM IsNot Nothing Then
-                    EORCOM.Dispose()
+                If DrugCOM IsNot Nothing Then
+                    DrugCOM.Dispose()
                 End If
-                CloseNewDrugCON(EORECON)
+                CloseNewDrugCON(DrugCON)
                 dr_sameB.Text = "戻る"
             ElseIf dr_sameB.Text = "戻る" Then
                 dr_sameB.Enabled = False
@@ -556,9 +556,9 @@ ERR_GoTo:
             ElseIf cons_drugCO2.Text <> "" Then
                 dr_coCO_text = Trim(cons_drugCO2.Text)
             End If
-            Dim EORECON As OleDbConnection = OpenNewDrugCON()
-            ReadDrugDataInOut(EORECON, dr_coCO_text, 0)
-            CloseNewDrugCON(EORECON)
+            Dim DrugCON As OleDbConnection = OpenNewDrugCON()
+            ReadDrugDataInOut(DrugCON, dr_coCO_text, 0)
+            CloseNewDrugCON(DrugCON)
             DX_sougoF.Show()
         End If
     End Sub
