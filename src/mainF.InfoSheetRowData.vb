@@ -351,10 +351,10 @@ Partial Class mainF
 
         Dim scol(4) As String
 
-        Dim WdrCON As OleDb.OleDbConnection
+        Dim WyouhouCON As OleDb.OleDbConnection
 
         ' One connection serves all English conversions in this call and is closed at the end.
-        WdrCON = OpenNewYouhouCON()
+        WyouhouCON = OpenNewYouhouCON()
 
         For A_curso = 0 To Idrug_array_suu(IpresNo)
             A_kikata = PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, A_curso), 6)
@@ -389,7 +389,7 @@ Partial Class mainF
                 End If
 
                 If Benglish(IpresNo) = True Then
-                    j_youhouT(A_curso).Text = ConvNaiYouhouEnglishInsu(WdrCON, j_youhouT(A_curso).Text, False)
+                    j_youhouT(A_curso).Text = ConvNaiYouhouEnglishInsu(WyouhouCON, j_youhouT(A_curso).Text, False)
                 End If
 
             ElseIf A_kikata = "屯服" Then
@@ -409,14 +409,14 @@ Partial Class mainF
                 End If
 
                 If Benglish(IpresNo) = True Then
-                    j_youhouT(A_curso).Text = ConvTonYouhouEnglishInsu(WdrCON, j_youhouT(A_curso).Text, False)
+                    j_youhouT(A_curso).Text = ConvTonYouhouEnglishInsu(WyouhouCON, j_youhouT(A_curso).Text, False)
                 End If
 
             Else
                 ' The unit text is cut to its first six characters.
                 j_okiT(A_curso).Text = CStr(Val(Spres_drug(IpresNo, 2, A_curso))) & Strings.Left(Sdrug_pres_Data(IpresNo, 3, A_curso), 6)
                 If Benglish(IpresNo) = True Then
-                    j_youhouT(A_curso).Text = ConvGaiYouhouEnglishInsu(WdrCON, j_youhouT(A_curso).Text, False)
+                    j_youhouT(A_curso).Text = ConvGaiYouhouEnglishInsu(WyouhouCON, j_youhouT(A_curso).Text, False)
                 End If
             End If
 
@@ -442,7 +442,7 @@ Partial Class mainF
 
         Next
 
-        CloseNewYouhouCON(WdrCON)
+        CloseNewYouhouCON(WyouhouCON)
 
     End Sub
 
