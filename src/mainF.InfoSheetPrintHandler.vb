@@ -179,19 +179,19 @@ Partial Friend Class mainF
         '*********************************************************
 
         e.Graphics.PageUnit = GraphicsUnit.Millimeter
-        Dim dummty_bottom As Single
+        Dim SIy_end As Single
         If Bj_last_page = False Then
 
             If Bzyou_divide Then
 
                 If JyouhouDoctPrint(e, Izai_J, Idrug_J, Ipage_J, Idoc_dr_J, Sdhd_J, Sdoc_J, Skamoku_J, _
-                    10, 4, 26, SIratio, dummty_bottom) = False Then
+                    10, 4, 26, SIratio, SIy_end) = False Then
                     MsgBox("薬剤情報の印刷に失敗しました。")
                 End If
 
             Else
 
-                If JyouhouPrint(e, Izai_J, Idrug_J, Ipage_J, 10, 4, 26, SIratio, dummty_bottom) = False Then
+                If JyouhouPrint(e, Izai_J, Idrug_J, Ipage_J, 10, 4, 26, SIratio, SIy_end) = False Then
                     MsgBox("薬剤情報の印刷に失敗しました。")
                 End If
 
@@ -219,8 +219,8 @@ Partial Friend Class mainF
                                     Bkouhatu_page_change = False
                                     Exit Sub
                                 Else
-                                    If dummty_bottom < 10 Then dummty_bottom = 10
-                                    dummty_bottom = JyouhouKouhatuPrint(e, 10, dummty_bottom, SIratio)
+                                    If SIy_end < 10 Then SIy_end = 10
+                                    SIy_end = JyouhouKouhatuPrint(e, 10, SIy_end, SIratio)
                                     Bj_kouhatu_pri = True
                                 End If
                             End If
@@ -254,11 +254,11 @@ Partial Friend Class mainF
                     ' a 1 mm gap. With a 4.5 mm line height and 6 lines, (4.5 + 0.5) * 6 = 30, so
                     ' a block starting at 150 ends at 181 and moves to a new page. On a page of its
                     ' own (0) the block is printed whatever its height.
-                    If dummty_bottom > 0 AndAlso dummty_bottom + 1 + drawFontHeight > 175 Then
+                    If SIy_end > 0 AndAlso SIy_end + 1 + drawFontHeight > 175 Then
                         Binfo_page_change = True
                         ' The notes then start from the top of the next page. The 10 mm floor
                         ' below is applied on that call.
-                        dummty_bottom = 0
+                        SIy_end = 0
                     End If
 
                     If Binfo_page_change Then
@@ -267,8 +267,8 @@ Partial Friend Class mainF
                         Exit Sub
                     Else
 
-                        If dummty_bottom < 10 Then dummty_bottom = 10
-                        dummty_bottom = JyouhouInfomationPrint(e, 10, dummty_bottom, SIratio)
+                        If SIy_end < 10 Then SIy_end = 10
+                        SIy_end = JyouhouInfomationPrint(e, 10, SIy_end, SIratio)
                         Bj_info_pri = True
                     End If
                 End If
