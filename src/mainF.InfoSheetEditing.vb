@@ -486,7 +486,7 @@ ErrHand:
         '更新
         '----------------
         Dim Ij As Integer
-        Dim W_shape As Integer = 0
+        Dim W_start_slot As Integer = 0
 
         ' The four usage fields are copied into Syouhou_data before J_YOUHOU_DATA_HYOUZI runs.
         For Ij = 0 To Idrug_array_suu(IpresNo)
@@ -500,21 +500,21 @@ ErrHand:
 
         '書き換え
         For Ij = 0 To Idrug_array_suu(IpresNo)
-            W_shape = 0
+            W_start_slot = 0
             ' ToOle gives the same R,G,B order as RGB(), so a highlighted box maps back to its
             ' slot plus one: wake = 1 up to bedtime = 5.
             If ColorTranslator.ToOle(j_okiT(Ij).BackColor) = RGB(100, 255, 255) Then
-                W_shape = 1
+                W_start_slot = 1
             ElseIf ColorTranslator.ToOle(j_asaT(Ij).BackColor) = RGB(100, 255, 100) Then
-                W_shape = 2
+                W_start_slot = 2
             ElseIf ColorTranslator.ToOle(j_hiruT(Ij).BackColor) = RGB(255, 255, 100) Then
-                W_shape = 3
+                W_start_slot = 3
             ElseIf ColorTranslator.ToOle(j_yuuT(Ij).BackColor) = RGB(255, 185, 100) Then
-                W_shape = 4
+                W_start_slot = 4
             ElseIf ColorTranslator.ToOle(j_neruT(Ij).BackColor) = RGB(255, 100, 100) Then
-                W_shape = 5
+                W_start_slot = 5
             End If
-            j_youhouT(Ij).Text = YouhouMoziDX(PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, Ij), 6), W_shape, _
+            j_youhouT(Ij).Text = YouhouMoziDX(PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, Ij), 6), W_start_slot, _
                                                     j_youhouT(Ij).Text, j_kaisibiT(Ij).Text, j_touyobiT(Ij).Text, j_cicleT(Ij).Text, _
                                                     j_okiT(Ij).Text, j_asaT(Ij).Text, j_hiruT(Ij).Text, j_yuuT(Ij).Text, j_neruT(Ij).Text)
 
