@@ -105,14 +105,14 @@ Partial Friend Class mainF
         If I_keycod = 0 Then e.Handled = True
     End Sub
     Private Sub cons_doctCO_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_doctCO1.Leave, cons_doctCO0.Leave
-        Dim Scon_doctCO As System.Windows.Forms.ComboBox
+        Dim objCO As System.Windows.Forms.ComboBox
         Dim Ipoint As Integer
 
-        Scon_doctCO = CType(sender, System.Windows.Forms.ComboBox)
+        objCO = CType(sender, System.Windows.Forms.ComboBox)
         ' The digit after "cons_doctCO" is read from the 12th character of the control name,
         ' so 0 is the entry combo and 1 is the match list; renaming either control breaks
         ' this.
-        Ipoint = CShort(Mid(Scon_doctCO.Name, 12))
+        Ipoint = CShort(Mid(objCO.Name, 12))
 
 
         ' Leaving the match list puts the entry combo back on top, since both combos share the
@@ -121,7 +121,7 @@ Partial Friend Class mainF
             cons_doctCO0.BringToFront()
         End If
 
-        Scon_doctCO.BackColor = Cbg_color(0)
+        objCO.BackColor = Cbg_color(0)
 
     End Sub
     Private Sub cons_doctCO_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_doctCO1.SelectionChangeCommitted, cons_doctCO0.SelectionChangeCommitted
