@@ -543,10 +543,8 @@ ErrHand:
 
     End Sub
     Private Sub jyouhouSB_Change(ByVal newScrollValue As Integer)
-        Dim Ivalue As Integer
         ' The scroll value is negated so the panel slides up as the bar moves down.
-        Ivalue = 0 - newScrollValue
-        j_hyouziPA.Top = Ivalue
+        j_hyouziPA.Top = 0 - newScrollValue
 
 
     End Sub
