@@ -193,7 +193,7 @@ Partial Friend Class mainF
     Public Sub DrugAddList(ByRef dr_dalCON As OleDbConnection, ByRef dr_dalREA As OleDbDataReader)
         Dim Iadd, irea As Integer
         Dim Csdrug As String
-        Dim cals, alsb, bandsl, kireisb As System.Collections.DictionaryEntry
+        Dim DEdr_keep, DEdr_code, DEbas_add, DEdr_add As System.Collections.DictionaryEntry
 
         Csdrug = ""
         ' The allergy check runs only for Igrade above 2.
@@ -214,8 +214,8 @@ Partial Friend Class mainF
             ' is cleared just after.
             For Iadd = 0 To dr_addLI.Items.Count - 1
                 If Bkon_yaku Then
-                    cals = dr_addLI.Items(Iadd)
-                    If dr_addLI.GetSelected(Iadd) And Not ((CInt(Val(cals.Value)) >= 430001070 And CInt(Val(cals.Value)) <= 430004170) Or (CInt(Val(cals.Value)) = 430003170)) Then
+                    DEdr_keep = dr_addLI.Items(Iadd)
+                    If dr_addLI.GetSelected(Iadd) And Not ((CInt(Val(DEdr_keep.Value)) >= 430001070 And CInt(Val(DEdr_keep.Value)) <= 430004170) Or (CInt(Val(DEdr_keep.Value)) = 430003170)) Then
                         dr_addLI.SetSelected(Iadd, False)
                     End If
                 Else
@@ -241,20 +241,20 @@ Partial Friend Class mainF
                     Csdrug = 430000370
                 End If
                 For Iadd = 0 To dr_addLI.Items.Count - 1
-                    alsb = dr_addLI.Items(Iadd)
-                    If CStr(alsb.Value) = Csdrug And Not (dr_addLI.GetSelected(Iadd)) Then
+                    DEdr_code = dr_addLI.Items(Iadd)
+                    If CStr(DEdr_code.Value) = Csdrug And Not (dr_addLI.GetSelected(Iadd)) Then
                         dr_addLI.SetSelected(Iadd, True)
                     End If
                 Next Iadd
                 For Iadd = 0 To bas_addLI.Items.Count - 1
-                    bandsl = bas_addLI.Items(Iadd)
-                    If bas_addLI.GetSelected(Iadd) And AcquTyouMastRese(bandsl.Value, 10) = "5" Then
+                    DEbas_add = bas_addLI.Items(Iadd)
+                    If bas_addLI.GetSelected(Iadd) And AcquTyouMastRese(DEbas_add.Value, 10) = "5" Then
                         For irea = 0 To dr_addLI.Items.Count - 1
-                            kireisb = dr_addLI.Items(irea)
+                            DEdr_add = dr_addLI.Items(irea)
                             ' Base surcharge codes map to drug surcharge codes by subtracting
                             ' 19999800, compared as strings. For example, base 450000170 selects
                             ' drug surcharge 430000370.
-                            If CStr(kireisb.Value) = CStr(Val(CStr(bandsl.Value)) - 19999800) And Not (dr_addLI.GetSelected(irea)) Then
+                            If CStr(DEdr_add.Value) = CStr(Val(CStr(DEbas_add.Value)) - 19999800) And Not (dr_addLI.GetSelected(irea)) Then
                                 dr_addLI.SetSelected(irea, True)
                             End If
                         Next irea
@@ -279,20 +279,20 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_dr_zaiCO_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_dr_zaiCO.KeyPress
-        Dim Skey As Integer
+        Dim Ikey As Integer
         Dim mojiKey As Char = eventArgs.KeyChar
-        Skey = Asc(mojiKey)
-        Select Case Skey
+        Ikey = Asc(mojiKey)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Tab, System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 If cons_dr_suuT.Enabled Then
                     cons_dr_suuT.Focus()
                 End If
         End Select
         ' Tab and Enter become Chr(0) and are marked handled, so no character or beep reaches the
         ' combo box.
-        eventArgs.KeyChar = Chr(Skey)
-        If Skey = 0 Then eventArgs.Handled = True
+        eventArgs.KeyChar = Chr(Ikey)
+        If Ikey = 0 Then eventArgs.Handled = True
     End Sub
 
     Private Sub cons_dr_zaiCO_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cons_dr_zaiCO.Leave
@@ -321,12 +321,12 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_dr_suuT_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_dr_suuT.KeyPress
-        Dim Skey, Icheck As Integer
+        Dim Ikey, Icheck As Integer
         Dim mojiKey As Char = eventArgs.KeyChar
-        Skey = Asc(mojiKey)
-        Select Case Skey
+        Ikey = Asc(mojiKey)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 If I_ii_continue(IpresNo) = 0 Then
                     Exit Sub
                 End If
@@ -356,14 +356,14 @@ Partial Friend Class mainF
                 ' Backspace clears the whole field instead of deleting one character.
                 cons_dr_suuT.Text = ""
             Case System.Windows.Forms.Keys.Tab
-                Skey = 0
+                Ikey = 0
                 If cons_dr_youhouT.Enabled Then
                     Bcons_drT_Sel = True
                     cons_dr_youhouT.Focus()
                 End If
         End Select
-        eventArgs.KeyChar = Chr(Skey)
-        If Skey = 0 Then eventArgs.Handled = True
+        eventArgs.KeyChar = Chr(Ikey)
+        If Ikey = 0 Then eventArgs.Handled = True
     End Sub
 
     Private Sub cons_dr_suuT_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cons_dr_suuT.Leave
@@ -387,13 +387,13 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_dr_youhouT_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_dr_youhouT.KeyPress
-        Dim Skey, Iread As Integer
+        Dim Ikey, Iread As Integer
         Dim mojiKey As Char = eventArgs.KeyChar
         Dim adsc As DictionaryEntry
-        Skey = Asc(mojiKey)
-        Select Case Skey
+        Ikey = Asc(mojiKey)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 If I_ii_continue(IpresNo) = 0 Then
                     Exit Sub
                 End If
@@ -427,8 +427,8 @@ Partial Friend Class mainF
             Case System.Windows.Forms.Keys.Back
                 cons_dr_youhouT.Text = ""
         End Select
-        eventArgs.KeyChar = Chr(Skey)
-        If Skey = 0 Then
+        eventArgs.KeyChar = Chr(Ikey)
+        If Ikey = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
@@ -486,11 +486,11 @@ Partial Friend Class mainF
     End Sub
 
     Private Sub cons_nomikataLI_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cons_nomikataLI0.KeyPress, cons_nomikataLI5.KeyPress, cons_nomikataLI4.KeyPress, cons_nomikataLI2.KeyPress, cons_nomikataLI1.KeyPress, cons_nomikataLI3.KeyPress
-        Dim Skey As Integer
-        Skey = Asc(eventArgs.KeyChar)
-        Select Case Skey
+        Dim Ikey As Integer
+        Ikey = Asc(eventArgs.KeyChar)
+        Select Case Ikey
             Case System.Windows.Forms.Keys.Enter
-                Skey = 0
+                Ikey = 0
                 ClickMainNomikataLI(CType(eventSender, ListBox))
         End Select
     End Sub

@@ -334,10 +334,10 @@ Err_J_Data_Update:
     Private Sub j_kaisibiT_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim index As Integer = Usefle.GetIndex(sender, j_kaisibiT)
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         CALENDAR_SHOW(index)
         Exit Sub
-Err_Renamed:
+ErrHand:
         ' Error 13 (type mismatch) is reported as a date that could not be read.
         If Err.Number = 13 Then
             MsgBox("月日が認識できません。")
@@ -486,7 +486,7 @@ Err_Renamed:
         '更新
         '----------------
         Dim Ij As Integer
-        Dim W_shape As Integer = 0
+        Dim W_start_slot As Integer = 0
 
         ' The four usage fields are copied into Syouhou_data before J_YOUHOU_DATA_HYOUZI runs.
         For Ij = 0 To Idrug_array_suu(IpresNo)
@@ -500,21 +500,21 @@ Err_Renamed:
 
         '書き換え
         For Ij = 0 To Idrug_array_suu(IpresNo)
-            W_shape = 0
+            W_start_slot = 0
             ' ToOle gives the same R,G,B order as RGB(), so a highlighted box maps back to its
             ' slot plus one: wake = 1 up to bedtime = 5.
             If ColorTranslator.ToOle(j_okiT(Ij).BackColor) = RGB(100, 255, 255) Then
-                W_shape = 1
+                W_start_slot = 1
             ElseIf ColorTranslator.ToOle(j_asaT(Ij).BackColor) = RGB(100, 255, 100) Then
-                W_shape = 2
+                W_start_slot = 2
             ElseIf ColorTranslator.ToOle(j_hiruT(Ij).BackColor) = RGB(255, 255, 100) Then
-                W_shape = 3
+                W_start_slot = 3
             ElseIf ColorTranslator.ToOle(j_yuuT(Ij).BackColor) = RGB(255, 185, 100) Then
-                W_shape = 4
+                W_start_slot = 4
             ElseIf ColorTranslator.ToOle(j_neruT(Ij).BackColor) = RGB(255, 100, 100) Then
-                W_shape = 5
+                W_start_slot = 5
             End If
-            j_youhouT(Ij).Text = YouhouMoziDX(PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, Ij), 6), W_shape, _
+            j_youhouT(Ij).Text = YouhouMoziDX(PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, Ij), 6), W_start_slot, _
                                                     j_youhouT(Ij).Text, j_kaisibiT(Ij).Text, j_touyobiT(Ij).Text, j_cicleT(Ij).Text, _
                                                     j_okiT(Ij).Text, j_asaT(Ij).Text, j_hiruT(Ij).Text, j_yuuT(Ij).Text, j_neruT(Ij).Text)
 
@@ -543,10 +543,8 @@ Err_Renamed:
 
     End Sub
     Private Sub jyouhouSB_Change(ByVal newScrollValue As Integer)
-        Dim Ivalue As Integer
         ' The scroll value is negated so the panel slides up as the bar moves down.
-        Ivalue = 0 - newScrollValue
-        j_hyouziPA.Top = Ivalue
+        j_hyouziPA.Top = 0 - newScrollValue
 
 
     End Sub
@@ -586,25 +584,25 @@ Err_Renamed:
         End If
     End Sub
     Private Sub AsaHiruColor(ByVal Iid As Integer)
-            j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-            j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer))
-            j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer))
-            j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(245, Byte), Integer), CType(CType(230, Byte), Integer))
-            j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer))
+            j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 230, 255, 255)
+            j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 230, 255, 230)
+            j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 230)
+            j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 245, 230)
+            j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 230, 230)
             ' All five boxes are first reset to their pale tint. Then only the box for Itouyo_time
             ' 0 to 4 is highlighted, and any other value leaves all five pale. These highlight
             ' colours must match the RGB values that j_updateB_Click tests.
             Select Case Itouyo_time(IpresNo)
                 Case 0
-                j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+                j_okiT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 100, 255, 255)
                 Case 1
-                    j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_asaT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 100, 255, 100)
                 Case 2
-                    j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_hiruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 100)
                 Case 3
-                    j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_yuuT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 185, 100)
                 Case 4
-                    j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(100, Byte), Integer))
+                    j_neruT(Iid).BackColor = System.Drawing.Color.FromArgb(255, 255, 100, 100)
             End Select
     End Sub
     Private Sub j_previewB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles j_previewB.Click

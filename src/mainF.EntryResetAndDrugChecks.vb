@@ -21,14 +21,14 @@ Partial Friend Class mainF
             Me.futan_drB.Visible = True
             Me.futan_drB.Text = "負担区分の設定(F11)"
             For II = 0 To 6
-                Dim PO As Label = New Label
+                Dim PO As Label
                 ' Looks up controls by name (kouhiL0..kouhiL6, kouhiT0..kouhiT19). A renamed
                 ' control makes the cast yield Nothing, and the next line then throws.
                 PO = CType(Me.preparePA.Controls("kouhiL" + II.ToString), Label)
                 PO.Visible = True
             Next
             For II = 0 To 19
-                Dim PO As TextBox = New TextBox
+                Dim PO As TextBox
                 PO = CType(Me.preparePA.Controls("kouhiT" + II.ToString), TextBox)
                 PO.Visible = True
                 PO.Text = ""
@@ -45,7 +45,7 @@ Partial Friend Class mainF
         ' All five checkboxes are disabled first, so only slots with a number and a class other
         ' than "0" become usable again.
         For II = 0 To 4
-            Dim WORK As CheckBox = New CheckBox
+            Dim WORK As CheckBox
             WORK = CType(Me.futanFR.Controls("futanCH" + II.ToString), CheckBox)
             WORK.Enabled = False
         Next
@@ -85,7 +85,7 @@ Partial Friend Class mainF
         If Bmsgbox = False Then Exit Sub
 
         If TypeOf oCtl Is ListBox Then
-            With DirectCast(oCtl, ListBox)
+            With oCtl
                 ' Needs a selected item holding a DictionaryEntry; the entry's Value is the master
                 ' key.
                 DE = CType(.Items(.SelectedIndex), DictionaryEntry)
@@ -384,23 +384,23 @@ Partial Friend Class mainF
     ''' </summary>
     Private Function CHECK_cons_drT(ByRef yr_ccdtCON As OleDbConnection, ByRef dr_ccdtCON As OleDbConnection, ByRef obj As Object) As String
 
-        Dim Bcansel As Boolean = False
+        Dim Bfound_drug As Boolean = False
         CHECK_cons_drT = ""
         Try
-            Dim cmd99 As New OleDbCommand()
-            cmd99.Connection = dr_ccdtCON
+            Dim dr_ccdtCOM As New OleDbCommand()
+            dr_ccdtCOM.Connection = dr_ccdtCON
             ' Counts only drugs whose D_keikaDate is below 1 or on or after today. The yyyyMMdd
             ' text compares in date order, and quotes in the name are doubled before it goes into
             ' the SQL.
-            cmd99.CommandText = DrugSQL("D_name", "'" & Replace(Trim(Me.cons_drugCO0.Text), "'", "''") & "' AND (val(D_keikaDate)<1 OR D_keikaDate >='" & Format(Now, "yyyyMMdd") & "')", 2)
-            Dim dr99 As OleDbDataReader = cmd99.ExecuteReader()
+            dr_ccdtCOM.CommandText = DrugSQL("D_name", "'" & Replace(Trim(Me.cons_drugCO0.Text), "'", "''") & "' AND (val(D_keikaDate)<1 OR D_keikaDate >='" & Format(Now, "yyyyMMdd") & "')", 2)
+            Dim dr_ccdtDR As OleDbDataReader = dr_ccdtCOM.ExecuteReader()
             ' The rows themselves are never used; any row at all means the drug name exists.
-            While dr99.Read()
-                Bcansel = True
+            While dr_ccdtDR.Read()
+                Bfound_drug = True
             End While
-            If dr99.IsClosed = False Then dr99.Close()
-            If Not cmd99 Is Nothing Then cmd99.Dispose()
-            If Bcansel = False Then
+            If dr_ccdtDR.IsClosed = False Then dr_ccdtDR.Close()
+            If Not dr_ccdtCOM Is Nothing Then dr_ccdtCOM.Dispose()
+            If Bfound_drug = False Then
                 obj = cons_drugCO0
                 CHECK_cons_drT = CHECK_cons_drT & Me.cons_drugCO0.Text & "は、見つかりませんでした。「経過措置」となっている可能性があります。" & vbCrLf
             End If

@@ -27,7 +27,6 @@ Partial Friend Class mainF
         Dim RSsel, RSmozi, RSkasan, RSkacode() As String
         Dim MDitem, MDmozi As DictionaryEntry
 
-        Dim NWdi As DictionaryEntry
         Dim MLstrL As ListBox
 
         If Iclick_id < 0 Then Exit Sub
@@ -100,8 +99,7 @@ Partial Friend Class mainF
                     For Iwork = 0 To MLstrL.Items.Count - 1
                         If MLstrL.GetSelected(Iwork) = True Then
 
-                            NWdi = co_addLI.Items(Iwork)
-                            MDmozi = NWdi
+                            MDmozi = co_addLI.Items(Iwork)
 
                             ' The match is by value, so every selected entry with the same code as
                             ' the clicked one is left out.
@@ -145,7 +143,7 @@ Partial Friend Class mainF
                                 ElseIf Bteishutu_flug = True And ReseB.AcquTyouMastRese(CStr(MDitem.Value), 51) <> "0" And _
                                     ReseB.AcquTyouMastRese(CStr(MDitem.Value), 51) = ReseB.AcquTyouMastRese(RSkacode(Iwork), 51) And _
                                     ReseB.AcquTyouMastRese(CStr(MDitem.Value), 52) = ReseB.AcquTyouMastRese(RSkacode(Iwork), 52) And _
-                                    CStr(RSkacode(Iwork)) <> CStr(MDitem.Value) Then       '今回クリックした項目はOK
+                                    RSkacode(Iwork) <> CStr(MDitem.Value) Then       '今回クリックした項目はOK
 
                                     MsgBox(ReseB.AcquTyouMastRese(RSkacode(Iwork), 5) & "が、すでに算定されています。" & vbNewLine & ReseB.AcquTyouMastRese(MDitem.Value, 5) & "は算定できません。", MsgBoxStyle.OkOnly)
                                     Exit For
@@ -284,7 +282,7 @@ Partial Friend Class mainF
 
         Dim ascW As Integer = Asc(e.KeyChar)
 
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
         ' Asc of the Enter key char is 13, the same value as Keys.Enter.
         If ascW = Keys.Enter Then
             ascW = 0
@@ -307,7 +305,7 @@ Partial Friend Class mainF
         End If
 
         Exit Sub
-ERR_Renamed:
+ErrHand:
         ' Error 13 is the type mismatch DateValue raises on text it cannot parse.
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
@@ -318,7 +316,7 @@ ERR_Renamed:
     End Sub
 
     Private Sub cons_co_dateT_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_co_dateT.Leave
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
         If TaTo = True Then
             Exit Sub
         End If
@@ -343,7 +341,7 @@ ERR_Renamed:
         End If
         Exit Sub
 
-ERR_Renamed:
+ErrHand:
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
             Bdate_flug = True
@@ -355,7 +353,7 @@ ERR_Renamed:
     End Sub
 
     Private Sub cons_custCO_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_custCO1.Enter, cons_custCO0.Enter
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
         WCcb = sender
 
         Call SelCtlCo(WCcb)
@@ -380,14 +378,14 @@ ERR_Renamed:
 
         Dim Itemp As Integer
         Dim ascW As Integer = Asc(e.KeyChar)
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
 
         WCcb = sender
         ' "cons_custCO" is 11 characters, so character 12 onward is the trailing 0 or 1 of the
         ' control name.
         Itemp = CShort(Mid(WCcb.Name, 12))
 
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
 
         If ascW = Keys.Enter Then
             ascW = 0
@@ -395,7 +393,7 @@ ERR_Renamed:
             Dim Yr_mcpCON, Dr_mcpCON As OleDbConnection
             Dim strMoji As String
             Dim CustI As Integer
-            Dim WCcb0 As New ComboBox
+            Dim WCcb0 As ComboBox
 
             Yr_mcpCON = OpenNewTyouzaiCON()
             Dr_mcpCON = OpenNewDrugCON()
@@ -453,7 +451,7 @@ ERR_Renamed:
 
         Exit Sub
 
-ERR_Renamed:
+ErrHand:
         ' Parse errors are ignored silently here.
         If Err.Number = 13 Then
             Exit Sub
@@ -463,7 +461,7 @@ ERR_Renamed:
     End Sub
 
     Private Sub cons_custCO_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_custCO1.Leave, cons_custCO0.Leave
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
 
         WCcb = sender
         Dim Itemp As Integer = CShort(Mid(WCcb.Name, 12))
@@ -509,7 +507,7 @@ ERR_Renamed:
         Dim Iresult1 As Short = 0
         Dim Itemp As Integer = 0
 
-        On Error GoTo ERR_Renamed
+        On Error GoTo ErrHand
         If objCO.SelectedIndex < 0 Then
             Exit Sub
         End If
@@ -616,7 +614,7 @@ ERR_Renamed:
         Cursor.Current = Cursors.Default
         Exit Sub
 
-ERR_Renamed:
+ErrHand:
         ' Retry re-runs the failing statement, Ignore continues after it, and Abort leaves the
         ' method.
         Iresult1 = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
@@ -633,7 +631,7 @@ ERR_Renamed:
 
     Private Sub cons_doctCO_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cons_doctCO1.Enter, cons_doctCO0.Enter
 
-        Dim WCcb As New ComboBox
+        Dim WCcb As ComboBox
 
         WCcb = sender
 
