@@ -209,8 +209,8 @@ Partial Module Usefle
                 Case System.Windows.Forms.FormBorderStyle.FixedSingle, _
                     System.Windows.Forms.FormBorderStyle.FixedToolWindow
                     'ボーダーサイズを取得（SM_CXFIXEDFRAME / SM_CYFIXEDFRAME）
-                    xBorder = GetSystemMetrics(7)
-                    yBorder = GetSystemMetrics(8)
+                    xBorder = GetSystemMetrics(SM_CXFIXEDFRAME)
+                    yBorder = GetSystemMetrics(SM_CYFIXEDFRAME)
                     '外枠削除時の高さを取得
                     If (uStyle And 12582912) = 12582912 Then  '外枠
                         'アウトサイドでサイズを設定していた場合の個別設定
@@ -224,8 +224,8 @@ Partial Module Usefle
                 Case System.Windows.Forms.FormBorderStyle.SizableToolWindow, _
                     System.Windows.Forms.FormBorderStyle.Sizable
                     'ボーダーサイズを取得（SM_CXSIZEFRAME / SM_CYSIZEFRAME）
-                    xBorder = GetSystemMetrics(32) - GetSystemMetrics(7)
-                    yBorder = GetSystemMetrics(33) - GetSystemMetrics(8)
+                    xBorder = GetSystemMetrics(SM_CXFRAME) - GetSystemMetrics(SM_CXFIXEDFRAME)
+                    yBorder = GetSystemMetrics(SM_CYFRAME) - GetSystemMetrics(SM_CYFIXEDFRAME)
                     '外枠削除時の高さを取得
                     If (uStyle And 12582912) = 12582912 Then  '外枠
                         'アウトサイドでサイズを設定していた場合の個別設定
@@ -242,12 +242,12 @@ Partial Module Usefle
                 Case System.Windows.Forms.FormBorderStyle.FixedToolWindow, _
                     System.Windows.Forms.FormBorderStyle.SizableToolWindow
                     'SM_CYSMCAPTION
-                    yCaption = GetSystemMetrics(51)
+                    yCaption = GetSystemMetrics(SM_CYSMCAPTION)
                 Case System.Windows.Forms.FormBorderStyle.FixedDialog, _
                     System.Windows.Forms.FormBorderStyle.FixedSingle, _
                     System.Windows.Forms.FormBorderStyle.Sizable
                     'SM_CYCAPTION
-                    yCaption = GetSystemMetrics(4)
+                    yCaption = GetSystemMetrics(SM_CYCAPTION)
             End Select
             'タイトルのサイズを設定していた位置を個別設定
             If (uStyle And 12582912) = 12582912 Then  '外枠
