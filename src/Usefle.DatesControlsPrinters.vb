@@ -19,7 +19,7 @@ Partial Module Usefle
         Dim hIcon As Integer
         Dim iIcon As Integer
         Dim dwAttributes As Integer
-        <VBFixedString(260), MarshalAs(UnmanagedType.ByValTStr, sizeconst:=260)> Dim szDisplayName As String
+        <VBFixedString(MAX_PATH), MarshalAs(UnmanagedType.ByValTStr, sizeconst:=MAX_PATH)> Dim szDisplayName As String
         <VBFixedString(80), MarshalAs(UnmanagedType.ByValTStr, sizeconst:=80)> Dim szTypeName As String
     End Structure
 
