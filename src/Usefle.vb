@@ -931,14 +931,14 @@ ErrJump:
                 ' A TextBox named DUMMY keeps its text and colour.
                 If FRM.Controls(iLoop).Name <> "DUMMY" Then
                     FRM.Controls(iLoop).Text = ""
-                    FRM.Controls(iLoop).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(100, Byte), Integer))
+                    FRM.Controls(iLoop).BackColor = System.Drawing.Color.FromArgb(255, 100, 100, 100)
                 End If
 
             End If
 
             If TypeOf FRM.Controls(iLoop) Is ComboBox Then
                 FRM.Controls(iLoop).Text = ""
-                FRM.Controls(iLoop).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(100, Byte), Integer), CType(CType(100, Byte), Integer))
+                FRM.Controls(iLoop).BackColor = System.Drawing.Color.FromArgb(255, 100, 100, 100)
             End If
 
             If TypeOf FRM.Controls(iLoop) Is CheckBox Then
