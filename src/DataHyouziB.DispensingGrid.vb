@@ -114,9 +114,9 @@ Partial Module DataHyouziB
                             .Item(2, Irow).Value = Swork
                             ' 後発品のある先発品と後発品は、後発品選択(右クリック)の対象として色付けする
                             If Sdrug_pres_Data(IpresNo, 9, Idrug) = "2" Then
-                                .Item(2, Irow).Style.BackColor = Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte), CType(200, Byte))
+                                .Item(2, Irow).Style.BackColor = Color.FromArgb(255, 255, 255, 200)
                             ElseIf Sdrug_pres_Data(IpresNo, 9, Idrug) = "3" Then
-                                .Item(2, Irow).Style.BackColor = Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte), CType(150, Byte))
+                                .Item(2, Irow).Style.BackColor = Color.FromArgb(255, 255, 255, 150)
                             End If
                             If IsNumeric(Spres_drug(IpresNo, 2, Idrug)) Then
                                 .Item(3, Irow).Value = Spres_drug(IpresNo, 2, Idrug) & Sdrug_pres_Data(IpresNo, 3, Idrug)
