@@ -64,8 +64,8 @@ Public Class PrintFontDel
 		Dim sitem As Single
 		Dim SIZE As SizeF
 		Dim isize As Integer
-		SIZE.Height = CSng(0)
-		SIZE.Width = CSng(0)
+		SIZE.Height = 0
+		SIZE.Width = 0
 		
 		' フォントの設定
 		ovw = New Font(Sfont_name, Ifont_size)

@@ -68,8 +68,8 @@ Public Class PrintFontLen
 		Dim sitem As Single
 		Dim SIZE As SizeF
 		Dim Ifsize As Integer = Ifont_size
-		SIZE.Height = CSng(0)
-		SIZE.Width = CSng(0)
+		SIZE.Height = 0
+		SIZE.Width = 0
 		' フォントの設定
 		ovw = New Font(Sfont_name, Ifont_size)
 		'   フォントサイズ
@@ -92,8 +92,8 @@ Public Class PrintFontLen
 		Dim sitem As Single
 		Dim SIZE As SizeF
 		Dim Ifsize As Integer = Ifont_size
-		SIZE.Height = CSng(0)
-		SIZE.Width = CSng(0)
+		SIZE.Height = 0
+		SIZE.Width = 0
 		' フォントの設定
 		ovw = New Font(Sfont_name, Ifont_size)
 		'   フォントサイズ
