@@ -60,7 +60,7 @@ Public Class PrintFontDel
 	
 	Public Function ChDelString(ByVal e As System.Drawing.Printing.PrintPageEventArgs) As String
 		
-		Dim ovw As Font
+		Dim myFont As Font
 		Dim sitem As Single
 		Dim SIZE As SizeF
 		Dim isize As Integer
@@ -68,22 +68,22 @@ Public Class PrintFontDel
 		SIZE.Width = 0
 		
 		' フォントの設定
-		ovw = New Font(Sfont_name, Ifont_size)
+		myFont = New Font(Sfont_name, Ifont_size)
 		
 		'   フォントサイズ
-		SIZE = e.Graphics.MeasureString(Smozi, ovw)
+		SIZE = e.Graphics.MeasureString(Smozi, myFont)
 		sitem = SIZE.Width
 		If sitem > SIlength Then
 			For isize = Len(Smozi) To 0 Step -1
 				Smozi = Left(Smozi, isize)
 				'   フォントサイズ
-				SIZE = e.Graphics.MeasureString(Smozi, ovw)
+				SIZE = e.Graphics.MeasureString(Smozi, myFont)
 				sitem = SIZE.Width
 				If sitem <= SIlength Then Exit For
 			Next 
 		End If
 		
-		ovw.Dispose()
+		myFont.Dispose()
 		ChDelString = Smozi
 	End Function
 End Class

@@ -64,50 +64,50 @@ Public Class PrintFontLen
 	End Property
 	
 	Public Function ChSiseFont(ByVal e As System.Drawing.Printing.PrintPageEventArgs) As System.Drawing.Font
-		Dim ovw As Font
+		Dim myFont As Font
 		Dim sitem As Single
 		Dim SIZE As SizeF
 		Dim Ifsize As Integer = Ifont_size
 		SIZE.Height = 0
 		SIZE.Width = 0
 		' フォントの設定
-		ovw = New Font(Sfont_name, Ifont_size)
+		myFont = New Font(Sfont_name, Ifont_size)
 		'   フォントサイズ
-		SIZE = e.Graphics.MeasureString(Smozi, ovw)
+		SIZE = e.Graphics.MeasureString(Smozi, myFont)
 		sitem = SIZE.Width
 		Do While sitem > SIlength
 			Ifsize = Ifsize - 1
-			ovw.Dispose()
-			ovw = New Font(Sfont_name, Ifsize)
+			myFont.Dispose()
+			myFont = New Font(Sfont_name, Ifsize)
 			'   フォントサイズ
-			SIZE = e.Graphics.MeasureString(Smozi, ovw)
+			SIZE = e.Graphics.MeasureString(Smozi, myFont)
 			sitem = SIZE.Width
 			If Ifsize < 5 Then Exit Do
 		Loop 
-		ChSiseFont = ovw
+		ChSiseFont = myFont
 	End Function
 	
 	Public Function ChSiseFontPic(ByVal e As System.Windows.Forms.PaintEventArgs) As System.Drawing.Font
-		Dim ovw As Font
+		Dim myFont As Font
 		Dim sitem As Single
 		Dim SIZE As SizeF
 		Dim Ifsize As Integer = Ifont_size
 		SIZE.Height = 0
 		SIZE.Width = 0
 		' フォントの設定
-		ovw = New Font(Sfont_name, Ifont_size)
+		myFont = New Font(Sfont_name, Ifont_size)
 		'   フォントサイズ
-		SIZE = e.Graphics.MeasureString(Smozi, ovw)
+		SIZE = e.Graphics.MeasureString(Smozi, myFont)
 		sitem = SIZE.Width
 		Do While sitem > SIlength
 			Ifsize = Ifsize - 1
-			ovw.Dispose()
-			ovw = New Font(Sfont_name, Ifsize)
+			myFont.Dispose()
+			myFont = New Font(Sfont_name, Ifsize)
 			'   フォントサイズ
-			SIZE = e.Graphics.MeasureString(Smozi, ovw)
+			SIZE = e.Graphics.MeasureString(Smozi, myFont)
 			sitem = SIZE.Width
 			If Ifsize < 5 Then Exit Do
 		Loop 
-		ChSiseFontPic = ovw
+		ChSiseFontPic = myFont
 	End Function
 End Class
