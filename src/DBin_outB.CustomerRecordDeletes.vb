@@ -145,41 +145,41 @@ Partial Module DBin_outB
         Dim oydtr As OleDbDataReader
         Dim oyret As Integer
         Try
-            Dim pub217 As Boolean = True
+            Dim bUnused As Boolean = True
             oycm2.Connection = yr_dpoCON
             If Lpu_id > 0 Then
                 oycm2.CommandText = SdataCustSQL("IC_custTelID", "(PU_1ID=" & Lpu_id & " OR PU_2ID=" & Lpu_id & " OR PU_3ID=" & Lpu_id & " OR PU_4ID=" & Lpu_id & ")", 3)
                 oydtr = oycm2.ExecuteReader
                 While oydtr.Read
-                    pub217 = False
+                    bUnused = False
                 End While
                 If oydtr.IsClosed = False Then oydtr.Close()
                 oycm2.CommandText = KouhiSQL("K1_ID", Format(Lpu_id, ""), 1, 1)
                 oydtr = oycm2.ExecuteReader
                 While oydtr.Read
-                    pub217 = False
+                    bUnused = False
                 End While
                 If oydtr.IsClosed = False Then oydtr.Close()
                 oycm2.CommandText = KouhiSQL("K2_ID", Format(Lpu_id, ""), 1, 2)
                 oydtr = oycm2.ExecuteReader
                 While oydtr.Read
-                    pub217 = False
+                    bUnused = False
                 End While
                 If oydtr.IsClosed = False Then oydtr.Close()
                 oycm2.CommandText = KouhiSQL("K3_ID", Format(Lpu_id, ""), 1, 3)
                 oydtr = oycm2.ExecuteReader
                 While oydtr.Read
-                    pub217 = False
+                    bUnused = False
                 End While
                 If oydtr.IsClosed = False Then oydtr.Close()
                 oycm2.CommandText = KouhiSQL("K4_ID", Format(Lpu_id, ""), 1, 4)
                 oydtr = oycm2.ExecuteReader
                 While oydtr.Read
-                    pub217 = False
+                    bUnused = False
                 End While
                 If oydtr.IsClosed = False Then oydtr.Close()
-                ' pub217 stays True only if all five queries returned no rows.
-                If pub217 Then
+                ' bUnused stays True only if all five queries returned no rows.
+                If bUnused Then
                     oycm2.CommandText = "DELETE FROM publics WHERE PU_ID=" & Lpu_id
                     oyret = oycm2.ExecuteNonQuery
                 End If
