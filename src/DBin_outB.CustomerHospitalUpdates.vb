@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Partial Module DBin_outB
     ''' <summary>
     ''' Returns True only when the transaction commits. Iflug below 3 runs the interactive checks
-    ''' first. Any GoTo DBErrPoint leaves Bjieitl False, and Finally still disposes the command.
+    ''' first. Any GoTo DBErrPoint leaves Bresult False, and Finally still disposes the command.
     ''' </summary>
     Public Function UpdateCustInOut(ByRef yr_ucioCON As OleDbConnection, ByRef Scust_tel As String, ByRef Scust_name As String, ByRef Scust_furigana As String, ByVal Scust_disti As String, ByVal Scust_birth As String, ByVal Scust_kind As String, ByVal Scust_kubun As String, ByVal Scust_address As String, ByVal Scust_allergy As String, ByVal Scust_dr_allergy As String, ByVal Scust_heiyou As String, ByVal Scust_otc_heiyou As String, ByVal Scust_fukusayou As String, ByVal Scust_taisitu As String, ByVal Scust_comment As String, ByVal Scust_yakkyoku As String, ByVal Scust_kakari_ya As String, ByVal Scust_data As String, ByVal Scust_mode As String, ByVal Scust_memo As String, ByVal Sinsu_no As String, ByVal Sinsu_kigou As String, ByVal Sinsu_bangou As String, ByVal Sinsu_koufu As String, ByVal Sinsu_yuukou As String, ByVal Sinsu_futan As String, ByVal Sinsu_syoku As String, ByVal Sgen_No As String, ByVal Sgen_kubun As String, ByVal Sgen_wari As String, ByVal Sgen_kin As String, ByVal Spub1_No As String, ByVal Spub1_zyukyu As String, ByVal Spub1_futan As String, ByVal Spub1_nini As String, ByVal Spub1_zyou As String, ByVal Spub2_No As String, ByVal Spub2_zyukyu As String, ByVal Spub2_futan As String, ByVal Spub2_nini As String, ByVal Spub2_zyou As String, ByVal Spub3_No As String, ByVal Spub3_zyukyu As String, ByVal Spub3_futan As String, ByVal Spub3_nini As String, ByVal Spub3_zyou As String, ByVal Spub4_No As String, ByVal Spub4_zyukyu As String, ByVal Spub4_futan As String, ByVal Spub4_nini As String, ByVal Spub4_zyou As String, ByVal Slo_kigou As String, ByVal Slo_No As String, ByVal Slo_zyukyu As String, ByVal Slo_futan As String, ByVal Slo_zyougen As String, ByVal Slo_mozi As String, ByVal Sic_ID As String, ByVal Sic_name As String, ByVal Iflug As Integer) As Boolean
         ''登録成功==True
@@ -17,9 +17,9 @@ Partial Module DBin_outB
         Dim saveID(5) As Integer
         Dim newinID, Iinid, Ilocalpub As Integer
         Dim Sguide As String
-        Dim Bjieitl As Boolean
+        Dim Bresult As Boolean
 
-        newinID = 0 : Iinid = 0 : Ilocalpub = 0 : Bjieitl = False
+        newinID = 0 : Iinid = 0 : Ilocalpub = 0 : Bresult = False
 
         Try
             yr_ucioCOM.Connection = yr_ucioCON
@@ -313,7 +313,7 @@ Partial Module DBin_outB
 
 
             yr_ucioTRA.Commit()
-            Bjieitl = True
+            Bresult = True
 
         Catch ex As Exception
 
@@ -327,7 +327,7 @@ Partial Module DBin_outB
             If yr_ucioCOM IsNot Nothing Then yr_ucioCOM.Dispose()
         End Try
 DBErrPoint:
-        Return Bjieitl
+        Return Bresult
     End Function
 
 
