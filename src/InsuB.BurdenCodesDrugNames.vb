@@ -602,14 +602,14 @@ ELSE_111:
     ''' 5:製薬会社,6:投与数,0:薬ID　10:薬キーコード10から名前,11:画像名から名前</param>
     Public Function ConvDrugInsu(ByRef dr_cdiCON As OleDbConnection, ByVal Sdata As String, _
                           ByVal Imode As Integer, Optional ByVal Bflug As Boolean = False) As String
-        Dim Caverun As New OleDbCommand
+        Dim dr_cdiCMD As New OleDbCommand
         Dim Rdr As OleDbDataReader = Nothing
         Dim Bflug1 As Boolean
         Dim Sreturn As String
 
         Bflug1 = False
 
-        Caverun.Connection = dr_cdiCON
+        dr_cdiCMD.Connection = dr_cdiCON
         Sreturn = Sdata
 
         Try
@@ -618,24 +618,24 @@ ELSE_111:
                     ' Modes 1 to 5 query only for numeric input, and any other text is returned as
                     ' given. The GoTo leaves the Try, so the Finally still disposes the command.
                     If IsNumeric(Sdata) = False Then GoTo EXITSET
-                    Caverun.CommandText = _
+                    dr_cdiCMD.CommandText = _
                         SqlB.DrugSQL("D_name,D_kizyunCode," & _
                                   "I_name,D_tani,D_company", "'" & Replace(Sdata, "'", "''") & "'", 1)
                 Case 0, 6
-                    Caverun.CommandText = _
+                    dr_cdiCMD.CommandText = _
                         SqlB.DrugSQL("D_ID,D_touyo_suu", "'" & Replace(Sdata, "'", "''") & "'", 2)
                 Case 10
-                    Caverun.CommandText = "SELECT D_name FROM DrugDatas WHERE D_kizyunCode=?"
+                    dr_cdiCMD.CommandText = "SELECT D_name FROM DrugDatas WHERE D_kizyunCode=?"
                     ' OLE DB binds ? parameters by position, not by name. Nothing is sent as an
                     ' empty string.
-                    Caverun.Parameters.AddWithValue("@D_kizyunCode", If(Sdata, ""))
+                    dr_cdiCMD.Parameters.AddWithValue("@D_kizyunCode", If(Sdata, ""))
                 Case 11
-                    Caverun.CommandText = "SELECT D_name FROM DrugDatas WHERE D_picture=?"
-                    Caverun.Parameters.AddWithValue("@D_picture", If(Sdata, ""))
+                    dr_cdiCMD.CommandText = "SELECT D_name FROM DrugDatas WHERE D_picture=?"
+                    dr_cdiCMD.Parameters.AddWithValue("@D_picture", If(Sdata, ""))
                 Case Else
                     GoTo EXITSET
             End Select
-            Rdr = Caverun.ExecuteReader()
+            Rdr = dr_cdiCMD.ExecuteReader()
             ' If several rows match, each Read overwrites Sreturn, so the last row wins. With no
             ' rows, Sreturn stays Sdata.
             If Rdr.HasRows = True Then
@@ -677,8 +677,8 @@ ELSE_111:
             End If
         Finally
             If Rdr IsNot Nothing AndAlso Rdr.IsClosed = False Then Rdr.Close()
-            If Not Caverun Is Nothing Then
-                Caverun.Dispose()
+            If Not dr_cdiCMD Is Nothing Then
+                dr_cdiCMD.Dispose()
             End If
         End Try
 
