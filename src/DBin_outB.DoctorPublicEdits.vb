@@ -16,17 +16,17 @@ Partial Module DBin_outB
         If InsuB.BoolField2BytInsu(yr_udioCON, "doctors", "DO_name", Sdoct_name) Then
             Windows.Forms.Cursor.Current = Cursors.Default
         Else
-            Dim clG As New OleDbCommand
+            Dim yr_udioCMD As New OleDbCommand
 
-            clG.Connection = yr_udioCON
+            yr_udioCMD.Connection = yr_udioCON
             ' The ID itself can change here, because the row is found by the old ID in Sdc_ID.
-            clG.CommandText = "UPDATE doctors SET " &
+            yr_udioCMD.CommandText = "UPDATE doctors SET " &
                                     "DO_doctID='" & Replace(Sdoct_id, "'", "''") & "'," &
                                     "DO_name='" & Replace(Sdoct_name, "'", "''") & "'," &
                                     "DO_furigana='" & Replace(Sdoct_furigana, "'", "''") & "' " &
                               "WHERE DO_doctID='" & Replace(Sdc_ID, "'", "''") & "'"
-            Ival = clG.ExecuteNonQuery()
-            If clG IsNot Nothing Then clG.Dispose()
+            Ival = yr_udioCMD.ExecuteNonQuery()
+            If yr_udioCMD IsNot Nothing Then yr_udioCMD.Dispose()
             ' True is returned whether or not any row matched.
             rtn = True
 
