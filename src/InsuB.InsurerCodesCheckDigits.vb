@@ -703,7 +703,7 @@ Partial Module InsuB
             End If
         Else
             MsgBox("「" & Smozi & "」に、数字以外の文字が含まれています。チェックディジットを「０」とします。")
-            Saite = CStr(0)
+            Saite = "0"
         End If
         Return Saite
 
