@@ -510,7 +510,7 @@ Partial Module InsuB
                 ' With field 12 = 10, field 13 = 5, field 14 = 7, Isyoto = 7, field 17 = 1 and
                 ' Idata = 20: (20 - 7) / 7 = 1.86, rounded up to 2, giving 10 + 5 * 2 * 1 = 20.
                 ' The products are Short, so a value past 32767 raises OverflowException.
-                Saite = CShort(AcquTyouMastRese(Scode, 12)) + CShort(CShort(AcquTyouMastRese(Scode, 13)) * CShort(((Idata - CShort(AcquTyouMastRese(Scode, 14))) / Isyoto + 0.4999999))) * CShort(AcquTyouMastRese(Scode, 17))
+                Saite = CShort(AcquTyouMastRese(Scode, 12)) + CShort(AcquTyouMastRese(Scode, 13)) * CShort(((Idata - CShort(AcquTyouMastRese(Scode, 14))) / Isyoto + 0.4999999)) * CShort(AcquTyouMastRese(Scode, 17))
             Else
                 Saite = Val(AcquTyouMastRese(Scode, 12))
             End If
