@@ -14,20 +14,20 @@ Partial Module Usefle
 	''' "ｶﾞｽ" (3 characters).
 	''' </summary>
 	Public Function ChrCnd(ByVal IMPCHR As String) As String
-		Dim LEN_Renamed As Integer
+		Dim MojiSu As Integer
 		Dim i As Integer
 		' Len reports 0 for a Nothing argument, so both Nothing and "" return "".
 		If VarType(IMPCHR) <> VariantType.Null Then
-			LEN_Renamed = Len(IMPCHR)
+			MojiSu = Len(IMPCHR)
 		Else
-			LEN_Renamed = 0
+			MojiSu = 0
 		End If
 		ChrCnd = ""
-		If LEN_Renamed > 0 Then
-			' Mid is 1-based, hence 1 To LEN_Renamed. Each step reads one UTF-16 unit, so a
+		If MojiSu > 0 Then
+			' Mid is 1-based, hence 1 To MojiSu. Each step reads one UTF-16 unit, so a
 			' surrogate pair reaches Case Else twice and is copied half by half, which leaves it
 			' intact.
-			For i = 1 To LEN_Renamed
+			For i = 1 To MojiSu
 				' Select Case takes the first matching case, so the three range tests below are
 				' checked before any single-character case.
 				Select Case Mid(IMPCHR, i, 1)
