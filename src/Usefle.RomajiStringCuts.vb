@@ -459,9 +459,9 @@ Partial Module Usefle
     ''' Cuts or pads IMPCHR to exactly IMPLEN Shift-JIS bytes. IMPLEN 0 is treated as 1.
     ''' </summary>
     Public Function ChrSel(ByVal IMPCHR As String, ByVal IMPLEN As Integer) As String
-        Dim U8Enc As System.Text.Encoding
+        Dim SjisEnc As System.Text.Encoding
         Dim encoding As String = "Shift_JIS"
-        U8Enc = System.Text.Encoding.GetEncoding(encoding)
+        SjisEnc = System.Text.Encoding.GetEncoding(encoding)
         ' These working values are reset on every call, because the loop needs a zero count and
         ' empty text at the start.
         aj = Nothing
@@ -474,7 +474,7 @@ Partial Module Usefle
         IMPCHR = IMPCHR & Space(IMPLEN)
         Do While aj < Len(IMPCHR)
             ao = Mid(IMPCHR, aj + 1, 1)
-            am = U8Enc.GetByteCount(ao)
+            am = SjisEnc.GetByteCount(ao)
             an = an + am
             ' A double-byte character that would pass the width is left out, which leaves the
             ' result one byte short.
@@ -488,7 +488,7 @@ Partial Module Usefle
         Loop
         ' That one missing byte is filled with a space. Example: IMPLEN 5 with "薬剤師" gives "薬剤" (4
         ' bytes) plus one space.
-        If U8Enc.GetByteCount(ap) < IMPLEN Then ap = ap & " "
+        If SjisEnc.GetByteCount(ap) < IMPLEN Then ap = ap & " "
         ChrSel = ap
 
     End Function
@@ -825,7 +825,7 @@ Partial Module Usefle
     ''' </summary>
     Public Function StrMidB(ByVal str As String, ByVal Start As Integer, Optional ByVal Length As Integer = 0) As String
         Dim WordByte As Integer                     'StartからWord終端までの長さ
-        Dim U8Enc As System.Text.Encoding           'U8Encodeing
+        Dim SjisEnc As System.Text.Encoding         'SjisEncoding
         Dim encoding As String = "Shift-JIS"
         Dim ByteArray() As Byte
         Dim strTmp As String
@@ -842,10 +842,10 @@ Partial Module Usefle
             Length = WordByte
         End If
 
-        U8Enc = System.Text.Encoding.GetEncoding(encoding)
+        SjisEnc = System.Text.Encoding.GetEncoding(encoding)
         ReDim ByteArray(Length - 1)
-        System.Array.Copy(U8Enc.GetBytes(str), Start - 1, ByteArray, 0, Length)
-        strTmp = U8Enc.GetString(ByteArray)
+        System.Array.Copy(SjisEnc.GetBytes(str), Start - 1, ByteArray, 0, Length)
+        strTmp = SjisEnc.GetString(ByteArray)
         ' A double-byte character cut at the end decodes to a two-byte "・", which Mono follows
         ' with a NUL; the NUL is dropped before the width check.
         If Asc(Right(strTmp, 1)) = 0 Then strTmp = strTmp.Substring(0, strTmp.Length - 1)
