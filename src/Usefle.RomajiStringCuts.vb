@@ -464,32 +464,32 @@ Partial Module Usefle
         SjisEnc = System.Text.Encoding.GetEncoding(encoding)
         ' These working values are reset on every call, because the loop needs a zero count and
         ' empty text at the start.
-        aj = Nothing
-        am = Nothing
-        an = Nothing
-        ao = ""
-        ap = ""
+        IselPos = Nothing
+        IselByte = Nothing
+        IselBytes = Nothing
+        SselChr = ""
+        SselText = ""
         If IMPLEN = 0 Then IMPLEN = 1
         ' Appending IMPLEN spaces guarantees there are enough characters to fill the width.
         IMPCHR = IMPCHR & Space(IMPLEN)
-        Do While aj < Len(IMPCHR)
-            ao = Mid(IMPCHR, aj + 1, 1)
-            am = SjisEnc.GetByteCount(ao)
-            an = an + am
+        Do While IselPos < Len(IMPCHR)
+            SselChr = Mid(IMPCHR, IselPos + 1, 1)
+            IselByte = SjisEnc.GetByteCount(SselChr)
+            IselBytes = IselBytes + IselByte
             ' A double-byte character that would pass the width is left out, which leaves the
             ' result one byte short.
-            If an > IMPLEN Then
+            If IselBytes > IMPLEN Then
                 Exit Do
             Else
-                ap = ap & ao
-                aj = aj + 1
+                SselText = SselText & SselChr
+                IselPos = IselPos + 1
             End If
 
         Loop
         ' That one missing byte is filled with a space. Example: IMPLEN 5 with "薬剤師" gives "薬剤" (4
         ' bytes) plus one space.
-        If SjisEnc.GetByteCount(ap) < IMPLEN Then ap = ap & " "
-        ChrSel = ap
+        If SjisEnc.GetByteCount(SselText) < IMPLEN Then SselText = SselText & " "
+        ChrSel = SselText
 
     End Function
 

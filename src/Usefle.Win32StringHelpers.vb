@@ -14,8 +14,8 @@ Partial Module Usefle
 		Public Const CHK_DATE As Integer = 3
 		Public Const MSG_ERR000 As String = "例外エラーが発生しました。"
 		Public Const HWND_TOPMOST As Integer = -1
-		Private aj, am, an As Integer
-		Private ao, ap As String
+		Private IselPos, IselByte, IselBytes As Integer
+		Private SselChr, SselText As String
 		Public Enb(), Enb1() As Boolean
 
 		Public Declare Function GetVersion Lib "Kernel" () As Integer
