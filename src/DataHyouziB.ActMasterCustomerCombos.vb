@@ -54,34 +54,34 @@ Partial Module DataHyouziB
                 ' each pass takes a larger value. K therefore never passes the upper bound, and
                 ' the slots after K stay Nothing.
                 ReDim Dsname(UBound(StyouMaster, 2))
-                Dim nowtime As Integer = -1
-                Dim tmptime As Integer
-                ' Each pass picks the next distinct column-65 value above nowtime. There can be no
+                Dim nowsort As Integer = -1
+                Dim nextsort As Integer
+                ' Each pass picks the next distinct column-65 value above nowsort. There can be no
                 ' more passes than there are rows.
                 For J = 0 To UBound(StyouMaster, 2)
-                    tmptime = 10000
+                    nextsort = 10000
                     Sflug = False
                     For I = 0 To UBound(StyouMaster, 2)
-                        ' Only values from 0 up to 9999 can be picked, since tmptime starts at
+                        ' Only values from 0 up to 9999 can be picked, since nextsort starts at
                         ' 10000 and both tests are strict. Rows outside that range are left out of
                         ' the grouped list. Non-numeric text gives Val 0, so those rows sort
                         ' first.
-                        If nowtime < Val(StyouMaster(65, I)) And Val(StyouMaster(65, I)) < tmptime Then
-                            tmptime = CInt(Val(StyouMaster(65, I)))
+                        If nowsort < Val(StyouMaster(65, I)) And Val(StyouMaster(65, I)) < nextsort Then
+                            nextsort = CInt(Val(StyouMaster(65, I)))
                             Sflug = True
                         End If
                     Next
                     If Sflug Then
-                        nowtime = tmptime
+                        nowsort = nextsort
                         '追加　2014/11/22
                         For I = 0 To UBound(StyouMaster, 2)
-                            If Val(StyouMaster(65, I)) = nowtime Then
+                            If Val(StyouMaster(65, I)) = nowsort Then
                                 Dsname(K) = StyouMaster(2, I)
                                 K = K + 1
                             End If
                         Next
                     Else
-                        ' No value above nowtime remains, so the ordering is complete.
+                        ' No value above nowsort remains, so the ordering is complete.
                         Exit For
                     End If
                 Next
@@ -207,22 +207,22 @@ Jump:
             End If
             If Bflug = True Then
                 ReDim Dsname(UBound(StyouMaster, 2))
-                Dim nowtime As Integer = -1
-                Dim tmptime As Integer
+                Dim nowsort As Integer = -1
+                Dim nextsort As Integer
                 For J = 0 To UBound(StyouMaster, 2)
-                    tmptime = 10000
+                    nextsort = 10000
                     Sflug = False
                     For I = 0 To UBound(StyouMaster, 2)
-                        If nowtime < Val(StyouMaster(65, I)) And Val(StyouMaster(65, I)) < tmptime Then
-                            tmptime = CInt(Val(StyouMaster(65, I)))
+                        If nowsort < Val(StyouMaster(65, I)) And Val(StyouMaster(65, I)) < nextsort Then
+                            nextsort = CInt(Val(StyouMaster(65, I)))
                             Sflug = True
                         End If
                     Next
                     If Sflug Then
-                        nowtime = tmptime
+                        nowsort = nextsort
                         '追加　2014/11/22
                         For I = 0 To UBound(StyouMaster, 2)
-                            If Val(StyouMaster(65, I)) = nowtime Then
+                            If Val(StyouMaster(65, I)) = nowsort Then
                                 Dsname(K) = StyouMaster(2, I)
                                 K = K + 1
                             End If
