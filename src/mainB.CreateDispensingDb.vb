@@ -37,11 +37,9 @@ Partial Module mainB
             '診療録(レセプト)データ
             tbl = New ADOX.Table
 
-            ' table0 and tbl refer to the same object, so the With block fills the very table
-            ' appended below. Columns are appended before the key so that the key's column already
-            ' exists in the table.
-            Dim table0 As Table = tbl
-            With table0
+            ' The With block fills the very table appended below. Columns are appended before the
+            ' key so that the key's column already exists in the table.
+            With tbl
                 ' The name has to be set before cat.Tables.Append, since the table is created
                 ' under this name.
                 .Name = strTable1
@@ -75,8 +73,7 @@ Partial Module mainB
             '患者データ
             tbl = New ADOX.Table
 
-            Dim table1 As Table = tbl
-            With table1
+            With tbl
                 .Name = strTable1
 
                 .Columns.Append(ColumnProp(cat, "IC_custTelID", "adVarWChar", 15, False, False, False, False, False), DataTypeEnum.adVarWChar)   '電話ID
@@ -128,8 +125,7 @@ Partial Module mainB
             '部課名データ
             tbl = New ADOX.Table
 
-            Dim table2 As Table = tbl
-            With table2
+            With tbl
                 .Name = strTable1
                 ' DE_ID is an integer key built like the text keys, with the fourth flag False.
                 ' The integer ID keys of DHDs and the later tables set that flag True, so check
@@ -154,8 +150,7 @@ Partial Module mainB
             '開業医・医師名
             tbl = New ADOX.Table
 
-            Dim table3 As Table = tbl
-            With table3
+            With tbl
                 .Name = strTable1
                 .Columns.Append(ColumnProp(cat, "DO_doctID", "adVarWChar", 15, False, False, False, False, False), DataTypeEnum.adVarWChar)       '医師セットID
                 .Columns.Append(ColumnProp(cat, "DO_name", "adVarWChar", 30, False, False, False, False, False), DataTypeEnum.adVarWChar)         '医師名
@@ -180,8 +175,7 @@ Partial Module mainB
             '医療機関データ
             tbl = New ADOX.Table
 
-            Dim table4 As Table = tbl
-            With table4
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "HO_telID", "adVarWChar", 15, False, False, False, False, False), DataTypeEnum.adVarWChar)    '電話ID
@@ -216,8 +210,7 @@ Partial Module mainB
             ' DHD_ID is an integer key that cons_regis.CR_dhdID points at. Its fourth flag is
             ' True, as on the integer ID keys of the later tables, while DE_ID and the text keys
             ' pass False.
-            Dim table5 As Table = tbl
-            With table5
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "DHD_ID", "adInteger", 0, False, False, False, True, False), DataTypeEnum.adVarWChar)      'DHD通しIDカウンター
@@ -262,8 +255,7 @@ Partial Module mainB
             ' CO_ID is 18-character text and is the key that cons_regis, hokens, kouhi1s to
             ' kouhi4s and dispensings point at. Each of those repeats it as 18 characters, so a
             ' change in length must be made in every one of them.
-            Dim table6 As Table = tbl
-            With table6
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "CO_ID", "adVarWChar", 18, False, False, False, False, False), DataTypeEnum.adVarWChar)        '診療年月日＋
@@ -326,8 +318,7 @@ Partial Module mainB
             '診療薬剤関連テーブル
             tbl = New ADOX.Table
 
-            Dim table7 As Table = tbl
-            With table7
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "CR_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)           '診療録通し番号
@@ -377,8 +368,7 @@ Partial Module mainB
             '診療・調剤薬剤登録テーブル
             tbl = New ADOX.Table
 
-            Dim table8 As Table = tbl
-            With table8
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "DR_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)          '診療・調剤薬剤連番
@@ -413,8 +403,7 @@ Partial Module mainB
             '診療摘要欄コメント(紹介状）テーブル
             tbl = New ADOX.Table
 
-            Dim table9 As Table = tbl
-            With table9
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "CM_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)          ' コメント通し番号
@@ -442,8 +431,7 @@ Partial Module mainB
             '保険者台帳テーブル
             tbl = New ADOX.Table
 
-            Dim table10 As Table = tbl
-            With table10
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "IN_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)             '保険者ID
@@ -472,8 +460,7 @@ Partial Module mainB
             '減免連絡表（減免～主保険）
             tbl = New ADOX.Table
 
-            Dim table11 As Table = tbl
-            With table11
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "GE_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)            '減免連絡表コード
@@ -507,8 +494,7 @@ Partial Module mainB
             '保険テーブル
             tbl = New ADOX.Table
 
-            Dim table12 As Table = tbl
-            With table12
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "HK_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)              '保険通し番号
@@ -551,8 +537,7 @@ Partial Module mainB
             '公費台帳
             tbl = New ADOX.Table
 
-            Dim table13 As Table = tbl
-            With table13
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "PU_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)             '公費ID
@@ -581,8 +566,7 @@ Partial Module mainB
             '公費台帳
             tbl = New ADOX.Table
 
-            Dim table14 As Table = tbl
-            With table14
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "K1_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)             '公費ID
@@ -620,8 +604,7 @@ Partial Module mainB
             '公費台帳
             tbl = New ADOX.Table
 
-            Dim table15 As Table = tbl
-            With table15
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "K2_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)             '公費ID
@@ -657,8 +640,7 @@ Partial Module mainB
             '公費台帳
             tbl = New ADOX.Table
 
-            Dim table16 As Table = tbl
-            With table16
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "K3_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)             '公費ID
@@ -693,8 +675,7 @@ Partial Module mainB
             '公費台帳
             tbl = New ADOX.Table
 
-            Dim table17 As Table = tbl
-            With table17
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "K4_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)             '公費ID
@@ -732,8 +713,7 @@ Partial Module mainB
             '国保公費台帳
             tbl = New ADOX.Table
 
-            Dim table18 As Table = tbl
-            With table18
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "LO_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)             '国保公費ID
@@ -760,8 +740,7 @@ Partial Module mainB
             '調剤データ
             tbl = New ADOX.Table
 
-            Dim table19 As Table = tbl
-            With table19
+            With tbl
                 .Name = strTable1
                 '項目名とデータ型の設定
                 .Columns.Append(ColumnProp(cat, "DI_ID", "adInteger", 0, False, False, False, True, True), DataTypeEnum.adVarWChar)                '調剤データID
