@@ -38,14 +38,14 @@ Module UsefulDB
         End Try
     End Function
     '同一データ数検索共通ファンクション
-    Public Function CountData(ByVal Ssql As String, ByRef CON As OleDbCommand) As Long
+    Public Function CountData(ByVal Ssql As String, ByRef yr_cdCMD As OleDbCommand) As Long
         Dim sdRead As OleDbDataReader = Nothing
         Try
             CountData = 0
             ' The caller's command is reused and its CommandText is overwritten. The caller keeps
             ' ownership of the command and its connection.
-            CON.CommandText = Ssql
-            sdRead = CON.ExecuteReader
+            yr_cdCMD.CommandText = Ssql
+            sdRead = yr_cdCMD.ExecuteReader
             Do While sdRead.Read
                 '同一データ有
                 CountData = CInt(sdRead.Item("Cut"))
