@@ -8,7 +8,7 @@ Module SeikyuB
     ''' counts management items, and Ldata2, Ldata3 and Ldata4 sum the drug, point and co-payment
     ''' values.
     ''' </summary>
-    Public Sub SumHokenReseSeik(ByRef yr_shrsCON As OleDbConnection, ByVal dummyREA As OleDbDataReader, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
+    Public Sub SumHokenReseSeik(ByRef yr_shrsCON As OleDbConnection, ByVal receptREA As OleDbDataReader, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
                                     ByRef Ldata3 As Integer, ByRef Ldata4 As Integer)
         Dim ComseiREA As OleDbDataReader
         Dim REA As OleDbDataReader
@@ -19,7 +19,7 @@ Module SeikyuB
             ComseiCMD.Connection = yr_shrsCON
             ' Reset first, so a claim with no lines returns all zeros.
             RuisekiKeisanSeik(Ldata0, Ldata1, Ldata2, Ldata3, Ldata4, 0, 0, 0, 0, 0, 0)
-            Cmd.CommandText = ConsReceSQL("CO_ID,CO_yakuzai,CO_basis,CO_point,CO_hutan_wari,CO_gengaku,CO_bear,CO_memo,RE_hoken", CStr(dummyREA.Item("RE_ID")), 1)
+            Cmd.CommandText = ConsReceSQL("CO_ID,CO_yakuzai,CO_basis,CO_point,CO_hutan_wari,CO_gengaku,CO_bear,CO_memo,RE_hoken", CStr(receptREA.Item("RE_ID")), 1)
             REA = Cmd.ExecuteReader()
             With REA
                 If .HasRows Then
@@ -69,18 +69,18 @@ Module SeikyuB
         End Try
     End Sub
     ''' <summary>
-    ''' Totals the rows of the first public-funding record for Sdummy. This layout differs from the
+    ''' Totals the rows of the first public-funding record for SreID. This layout differs from the
     ''' insurance sum: Ldata1 is a row count, and Ldata2, Ldata3 and Ldata4 are the drug, point and
     ''' co-payment sums.
     ''' </summary>
-    Public Sub SumKouhi1ReseSeik(ByRef yr_skrsCON As OleDbConnection, ByVal Sdummy As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
+    Public Sub SumKouhi1ReseSeik(ByRef yr_skrsCON As OleDbConnection, ByVal SreID As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
                                     ByRef Ldata3 As Integer, ByRef Ldata4 As Integer)
         Dim Cmd As New OleDbCommand
         Dim REA As OleDbDataReader
         Try
             Cmd.Connection = yr_skrsCON
             RuisekiKeisanSeik(Ldata0, Ldata1, Ldata2, Ldata3, Ldata4, 0, 0, 0, 0, 0, 0)
-            Cmd.CommandText = ConsKouhiSQL("K1_yakuzai,K1_basis,K1_point,K1_hutan_wari", Sdummy, 2, 1)
+            Cmd.CommandText = ConsKouhiSQL("K1_yakuzai,K1_basis,K1_point,K1_hutan_wari", SreID, 2, 1)
             REA = Cmd.ExecuteReader()
             With REA
                 If .HasRows Then
@@ -131,14 +131,14 @@ Module SeikyuB
     ''' <summary>
     ''' Same as SumKouhi1ReseSeik for the second public-funding record (K2_ columns, selector 2).
     ''' </summary>
-    Public Sub SumKouhi2ReseSeik(ByRef yr_2skrsCON As OleDbConnection, ByVal Sdummy As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
+    Public Sub SumKouhi2ReseSeik(ByRef yr_2skrsCON As OleDbConnection, ByVal SreID As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
                                    ByRef Ldata3 As Integer, ByRef Ldata4 As Integer)
         Dim Cmd As New OleDbCommand
         Dim REA As OleDbDataReader
         Try
             Cmd.Connection = yr_2skrsCON
             RuisekiKeisanSeik(Ldata0, Ldata1, Ldata2, Ldata3, Ldata4, 0, 0, 0, 0, 0, 0)
-            Cmd.CommandText = ConsKouhiSQL("K2_yakuzai,K2_basis,K2_point,K2_hutan_wari", Sdummy, 2, 2)
+            Cmd.CommandText = ConsKouhiSQL("K2_yakuzai,K2_basis,K2_point,K2_hutan_wari", SreID, 2, 2)
             REA = Cmd.ExecuteReader()
             With REA
                 If .HasRows Then
@@ -159,7 +159,7 @@ Module SeikyuB
     ''' <summary>
     ''' Same as SumKouhi1ReseSeik for the third public-funding record (K3_ columns, selector 3).
     ''' </summary>
-    Public Sub SumKouhi3ReseSeik(ByRef yr_3skrsCON As OleDbConnection, ByVal Sdummy As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
+    Public Sub SumKouhi3ReseSeik(ByRef yr_3skrsCON As OleDbConnection, ByVal SreID As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
                                    ByRef Ldata3 As Integer, ByRef Ldata4 As Integer)
 
         Dim Cmd As New OleDbCommand
@@ -167,7 +167,7 @@ Module SeikyuB
         Try
             Cmd.Connection = yr_3skrsCON
             RuisekiKeisanSeik(Ldata0, Ldata1, Ldata2, Ldata3, Ldata4, 0, 0, 0, 0, 0, 0)  '累積金額の初期化
-            Cmd.CommandText = ConsKouhiSQL("K3_yakuzai,K3_basis,K3_point,K3_hutan_wari", Sdummy, 2, 3)
+            Cmd.CommandText = ConsKouhiSQL("K3_yakuzai,K3_basis,K3_point,K3_hutan_wari", SreID, 2, 3)
             REA = Cmd.ExecuteReader()
             With REA
                 If .HasRows Then
@@ -188,7 +188,7 @@ Module SeikyuB
     ''' <summary>
     ''' Same as SumKouhi1ReseSeik for the fourth public-funding record (K4_ columns, selector 4).
     ''' </summary>
-    Public Sub SumKouhi4ReseSeik(ByRef yr_dcCON As OleDbConnection, ByVal Sdummy As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
+    Public Sub SumKouhi4ReseSeik(ByRef yr_dcCON As OleDbConnection, ByVal SreID As String, ByRef Ldata0 As Integer, ByRef Ldata1 As Integer, ByRef Ldata2 As Integer, _
                                    ByRef Ldata3 As Integer, ByRef Ldata4 As Integer)
 
         Dim Cmd As New OleDbCommand
@@ -196,7 +196,7 @@ Module SeikyuB
         Try
             Cmd.Connection = yr_dcCON
             RuisekiKeisanSeik(Ldata0, Ldata1, Ldata2, Ldata3, Ldata4, 0, 0, 0, 0, 0, 0)
-            Cmd.CommandText = ConsKouhiSQL("K4_yakuzai,K4_basis,K4_point,K4_hutan_wari", Sdummy, 2, 4)
+            Cmd.CommandText = ConsKouhiSQL("K4_yakuzai,K4_basis,K4_point,K4_hutan_wari", SreID, 2, 4)
             REA = Cmd.ExecuteReader()
             With REA
                 If .HasRows Then
