@@ -28,7 +28,7 @@ Partial Public Class QueryF
         Dim objct3 As OleDbDataReader = Nothing
         Dim objct4 As OleDbDataReader = Nothing
 
-        Dim rowN As Integer
+        Dim colN As Integer
         Dim ByouinIryouD As Single
         Dim StockSu As Double = 0
         Dim UseKL As Double = 0
@@ -154,8 +154,8 @@ Partial Public Class QueryF
 
                 '列を設定
 
-                For rowN = 0 To .ColumnCount - 1 Step 1
-                    .Columns(rowN).ReadOnly = True
+                For colN = 0 To .ColumnCount - 1 Step 1
+                    .Columns(colN).ReadOnly = True
                 Next
 
                 .ColumnHeadersHeight = 25 '** ヘッダーの高さ
@@ -208,15 +208,15 @@ Partial Public Class QueryF
 
                 '文字の右よせ
                 .Columns.Item(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                For rowN = 1 To 5 Step 1
-                    .Columns.Item(rowN).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                For colN = 1 To 5 Step 1
+                    .Columns.Item(colN).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Next
-                For rowN = 6 To .ColumnCount - 1 Step 1
-                    .Columns.Item(rowN).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                For colN = 6 To .ColumnCount - 1 Step 1
+                    .Columns.Item(colN).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 Next
 
-                For rowN = 0 To .ColumnCount - 1 Step 1
-                    .Columns.Item(rowN).SortMode = DataGridViewColumnSortMode.Automatic
+                For colN = 0 To .ColumnCount - 1 Step 1
+                    .Columns.Item(colN).SortMode = DataGridViewColumnSortMode.Automatic
                 Next
 
                 BGridColDel = True
