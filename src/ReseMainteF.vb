@@ -147,14 +147,10 @@ Err_chk:
     End Sub
 
     Private Sub ReseMainteF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim cancel1 As Boolean = e.Cancel
-        Dim closeReason1 As System.Windows.Forms.CloseReason = e.CloseReason
 
         ' Re-enables the guide form that Load disabled.
         Call GuideB7.FormEnabledGuide("ReseMainteF", True)
         Call GuideB7.GuideRelationBackGu("", "", "")
-
-        e.Cancel = cancel1
     End Sub
 
     Private Sub practiceB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles practiceB.Click
