@@ -243,7 +243,7 @@ Partial Public Class QueryF
             If Cust_DR.HasRows Then
 
                 progressF.Show()
-                progressF.indicateP.Left = CInt(0 - progressF.baseP.Width)
+                progressF.indicateP.Left = 0 - progressF.baseP.Width
 
                 Do While Cust_DR.Read
 
@@ -350,7 +350,7 @@ Partial Public Class QueryF
             If Cust_DR.HasRows Then
 
                 progressF.Show()
-                progressF.indicateP.Left = CInt(0 - progressF.baseP.Width)
+                progressF.indicateP.Left = 0 - progressF.baseP.Width
 
                 Do While Cust_DR.Read
 
