@@ -292,14 +292,14 @@ CommboSetErr:
     Private Sub SeikyuKokuho(ByRef yr_skCON As OleDb.OleDbConnection, ByVal Index As Integer)
         Dim yr_skCMD As OleDbCommand
         Dim yr_skDR As OleDbDataReader
-        Dim ii, errFlg As Integer
+        Dim ii, progressCnt As Integer
         Dim kokuho As Integer = 0
         Dim k_maxleng As Integer = 0
         Dim kokuho_leng() As String = {""}
         Dim lengCnt As Integer
-        Dim fund As Boolean
+        Dim found As Boolean
         Dim Stemp As String = ""
-        Dim trade As Boolean
+        Dim hasPrev As Boolean
 
         On Error GoTo SeikyuKokuhoErr
         yr_skCMD = New OleDbCommand
@@ -398,13 +398,13 @@ CommboSetErr:
         If kokuho > 0 Then
             progressF.Show()
             progressF.indicateP.Left = -progressF.baseP.Width
-            trade = False
+            hasPrev = False
             yr_skDR = yr_skCMD.ExecuteReader
             If yr_skDR.HasRows = True Then
                 While yr_skDR.Read
                     '診療を挟む件数をカウント
 
-                    If trade Then
+                    If hasPrev Then
                         ' Visual Basic's And binds tighter than Or, so this reads as (six
                         ' characters and first two differ from Stemp) or (eight characters
                         ' starting "39" and first four differ). When it holds, KenBetuSum gets the
@@ -425,10 +425,10 @@ CommboSetErr:
                         ' holds exactly the numbers processed in this pass.
                         kokuho_leng(lengCnt) = yr_skDR("IN_insurance")
                         lengCnt += 1
-                        KOKUHO_SEIKYU(yr_skCON, yr_skDR("IN_insurance"), Index, SQL_Date, errFlg, kokuho, k_maxleng)
+                        KOKUHO_SEIKYU(yr_skCON, yr_skDR("IN_insurance"), Index, SQL_Date, progressCnt, kokuho, k_maxleng)
                         '保険者名を上書き
                         Stemp = yr_skDR("IN_insurance")
-                        trade = True
+                        hasPrev = True
                     End If
                 End While
                 ' Closes the last group, which no later change can trigger. If no row qualified,
@@ -442,20 +442,20 @@ CommboSetErr:
             If yr_skDR.HasRows = True Then
                 While yr_skDR.Read
                     If Len(yr_skDR("IN_insurance")) = 8 And Strings.Left(yr_skDR("IN_insurance"), 2) <> "39" Then
-                        fund = False
+                        found = False
                         For ii = 0 To UBound(kokuho_leng)
                             ' Mid from position 3 drops the first two characters, so "12345678" is
                             ' compared as "345678" against the six-character numbers already
                             ' processed. Only unmatched eight-character numbers reach
                             ' KOKUHO_SEIKYU in this pass.
                             If Mid(yr_skDR("IN_insurance"), 3) = kokuho_leng(ii) Then
-                                fund = True
+                                found = True
                                 Exit For
                             End If
                         Next
                         '統合処理
-                        If Not fund Then
-                            KOKUHO_SEIKYU(yr_skCON, yr_skDR("IN_insurance"), Index, SQL_Date, errFlg, kokuho, k_maxleng)
+                        If Not found Then
+                            KOKUHO_SEIKYU(yr_skCON, yr_skDR("IN_insurance"), Index, SQL_Date, progressCnt, kokuho, k_maxleng)
                         End If
                     End If
                 End While
