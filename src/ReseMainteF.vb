@@ -647,8 +647,8 @@ Err_chk:
         Dim Imax As Integer = 0
         Dim MyCmd As OleDbCommand = New OleDbCommand()
         Dim MDR(2) As OleDbDataReader
-        Dim myComama_A As OleDbCommand
-        Dim computerRead() As OleDbDataReader = New OleDbDataReader(2) {}
+        Dim MyCmd_A As OleDbCommand
+        Dim MDR_A() As OleDbDataReader = New OleDbDataReader(2) {}
 
         Iclick_col = 0
         Iclick_row = 0
@@ -744,8 +744,8 @@ Err_chk:
 
             Irow = 0
 
-            myComama_A = New OleDbCommand()
-            myComama_A.Connection = yr_fm1gCON
+            MyCmd_A = New OleDbCommand()
+            MyCmd_A.Connection = yr_fm1gCON
 
             MDR(0) = MyCmd.ExecuteReader()
 
@@ -758,47 +758,47 @@ Err_chk:
                     ' If a receipt matches several rows, each row read overwrites the one before.
                     ' The last row wins for both the cells and Lid, and the same holds for the two
                     ' subsidy lookups below.
-                    myComama_A.CommandText = "SELECT insurances.IN_ID,IN_insurance,IN_kigou,IN_bangou,IN_koufu_date,IN_yuukou_date,IN_rate FROM considerations,recepts,insurances WHERE considerations.RE_ID=recepts.RE_ID AND considerations.CO_insu=insurances.IN_ID AND considerations.RE_ID='" & Replace(CStr(MDR(0).Item("RE_ID")), "'", "''") & "'"
+                    MyCmd_A.CommandText = "SELECT insurances.IN_ID,IN_insurance,IN_kigou,IN_bangou,IN_koufu_date,IN_yuukou_date,IN_rate FROM considerations,recepts,insurances WHERE considerations.RE_ID=recepts.RE_ID AND considerations.CO_insu=insurances.IN_ID AND considerations.RE_ID='" & Replace(CStr(MDR(0).Item("RE_ID")), "'", "''") & "'"
 
-                    computerRead(0) = myComama_A.ExecuteReader()
-                    If computerRead(0).HasRows Then
-                        While computerRead(0).Read()
-                            Lid(0, Irow) = Convert.ToInt32(Usefle.ValCheck(computerRead(0).Item("IN_ID")))
-                            mainteDGV(3, Irow).Value = Usefle.StrCheck(computerRead(0).Item("IN_insurance"))
-                            mainteDGV(4, Irow).Value = Usefle.StrCheck(computerRead(0).Item("IN_kigou"))
-                            mainteDGV(5, Irow).Value = Usefle.StrCheck(computerRead(0).Item("IN_bangou"))
-                            mainteDGV(6, Irow).Value = Usefle.StrCheck(computerRead(0).Item("IN_koufu_date"))
-                            mainteDGV(7, Irow).Value = Usefle.StrCheck(computerRead(0).Item("IN_yuukou_date"))
-                            mainteDGV(8, Irow).Value = Usefle.ValCheck(computerRead(0).Item("IN_rate"))
+                    MDR_A(0) = MyCmd_A.ExecuteReader()
+                    If MDR_A(0).HasRows Then
+                        While MDR_A(0).Read()
+                            Lid(0, Irow) = Convert.ToInt32(Usefle.ValCheck(MDR_A(0).Item("IN_ID")))
+                            mainteDGV(3, Irow).Value = Usefle.StrCheck(MDR_A(0).Item("IN_insurance"))
+                            mainteDGV(4, Irow).Value = Usefle.StrCheck(MDR_A(0).Item("IN_kigou"))
+                            mainteDGV(5, Irow).Value = Usefle.StrCheck(MDR_A(0).Item("IN_bangou"))
+                            mainteDGV(6, Irow).Value = Usefle.StrCheck(MDR_A(0).Item("IN_koufu_date"))
+                            mainteDGV(7, Irow).Value = Usefle.StrCheck(MDR_A(0).Item("IN_yuukou_date"))
+                            mainteDGV(8, Irow).Value = Usefle.ValCheck(MDR_A(0).Item("IN_rate"))
                         End While
                     End If
-                    If Not computerRead(0).IsClosed Then computerRead(0).Close()
+                    If Not MDR_A(0).IsClosed Then MDR_A(0).Close()
 
-                    myComama_A.CommandText = "SELECT publics.PU_ID,PU_No,PU_bangou,PU_rate FROM considerations,recepts,kouhi1s,publics WHERE considerations.RE_ID=recepts.RE_ID AND considerations.CO_ID=kouhi1s.CO_ID AND kouhi1s.PU_ID= publics.PU_ID AND considerations.RE_ID='" & Replace(CStr(MDR(0).Item("RE_ID")), "'", "''") & "'"
+                    MyCmd_A.CommandText = "SELECT publics.PU_ID,PU_No,PU_bangou,PU_rate FROM considerations,recepts,kouhi1s,publics WHERE considerations.RE_ID=recepts.RE_ID AND considerations.CO_ID=kouhi1s.CO_ID AND kouhi1s.PU_ID= publics.PU_ID AND considerations.RE_ID='" & Replace(CStr(MDR(0).Item("RE_ID")), "'", "''") & "'"
 
-                    computerRead(1) = myComama_A.ExecuteReader()
-                    If computerRead(1).HasRows Then
-                        While computerRead(1).Read()
-                            Lid(1, Irow) = Convert.ToInt32(Usefle.ValCheck(computerRead(1).Item("PU_ID")))
-                            mainteDGV(9, Irow).Value = Usefle.StrCheck(computerRead(1).Item("PU_No"))
-                            mainteDGV(10, Irow).Value = Usefle.StrCheck(computerRead(1).Item("PU_bangou"))
-                            mainteDGV(11, Irow).Value = Usefle.ValCheck(computerRead(1).Item("PU_rate"))
+                    MDR_A(1) = MyCmd_A.ExecuteReader()
+                    If MDR_A(1).HasRows Then
+                        While MDR_A(1).Read()
+                            Lid(1, Irow) = Convert.ToInt32(Usefle.ValCheck(MDR_A(1).Item("PU_ID")))
+                            mainteDGV(9, Irow).Value = Usefle.StrCheck(MDR_A(1).Item("PU_No"))
+                            mainteDGV(10, Irow).Value = Usefle.StrCheck(MDR_A(1).Item("PU_bangou"))
+                            mainteDGV(11, Irow).Value = Usefle.ValCheck(MDR_A(1).Item("PU_rate"))
                         End While
                     End If
-                    If Not computerRead(1).IsClosed Then computerRead(1).Close()
+                    If Not MDR_A(1).IsClosed Then MDR_A(1).Close()
 
-                    myComama_A.CommandText = "SELECT publics.PU_ID,PU_No,PU_bangou,PU_rate FROM considerations,recepts,kouhi2s,publics WHERE considerations.RE_ID=recepts.RE_ID AND considerations.CO_ID=kouhi2s.CO_ID AND kouhi2s.PU_ID= publics.PU_ID AND considerations.RE_ID='" & Replace(CStr(MDR(0).Item("RE_ID")), "'", "''") & "'"
+                    MyCmd_A.CommandText = "SELECT publics.PU_ID,PU_No,PU_bangou,PU_rate FROM considerations,recepts,kouhi2s,publics WHERE considerations.RE_ID=recepts.RE_ID AND considerations.CO_ID=kouhi2s.CO_ID AND kouhi2s.PU_ID= publics.PU_ID AND considerations.RE_ID='" & Replace(CStr(MDR(0).Item("RE_ID")), "'", "''") & "'"
 
-                    computerRead(2) = myComama_A.ExecuteReader()
-                    If computerRead(2).HasRows Then
-                        While computerRead(2).Read()
-                            Lid(2, Irow) = Convert.ToInt32(Usefle.ValCheck(computerRead(2).Item("PU_ID")))
-                            mainteDGV(12, Irow).Value = Usefle.StrCheck(computerRead(2).Item("PU_No"))
-                            mainteDGV(13, Irow).Value = Usefle.StrCheck(computerRead(2).Item("PU_bangou"))
-                            mainteDGV(14, Irow).Value = Usefle.ValCheck(computerRead(2).Item("PU_rate"))
+                    MDR_A(2) = MyCmd_A.ExecuteReader()
+                    If MDR_A(2).HasRows Then
+                        While MDR_A(2).Read()
+                            Lid(2, Irow) = Convert.ToInt32(Usefle.ValCheck(MDR_A(2).Item("PU_ID")))
+                            mainteDGV(12, Irow).Value = Usefle.StrCheck(MDR_A(2).Item("PU_No"))
+                            mainteDGV(13, Irow).Value = Usefle.StrCheck(MDR_A(2).Item("PU_bangou"))
+                            mainteDGV(14, Irow).Value = Usefle.ValCheck(MDR_A(2).Item("PU_rate"))
                         End While
                     End If
-                    If Not computerRead(2).IsClosed Then computerRead(2).Close()
+                    If Not MDR_A(2).IsClosed Then MDR_A(2).Close()
 
                     Irow += 1
                 End While
@@ -806,7 +806,7 @@ Err_chk:
             If Not MDR(0).IsClosed Then MDR(0).Close()
 
             If Not MyCmd Is Nothing Then MyCmd.Dispose()
-            If Not myComama_A Is Nothing Then myComama_A.Dispose()
+            If Not MyCmd_A Is Nothing Then MyCmd_A.Dispose()
 
             ' Trims the grid to the rows actually filled, in case the second pass returned fewer
             ' rows than were counted.
