@@ -491,19 +491,19 @@ Err_chk:
 
     Private Sub Combo_maintiSet(ByRef yr_cmsCON As OleDbConnection)
 
-        Dim COMMA As New OleDbCommand
+        Dim MyCmd As New OleDbCommand
         Dim MDR As OleDbDataReader
 
         noCO0.Items.Clear()
         noCO0.Items.Add("")
 
-        COMMA.Connection = yr_cmsCON
+        MyCmd.Connection = yr_cmsCON
 
         ' Eight-character insurer numbers are offered by their first two characters. Six-character
         ' numbers are listed whole by the second query. Both lists follow the leading blank item
         ' and are ordered by claim count, highest first.
-        COMMA.CommandText = "SELECT DISTINCT left(IN_insurance,2) AS IN_insu,COUNT(CO_insu) AS IN_count FROM considerations,recepts,insurances WHERE considerations.CO_insu=insurances.IN_ID AND considerations.RE_ID=recepts.RE_ID AND len(IN_insurance)=8 AND left(recepts.RE_ID,6)='" & Replace(Schoice_month, "'", "''") & "' GROUP BY left(IN_insurance,2) ORDER BY COUNT(CO_insu) DESC"
-        MDR = COMMA.ExecuteReader()
+        MyCmd.CommandText = "SELECT DISTINCT left(IN_insurance,2) AS IN_insu,COUNT(CO_insu) AS IN_count FROM considerations,recepts,insurances WHERE considerations.CO_insu=insurances.IN_ID AND considerations.RE_ID=recepts.RE_ID AND len(IN_insurance)=8 AND left(recepts.RE_ID,6)='" & Replace(Schoice_month, "'", "''") & "' GROUP BY left(IN_insurance,2) ORDER BY COUNT(CO_insu) DESC"
+        MDR = MyCmd.ExecuteReader()
         If MDR.HasRows Then
             While MDR.Read()
                 noCO0.Items.Add(Usefle.StrCheck(MDR.Item("IN_insu")))
@@ -511,8 +511,8 @@ Err_chk:
         End If
         If Not MDR.IsClosed Then MDR.Close()
 
-        COMMA.CommandText = "SELECT DISTINCT IN_insurance,COUNT(CO_insu) AS IN_count FROM considerations,recepts,insurances WHERE considerations.CO_insu=insurances.IN_ID AND considerations.RE_ID=recepts.RE_ID AND len(IN_insurance)=6 AND left(recepts.RE_ID,6)='" & Replace(Schoice_month, "'", "''") & "' GROUP BY IN_insurance ORDER BY COUNT(CO_insu) DESC"
-        MDR = COMMA.ExecuteReader()
+        MyCmd.CommandText = "SELECT DISTINCT IN_insurance,COUNT(CO_insu) AS IN_count FROM considerations,recepts,insurances WHERE considerations.CO_insu=insurances.IN_ID AND considerations.RE_ID=recepts.RE_ID AND len(IN_insurance)=6 AND left(recepts.RE_ID,6)='" & Replace(Schoice_month, "'", "''") & "' GROUP BY IN_insurance ORDER BY COUNT(CO_insu) DESC"
+        MDR = MyCmd.ExecuteReader()
         If MDR.HasRows Then
             While MDR.Read()
                 noCO0.Items.Add(Usefle.StrCheck(MDR.Item("IN_insurance")))
@@ -520,7 +520,7 @@ Err_chk:
         End If
         If Not MDR.IsClosed Then MDR.Close()
 
-        If Not COMMA Is Nothing Then COMMA.Dispose()
+        If Not MyCmd Is Nothing Then MyCmd.Dispose()
 
     End Sub
 
