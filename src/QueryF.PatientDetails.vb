@@ -289,11 +289,11 @@ Partial Public Class QueryF
                     If BCO_C(0) > 0 Then
 
                         ' Format with an empty pattern gives the plain number text.
-                        .Rows.Add(({StarC + 1, ConvTelInsu(CStr(Cust_DR("IC_custTelID"))), Cust_DR("IC_customer"), Cust_DR("IC_furigana"), ConvSeibetuMG(CBool(False), CStr(Cust_DR("IC_distinction"))), Format(CDate(Cust_DR("IC_birthdate")), "yyyy年MM月dd日"), Cust_DR("HO_medical"), Cust_DR("CO_count"), Cust_DR("Yaku_sum"), Cust_DR("Point_sum"), Cust_DR("Except_sum"), Cust_DR("Bear_sum"), Format((BCO_C(0)), ""), Format((ACO_c(0)), ""), Format((BCO_C(1)), ""), Format((ACO_c(1)), "")}))
+                        .Rows.Add(({StarC + 1, ConvTelInsu(CStr(Cust_DR("IC_custTelID"))), Cust_DR("IC_customer"), Cust_DR("IC_furigana"), ConvSeibetuMG(False, CStr(Cust_DR("IC_distinction"))), Format(CDate(Cust_DR("IC_birthdate")), "yyyy年MM月dd日"), Cust_DR("HO_medical"), Cust_DR("CO_count"), Cust_DR("Yaku_sum"), Cust_DR("Point_sum"), Cust_DR("Except_sum"), Cust_DR("Bear_sum"), Format((BCO_C(0)), ""), Format((ACO_c(0)), ""), Format((BCO_C(1)), ""), Format((ACO_c(1)), "")}))
 
                     Else
 
-                        .Rows.Add(({StarC + 1, ConvTelInsu(CStr(Cust_DR("IC_custTelID"))), Cust_DR("IC_customer"), Cust_DR("IC_furigana"), ConvSeibetuMG(CBool(False), CStr(Cust_DR("IC_distinction"))), Format(CDate(Cust_DR("IC_birthdate")), "yyyy年MM月dd日"), Cust_DR("HO_medical"), Cust_DR("CO_count"), Cust_DR("Yaku_sum"), Cust_DR("Point_sum"), Cust_DR("Except_sum"), Cust_DR("Bear_sum"), "", "", "", ""}))
+                        .Rows.Add(({StarC + 1, ConvTelInsu(CStr(Cust_DR("IC_custTelID"))), Cust_DR("IC_customer"), Cust_DR("IC_furigana"), ConvSeibetuMG(False, CStr(Cust_DR("IC_distinction"))), Format(CDate(Cust_DR("IC_birthdate")), "yyyy年MM月dd日"), Cust_DR("HO_medical"), Cust_DR("CO_count"), Cust_DR("Yaku_sum"), Cust_DR("Point_sum"), Cust_DR("Except_sum"), Cust_DR("Bear_sum"), "", "", "", ""}))
 
                     End If
 
@@ -444,7 +444,7 @@ Partial Public Class QueryF
                     ' the totals, and StarC still advances, so the No column can skip numbers.
                     If ArripointC > 0 Then
 
-                        .Rows.Add(({StarC + 1, ConvTelInsu(CStr(Cust_DR("IC_custTelID"))), Cust_DR("IC_customer"), Cust_DR("IC_furigana"), ConvSeibetuMG(CBool(False), CStr(Cust_DR("IC_distinction"))), Format(CDate(Cust_DR("IC_birthdate")), "yyyy年MM月dd日"), Cust_DR("HO_medical"), Cust_DR("Point_sum"), Cust_DR("Bear_sum"), ArripointC, NofutanC, KokuhifutanC, T510_1S, T510_2S, NormalC}))
+                        .Rows.Add(({StarC + 1, ConvTelInsu(CStr(Cust_DR("IC_custTelID"))), Cust_DR("IC_customer"), Cust_DR("IC_furigana"), ConvSeibetuMG(False, CStr(Cust_DR("IC_distinction"))), Format(CDate(Cust_DR("IC_birthdate")), "yyyy年MM月dd日"), Cust_DR("HO_medical"), Cust_DR("Point_sum"), Cust_DR("Bear_sum"), ArripointC, NofutanC, KokuhifutanC, T510_1S, T510_2S, NormalC}))
 
                     End If
 
