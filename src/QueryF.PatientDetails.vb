@@ -12,7 +12,7 @@ Partial Public Class QueryF
     ''' </summary>
     Private Sub DetailsCust(ByRef yr_decCON As OleDbConnection, ByVal Iflug As Integer, ByVal Isort As Integer)
 
-        Dim Cust_DRcls As OleDbCommand
+        Dim Cust_sql As OleDbCommand
         Dim Cust_DR As OleDbDataReader
         Dim II, StarC, SumC As Integer
         Dim BaseFVCsql, PaFVCsql, CO_IDsql As OleDbCommand
@@ -25,7 +25,7 @@ Partial Public Class QueryF
 
         Dim BCO_C(), ACO_c(), CO_Total() As Integer
         GCOIDsql = New OleDbCommand
-        Cust_DRcls = New OleDbCommand
+        Cust_sql = New OleDbCommand
         BaseFVCsql = New OleDbCommand
         PaFVCsql = New OleDbCommand
         CO_IDsql = New OleDbCommand
@@ -188,7 +188,7 @@ Partial Public Class QueryF
             ' Hidden while rows are added and shown again at the end of the With block.
             .Visible = False
 
-        Cust_DRcls.Connection = yr_decCON
+        Cust_sql.Connection = yr_decCON
         BaseFVCsql.Connection = yr_decCON
         PaFVCsql.Connection = yr_decCON
         CO_IDsql.Connection = yr_decCON
@@ -216,11 +216,11 @@ Partial Public Class QueryF
         If Isort = 1 Then
             ' The grouping includes the hospital, so a patient seen at two hospitals gets two
             ' rows.
-            Cust_DRcls.CommandText = "SELECT DISTINCT IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY IC_furigana ASC"
+            Cust_sql.CommandText = "SELECT DISTINCT IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY IC_furigana ASC"
         ElseIf Isort = 2 Then
             ' Adding CO_ID to the grouping splits each patient and hospital into one row per
             ' CO_ID. The sub-queries below then also match on that CO_ID.
-            Cust_DRcls.CommandText = "SELECT DISTINCT considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY considerations.CO_ID ASC"
+            Cust_sql.CommandText = "SELECT DISTINCT considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY considerations.CO_ID ASC"
         End If
 
         If Iflug = 1 Then
@@ -228,7 +228,7 @@ Partial Public Class QueryF
             ' The query runs twice. The first pass only counts rows into SumC for the progress
             ' bar, and the second fills the grid. Both runs must return the same rows for the bar
             ' to end at full width.
-            Cust_DR = Cust_DRcls.ExecuteReader
+            Cust_DR = Cust_sql.ExecuteReader
 
             If Cust_DR.HasRows Then
                 Do While Cust_DR.Read
@@ -238,7 +238,7 @@ Partial Public Class QueryF
             End If
             If Cust_DR.IsClosed = False Then Cust_DR.Close()
 
-            Cust_DR = Cust_DRcls.ExecuteReader
+            Cust_DR = Cust_sql.ExecuteReader
 
             If Cust_DR.HasRows Then
 
@@ -336,7 +336,7 @@ Partial Public Class QueryF
 
         ElseIf Iflug = 2 Then
 
-            Cust_DR = Cust_DRcls.ExecuteReader
+            Cust_DR = Cust_sql.ExecuteReader
 
             If Cust_DR.HasRows Then
                 Do While Cust_DR.Read
@@ -345,7 +345,7 @@ Partial Public Class QueryF
             End If
             If Cust_DR.IsClosed = False Then Cust_DR.Close()
 
-            Cust_DR = Cust_DRcls.ExecuteReader
+            Cust_DR = Cust_sql.ExecuteReader
 
             If Cust_DR.HasRows Then
 
@@ -487,7 +487,7 @@ Partial Public Class QueryF
         ' IflexRow holds the index of the totals row, which is always the last row.
         IflexRow = .RowCount - 1
 
-        If Cust_DRcls IsNot Nothing Then Cust_DRcls.Dispose()
+        If Cust_sql IsNot Nothing Then Cust_sql.Dispose()
         If BaseFVCsql IsNot Nothing Then BaseFVCsql.Dispose()
         If PaFVCsql IsNot Nothing Then PaFVCsql.Dispose()
         If CO_IDsql IsNot Nothing Then CO_IDsql.Dispose()
@@ -524,7 +524,7 @@ ErrorHandler:
                 If PaFVCdr IsNot Nothing AndAlso PaFVCdr.IsClosed = False Then PaFVCdr.Close()
                 If CO_IDdr IsNot Nothing AndAlso CO_IDdr.IsClosed = False Then CO_IDdr.Close()
                 If GCOIDdr IsNot Nothing AndAlso GCOIDdr.IsClosed = False Then GCOIDdr.Close()
-                If Cust_DRcls IsNot Nothing Then Cust_DRcls.Dispose()
+                If Cust_sql IsNot Nothing Then Cust_sql.Dispose()
                 If BaseFVCsql IsNot Nothing Then BaseFVCsql.Dispose()
                 If PaFVCsql IsNot Nothing Then PaFVCsql.Dispose()
                 If CO_IDsql IsNot Nothing Then CO_IDsql.Dispose()
