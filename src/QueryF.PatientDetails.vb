@@ -204,23 +204,23 @@ Partial Public Class QueryF
             SQL_Date = "AND " & SdateSQL
         End If
 
-        Dim SScopeSDL As String
+        Dim ScopeSQLstr As String
         ' ScopeSQL() is inserted between GROUP BY and ORDER BY, so it must be empty or a clause
         ' that is valid in that position.
         If ScopeSQL() = "" Then
-            SScopeSDL = ""
+            ScopeSQLstr = ""
         Else
-            SScopeSDL = ScopeSQL()
+            ScopeSQLstr = ScopeSQL()
         End If
 
         If Isort = 1 Then
             ' The grouping includes the hospital, so a patient seen at two hospitals gets two
             ' rows.
-            Cust_sql.CommandText = "SELECT DISTINCT IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY IC_furigana ASC"
+            Cust_sql.CommandText = "SELECT DISTINCT IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & ScopeSQLstr & " ORDER BY IC_furigana ASC"
         ElseIf Isort = 2 Then
             ' Adding CO_ID to the grouping splits each patient and hospital into one row per
             ' CO_ID. The sub-queries below then also match on that CO_ID.
-            Cust_sql.CommandText = "SELECT DISTINCT considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & SScopeSDL & " ORDER BY considerations.CO_ID ASC"
+            Cust_sql.CommandText = "SELECT DISTINCT considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate,COUNT(considerations.CO_ID) AS CO_count,SUM(CO_yakuzai) AS Yaku_sum,SUM(CO_point) AS Point_sum,SUM(CO_except) AS Except_sum,SUM(CO_bear) AS Bear_sum FROM considerations,insu_custs,hospitals WHERE considerations.IC_custTelID=insu_custs.IC_custTelID AND considerations.HO_telID=hospitals.HO_telID " & SQL_Date & " GROUP BY considerations.CO_ID,IC_furigana,insu_custs.IC_custTelID,IC_customer,HO_medical,considerations.HO_telID,IC_distinction,IC_birthdate " & ScopeSQLstr & " ORDER BY considerations.CO_ID ASC"
         End If
 
         If Iflug = 1 Then
