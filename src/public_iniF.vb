@@ -300,7 +300,7 @@ L0:
 		End If
 		myMutex.Close()
 		'フォームのセンタリング
-		Usefle.Frm_Center(CType(Me, Form))
+		Usefle.Frm_Center(Me)
 
 		'クリア
 		ClearText(0)
