@@ -5,7 +5,7 @@ Partial Public Class Drug_DataF
 
     '一般用エンターキーを押した時の処理
     Private Sub generalT_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles generalT0.KeyPress, generalT1.KeyPress, generalT2.KeyPress, generalT3.KeyPress, generalT4.KeyPress, generalT5.KeyPress, generalT6.KeyPress, generalT7.KeyPress
-        Dim KeyAscii As Integer = CInt(Asc(e.KeyChar))
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
         ' Digits after the 8-character prefix "generalT" give the field number, e.g. "generalT5"
         ' gives 5.
         Dim num As Short = CShort(Mid(CType(sender, TextBox).Name, 9))

@@ -13,7 +13,7 @@ Partial Public Class Drug_DataF
 #Region "キーの動き"
     Private Sub kouHyouziT_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles kouHyouziT.KeyPress
 
-        Dim KeyAscii As Integer = CInt(Asc(e.KeyChar))
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
 
         If KeyAscii = 13 Then
             KeyAscii = 0
@@ -101,7 +101,7 @@ Partial Public Class Drug_DataF
         ClearTouGeneDr()
     End Sub
     Private Sub generalCO_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles generalCO.KeyPress
-        Dim KeyAscii As Integer = CInt(Asc(e.KeyChar))
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
         ' With On Error Resume Next, a failing statement below is skipped and execution continues
         ' with the next one.
         On Error Resume Next
