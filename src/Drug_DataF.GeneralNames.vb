@@ -510,11 +510,11 @@ Partial Public Class Drug_DataF
     Private Sub generalT_Enter(ByVal sender As System.Windows.Forms.TextBox, ByVal e As System.EventArgs) Handles generalT0.Enter, generalT1.Enter, generalT2.Enter, generalT3.Enter, generalT4.Enter, generalT5.Enter, generalT6.Enter, generalT7.Enter
         ' Mid from position 9 drops the eight-character "generalT" prefix, so "generalT0" gives 0
         ' and "generalT7" gives 7. Any box wired here must follow that pattern, or CShort throws.
-        Dim Stxtxx As Short = CShort(Mid(sender.Name, 9))
+        Dim num As Short = CShort(Mid(sender.Name, 9))
         If Imode = 1 Then
             ' In mode 1 the code box puts the caret at the start and the name box at the end.
             ' Every other box, and every other mode, goes through SelCtlTe.
-            Select Case Stxtxx
+            Select Case num
                 Case 0
                     sender.SelectionStart = 0
                 Case 1
