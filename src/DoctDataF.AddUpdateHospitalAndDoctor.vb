@@ -5,32 +5,32 @@ Partial Public Class DoctDataF
 
 #Region "医療機関の追加・更新 AddUpHosp"
     ''' <summary>
-    ''' kanproint is 0 for no write, 1 for add and 2 for update. If IN_HospChange returns anything
+    ''' hp_no is 0 for no write, 1 for add and 2 for update. If IN_HospChange returns anything
     ''' outside 1 to 7, it stays 0, nothing is written, the lists are not refreshed, and the
     ''' function still returns True.
     ''' </summary>
     Private Function AddUpHosp(ByRef yr_auhCON As System.Data.OleDb.OleDbConnection) As Boolean
         AddUpHosp = False
-        Dim kanproint As Integer = 0
+        Dim hp_no As Integer = 0
         If Imode = 1 And Len(ShospCD_tel) < 1 Then
-            kanproint = 1
+            hp_no = 1
         Else
             ' Odd results ask the user whether to add. Even results update without asking.
             Select Case IN_HospChange()
                 Case 1, 3, 5, 7
                     If MsgBox("新規の医療機関として追加しますか。", _
                         MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                        kanproint = 1
+                        hp_no = 1
                     Else
                         ' Answering No does not cancel. The entry updates the record held in
                         ' ShospCD_tel instead.
-                        kanproint = 2
+                        hp_no = 2
                     End If
                 Case 2, 4, 6
-                    kanproint = 2
+                    hp_no = 2
             End Select
         End If
-        If kanproint = 1 Then '追加
+        If hp_no = 1 Then '追加
             ' The main database is written first. A failure exits with False before the mirror is
             ' opened, so the mirror is never given a record the main database refused.
             If DBin_outB.AddHospInOut(yr_auhCON, _
@@ -76,7 +76,7 @@ Partial Public Class DoctDataF
                     End If
                 End If
             End If
-        ElseIf kanproint = 2 Then '更新
+        ElseIf hp_no = 2 Then '更新
             ' Unlike the add call, the update also passes ShospCD_tel, the value kept from the
             ' selection, after the edited fields. The mirror update below passes the same value.
             If DBin_outB.UpdateHospInOut(yr_auhCON, _
@@ -123,7 +123,7 @@ Partial Public Class DoctDataF
         End If
 
         'コンボボックスの更新
-        If kanproint > 0 Then
+        If hp_no > 0 Then
             ' The lists are reloaded only after an add or update has been attempted on the main
             ' database without failing.
             SetHospComboDaHy(hospitalCO0, True, Bitti_combo, 1, "")
@@ -140,23 +140,23 @@ Partial Public Class DoctDataF
     ''' </summary>
     Private Function AddUpDoct(ByRef yr_audoCON As System.Data.OleDb.OleDbConnection) As Boolean
         AddUpDoct = False
-        Dim kanpttoint As Integer
+        Dim doc_no As Integer
         If Imode = 1 And Len(SdoctCD_ID) < 1 Then
-            kanpttoint = 1
+            doc_no = 1
         Else
             Select Case IN_DoctChange()
                 Case 1, 3, 5, 7
                     If MsgBox("新規の医師として追加しますか。", _
                         MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                        kanpttoint = 1
+                        doc_no = 1
                     Else
-                        kanpttoint = 2
+                        doc_no = 2
                     End If
                 Case 2, 4, 6
-                    kanpttoint = 2
+                    doc_no = 2
             End Select
         End If
-        If kanpttoint = 1 Then '追加
+        If doc_no = 1 Then '追加
 
             If DBin_outB.AddDoctInOut(yr_audoCON, _
                                         Trim(doct_idT.Text), _
@@ -188,7 +188,7 @@ Partial Public Class DoctDataF
                     End If
                 End If
             End If
-        ElseIf kanpttoint = 2 Then '更新
+        ElseIf doc_no = 2 Then '更新
             If DBin_outB.UpdateDoctInOut(yr_audoCON, _
                                         Trim(doct_idT.Text), _
                                         Trim(doct_nameT.Text), _
@@ -223,7 +223,7 @@ Partial Public Class DoctDataF
             End If
         End If
         'コンボボックスの更新
-        If kanpttoint > 0 Then
+        If doc_no > 0 Then
             SetDoctComboDaHy(doctorCO0, True, True, Bitti_combo, False, 1, "", "")
             ' The main form's doctor list is refreshed only when mainF is loaded, and there it
             ' follows Bdoct_sort, while this form's list is loaded unsorted.
