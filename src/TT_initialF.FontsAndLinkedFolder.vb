@@ -25,7 +25,7 @@ Partial Friend Class TT_initialF
             fontT3.Text = fontLI.Text : fontT3.BackColor = Color.FromArgb(255, 255, 255, 255)
         End If
     End Sub
-    Private Sub connectFolderT_DoubleClick1(ByVal sender As Object, ByVal e As System.EventArgs) Handles connectFolderT.DoubleClick
+    Private Sub connectFolderT_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles connectFolderT.DoubleClick
         On Error GoTo lbl_Exit
         ' The box is cleared first, so a cancelled dialog or any error leaves it empty rather than
         ' holding the old folder.
@@ -36,7 +36,7 @@ Partial Friend Class TT_initialF
         Exit Sub
 lbl_Exit:
     End Sub
-    Private Sub connectFileT_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles connectFolderT.LostFocus
+    Private Sub connectFolderT_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles connectFolderT.LostFocus
         ' The shared setting is updated, trimmed, only when the box loses focus.
         SconnectName = Trim(connectFolderT.Text)
     End Sub
