@@ -212,7 +212,6 @@ EventExitSub:
         End If
         m.Close()
 
-        Dim TAT As Integer = TaTo
         Call Frm_Center(Me)
 
         ColorSet()
