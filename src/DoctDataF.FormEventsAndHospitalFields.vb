@@ -104,7 +104,6 @@ Partial Public Class DoctDataF
         End If
         mutex.Close()
 
-        Dim Ta_to As String = mainB.TaTo
         Dim i As Integer
         Dim ret As Short
 
