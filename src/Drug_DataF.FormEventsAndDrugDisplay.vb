@@ -135,8 +135,6 @@ ErrorHandler:
         'ミューテックスを解放する
         m.Close()
 
-        Dim unusedTaTo = mainB.TaTo
-
         Dim i As Integer
 
         '画面位置をセンタリング
