@@ -167,8 +167,6 @@ Friend Class AddressF
 			Winapltcheck.Close()
 		End If
 		
-        'TAT計測
-        Dim TatTo = mainB.TaTo
 		Me.Left = 0
 		If System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height < Me.Height Then 
 			Me.Top = 0
