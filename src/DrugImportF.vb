@@ -100,8 +100,6 @@ Public Class DrugImportF
         End If
         SiniFile.Close()
 
-        Dim TaTo As Integer = mainB.TaTo
-
         Usefle.Frm_Center(Me)
         GuideB7.FormEnabledGuide("DrugImportF", False)
 
