@@ -29,7 +29,6 @@ Public Class DrugUpdateF
 
 #Region "フォーム・ロード時の処理"
     Private Sub DrugUpdateF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Sinfotitle As String
         Dim rProcessMutex As New System.Threading.Mutex(False, System.Windows.Forms.Application.ProductName)
         If Not (rProcessMutex.WaitOne(0, False)) Then
             rProcessMutex.Close()
@@ -40,7 +39,6 @@ Public Class DrugUpdateF
         End If
         rProcessMutex.Close()
 
-        Sinfotitle = mainB.TaTo
         Call Usefle.Frm_Center(Me)
         ENABLED_Cmmand(0)
 
