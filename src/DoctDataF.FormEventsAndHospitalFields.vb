@@ -60,7 +60,7 @@ Partial Public Class DoctDataF
     End Sub
     Private Sub DoctDataF_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim Kc As Keys = e.KeyCode
-        Dim arrowArea As Integer = e.KeyData \ &H10000
+        Dim Shift As Integer = e.KeyData \ &H10000
         Select Case Kc
             ' Each function key acts only while its button is enabled. Load sets KeyPreview so the
             ' form sees these keys first.
