@@ -17,6 +17,6 @@ Friend Class progressF
 			End If
 		End With
 		
-		Call SetWindowPos(Handle.ToInt32, -1, Left, Top, Width, Height, 0)
+		Call SetWindowPos(Handle.ToInt32, HWND_TOPMOST, Left, Top, Width, Height, 0)
 	End Sub
 End Class
