@@ -10,7 +10,7 @@ Friend Class Indicate7
 		Me.Left = 0
 		Me.Top = 0
 		
-		Call Usefle.SetWindowPos(Me.Handle.ToInt32, -1, Me.Left, Me.Top, Me.Width, Me.Height, 0)
+		Call Usefle.SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, Me.Left, Me.Top, Me.Width, Me.Height, 0)
 		
 	End Sub
 End Class
