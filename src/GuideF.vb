@@ -493,7 +493,7 @@ Command2a_Click:
         End Try
     End Sub
     Private Sub FormShow()
-        Call Usefle.SetWindowPos(Me.Handle.ToInt32, -1, Me.Left, Me.Top, Me.Width, Me.Height, 0)
+        Call Usefle.SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, Me.Left, Me.Top, Me.Width, Me.Height, 0)
     End Sub
 
     Private Sub GuideF_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
