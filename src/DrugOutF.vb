@@ -113,7 +113,7 @@ Friend Class DrugOutF
         End With
 
         'フォームを常に最前面に表示する
-        Usefle.SetWindowPos(Me.Handle.ToInt32(), -1, _
+        Usefle.SetWindowPos(Me.Handle.ToInt32(), HWND_TOPMOST, _
         Me.Left, Me.Top, Me.Width, Me.Height, 0)
 
         cn = mainB.OpenNewDrugCON
