@@ -249,8 +249,8 @@ cust_birthT_KeyPress_Error:
                     If Inenrei_flug = 1 Or Inenrei_flug = 2 Or Inenrei_flug = 4 Then
                         If Inenrei_flug = 4 Then     '外来優先
                             If cust_kindCO.Enabled = True Then cust_kindCO.Focus()
-                            ' Message &H14F with wParam 1 opens the combo's drop-down list.
-                            Call SendMessage(cust_kindCO.Handle.ToInt32, &H14F, 1, 0)    'CB_SHOWDROPDOWN
+                            ' CB_SHOWDROPDOWN with wParam 1 opens the combo's drop-down list.
+                            Call SendMessage(cust_kindCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Else
                             If insu_noCO.Enabled = True Then insu_noCO.Focus()
