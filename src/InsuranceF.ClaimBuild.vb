@@ -16,7 +16,7 @@ Partial Friend Class InsuranceF
 
         Dim Iindexb, Iindexn, Iseikyu_c, Iseikyu_d, Idoctor_c, Idoctor_k As Integer
         Dim Sdoctor_b, Skihon_b, Sipoint_b As String
-        Dim mC As Boolean
+        Dim Bbunkatu As Boolean
         Static Sbunkatu(8) As String
         Dim Brese_sansin, Bkigen1, Bkigen2, Bkigen3, Bkigen4 As Boolean
         Dim Brese_daiou(4) As Boolean
@@ -39,7 +39,7 @@ Partial Friend Class InsuranceF
         Dim cmdi As OleDbCommand = New OleDbCommand
         Dim cmmm As OleDbCommand = New OleDbCommand
         Dim dr_mat As OleDbDataReader
-        Dim Saaa, Sbbb As String
+        Dim Snomikata, Sreserve_b As String
         Dim Fdrdi_c As Boolean
         Dim Ssyho(3) As String
         Dim cmdrku As OleDbCommand = New OleDbCommand
@@ -49,7 +49,7 @@ Partial Friend Class InsuranceF
         ' belongs to the caller and stays open.
         yr_drugdataCON = OpenNewDrugCON()
         Iindexn = 0 : Iseikyu_d = 0 : Idr_suu = 0 : Iseikyu_c = 0 : Sipoint_b = "" : Sdoctor_b = ""
-        Skihon_b = "" : Sbbb = "" : Brese_sansin = False
+        Skihon_b = "" : Sreserve_b = "" : Brese_sansin = False
         Bkigen1 = False : Bkigen2 = False : Bkigen3 = False : Bkigen4 = False
 
         ' Errors while releasing the previous arrays are ignored. Normal error handling returns
@@ -316,14 +316,14 @@ Partial Friend Class InsuranceF
                 For Iindexb = 0 To 4
                     Brese_daiou(Iindexb) = False
                 Next
-                ' Sbbb keeps the first non-empty CO_reserve of the claim. Sre_db_mark is reset per
-                ' visit and carries CO_reserve only on visits read before Sbbb got a value; on
+                ' Sreserve_b keeps the first non-empty CO_reserve of the claim. Sre_db_mark is reset per
+                ' visit and carries CO_reserve only on visits read before Sreserve_b got a value; on
                 ' every later visit it stays empty.
-                If Len(Sbbb) < 1 Then
-                    Sbbb = StrCheck(drm("CO_reserve"))
+                If Len(Sreserve_b) < 1 Then
+                    Sreserve_b = StrCheck(drm("CO_reserve"))
                     Sre_db_mark = StrCheck(drm("CO_reserve"))
                 Else
-                    If Sbbb <> StrCheck(drm("CO_reserve")) Then
+                    If Sreserve_b <> StrCheck(drm("CO_reserve")) Then
                         Sre_db_mark = ""
                     End If
                 End If
@@ -386,9 +386,9 @@ Partial Friend Class InsuranceF
 
                 Dim f_kobetusan As Boolean = False '20121124
 
-                ' mC starts False and stays True once any prescription's split mark holds "B" or
+                ' Bbunkatu starts False and stays True once any prescription's split mark holds "B" or
                 ' "T". Every later visit then takes this branch even without a basis code.
-                If Len(ReseB.SKI(4, Iindexn)) > 0 Or mC Then
+                If Len(ReseB.SKI(4, Iindexn)) > 0 Or Bbunkatu Then
                     DivaidFutanKuNoInsu(Ibasis_r(0), Ibasis_r(1), Ibasis_r(2), Ibasis_r(3), Ibasis_r(4), Ibasis_r(5), AcquKanriPointInsu(ReseB.SKI(4, Iindexn), 1), ReseB.SKI(3, Iindexn), 0, 1)
                     ' And binds tighter than Or. A new visit number is given unless the basis is
                     ' "410002570" or "410002670" and the visit shares its date with the last
@@ -465,14 +465,14 @@ Partial Friend Class InsuranceF
                     ReseB.SSH(0, Iseikyu_d) = Iindexn
 
                     ReseB.SSH(1, Iseikyu_d) = StrCheck(dr("CR_kata"))
-                    Saaa = StrCheck(dr("CR_nomikata"))
+                    Snomikata = StrCheck(dr("CR_nomikata"))
                     If InStr(StrCheck(dr("CR_bunkatu")), "rs") > 0 Then
-                        ReseB.SSH(2, Iseikyu_d) = Saaa & "　臨時投薬 " & Format(StrCheck(drm("CO_consdate")), "m･d") & "日"
+                        ReseB.SSH(2, Iseikyu_d) = Snomikata & "　臨時投薬 " & Format(StrCheck(drm("CO_consdate")), "m･d") & "日"
                     Else
                         If InStr(StrCheck(dr("CR_bunkatu")), "r") > 0 Then
-                            ReseB.SSH(2, Iseikyu_d) = Saaa & "　臨時投薬"
+                            ReseB.SSH(2, Iseikyu_d) = Snomikata & "　臨時投薬"
                         Else
-                            ReseB.SSH(2, Iseikyu_d) = Saaa
+                            ReseB.SSH(2, Iseikyu_d) = Snomikata
                         End If
                     End If
 
@@ -593,8 +593,8 @@ Partial Friend Class InsuranceF
                             ReseB.SST(1, Iseikyu_c) = Idoctor_c : ReseB.SST(2, Iseikyu_c) = StrCheck(dr("CR_presdate")) : Brese_sansin = False : Iseikyu_c = Iseikyu_c + 1
                         End If
                     End If
-                    If (InStr(ReseB.SCZ(12, Iseikyu_d), "B") > 0 Or InStr(ReseB.SCZ(12, Iseikyu_d), "T") > 0) And Not mC Then
-                        mC = True
+                    If (InStr(ReseB.SCZ(12, Iseikyu_d), "B") > 0 Or InStr(ReseB.SCZ(12, Iseikyu_d), "T") > 0) And Not Bbunkatu Then
+                        Bbunkatu = True
                     End If
                     cmC.CommandText = "SELECT * FROM comments WHERE CR_ID=?"
                     cmC.Parameters.Clear()
