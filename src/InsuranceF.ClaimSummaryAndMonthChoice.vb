@@ -8,12 +8,12 @@ Partial Friend Class InsuranceF
     Private Sub matomeB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles matomeB.Click
         Dim T_cou, s_cou, st_co, h_cou As Integer
         Dim Brecum_id As Boolean
-        Dim Neo_Color_b As Boolean
+        Dim Bkubun_tekiyou As Boolean
         Dim k, Ipay_kubun, Irese_cnt, Ireturn, Isaved As Integer
         Dim Rese_a(,) As String
         Dim Tekiyou_a, tokki_a, tokki_b, tok_c, RE_ID_W, hoken_b, hoken_c, c_hoken, tokki_d As String
         Dim RE_hoken_W, RE_memo_W As String
-        Dim meiu_c As String
+        Dim houbetu_c As String
         Dim ben_C As String
         Dim DA_ORD As String
         Dim TokkiTekiCom As OleDb.OleDbCommand
@@ -21,7 +21,7 @@ Partial Friend Class InsuranceF
         Dim SetReCom1 As OleDb.OleDbCommand
         Dim SetReCom3 As OleDb.OleDbCommand
         Dim RereadCom, ReadReCom As OleDb.OleDbDataReader
-        Dim orNo As Integer
+        Dim row_cou As Integer
         Dim Ken_cou As Integer
         Dim Im_DAORD_GENMEN As Integer
 
@@ -41,19 +41,19 @@ Partial Friend Class InsuranceF
         tok_c = ""
         ben_C = ""
         Tekiyou_a = ""
-        Neo_Color_b = False
+        Bkubun_tekiyou = False
         hoken_c = ""
         c_hoken = ""
-        meiu_c = ""
+        houbetu_c = ""
         RE_hoken_W = ""
         RE_memo_W = ""
 
-        Dim munar_b(1, 0) As String
+        Dim Srese_empty(1, 0) As String
 
-        munar_b(0, 0) = ""
-        munar_b(1, 0) = ""
+        Srese_empty(0, 0) = ""
+        Srese_empty(1, 0) = ""
 
-        Rese_a = munar_b
+        Rese_a = Srese_empty
 
         DA_ORD = "0000000000"
 
@@ -155,7 +155,7 @@ Partial Friend Class InsuranceF
             ' This first pass only counts rows for the progress bar. The same query runs again
             ' below for the real work.
             Do Until ReadReCom.Read = False
-                orNo = orNo + 1
+                row_cou = row_cou + 1
             Loop
 
             If ReadReCom.IsClosed = False Then
@@ -210,7 +210,7 @@ Partial Friend Class InsuranceF
                         'State保健分
                         s_cou = s_cou + 1
                         RE_ID_W = RE_ID_W & "_K_" & Format(s_cou)
-                        Ireturn = NARABI_Kokuho(RE_hoken_W, meiu_c, hoken_c)
+                        Ireturn = NARABI_Kokuho(RE_hoken_W, houbetu_c, hoken_c)
                         RE_hoken_W = RE_hoken_W & "_" & Strings.Right(c_hoken, 6) & "_" & hoken_c
                     Else
 
@@ -220,14 +220,14 @@ Partial Friend Class InsuranceF
                         ' A four-character insurer number gets code "01"; otherwise its first two
                         ' characters are used.
                         If Len(c_hoken) = 4 Then
-                            meiu_c = "01"
+                            houbetu_c = "01"
                         Else
-                            meiu_c = Strings.Left(c_hoken, 2)
+                            houbetu_c = Strings.Left(c_hoken, 2)
                         End If
 
-                        Ireturn = NARABI_Syaho(RE_hoken_W, meiu_c, hoken_c)
+                        Ireturn = NARABI_Syaho(RE_hoken_W, houbetu_c, hoken_c)
 
-                        RE_hoken_W = RE_hoken_W & "_" & meiu_c & "_" & hoken_c
+                        RE_hoken_W = RE_hoken_W & "_" & houbetu_c & "_" & hoken_c
                     End If
                 End If
 
@@ -235,17 +235,17 @@ Partial Friend Class InsuranceF
                 If Val(Mid(ReadReCom.Item("IC_mode"), 6, 2)) > 0 Then
                     Ipay_kubun = Val(Mid(ReadReCom.Item("IC_mode"), 6, 2))
 
-                    Dim Lm_Hajime_c As Long
-                    Dim Lm_shijyou_c As Long
-                    Dim tajyu_flug As Long
+                    Dim Lm_point_c As Long
+                    Dim Lm_futanwari_c As Long
+                    Dim Lm_futan_c As Long
 
-                    Lm_Hajime_c = 0
-                    Lm_shijyou_c = 0
-                    tajyu_flug = 0
+                    Lm_point_c = 0
+                    Lm_futanwari_c = 0
+                    Lm_futan_c = 0
 
-                    MonthHospPointSQL(cn, ReadReCom.Item("IC_custTelID"), Schoice_month, ReadReCom.Item("HO_telID"), Lm_Hajime_c, Lm_shijyou_c, tajyu_flug)
+                    MonthHospPointSQL(cn, ReadReCom.Item("IC_custTelID"), Schoice_month, ReadReCom.Item("HO_telID"), Lm_point_c, Lm_futanwari_c, Lm_futan_c)
 
-                    If AcquGendoPointInsu(Lm_Hajime_c, Lm_shijyou_c, Ipay_kubun) > 0 Then
+                    If AcquGendoPointInsu(Lm_point_c, Lm_futanwari_c, Ipay_kubun) > 0 Then
                         DA_ORD = NumStrChangeL(DA_ORD, "1", 1, 1)
 
                     End If
@@ -273,7 +273,7 @@ Partial Friend Class InsuranceF
                     TokkiTekiCom.Parameters.AddWithValue("?", Schoice_month)
 
                     Tekiyou_a = ""
-                    Neo_Color_b = False
+                    Bkubun_tekiyou = False
                     ben_C = ""
 
                     Im_DAORD_GENMEN = 0
@@ -301,19 +301,19 @@ Partial Friend Class InsuranceF
                         End If
 
                         ' Only the first record whose category is 1 to 4 adds its remark.
-                        ' Neo_Color_b keeps later records of the same claim from adding another.
-                        If Neo_Color_b = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "1" Then
+                        ' Bkubun_tekiyou keeps later records of the same claim from adding another.
+                        If Bkubun_tekiyou = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "1" Then
                             Tekiyou_a = Tekiyou_a & "820000167;,"
-                            Neo_Color_b = True
-                        ElseIf Neo_Color_b = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "2" Then
+                            Bkubun_tekiyou = True
+                        ElseIf Bkubun_tekiyou = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "2" Then
                             Tekiyou_a = Tekiyou_a & "820000168;,"
-                            Neo_Color_b = True
-                        ElseIf Neo_Color_b = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "3" Then
+                            Bkubun_tekiyou = True
+                        ElseIf Bkubun_tekiyou = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "3" Then
                             Tekiyou_a = Tekiyou_a & "820000169;,"
-                            Neo_Color_b = True
-                        ElseIf Neo_Color_b = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "4" Then
+                            Bkubun_tekiyou = True
+                        ElseIf Bkubun_tekiyou = False And ConvPresDataInsu(StrCheck(TokkiTekiRe.Item("CO_data")), 1, 1, "", 1) = "4" Then
                             Tekiyou_a = Tekiyou_a & "820000170;,"
-                            Neo_Color_b = True
+                            Bkubun_tekiyou = True
                         End If
 
                         'DAORD
@@ -406,10 +406,10 @@ Partial Friend Class InsuranceF
                 Irese_cnt = SetReCom3.ExecuteNonQuery
 
                 st_co = st_co + 1
-                ' The bar slides from fully hidden to a left edge of zero. With orNo 200 and st_co
-                ' 50, its left edge is at minus three quarters of the width. orNo is at least 1
+                ' The bar slides from fully hidden to a left edge of zero. With row_cou 200 and st_co
+                ' 50, its left edge is at minus three quarters of the width. row_cou is at least 1
                 ' here because this loop runs only when rows exist.
-                progressF.indicateP.Left = -progressF.baseP.Width + (progressF.baseP.Width * st_co) / orNo
+                progressF.indicateP.Left = -progressF.baseP.Width + (progressF.baseP.Width * st_co) / row_cou
                 Application.DoEvents()
 
             Loop
