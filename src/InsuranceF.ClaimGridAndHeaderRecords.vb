@@ -340,7 +340,7 @@ Partial Friend Class InsuranceF
     ''' </summary>
     Private Function Out_YK(ByRef Irece_suu As Integer, ByRef Steisitu_mou As String) As String
         '薬局情報
-        Dim YKR, YKD As String
+        Dim YKD As String
         Dim YK(6) As String
         YKD = "YK,"
         YK(0) = Format(Ipay_kikan)
@@ -370,15 +370,14 @@ Partial Friend Class InsuranceF
         serror = serror & FU_Check_Field(YK(6), 1, 15, False, "YK", "電話番号")
         YKD = YKD & YK(6)
         ' Only this record ends with a line break; Out_RO and Out_KO return without one.
-        YKR = YKD & vbNewLine
-        Return YKR
+        Return YKD & vbNewLine
     End Function
     ''' <summary>
     ''' Builds the RO record: twelve comma-separated fields after "RO", in layout order.
     ''' </summary>
     Private Function Out_RO() As String
         '被保険者情報
-        Dim ROR, ROD As String
+        Dim ROD As String
         Dim RO(11) As String
         ' RO(8) and RO(11) are filled before the record is built, and only when SgenS_kubun is not
         ' empty; RO(11) only when it is "1" or "5". Otherwise they stay Nothing and go out as
@@ -432,8 +431,7 @@ Partial Friend Class InsuranceF
         RO(11) = RO(11) '老人一部負担金
         serror = serror & FU_Check_Field(RO(11), 2, 6, True, "RO", "老人一部負担金")
         ROD = ROD & RO(11)
-        ROR = ROD
-        Return ROR
+        Return ROD
     End Function
     ''' <summary>
     ''' Builds the KO record: nine comma-separated fields after "KO". The ByRef arguments are only
@@ -443,7 +441,7 @@ Partial Friend Class InsuranceF
         ByRef Skyuhu_ku As String, ByRef Ssyohou_suu As String,
         ByRef Sgou_tensuu As String, ByRef Sitibufutan As String, ByRef Szikogenfutan As String) As String
         '公費情報
-        Dim KOR, KOD As String
+        Dim KOD As String
         Dim KO(8) As String
         KOD = "KO,"
         KO(0) = Shutan_ban '負担者番号
@@ -472,8 +470,7 @@ Partial Friend Class InsuranceF
         KO(8) = Szikogenfutan
         serror = serror & FU_Check_Field(KO(8), 2, 6, True, "KO", "公費給付対象一部負担金")
         KOD = KOD & KO(8)
-        KOR = KOD
-        Return KOR
+        Return KOD
     End Function
 
 End Class
