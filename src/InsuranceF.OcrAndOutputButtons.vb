@@ -191,7 +191,6 @@ ErrorHandling:
     End Sub
 
     Private Function FU_OCR_1(ByVal Bflug As Boolean) As String
-        Dim sreturn As String
         Dim Ike_code(15) As String
         Dim Iget_data As String
         Dim Scheck_dig As String
@@ -301,8 +300,7 @@ ErrorHandling:
         ' Check digits cover fields 6 and 7 together, fields 8 and 9 together, and fields 10 to 15
         ' together.
         Iget_data = Scheck_dig & InsuB.AcquCheckDigitInsu(Scheck_dig) & Ike_code(6) & Ike_code(7) & InsuB.AcquCheckDigitInsu(Ike_code(6) & Ike_code(7)) & Ike_code(8) & Ike_code(9) & InsuB.AcquCheckDigitInsu(Ike_code(8) & Ike_code(9)) & Ike_code(10) & Ike_code(11) & Ike_code(12) & Ike_code(13) & Ike_code(14) & Ike_code(15) & InsuB.AcquCheckDigitInsu(Ike_code(10) & Ike_code(11) & Ike_code(12) & Ike_code(13) & Ike_code(14) & Ike_code(15))
-        sreturn = Iget_data
-        Return sreturn
+        Return Iget_data
     End Function
 
     Private Function FU_OCR_3() As String
