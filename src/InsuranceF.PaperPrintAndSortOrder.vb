@@ -447,7 +447,6 @@ Partial Friend Class InsuranceF
     Public Function FU_Sflug2_SPLIT(ByRef Scode As String, ByRef Iflug As Integer) As String
 
         Dim Stemp As String
-        Dim Sstemp As String
 
         FU_Sflug2_SPLIT = ""
 
@@ -457,17 +456,14 @@ Partial Friend Class InsuranceF
         Select Case Iflug
             Case 1
                 '1-1-1 開始-開始-開始の、際の開始
-                Stemp = LeftStrS(Scode, "-")
-                FU_Sflug2_SPLIT = Stemp
+                FU_Sflug2_SPLIT = LeftStrS(Scode, "-")
             Case 2
                 '1-1-1 開始-開始-開始の、際の開始
                 Stemp = LeftStrS(Scode, ":")
-                Sstemp = RightStr(Stemp, "-")
-                FU_Sflug2_SPLIT = Sstemp
+                FU_Sflug2_SPLIT = RightStr(Stemp, "-")
             Case 3
                 '1-1-1 開始-開始-開始の、際の開始
-                Stemp = RightStrS(Scode, ":")
-                FU_Sflug2_SPLIT = Stemp
+                FU_Sflug2_SPLIT = RightStrS(Scode, ":")
 
         End Select
 
