@@ -199,7 +199,7 @@ ErrorHandler:
         fileSaveSFD.Filter = "レセプト ファイル (*.CYO)|*.CYO|すべてのファイル (*.*)|*.*"
         ' Ihen_kikan 1 is 社保 and 2 is 国保. Ihen_kind 1 is a first-claim return and 2 is a
         ' re-examination return. Any other value leaves the dialog as last set.
-        If Ihen_kikan = 1 Then
+        If Ihen_kikan = koueki.社保 Then
             If Ihen_kind = 1 Then
                 fileSaveSFD.Title = "社保、一次請求返戻分に関する再請求ファイルの出力先"
                 fileSaveSFD.InitialDirectory = sinfoDir & "\HenOpe\Syaho"
@@ -209,7 +209,7 @@ ErrorHandler:
                 fileSaveSFD.InitialDirectory = sinfoDir & "\HenOpe\SyahoSAH"
                 fileSaveSFD.FileName = sinfoDir & "\HenOpe\SyahoSAH\RECEIPTY.CYO"
             End If
-        ElseIf Ihen_kikan = 2 Then
+        ElseIf Ihen_kikan = koueki.国保 Then
             If Ihen_kind = 1 Then
                 fileSaveSFD.Title = "国保、一次請求返戻分に関する再請求ファイルの出力先"
                 fileSaveSFD.InitialDirectory = sinfoDir & "\HenOpe\Kokuho"
