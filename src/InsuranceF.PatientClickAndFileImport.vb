@@ -529,7 +529,7 @@ L0:
             ' The first line must start with "HY". When the field SeekStrRight takes at position 1
             ' equals 1, the file is treated as 社保; any other value is treated as 国保.
             If Strings.Left(SBuf, 2) = "HY" Then
-                If Val(SeekStrRight(SBuf, ",", 1)) = 1 Then
+                If Val(SeekStrRight(SBuf, ",", 1)) = koueki.社保 Then
                     MsgBox("社保に関する、" & ConvNengetuMG(False, SeekStrRight(SBuf, ",", 2), 1) & "返戻処理分の返戻ファイルです。")
                     Ihen_kikan = koueki.社保
                 Else
