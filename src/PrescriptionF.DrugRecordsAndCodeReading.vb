@@ -466,7 +466,7 @@ ErrorHandler:
             drugCO_SelectedIndexChanged(drugCO, New System.EventArgs())
         ElseIf drugCO.Items.Count > 1 Then
             hWnd = drugCO.Handle.ToInt32
-            Call SendMessage(hWnd, &H14F, 1, 0)
+            Call SendMessage(hWnd, CB_SHOWDROPDOWN, 1, 0)
             Cursor.Current = Cursors.Default
         End If
     End Sub

@@ -136,7 +136,7 @@ EventExitSub:
             ' is skipped; flag 4 opens the insurance type list instead.
             If Inenrei_flug = 1 Or Inenrei_flug = 2 Or Inenrei_flug = 4 Then
                 If Inenrei_flug = 4 Then '4=自費対応
-                    Call SendMessage(custKindCO.Handle.ToInt32, &H14F, 1, 0)
+                    Call SendMessage(custKindCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                     If custKindCO.Enabled Then
                         custKindCO.Focus()
                         Cursor.Current = Cursors.Default
@@ -392,7 +392,7 @@ EventExitSub:
             CloseNewTyouzaiCON(gcon_yr)
             CloseNewDrugCON(gcon_dr)
         ElseIf custNameCO.Items.Count > 1 Then
-            Call SendMessage(custNameCO.Handle.ToInt32, &H14F, 1, 0)
+            Call SendMessage(custNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
             Cursor.Current = Cursors.Default
         End If
         Exit Sub
@@ -459,7 +459,7 @@ EventExitSub:
                 If doctNameCO.Items.Count = 0 Then doctFuriT.Focus()
             Else
                 depaKamokuCO.Focus()
-                Call SendMessage(depaKamokuCO.Handle.ToInt32, &H14F, 1, 0)
+                Call SendMessage(depaKamokuCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                 Cursor.Current = Cursors.Default
             End If
         ElseIf KeyAscii = 9 Then
@@ -576,7 +576,7 @@ EventExitSub:
                 doctNameCO.Text = CStr(doctNameCO.Items(0))
                 ClickPresDoctCO(yr_dcCON, doctNameCO.Text, 1)
             ElseIf doctNameCO.Items.Count > 1 Then
-                Call SendMessage(doctNameCO.Handle.ToInt32, &H14F, 1, 0)
+                Call SendMessage(doctNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                 Cursor.Current = Cursors.Default
             End If
             CloseNewTyouzaiCON(yr_dcCON)
