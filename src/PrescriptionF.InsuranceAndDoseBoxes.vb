@@ -43,7 +43,7 @@ Partial Public Class PrescriptionF
                     ' &H14F is the Win32 CB_SHOWDROPDOWN message; wParam 1 opens the doctor list
                     ' so the user can pick one of several matches. Leaving here skips DepaSet, and
                     ' the cursor is reset first because the exit bypasses the rest.
-                    Call SendMessage(CInt(Me.doctNameCO.Handle.ToInt32), CB_SHOWDROPDOWN, CType(1, Integer), CType(0, Integer))
+                    Call SendMessage(Me.doctNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     Exit Sub
                 Else
@@ -51,7 +51,7 @@ Partial Public Class PrescriptionF
                         '医師コンボセット DA用 34
                         Call SetDoctComboDaHy(doctNameCO, False, False, Bitti_combo, Bdoct_sort, 1, "", "")
                         doctNameCO.Focus()
-                        Call SendMessage(CInt(Me.doctNameCO.Handle.ToInt32), CB_SHOWDROPDOWN, CType(1, Integer), CType(0, Integer))
+                        Call SendMessage(Me.doctNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         Exit Sub
                     End If
@@ -92,7 +92,7 @@ Partial Public Class PrescriptionF
         If hospNameCO.Text <> "" Then
             ' The kana reading is taken through the combo's window handle. Clearing the name also
             ' clears the kana box.
-            Me.Skatakana = Usefle.StrKatakana$(CInt(Me.hospNameCO.Handle.ToInt32))
+            Me.Skatakana = Usefle.StrKatakana$(Me.hospNameCO.Handle.ToInt32)
         Else
             Skatakana = ""
             hospFuriT.Text = ""
@@ -137,7 +137,7 @@ Partial Public Class PrescriptionF
                 Call CloseNewTyouzaiCON(yr_cphcCON)         '医療データベースコネクション破棄
             Else
                 If hospNameCO.Items.Count > 1 Then  '検索された医療機関が複数件の場合
-                    Call SendMessage(CInt(Me.hospNameCO.Handle.ToInt32), CB_SHOWDROPDOWN, CType(1, Integer), CType(0, Integer))
+                    Call SendMessage(Me.hospNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 End If
             End If
@@ -210,7 +210,7 @@ ErrorHandler:
                         Call CloseNewTyouzaiCON(yr_cphcCON)         '医療データベースコネクション破棄
                     Else
                         If hospNameCO.Items.Count > 1 Then  '検索された医療機関が複数件の場合
-                            Call SendMessage(CInt(Me.hospNameCO.Handle.ToInt32), CB_SHOWDROPDOWN, CType(1, Integer), CType(0, Integer))
+                            Call SendMessage(Me.hospNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         End If
                     End If
