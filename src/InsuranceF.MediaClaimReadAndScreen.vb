@@ -282,7 +282,7 @@ Partial Friend Class InsuranceF
 
 
                     '負担区分別加算
-                    If InsuB.AcquFutanbetuKasanInsu(CStr(ReseB.SCZ(10, kk)), Itemp(0), Itemp(1), Itemp(2), Itemp(3), Itemp(4)) Then
+                    If InsuB.AcquFutanbetuKasanInsu(ReseB.SCZ(10, kk), Itemp(0), Itemp(1), Itemp(2), Itemp(3), Itemp(4)) Then
                         Ipoint_wmsr(0) = Ipoint_wmsr(0) + Itemp(0)
                         ReseB.SCZ(14, kk) = ReseB.SCZ(14, kk) & "c" & Format(Itemp(1), "")
                         ReseB.SCZ(15, kk) = ReseB.SCZ(15, kk) & "c" & Format(Itemp(2), "")
@@ -321,7 +321,7 @@ Partial Friend Class InsuranceF
 
             ReseKihonKasanMGrese(ke)
 
-            If InsuB.AcquFutanbetuKasanInsu(CStr(ReseB.SKI(6, ke)), Itemp(0), Itemp(1), Itemp(2), Itemp(3), Itemp(4)) Then
+            If InsuB.AcquFutanbetuKasanInsu(ReseB.SKI(6, ke), Itemp(0), Itemp(1), Itemp(2), Itemp(3), Itemp(4)) Then
 
                 ' Same slot 5 / slot 0 split as the basic additions.
                 If ReseB.Bcu_kouhi(0) Then
