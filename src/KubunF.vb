@@ -334,7 +334,7 @@ Public Class KubunF
 
             ' Val reads only a leading number and gives 0 for empty or non-numeric text, so this
             ' message appears only when both reduction rate and reduction amount parse above zero.
-            If CDbl(Val(mainB.Skubun_form(3))) > 0 And CDbl(Val(mainB.Skubun_form(4))) > 0 Then
+            If Val(mainB.Skubun_form(3)) > 0 And Val(mainB.Skubun_form(4)) > 0 Then
                 MsgBox("減額割合と減額金額は、同時に入力できません。")
                 Exit Sub
             End If
