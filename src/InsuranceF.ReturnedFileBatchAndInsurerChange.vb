@@ -22,7 +22,7 @@ Partial Friend Class InsuranceF
         Dim Sprint As String
         Dim Line As String
         Dim Nnyuu_did_flug As Boolean
-        Dim Sancel_hantei As Boolean
+        Dim Bcancel_hantei As Boolean
         Dim Skanzitu As String
         Dim fileNo As Integer
 
@@ -117,7 +117,7 @@ Partial Friend Class InsuranceF
         Do Until EOF(fileNo)
             Line = LineInput(fileNo)
             If VB.Left(Line, 2) = "RE" Then ' レセプト単位
-                Sancel_hantei = False
+                Bcancel_hantei = False
                 mainB.Lrece_no = Val(Usefle.SeekStrRight(Line, ",", 1))
                 ReseB.Schoice_month = Format(CDate(MG_reseB7.ConvNengetuMG(False, Usefle.SeekStrRight(Line, ",", 3), 1)), "yyyy/MM")
                 ReseB.Scons_reserve = Usefle.SeekStrRight(Line, ",", 35)
@@ -158,11 +158,11 @@ Partial Friend Class InsuranceF
                             Nnyuu_did_flug = True
                         Loop
                         If Not Drec3.IsClosed Then Drec3.Close()
-                        ' When no hospital row joins to the record, Sancel_hantei stays True until
+                        ' When no hospital row joins to the record, Bcancel_hantei stays True until
                         ' the next RE line. That makes the original RE line and its following
                         ' lines be copied as they are.
                         If Nnyuu_did_flug = False Then
-                            Sancel_hantei = True
+                            Bcancel_hantei = True
                             MsgBox(Usefle.SeekStrRight(Line, ",", 4) & " 様の " & Usefle.SeekStrRight(Line, ",", 12) & " におけるレセプトが作成できませんでした。手動で処理してください。")
                         End If
                     End If
@@ -171,14 +171,14 @@ Partial Friend Class InsuranceF
             ' Kind 1 keeps lines whose first field is 8, HG lines, and every line of a claim that
             ' could not be rebuilt. RE lines give Val 0, so they are never matched by number.
             If Ihen_kind = 1 Then
-                If Val(Usefle.SeekStrLeft(Line, ",", 1)) = 8 Or Sancel_hantei <> False Or VB.Left(Line, 2) = "HG" Then
+                If Val(Usefle.SeekStrLeft(Line, ",", 1)) = 8 Or Bcancel_hantei <> False Or VB.Left(Line, 2) = "HG" Then
                     Sprint = Sprint & Line & vbCrLf
                 End If
             ElseIf Ihen_kind = 2 Then
                 ' Kind 2 also keeps lines whose first field is 1-4 or 11-14.
                 If Val(Usefle.SeekStrLeft(Line, ",", 1)) = 1 Or Val(Usefle.SeekStrLeft(Line, ",", 1)) = 2 Or Val(Usefle.SeekStrLeft(Line, ",", 1)) = 3 Or _
                 Val(Usefle.SeekStrLeft(Line, ",", 1)) = 4 Or Val(Usefle.SeekStrLeft(Line, ",", 1)) = 11 Or Val(Usefle.SeekStrLeft(Line, ",", 1)) = 12 Or _
-                Val(Usefle.SeekStrLeft(Line, ",", 1)) = 13 Or Val(Usefle.SeekStrLeft(Line, ",", 1)) = 14 Or Sancel_hantei <> False Or VB.Left(Line, 2) = "HG" Then
+                Val(Usefle.SeekStrLeft(Line, ",", 1)) = 13 Or Val(Usefle.SeekStrLeft(Line, ",", 1)) = 14 Or Bcancel_hantei <> False Or VB.Left(Line, 2) = "HG" Then
                     Sprint = Sprint & Line & vbCrLf
                 End If
             End If
