@@ -223,15 +223,12 @@ EventExitSub:
             Bangou = CShort(Mid((CType(eventSender, RadioButton).Name), 12))
             custKubunT.Text = CStr(Bangou + 1)
             Dim Ival As Double
-            Dim Sinsu As String
             If Inenrei_flug = 3 Then '小学生の時
                 Ival = Val(custKubunT.Text)
                 If (Ival = 1) Then
-                    Sinsu = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "2")
-                    custKindCO.Text = Sinsu
+                    custKindCO.Text = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "2")
                 ElseIf (Ival = 2) Then
-                    Sinsu = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "6")
-                    custKindCO.Text = Sinsu
+                    custKindCO.Text = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "6")
                 End If
                 custKindCO_SelectedIndexChanged(custKindCO, New System.EventArgs())
                 If insuNoT.Enabled Then insuNoT.Focus()
