@@ -159,7 +159,6 @@ Partial Friend Class InsuranceF
     ''' SST columns 4 to 15 as they stand.
     ''' </summary>
     Private Function Out_ST(ByVal Ist As Integer) As String
-        Dim Sdata As String
         Dim Sdt(14) As String
         Dim Icou As Integer
 
@@ -173,8 +172,7 @@ Partial Friend Class InsuranceF
             Sdt(Icou) = ReseB.SST(Icou + 1, Ist) & ""
             Serror = Serror & FU_Check_Field(Sdt(Icou), 2, 3, True, "ST", "分割調剤")
         Next
-        Sdata = "ST," & Join(Sdt, ",")
-        Out_ST = Sdata
+        Out_ST = "ST," & Join(Sdt, ",")
     End Function
 #End Region
 
