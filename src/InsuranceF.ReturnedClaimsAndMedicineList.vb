@@ -374,14 +374,12 @@ ErrorHandler:     'エラーが発生した時の処理
         ' Nothing happens unless exactly one item is selected.
         If recordCnt = 1 Then
             Dim SSQ2 As String
-            Dim mySelectQuery As String
             Dim i_count As Integer
             Dim reader As OleDb.OleDbDataReader
             cnHosp = OpenNewTyouzaiCON()
             command = New OleDb.OleDbCommand
             command.Connection = cnHosp
-            mySelectQuery = "SELECT * FROM hospitals WHERE HO_medical=?"
-            command.CommandText = mySelectQuery
+            command.CommandText = "SELECT * FROM hospitals WHERE HO_medical=?"
             ' The institution name is the selected text before "-". If several rows match, the
             ' last one read wins.
             command.Parameters.AddWithValue("HO_medical", LeftStr(Trim(objLI.Text), "-"))
