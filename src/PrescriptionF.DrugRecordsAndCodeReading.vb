@@ -456,8 +456,6 @@ ErrorHandler:
     ''' </summary>
     Private Sub ShowDrugCO()
 
-        Dim hWnd As Integer
-
         If drugCO.Items.Count = 0 Then
             drugCO.Text = "該当医薬品なし"
             drugCO.Focus()
@@ -465,8 +463,7 @@ ErrorHandler:
             drugCO.Text = CStr(drugCO.Items(0))
             drugCO_SelectedIndexChanged(drugCO, New System.EventArgs())
         ElseIf drugCO.Items.Count > 1 Then
-            hWnd = drugCO.Handle.ToInt32
-            Call SendMessage(hWnd, CB_SHOWDROPDOWN, 1, 0)
+            Call SendMessage(drugCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
             Cursor.Current = Cursors.Default
         End If
     End Sub
