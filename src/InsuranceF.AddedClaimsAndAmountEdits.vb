@@ -100,20 +100,20 @@ ERRHand:
         ' CheckedChanged also fires on the button being unchecked. Skipping it sets the mode once
         ' per switch.
         If DirectCast(sender, System.Windows.Forms.RadioButton).Checked = False Then Exit Sub
-        Dim ConText As Short
+        Dim SHhen_no As Short
         With DirectCast(sender, System.Windows.Forms.RadioButton)
             ' Mid from position 6 takes the digit after "henRB", so "henRB1" gives 1 and selects
             ' re-examination mode. Any other name fails CShort or matches no branch.
-            ConText = CShort(Mid(.Name, 6))
-            If ConText = 0 Then
+            SHhen_no = CShort(Mid(.Name, 6))
+            If SHhen_no = 0 Then
                 Ihen_kind = 1
                 Skakutyou = "HEN"
                 henFileImportB.Text = "一次返戻ファイルの読み込み"
-            ElseIf ConText = 1 Then
+            ElseIf SHhen_no = 1 Then
                 Ihen_kind = 2
                 Skakutyou = "SAH"
                 henFileImportB.Text = "再審査返戻ファイルの読み込み"
-            ElseIf ConText = 2 Then
+            ElseIf SHhen_no = 2 Then
                 Ihen_kind = 3
                 ' Claim file mode uses no extension.
                 Skakutyou = ""
