@@ -199,7 +199,7 @@ ErrorHandler:
         fileSaveSFD.Filter = "レセプト ファイル (*.CYO)|*.CYO|すべてのファイル (*.*)|*.*"
         ' Ihen_kikan 1 is 社保 and 2 is 国保. Ihen_kind 1 is a first-claim return and 2 is a
         ' re-examination return. Any other value leaves the dialog as last set.
-        If Ihen_kikan = 1 Then
+        If Ihen_kikan = koueki.社保 Then
             If Ihen_kind = 1 Then
                 fileSaveSFD.Title = "社保、一次請求返戻分に関する再請求ファイルの出力先"
                 fileSaveSFD.InitialDirectory = sinfoDir & "\HenOpe\Syaho"
@@ -209,7 +209,7 @@ ErrorHandler:
                 fileSaveSFD.InitialDirectory = sinfoDir & "\HenOpe\SyahoSAH"
                 fileSaveSFD.FileName = sinfoDir & "\HenOpe\SyahoSAH\RECEIPTY.CYO"
             End If
-        ElseIf Ihen_kikan = 2 Then
+        ElseIf Ihen_kikan = koueki.国保 Then
             If Ihen_kind = 1 Then
                 fileSaveSFD.Title = "国保、一次請求返戻分に関する再請求ファイルの出力先"
                 fileSaveSFD.InitialDirectory = sinfoDir & "\HenOpe\Kokuho"
@@ -374,14 +374,12 @@ ErrorHandler:     'エラーが発生した時の処理
         ' Nothing happens unless exactly one item is selected.
         If recordCnt = 1 Then
             Dim SSQ2 As String
-            Dim mySelectQuery As String
             Dim i_count As Integer
             Dim reader As OleDb.OleDbDataReader
             cnHosp = OpenNewTyouzaiCON()
             command = New OleDb.OleDbCommand
             command.Connection = cnHosp
-            mySelectQuery = "SELECT * FROM hospitals WHERE HO_medical=?"
-            command.CommandText = mySelectQuery
+            command.CommandText = "SELECT * FROM hospitals WHERE HO_medical=?"
             ' The institution name is the selected text before "-". If several rows match, the
             ' last one read wins.
             command.Parameters.AddWithValue("HO_medical", LeftStr(Trim(objLI.Text), "-"))

@@ -136,7 +136,7 @@ EventExitSub:
             ' is skipped; flag 4 opens the insurance type list instead.
             If Inenrei_flug = 1 Or Inenrei_flug = 2 Or Inenrei_flug = 4 Then
                 If Inenrei_flug = 4 Then '4=自費対応
-                    Call SendMessage(custKindCO.Handle.ToInt32, &H14F, 1, 0)
+                    Call SendMessage(custKindCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                     If custKindCO.Enabled Then
                         custKindCO.Focus()
                         Cursor.Current = Cursors.Default
@@ -223,15 +223,12 @@ EventExitSub:
             Bangou = CShort(Mid((CType(eventSender, RadioButton).Name), 12))
             custKubunT.Text = CStr(Bangou + 1)
             Dim Ival As Double
-            Dim Sinsu As String
             If Inenrei_flug = 3 Then '小学生の時
                 Ival = Val(custKubunT.Text)
                 If (Ival = 1) Then
-                    Sinsu = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "2")
-                    custKindCO.Text = Sinsu
+                    custKindCO.Text = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "2")
                 ElseIf (Ival = 2) Then
-                    Sinsu = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "6")
-                    custKindCO.Text = Sinsu
+                    custKindCO.Text = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "6")
                 End If
                 custKindCO_SelectedIndexChanged(custKindCO, New System.EventArgs())
                 If insuNoT.Enabled Then insuNoT.Focus()
@@ -392,7 +389,7 @@ EventExitSub:
             CloseNewTyouzaiCON(gcon_yr)
             CloseNewDrugCON(gcon_dr)
         ElseIf custNameCO.Items.Count > 1 Then
-            Call SendMessage(custNameCO.Handle.ToInt32, &H14F, 1, 0)
+            Call SendMessage(custNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
             Cursor.Current = Cursors.Default
         End If
         Exit Sub
@@ -459,7 +456,7 @@ EventExitSub:
                 If doctNameCO.Items.Count = 0 Then doctFuriT.Focus()
             Else
                 depaKamokuCO.Focus()
-                Call SendMessage(depaKamokuCO.Handle.ToInt32, &H14F, 1, 0)
+                Call SendMessage(depaKamokuCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                 Cursor.Current = Cursors.Default
             End If
         ElseIf KeyAscii = 9 Then
@@ -576,7 +573,7 @@ EventExitSub:
                 doctNameCO.Text = CStr(doctNameCO.Items(0))
                 ClickPresDoctCO(yr_dcCON, doctNameCO.Text, 1)
             ElseIf doctNameCO.Items.Count > 1 Then
-                Call SendMessage(doctNameCO.Handle.ToInt32, &H14F, 1, 0)
+                Call SendMessage(doctNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                 Cursor.Current = Cursors.Default
             End If
             CloseNewTyouzaiCON(yr_dcCON)
