@@ -237,25 +237,25 @@ ERR_Renamed:
 	Private Sub printer_drLI_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles printer_drLI.SelectedIndexChanged
 		
 		'薬歴手帳プリンター
-		If printerT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then
+		If printerT0.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then
 			printerT0.Text = printer_drLI.Text
-			printerT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT1.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT1.Text = printer_drLI.Text
-			printerT1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT1.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT2.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT2.Text = printer_drLI.Text
-			printerT2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT2.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT3.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT3.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT3.Text = printer_drLI.Text
-			printerT3.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT3.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT4.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT4.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT4.Text = printer_drLI.Text
-			printerT4.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT4.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
 		End If
 	End Sub
@@ -265,7 +265,7 @@ ERR_Renamed:
 		
 		' Clears the box and marks it so the next list selection fills it.
 		CType(eventSender, System.Windows.Forms.TextBox).Text = ""
-		CType(eventSender, System.Windows.Forms.TextBox).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+		CType(eventSender, System.Windows.Forms.TextBox).BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200)
 	End Sub
 	
 	
