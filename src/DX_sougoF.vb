@@ -19,9 +19,9 @@ Public Class DX_sougoF
             DX_BasB.sayouT_ctr(i).Dispose()
         Next i
 
-        hitT0.Text = "" : hitT0.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte), CType(255, Byte))
-        syouzyouT0.Text = "" : syouzyouT0.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte), CType(255, Byte))
-        sayouT0.Text = "" : sayouT0.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(255, Byte), CType(255, Byte))
+        hitT0.Text = "" : hitT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
+        syouzyouT0.Text = "" : syouzyouT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
+        sayouT0.Text = "" : sayouT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 
     End Sub
 
