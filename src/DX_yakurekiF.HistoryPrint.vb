@@ -28,8 +28,8 @@ Partial Public Class DX_yakurekiF
 
         ' Sb is shared by every DrawString. Each block sets Sb.Color before drawing, so moving a
         ' block also moves the colour it inherits.
-        Sb = New SolidBrush(Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(0, Byte), CType(0, Byte)))
-        Pn = New System.Drawing.Pen(System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(0, Byte), CType(0, Byte)), 0.1)
+        Sb = New SolidBrush(Color.FromArgb(255, 0, 0, 0))
+        Pn = New System.Drawing.Pen(System.Drawing.Color.FromArgb(255, 0, 0, 0), 0.1)
 
         Dim Ytuduke As Single
 
@@ -59,17 +59,17 @@ Partial Public Class DX_yakurekiF
 
         ' Breki_pr(1) selects the colour scheme. Otherwise all six colours are black.
         If Breki_pr(1) = True Then
-            Ct(0) = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(0, Byte), CType(0, Byte))
-            Ct(1) = System.Drawing.Color.FromArgb(CType(255, Byte), CType(200, Byte), CType(0, Byte), CType(100, Byte))
-            Ct(2) = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(100, Byte), CType(0, Byte))
-            Ct(3) = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(0, Byte), CType(200, Byte))
-            Ct(4) = System.Drawing.Color.FromArgb(CType(255, Byte), CType(200, Byte), CType(0, Byte), CType(0, Byte))
-            Ct(5) = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(150, Byte), CType(0, Byte))
+            Ct(0) = System.Drawing.Color.FromArgb(255, 0, 0, 0)
+            Ct(1) = System.Drawing.Color.FromArgb(255, 200, 0, 100)
+            Ct(2) = System.Drawing.Color.FromArgb(255, 0, 100, 0)
+            Ct(3) = System.Drawing.Color.FromArgb(255, 0, 0, 200)
+            Ct(4) = System.Drawing.Color.FromArgb(255, 200, 0, 0)
+            Ct(5) = System.Drawing.Color.FromArgb(255, 0, 150, 0)
         Else
             ' Monochrome: every Ct index maps to black, so the colour switches below change
             ' nothing.
             For g = 0 To 5
-                Ct(g) = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(0, Byte), CType(0, Byte))
+                Ct(g) = System.Drawing.Color.FromArgb(255, 0, 0, 0)
             Next
         End If
 
