@@ -598,7 +598,7 @@ ErrorHandler:
         nameL(Ino).Text = ""
 
         ' The label is reset to opaque white.
-        nameL(Ino).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        nameL(Ino).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 
         ' Both rows of the slot are cleared, fields 0 to 37.
         For Ig = 0 To 1
