@@ -130,9 +130,9 @@ Partial Class DX_yakutaiF
                         If FU_DR_TAI(Val(y_sizeT(i).Text), Izai_count, Ipri_tai) Then
                             ' The tai box turns white when FU_DR_TAI returns True, otherwise
                             ' yellow-tinted (blue channel 100).
-                            y_taiT(i).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+                            y_taiT(i).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
                         Else
-                            y_taiT(i).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(100, Byte), Integer))
+                            y_taiT(i).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 100)
                         End If
 
                         If mainB.NoPrivate = False Then ''2017 4
@@ -360,15 +360,15 @@ Partial Class DX_yakutaiF
         y_okiT0.Text = ""
         ' Each time slot box gets back its own tint, so the slots stay visually distinct after
         ' clearing.
-        y_okiT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        y_okiT0.BackColor = System.Drawing.Color.FromArgb(255, 230, 255, 255)
         y_asaT0.Text = ""
-        y_asaT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer))
+        y_asaT0.BackColor = System.Drawing.Color.FromArgb(255, 230, 255, 230)
         y_hiruT0.Text = ""
-        y_hiruT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer))
+        y_hiruT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 230)
         y_yuuT0.Text = ""
-        y_yuuT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(245, Byte), Integer), CType(CType(230, Byte), Integer))
+        y_yuuT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 245, 230)
         y_neruT0.Text = ""
-        y_neruT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer))
+        y_neruT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 230, 230)
         y_titleT0.Text = ""
 
     End Sub
