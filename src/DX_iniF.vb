@@ -78,43 +78,43 @@ Friend Class DX_iniF
 						'旧バージョンの印刷プリンタの処理
 						printerT0.Text = UseFle.SeekStrRight(mpR, ",", 1)
 						' Older layouts stored no scale, so every scale is set to 100.
-						print_baiT0.Text = CStr(100)
+						print_baiT0.Text = "100"
 						printerT1.Text = UseFle.SeekStrRight(mpR, ",", 2)
-						print_baiT1.Text = CStr(100)
+						print_baiT1.Text = "100"
 						' Documents absent from an older layout fall back to the printer currently
 						' set on mainB.PrinDocu.
 						printerT2.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT2.Text = CStr(100)
+						print_baiT2.Text = "100"
 						printerT3.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT3.Text = CStr(100)
+						print_baiT3.Text = "100"
 						printerT4.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT4.Text = CStr(100)
+						print_baiT4.Text = "100"
 						reki_hyouCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 3))
 						rekiCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 4))
 					ElseIf UseFle.SeekStrRight(mpR, ",", 7) = "" Then 
 						printerT0.Text = UseFle.SeekStrRight(mpR, ",", 1)
-						print_baiT0.Text = CStr(100)
+						print_baiT0.Text = "100"
 						printerT1.Text = UseFle.SeekStrRight(mpR, ",", 2)
-						print_baiT1.Text = CStr(100)
+						print_baiT1.Text = "100"
 						printerT2.Text = UseFle.SeekStrRight(mpR, ",", 3)
-						print_baiT2.Text = CStr(100)
+						print_baiT2.Text = "100"
 						printerT3.Text = UseFle.SeekStrRight(mpR, ",", 4)
-						print_baiT3.Text = CStr(100)
+						print_baiT3.Text = "100"
 						printerT4.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT4.Text = CStr(100)
+						print_baiT4.Text = "100"
 						reki_hyouCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 5))
 						rekiCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 6))
 					ElseIf UseFle.SeekStrRight(mpR, ",", 8) = "" Then 
 						printerT0.Text = UseFle.SeekStrRight(mpR, ",", 1)
-						print_baiT0.Text = CStr(100)
+						print_baiT0.Text = "100"
 						printerT1.Text = UseFle.SeekStrRight(mpR, ",", 2)
-						print_baiT1.Text = CStr(100)
+						print_baiT1.Text = "100"
 						printerT2.Text = UseFle.SeekStrRight(mpR, ",", 3)
-						print_baiT2.Text = CStr(100)
+						print_baiT2.Text = "100"
 						printerT3.Text = UseFle.SeekStrRight(mpR, ",", 4)
-						print_baiT3.Text = CStr(100)
+						print_baiT3.Text = "100"
 						printerT4.Text = UseFle.SeekStrRight(mpR, ",", 5)
-						print_baiT4.Text = CStr(100)
+						print_baiT4.Text = "100"
 						reki_hyouCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 6))
 						rekiCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 7))
 					Else
