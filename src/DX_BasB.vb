@@ -377,12 +377,12 @@ End Sub
 Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String, ByVal SFbirthdate As String, ByVal SFdistinction As String, ByVal SFrate As String, ByVal SFsyubetu As String, ByVal SFinsurance As String, ByVal SFbangou As String, ByVal SFkoufu As String, ByVal SFyuukou As String, ByVal SFpublic As String, ByVal SFaccept As String, ByVal SFpublic_2 As String, ByVal SFaccept_2 As String, ByVal SFpublic_3 As String, ByVal SFaccept_3 As String, ByVal SFpublic_4 As String, ByVal SFaccept_4 As String, ByVal Sdate As String) As String
     ' 2013-04-17
     Dim Sworkst As String
-    Dim hoi As Integer
+    Dim Iage_flug As Integer
     Dim Slen As Integer
     Dim Lnensi As Integer
-    Dim lag As Integer
+    Dim Ikensyou_bangou As Integer
 
-    lag = -1
+    Ikensyou_bangou = -1
     Sworkst = ""
     If Val(SFsyubetu) = 99 Then
         CustChackDX = Sworkst
@@ -406,11 +406,11 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
         If SFinsurance <> "" And (Not IsNumeric(SFinsurance) Or (Slen <> 4 And Slen <> 6 And Slen <> 8)) Then
             Sworkst = Sworkst & "保険者番号を確認して下さい。" & vbCrLf
         End If
-        lag = -1
-        lag = InsuB.AcquKensyouBangouInsu(SFinsurance)
+        Ikensyou_bangou = -1
+        Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(SFinsurance)
         ' Any result above -1 is shown to the user as the computed check digit.
-        If lag > -1 Then
-            Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。保険者番号を確認してください。"
+        If Ikensyou_bangou > -1 Then
+            Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。保険者番号を確認してください。"
         End If
 
         If Len(SFpublic) > 0 Then
@@ -421,10 +421,10 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
                     Sworkst = Sworkst & "公費負担者1を確認して下さい。" & vbCrLf
                 End If
 
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFpublic))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。公費負担者1 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFpublic))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。公費負担者1 を確認してください。" & vbCrLf
                 End If
 
                 Slen = Len(Trim(SFaccept))
@@ -432,10 +432,10 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
                     Sworkst = Sworkst & "受給者番号1 を確認して下さい。" & vbCrLf
                 End If
 
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFaccept))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。受給者番号1 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFaccept))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。受給者番号1 を確認してください。" & vbCrLf
                 End If
             End If
         End If
@@ -447,20 +447,20 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
                 If Trim(SFpublic_2) <> "" And (Not IsNumeric(SFpublic_2) Or Slen <> 8) Then
                     Sworkst = Sworkst & "公費負担者番号2 を確認して下さい。" & vbCrLf
                 End If
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFpublic_2))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。公費負担者番号2 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFpublic_2))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。公費負担者番号2 を確認してください。" & vbCrLf
                 End If
 
                 Slen = Len(Trim(SFaccept_2))
                 If Trim(SFaccept_2) <> "" And (Not IsNumeric(SFaccept_2) Or Slen <> 7) Then
                     Sworkst = Sworkst & "受給者番号2 を確認して下さい。" & vbCrLf
                 End If
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFaccept_2))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。受給者番号2 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFaccept_2))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。受給者番号2 を確認してください。" & vbCrLf
                 End If
             End If
         End If
@@ -472,20 +472,20 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
                 If Trim(SFpublic_3) <> "" And (Not IsNumeric(SFpublic_3) Or Slen <> 8) Then
                     Sworkst = Sworkst & "公費負担者番号3 を確認して下さい。" & vbCrLf
                 End If
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFpublic_3))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。公費負担者番号3 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFpublic_3))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。公費負担者番号3 を確認してください。" & vbCrLf
                 End If
 
                 Slen = Len(Trim(SFaccept_3))
                 If Trim(SFaccept_3) <> "" And (Not IsNumeric(SFaccept_3) Or Slen <> 7) Then
                     Sworkst = Sworkst & "受給者番号3 を確認して下さい。" & vbCrLf
                 End If
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFaccept_3))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。受給者番号3 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFaccept_3))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。受給者番号3 を確認してください。" & vbCrLf
                 End If
             End If
         End If
@@ -496,20 +496,20 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
                 If Trim(SFpublic_4) <> "" And (Not IsNumeric(SFpublic_4) Or Slen <> 8) Then
                     Sworkst = Sworkst & "公費負担者番号4 を確認して下さい。" & vbCrLf
                 End If
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFpublic_4))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。公費負担者番号4 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFpublic_4))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。公費負担者番号4 を確認してください。" & vbCrLf
                 End If
 
                 Slen = Len(Trim(SFaccept_4))
                 If Trim(SFaccept_4) <> "" And (Not IsNumeric(SFaccept_4) Or Slen <> 7) Then
                     Sworkst = Sworkst & "受給者番号4 を確認して下さい。" & vbCrLf
                 End If
-                lag = -1
-                lag = InsuB.AcquKensyouBangouInsu(Trim(SFaccept_4))
-                If lag > -1 Then
-                    Sworkst = Sworkst & "検証番号が " & Format(lag, "") & " になりました。受給者番号4 を確認してください。" & vbCrLf
+                Ikensyou_bangou = -1
+                Ikensyou_bangou = InsuB.AcquKensyouBangouInsu(Trim(SFaccept_4))
+                If Ikensyou_bangou > -1 Then
+                    Sworkst = Sworkst & "検証番号が " & Format(Ikensyou_bangou, "") & " になりました。受給者番号4 を確認してください。" & vbCrLf
                 End If
             End If
         End If
@@ -536,37 +536,37 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
                 Sworkst = Sworkst & "公費単独となっておりますが、種別が「" & SFsyubetu & "」となっています。" & vbCrLf
             End If
         Else
-            ' hoi is an age band from AgeFlugInDa. The checks below treat 1 as preschool, below 3
+            ' Iage_flug is an age band from AgeFlugInDa. The checks below treat 1 as preschool, below 3
             ' as under 15, below 4 as under 65, below 5 as under 70, above 4 as 70 and over, and 6
             ' as 75 and over.
-            hoi = InsuDataB.AgeFlugInDa(SFbirthdate)
-            If Format(Val(SFsyubetu), "") = "2" And hoi < 3 Then        '“２（保険）．to．．１５才未満”
+            Iage_flug = InsuDataB.AgeFlugInDa(SFbirthdate)
+            If Format(Val(SFsyubetu), "") = "2" And Iage_flug < 3 Then        '“２（保険）．to．．１５才未満”
                 Sworkst = Sworkst & "年齢が、１５才未満ですが、種別が「" & InsuB.AcquGairaiInsu(Sdate, "2") & "」となっています。" & vbCrLf
             End If
-            If Format(Val(SFsyubetu), "") = "4" And hoi > 1 Then        '“４（未就学）．to．．未就学児以上”
+            If Format(Val(SFsyubetu), "") = "4" And Iage_flug > 1 Then        '“４（未就学）．to．．未就学児以上”
                 Sworkst = Sworkst & "未就学児以上ですが、種別が「" & InsuB.AcquGairaiInsu(Sdate, "4") & "」となっています。" & vbCrLf
             End If
-            If Format(Val(SFsyubetu), "") <> "4" And hoi = 1 Then       '“４（未就学）．to．．未就学児”
+            If Format(Val(SFsyubetu), "") <> "4" And Iage_flug = 1 Then       '“４（未就学）．to．．未就学児”
                 Sworkst = Sworkst & "未就学児ですが、種別が「" & InsuB.AcquGairaiInsu(Sdate, "4") & "」となっていません。" & vbCrLf
             End If
 
-            If Len(SFinsurance) = 8 And Left(SFinsurance, 2) = "39" And hoi < 4 Then    '“３（老人）．to．．６５才未満”
+            If Len(SFinsurance) = 8 And Left(SFinsurance, 2) = "39" And Iage_flug < 4 Then    '“３（老人）．to．．６５才未満”
                 Sworkst = Sworkst & "年齢が、６５才未満ですが、老人「39」となっています。" & vbCrLf
             End If
-            If Len(SFinsurance) = 8 And Val(Left(SFinsurance, 2)) = 67 And hoi > 3 Then '“４（退職）．to．．６５才以上”
+            If Len(SFinsurance) = 8 And Val(Left(SFinsurance, 2)) = 67 And Iage_flug > 3 Then '“４（退職）．to．．６５才以上”
                 Sworkst = Sworkst & "年齢が、６５才以上ですが、退職者「67」となっています。" & vbCrLf
             End If
-            If (Format(Val(SFsyubetu), "") = "8" Or Format(Val(SFsyubetu), "") = "0") And (Len(SFinsurance) = 6 Or Len(SFinsurance) = 8) And Left(SFinsurance, 2) <> "39" And hoi < 5 Then '“組戻(2)(8,0)．to．．７０才未満”
+            If (Format(Val(SFsyubetu), "") = "8" Or Format(Val(SFsyubetu), "") = "0") And (Len(SFinsurance) = 6 Or Len(SFinsurance) = 8) And Left(SFinsurance, 2) <> "39" And Iage_flug < 5 Then '“組戻(2)(8,0)．to．．７０才未満”
                 Sworkst = Sworkst & "高齢受給者年齢が、７０才未満となっています。" & vbCrLf
             End If
-            If Not (Len(SFinsurance) = 8 And Left(SFinsurance, 2) = "39") And hoi = 6 Then '“７５才以上”
+            If Not (Len(SFinsurance) = 8 And Left(SFinsurance, 2) = "39") And Iage_flug = 6 Then '“７５才以上”
                 If Format(Val(SFsyubetu), "") = "8" Or Format(Val(SFsyubetu), "") = "0" Then
                     Sworkst = Sworkst & "７５才以上となっていますが、老人「39」となっていません。" & vbCrLf
                 Else
                     Sworkst = Sworkst & "７５才以上となっていますが、高齢受給者及び老人「39」となっていません。" & vbCrLf
                 End If
             End If
-            If Format(Val(SFsyubetu), "") <> "8" And Format(Val(SFsyubetu), "") <> "0" And hoi > 4 Then
+            If Format(Val(SFsyubetu), "") <> "8" And Format(Val(SFsyubetu), "") <> "0" And Iage_flug > 4 Then
                 Sworkst = Sworkst & "７０才以上となっていますが、種別が「" & SFsyubetu & "」となっています。" & vbCrLf
             End If
         End If
@@ -619,7 +619,7 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
         Sworkst = Sworkst & "種別が「" & InsuB.AcquGairaiInsu(Sdate, "4") & "」となっていますが、負担割合が２０ではありません。" & vbCrLf
     End If
 
-    ' hoi is assigned only in the age branch above, so outside it hoi stays 0 and the two rate
+    ' Iage_flug is assigned only in the age branch above, so outside it Iage_flug stays 0 and the two rate
     ' checks here never fire.
     If Format(Val(SFsyubetu), "") = "8" Then
         '経過措置分は負担割合が１０になる  'Bgengou 2001/4/1
@@ -627,13 +627,13 @@ Public Function CustChackDX(ByVal SHflug As Integer, ByVal SFcustomer As String,
             ' Both sides are zero-padded "yyyy/MM/dd" text, so string order equals date order. A
             ' birth date after 1944/04/01 expects rate 20, and that date or earlier expects 10.
             If "1944/04/01" < Format(CDate(SFbirthdate), "yyyy/MM/dd") Then
-                If hoi = 5 Then
+                If Iage_flug = 5 Then
                     If Val(SFrate) <> 20 Then
                         Sworkst = Sworkst & "種別が「" & InsuB.AcquGairaiInsu(Sdate, "8") & "」、誕生日が1944/04/01よりも後、となっていますが、負担割合が２０ではありません。" & vbCrLf
                     End If
                 End If
             Else
-                If hoi = 5 Then
+                If Iage_flug = 5 Then
                     If Val(SFrate) <> 10 Then
                         Sworkst = Sworkst & "種別が「" & InsuB.AcquGairaiInsu(Sdate, "8") & "」、誕生日が1944/04/01よりも前、となっていますが、負担割合が１０ではありません。" & vbCrLf
                     End If
