@@ -558,13 +558,13 @@ Partial Public Class DX_yakurekiF
             ByVal Iflug As Integer, ByVal Iflug1 As Integer, ByVal Iflug2 As Integer, ByVal Iflug3 As Integer, ByVal Sstart_id As String) As String
         Dim RStext As String
         Dim WE(2) As String
-        Dim bbug As String
+        Dim Sstart_order As String
         Dim search As String = ""
         Dim SearchSort As String
-        Dim Swe As String
+        Dim Sorder_field As String
         Dim Srec_date As String
-        Swe = ""
-        bbug = ""
+        Sorder_field = ""
+        Sstart_order = ""
         SearchSort = ""
         Srec_date = ""
 
@@ -651,9 +651,9 @@ Partial Public Class DX_yakurekiF
         ' Outside Iflug 4 the order is by YA_ID, whose leading date makes ID order follow date
         ' order.
         If Iflug = 4 Then
-            Swe = "YA_record_time"
+            Sorder_field = "YA_record_time"
         Else
-            Swe = "YA_ID"
+            Sorder_field = "YA_ID"
         End If
 
         ' A start ID only counts when it is longer than 15 characters, so the empty Syaku_ID left
@@ -661,22 +661,22 @@ Partial Public Class DX_yakurekiF
         ' ascending lists from the start ID upward, descending from it downward.
         If Len(Sstart_id) > 15 Then
             If insp_upRB.Checked = True Then
-                bbug = " AND YA_ID>='" & Replace(Sstart_id, "'", "''") & "' ORDER BY " & Swe & " ASC"
+                Sstart_order = " AND YA_ID>='" & Replace(Sstart_id, "'", "''") & "' ORDER BY " & Sorder_field & " ASC"
             Else
-                bbug = " AND YA_ID<='" & Replace(Sstart_id, "'", "''") & "' ORDER BY " & Swe & " DESC"
+                Sstart_order = " AND YA_ID<='" & Replace(Sstart_id, "'", "''") & "' ORDER BY " & Sorder_field & " DESC"
             End If
         Else
             If insp_upRB.Checked = True Then
-                bbug = " ORDER BY " & Swe & " ASC"
+                Sstart_order = " ORDER BY " & Sorder_field & " ASC"
             Else
-                bbug = " ORDER BY " & Swe & " DESC"
+                Sstart_order = " ORDER BY " & Sorder_field & " DESC"
             End If
         End If
 
         If Len(SearchSort) > 0 Then
-            RStext = "SELECT " & Sfilde & " FROM yakurekis WHERE " & SearchSort & bbug
+            RStext = "SELECT " & Sfilde & " FROM yakurekis WHERE " & SearchSort & Sstart_order
         Else
-            RStext = "SELECT " & Sfilde & " FROM yakurekis " & bbug
+            RStext = "SELECT " & Sfilde & " FROM yakurekis " & Sstart_order
         End If
         rsCustYakureki = RStext
     End Function
