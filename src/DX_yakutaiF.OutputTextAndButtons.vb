@@ -6,7 +6,7 @@ Partial Friend Class DX_yakutaiF
 	Inherits System.Windows.Forms.Form
 	
 	Private Sub T_OUT_MOZI()
-		Dim NNN As Integer
+		Dim Irow_no As Integer
 		Dim output_flag As Boolean
 		Dim output_sadaka As Boolean
 		Dim error_flag As Boolean
@@ -22,11 +22,11 @@ Partial Friend Class DX_yakutaiF
 		Sout_directory = Nothing 'ファイルをタイサイズにする。
 		Sout_mozi = Nothing 'ファイルをタイサイズにする。
 		
-		For NNN = 0 To InsuDataB.Idrug_array_suu(InsuDataB.IpresNoTai) + Iadd_tai_suu
+		For Irow_no = 0 To InsuDataB.Idrug_array_suu(InsuDataB.IpresNoTai) + Iadd_tai_suu
 			'種類のチェックボックスが選ばれているかをチェック
-			If t_CH(NNN).CheckState = System.Windows.Forms.CheckState.Checked Then
+			If t_CH(Irow_no).CheckState = System.Windows.Forms.CheckState.Checked Then
 				'既に登録されているかをチェック
-				If Val(y_sizeT(NNN).Text) >= 1 And Val(y_sizeT(NNN).Text) <= 5 Then
+				If Val(y_sizeT(Irow_no).Text) >= 1 And Val(y_sizeT(Irow_no).Text) <= 5 Then
 					output_flag = True
 					error_flag = False
 					
@@ -36,7 +36,7 @@ Partial Friend Class DX_yakutaiF
 					If Kizai_flag Then
 						output_sadaka = False
 						For i = 0 To UBound(Sout_directory)
-							If Sout_directory(i) = IniB.Sout_dir(Val(y_sizeT(NNN).Text) - 1) Then
+							If Sout_directory(i) = IniB.Sout_dir(Val(y_sizeT(Irow_no).Text) - 1) Then
 								output_sadaka = True
 								handle_No = i
 								Exit For
@@ -50,22 +50,22 @@ Partial Friend Class DX_yakutaiF
 						ReDim Preserve Sout_mozi(sarrayAN)
 						
 						handle_No = sarrayAN
-						Sout_directory(handle_No) = IniB.Sout_dir(Val(y_sizeT(NNN).Text) - 1)
+						Sout_directory(handle_No) = IniB.Sout_dir(Val(y_sizeT(Irow_no).Text) - 1)
 						Sout_mozi(handle_No) = VB.Format(VB.Now, "MM/dd/hh/mm/ss") & vbCrLf
 						Sout_mozi(handle_No) = Sout_mozi(handle_No) & "TA," & kihonT0.Text & "," & kihonT1.Text & "," & kihonT2.Text & "," & vbCrLf
 						Kizai_flag = True
 						sarrayAN = sarrayAN + 1
 					End If
 					
-					If y_autoCH(NNN).CheckState = System.Windows.Forms.CheckState.Checked Then
+					If y_autoCH(Irow_no).CheckState = System.Windows.Forms.CheckState.Checked Then
 						auto_flag = True
 					Else
 						auto_flag = False
 					End If
 					' Size 1 to 5 is written 0-based, matching the IniB.Sout_dir index. auto_flag
 					' is written as True or False.
-					mozi_hidari = "PR," & auto_flag & "," & VB.Format(Val(y_sizeT(NNN).Text) - 1, "") & "," & Trim(y_zaiT(NNN).Text) & ","
-					mozi_hidari = mozi_hidari & Trim(y_youhouT(NNN).Text) & "," & Trim(y_suuT(NNN).Text) & "," & Trim(y_taniT(NNN).Text) & ","
+					mozi_hidari = "PR," & auto_flag & "," & VB.Format(Val(y_sizeT(Irow_no).Text) - 1, "") & "," & Trim(y_zaiT(Irow_no).Text) & ","
+					mozi_hidari = mozi_hidari & Trim(y_youhouT(Irow_no).Text) & "," & Trim(y_suuT(Irow_no).Text) & "," & Trim(y_taniT(Irow_no).Text) & ","
 					Sout_mozi(handle_No) = Sout_mozi(handle_No) & mozi_hidari & vbCrLf
 				Else
 					error_flag = True
@@ -74,9 +74,9 @@ Partial Friend Class DX_yakutaiF
 			
 			' error_flag and handle_No carry over from earlier rows. If this row's type box is
 			' unchecked, its DR line goes to the output of the most recent valid PR row.
-			If d_CH(NNN).CheckState = System.Windows.Forms.CheckState.Checked And Not error_flag And output_flag Then
-				mozi_hidari = "DR," & Trim(y_drugT(NNN).Text) & "," & Trim(y_okiT(NNN).Text) & "," & Trim(y_asaT(NNN).Text) & ","
-				mozi_hidari = mozi_hidari & Trim(y_hiruT(NNN).Text) & "," & Trim(y_yuuT(NNN).Text) & "," & Trim(y_neruT(NNN).Text) & ","
+			If d_CH(Irow_no).CheckState = System.Windows.Forms.CheckState.Checked And Not error_flag And output_flag Then
+				mozi_hidari = "DR," & Trim(y_drugT(Irow_no).Text) & "," & Trim(y_okiT(Irow_no).Text) & "," & Trim(y_asaT(Irow_no).Text) & ","
+				mozi_hidari = mozi_hidari & Trim(y_hiruT(Irow_no).Text) & "," & Trim(y_yuuT(Irow_no).Text) & "," & Trim(y_neruT(Irow_no).Text) & ","
 				Sout_mozi(handle_No) = Sout_mozi(handle_No) & mozi_hidari & vbCrLf
 			End If
 		Next 
