@@ -21,7 +21,7 @@ Partial Friend Class DX_yakutaiF
         Dim bPen As New System.Drawing.Pen(Color.FromArgb(255, 0, 0, 200), 0.1F)
         Dim TestPrintLen As New PrintFontLen
         Dim Syouhou, Sjisyou, s1, s2 As String
-        Dim Sj1, Sj2, Sj3, Pitch, Lim_y, yj1, St_x, Cur_y, St_y, St_j1, J_x, J_y, J_3, cou, weltxy As Single
+        Dim Sj1, Sj2, Sj3, Pitch, Lim_y, yj1, St_x, Cur_y, St_y, St_j1, J_x, J_y, J_3, cou, band_right_x As Single
         Dim Iaddoha, Isate_MIN, Ibai, Ilines, tate, Iday_henkou As Short
         Dim fontF, W_y As Integer
         Dim Yobi_flg, Rec_return, Bzengo As Boolean
@@ -458,7 +458,7 @@ Partial Friend Class DX_yakutaiF
                             .DrawString(Sjisyou, myFont, sBrush, J_x, J_y)
 
                             ' Type 6 splits each row: name and doses take the top 6.8*Sj3, and a
-                            ' rule from +20 leaves the band below for effect and caution. weltxy
+                            ' rule from +20 leaves the band below for effect and caution. band_right_x
                             ' is that band's right edge.
                             If skei = 6 Then
                                 If Isate_MIN = 5 Then
@@ -468,11 +468,11 @@ Partial Friend Class DX_yakutaiF
                                     .DrawLine(bPen, (St_x + 154) * SIbairitu, (Cur_y + (8.5F * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + 154) * SIbairitu, (Cur_y + (8.5F * Sj3) + (6.8F * Sj3) + (Sj2 * tate)) * SIbairitu)
                                     .DrawLine(bPen, (St_x + 167) * SIbairitu, (Cur_y + (8.5F * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + 167) * SIbairitu, (Cur_y + (8.5F * Sj3) + (6.8F * Sj3) + (Sj2 * tate)) * SIbairitu)
                                     .DrawLine(bPen, (St_x + 20) * SIbairitu, (Cur_y + (8.5F * Sj3) + (6.8F * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + 180) * SIbairitu, (Cur_y + (8.5F * Sj3) + (6.8F * Sj3) + (Sj2 * tate)) * SIbairitu)
-                                    weltxy = 179.5
+                                    band_right_x = 179.5
                                 Else
                                     .DrawLine(bPen, (St_x + 115) * SIbairitu, (Cur_y + (8.5F * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + 115) * SIbairitu, (Cur_y + (8.5F * Sj3) + (6.8F * Sj3) + (Sj2 * tate)) * SIbairitu)
                                     .DrawLine(bPen, (St_x + 20) * SIbairitu, (Cur_y + (8.5F * Sj3) + (6.8F * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + 150) * SIbairitu, (Cur_y + (8.5F * Sj3) + (6.8F * Sj3) + (Sj2 * tate)) * SIbairitu)
-                                    weltxy = 149.5
+                                    band_right_x = 149.5
                                 End If
 
                                 ' Effect and caution are joined on one line, separated by a
@@ -516,8 +516,8 @@ Partial Friend Class DX_yakutaiF
                                         ' The font is fitted so that one W_y-th of the text plus
                                         ' one character spans the band. Example: 200 characters
                                         ' with W_y = 4 fits Left(text, 51) between St_x+20.5 and
-                                        ' St_x+weltxy.
-                                        TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + weltxy) * SIbairitu) - (St_x + 20.5) * SIbairitu)
+                                        ' St_x+band_right_x.
+                                        TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + band_right_x) * SIbairitu) - (St_x + 20.5) * SIbairitu)
                                         myFont = TestPrintLen.ChSiseFont(e) ' 効能
 
                                         Dim ss As System.Drawing.SizeF = .MeasureString("あ", myFont)
@@ -534,7 +534,7 @@ Partial Friend Class DX_yakutaiF
                                         ' refitted. Only one such step is taken.
                                         If ss.Height * W_y < (((Sj2 - (6.8 * Sj3)) * SIbairitu) + St_j1) * (W_y - 1) * 0.9 / W_y Then
                                             W_y += 1
-                                            TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + weltxy) * SIbairitu) - (St_x + 20.5) * SIbairitu)
+                                            TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + band_right_x) * SIbairitu) - (St_x + 20.5) * SIbairitu)
                                             myFont = TestPrintLen.ChSiseFont(e)
                                         End If
                                     Else
@@ -544,13 +544,13 @@ Partial Friend Class DX_yakutaiF
                                             W_y = 3
                                         End If
 
-                                        TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + weltxy) * SIbairitu) - (St_x + 20.5) * SIbairitu)
+                                        TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + band_right_x) * SIbairitu) - (St_x + 20.5) * SIbairitu)
                                         myFont = TestPrintLen.ChSiseFont(e) ' 効能
 
                                         Dim ss As System.Drawing.SizeF = .MeasureString("あ", myFont)
                                         If ss.Height * W_y < ((Sj2 - (6.8 * Sj3)) * SIbairitu) * (W_y - 1) * 0.9 / W_y Then
                                             W_y += 1
-                                            TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + weltxy) * SIbairitu) - (St_x + 20.5) * SIbairitu)
+                                            TestPrintLen = New PrintFontLen(Microsoft.VisualBasic.Left(Sjisyou, Len(Sjisyou) / W_y + 1), Sfont, CShort(fontF * SIbairitu), CShort((St_x + band_right_x) * SIbairitu) - (St_x + 20.5) * SIbairitu)
                                             myFont = TestPrintLen.ChSiseFont(e)
                                         End If
                                     End If
@@ -559,7 +559,7 @@ Partial Friend Class DX_yakutaiF
                                     ' Font height divided by J_3 gives millimetres, and a seventh
                                     ' of that, negated, is passed on. Example: a height of 40 with
                                     ' J_3 = 4 passes −1.43.
-                                    yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 20.5) * SIbairitu, (Cur_y + (8.5 * Sj3) + (7.3 * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + weltxy) * SIbairitu, -(myFont.Height / J_3 / 7), 0, 300)
+                                    yj1 = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (St_x + 20.5) * SIbairitu, (Cur_y + (8.5 * Sj3) + (7.3 * Sj3) + (Sj2 * tate)) * SIbairitu, (St_x + band_right_x) * SIbairitu, -(myFont.Height / J_3 / 7), 0, 300)
                                 End If
                             Else
                                 Sjisyou = Trim(y_kikimeT(j).Text)
