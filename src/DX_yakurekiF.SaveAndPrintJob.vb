@@ -76,7 +76,7 @@ catcherror:
     Private Function UpdateOkY(ByRef re_uoyCON As OleDb.OleDbConnection, ByVal Ino As Integer, ByVal Bflug As Boolean) As Boolean
         'イニシャライズ
         Dim z As Integer
-        Dim aokoky As Integer
+        Dim uok_count As Integer
         Dim OC_uokyCMD As New OleDb.OleDbCommand
         Dim oSID As String = ""
         Dim nSID As String = ""
@@ -87,7 +87,7 @@ catcherror:
         If Bflug = True Then
             With OC_uokyCMD
                 .CommandText = "UPDATE yakurekis SET YA_hukuzyou='" & Replace(Trim(Scust_data(1, Ino, 11)), "'", "''") & "',YA_hukutai='" & Replace(Trim(Scust_data(1, Ino, 12)), "'", "''") & "',YA_heiyou='" & Replace(Trim(Scust_data(1, Ino, 13)), "'", "''") & "',YA_gappei='" & Replace(Trim(Scust_data(1, Ino, 14)), "'", "''") & "',YA_taka='" & Replace(Trim(Scust_data(1, Ino, 15)), "'", "''") & "',YA_hukusayou='" & Replace(Trim(Scust_data(1, Ino, 16)), "'", "''") & "',YA_syoku='" & Replace(Trim(Scust_data(1, Ino, 17)), "'", "''") & "',YA_hukuhou='" & Replace(Trim(Scust_data(1, Ino, 18)), "'", "''") & "',YA_hokan='" & Replace(Trim(Scust_data(1, Ino, 19)), "'", "''") & "',YA_zyouhou='" & Replace(Trim(Scust_data(1, Ino, 20)), "'", "''") & "',YA_gikou='" & Replace(Trim(Scust_data(1, Ino, 21)), "'", "''") & "',YA_sougo='" & Replace(Trim(Scust_data(1, Ino, 22)), "'", "''") & "',YA_tyuui='" & Replace(Trim(Scust_data(1, Ino, 23)), "'", "''") & "',YA_tokki='" & Replace(Trim(Scust_data(1, Ino, 24)), "'", "''") & "',YA_yakuzaisi='" & Replace(Trim(Scust_data(1, Ino, 25)), "'", "''") & "',YA_free_title='" & Replace(Trim(Scust_data(1, Ino, 29)), "'", "''") & "',YA_free_contents='" & Replace(Trim(Scust_data(1, Ino, 30)), "'", "''") & "',YA_custTelID='" & Replace(Trim(Scust_data(1, Ino, 31)), "'", "''") & "',YA_record_time='" & Replace(Trim(Scust_data(1, Ino, 32)), "'", "''") & "',YA_head='" & Replace(Trim(Scust_data(1, Ino, 33)), "'", "''") & "',YA_changes='" & Replace(Trim(Scust_data(1, Ino, 34)), "'", "''") & "',YA_kouhatu='" & Replace(Trim(Scust_data(1, Ino, 35)), "'", "''") & "',YA_zanyaku='" & Replace(Trim(Scust_data(1, Ino, 36)), "'", "''") & "' WHERE YA_ID='" & Replace(Scust_data(1, Ino, 0), "'", "''") & "'"
-                aokoky = .ExecuteNonQuery
+                uok_count = .ExecuteNonQuery
             End With
         Else
             ' Only a bare ID without "_" is versioned. An ID that is already numbered leaves the
@@ -106,12 +106,12 @@ catcherror:
                         If Ienabled(1, Ino) = 3 Then
                             With OC_uokyCMD
                                 .CommandText = "UPDATE yakurekis SET YA_ID='" & Replace(nSID, "'", "''") & "',YA_changes='変更' WHERE YA_ID='" & Replace(oSID, "'", "''") & "'"
-                                aokoky = .ExecuteNonQuery
+                                uok_count = .ExecuteNonQuery
                             End With
                         ElseIf Ienabled(1, Ino) = 5 Then
                             With OC_uokyCMD
                                 .CommandText = "UPDATE yakurekis SET YA_ID='" & Replace(nSID, "'", "''") & "',YA_changes='削除' WHERE YA_ID='" & Replace(oSID, "'", "''") & "'"
-                                aokoky = .ExecuteNonQuery
+                                uok_count = .ExecuteNonQuery
                             End With
                         End If
                     End If
@@ -121,12 +121,12 @@ catcherror:
                 If Ienabled(1, Ino) = 3 Then
                     With OC_uokyCMD
                         .CommandText = "UPDATE yakurekis SET YA_ID='" & Replace(nSID, "'", "''") & "',YA_changes='変更' WHERE YA_ID='" & Replace(Scust_data(1, Ino, 0), "'", "''") & "'"
-                        aokoky = .ExecuteNonQuery
+                        uok_count = .ExecuteNonQuery
                     End With
                 ElseIf Ienabled(1, Ino) = 5 Then
                     With OC_uokyCMD
                         .CommandText = "UPDATE yakurekis SET YA_ID='" & Replace(nSID, "'", "''") & "',YA_changes='削除' WHERE YA_ID='" & Replace(Scust_data(1, Ino, 0), "'", "''") & "'"
-                        aokoky = .ExecuteNonQuery
+                        uok_count = .ExecuteNonQuery
                     End With
                 End If
             End If
