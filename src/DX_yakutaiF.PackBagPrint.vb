@@ -26,7 +26,6 @@ Partial Friend Class DX_yakutaiF
         Dim fontF, W_y As Integer
         Dim Yobi_flg, Rec_return, Bzengo As Boolean
         Dim myFont As System.Drawing.Font
-        Dim gitaiavi As Single
         ' Every runtime error below goes to the prompt at ErrorHandler, which can retry or skip
         ' the failing statement.
         On Error GoTo ErrorHandler
@@ -722,7 +721,7 @@ Partial Friend Class DX_yakutaiF
                 Sjisyou = Simg_blank
                 myFont = New Font(Sfont, CShort(18 * SIbairitu * Sj1))
                 sBrush.Color = ColorTranslator.FromOle(Lcolor_nai(5))
-                gitaiavi = 調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (Ix_iti + 1 * (1 / Pitch)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - Sj1) + 15 * Sj1) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
+                調剤支援v12.PrintB.PrintTextYmm(e, Sjisyou, myFont, sBrush, (Ix_iti + 1 * (1 / Pitch)) * SIbairitu, (Iy_iti + 180 + 40 * (1 - Sj1) + 15 * Sj1) * SIbairitu, (Ix_iti + 85) * SIbairitu, 0.8 * SIbairitu, 0, 50 * SIbairitu)
 
             ElseIf Itai_blank = 4 And Igrade = 4 And AcquNameInsu(Scust_pres_name(IpresNo)) = kihonT0.Text Then
                 ' The notebook QR code prints only for grade 4, and only when the prescription's
