@@ -78,7 +78,7 @@ Public Class DX_expectF
             cons_monthCO.Items.Add(CStr(Lyobo_i))
         Next
         ' History range choices are 1 to 12 months, starting at 3.
-        cons_monthCO.Text = CStr(3I)
+        cons_monthCO.Text = "3"
 
         progressF.Show()
         progressF.indicateP.Left = 0 - progressF.baseP.Width
