@@ -254,7 +254,7 @@ Partial Friend Class DX_yakutaiF
 		Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_top, SIct_top)
 
 		SIpen.Width = 2 * SIbairitu
-		Gr.DrawLine(SIpen, CSng((Ix_iti + 20) * SIbairitu), CSng((Iy_iti + 26 * syosai_tyuuiM) * SIbairitu), CSng((Ix_iti + 160) * SIbairitu), CSng((Iy_iti + 26 * syosai_tyuuiM) * SIbairitu))
+		Gr.DrawLine(SIpen, (Ix_iti + 20) * SIbairitu, (Iy_iti + 26 * syosai_tyuuiM) * SIbairitu, (Ix_iti + 160) * SIbairitu, (Iy_iti + 26 * syosai_tyuuiM) * SIbairitu)
 
 		'病院名
 		If IniB.Btai_hosp_print = True Then
@@ -297,7 +297,7 @@ Partial Friend Class DX_yakutaiF
 			Sifont = New System.Drawing.Font(Aw_font_type, CShort(20 * SIbairitu * zaikei_rate))
 		End If
 		'用法
-		rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, CSng((Ix_iti + 10) * SIbairitu), CSng((Iy_iti + 60 * syosai_tyuuiM) * SIbairitu), CSng((Ix_iti + 175) * SIbairitu), 1, 0, 300)
+		rct_eri = 調剤支援v12.PrintB.PrintTextYmm(e, SIprint_str, Sifont, SIfn_color, (Ix_iti + 10) * SIbairitu, (Iy_iti + 60 * syosai_tyuuiM) * SIbairitu, (Ix_iti + 175) * SIbairitu, 1, 0, 300)
 		' If the usage text wrapped below row 78, Iy_iti is moved down by the overflow. All rows
 		' drawn after this shift with it.
 		If rct_eri > (Iy_iti + 78 * syosai_tyuuiM) * SIbairitu Then
@@ -353,12 +353,12 @@ Partial Friend Class DX_yakutaiF
 					SIfn_color.Color = System.Drawing.ColorTranslator.FromOle(Lcolor_nai(4))
 					'枠上罫線
 					If st_Siimage = 0 Then
-						Gr.DrawLine(SIpen, CSng(ct_top * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu), CSng(raku_SItop * SIbairitu))
+						Gr.DrawLine(SIpen, ct_top * SIbairitu, raku_SItop * SIbairitu, (ct_top + raku_ct(6)) * SIbairitu, raku_SItop * SIbairitu)
 						Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
 						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -3, Benglish(IpresNo))
 						If line_tai_suu > 3 Then
 							SIprint_str = Siname_arr(10)
-							ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + 0) * SIbairitu), CSng((ct_top + raku_ct(0)) * SIbairitu))
+							ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + 0) * SIbairitu, (ct_top + raku_ct(0)) * SIbairitu)
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 						End If
@@ -381,9 +381,9 @@ Partial Friend Class DX_yakutaiF
 						If IniB.Ball_suu_print = True Then SitajiY2 = SitajiY2 - 15 * SIbairitu
 						Select Case line_tai_suu
 							Case 2, 3
-								ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + 0) * SIbairitu), SitajiY2)
+								ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + 0) * SIbairitu, SitajiY2)
 							Case 4, 5, 6
-								ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(0)) * SIbairitu), SitajiY2)
+								ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(0)) * SIbairitu, SitajiY2)
 						End Select
 						SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
@@ -391,14 +391,14 @@ Partial Friend Class DX_yakutaiF
 						If IniB.Ball_suu_print = True Then
 							Sifont = New System.Drawing.Font(Aw_font_type, 12 * Scom_width * SIbairitu)
 							SIprint_str = Siname_arr(15)
-							ct_left = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu))
+							ct_left = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, (ct_top + raku_ct(1)) * SIbairitu)
 							SIct_top = (raku_SItop + 2 * Scom_width) * SIbairitu
 							Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
 						End If
 
 						SIprint_str = Siname_arr(16)
-						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((ct_top + raku_ct(2)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(1)) * SIbairitu, (ct_top + raku_ct(2)) * SIbairitu)
 						' The AsaHiruBanF index 0-4 matches wake to bedtime. A hit gives the
 						' heading bold type on a pale yellow box 13 units wide, the column width;
 						' otherwise a smaller regular font is drawn 0.6 units lower.
@@ -406,7 +406,7 @@ Partial Friend Class DX_yakutaiF
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold), 2, Benglish(IpresNo))
 							Dim brushColor As New SolidBrush(Color.FromArgb(255, 255, 255, 150))
-							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(1) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), CSng(13 * SIbairitu), CSng(7.5 * Scom_width * SIbairitu))
+							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(1) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), 13 * SIbairitu, CSng(7.5 * Scom_width * SIbairitu))
 							brushColor.Dispose()
 						Else
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
@@ -416,12 +416,12 @@ Partial Friend Class DX_yakutaiF
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(17)
-						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(2)) * SIbairitu), CSng((ct_top + raku_ct(3)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(2)) * SIbairitu, (ct_top + raku_ct(3)) * SIbairitu)
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 1) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
 							Dim brushColor As New SolidBrush(Color.FromArgb(255, 255, 255, 150))
-							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(2) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), CSng(13 * SIbairitu), CSng(7.5 * Scom_width * SIbairitu))
+							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(2) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), 13 * SIbairitu, CSng(7.5 * Scom_width * SIbairitu))
 							brushColor.Dispose()
 						Else
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
@@ -431,12 +431,12 @@ Partial Friend Class DX_yakutaiF
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(18)
-						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(3)) * SIbairitu), CSng((ct_top + raku_ct(4)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(3)) * SIbairitu, (ct_top + raku_ct(4)) * SIbairitu)
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 2) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
 							Dim brushColor As New SolidBrush(Color.FromArgb(255, 255, 255, 150))
-							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(3) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), CSng(13 * SIbairitu), CSng(7.5 * Scom_width * SIbairitu))
+							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(3) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), 13 * SIbairitu, CSng(7.5 * Scom_width * SIbairitu))
 							brushColor.Dispose()
 						Else
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
@@ -446,12 +446,12 @@ Partial Friend Class DX_yakutaiF
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(19)
-						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(4)) * SIbairitu), CSng((ct_top + raku_ct(5)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(4)) * SIbairitu, (ct_top + raku_ct(5)) * SIbairitu)
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 3) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
 							Dim brushColor As New SolidBrush(Color.FromArgb(255, 255, 255, 150))
-							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(4) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), CSng(13 * SIbairitu), CSng(7.5 * Scom_width * SIbairitu))
+							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(4) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), 13 * SIbairitu, CSng(7.5 * Scom_width * SIbairitu))
 							brushColor.Dispose()
 						Else
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
@@ -461,12 +461,12 @@ Partial Friend Class DX_yakutaiF
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 						SIprint_str = Siname_arr(20)
-						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(5)) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(5)) * SIbairitu, (ct_top + raku_ct(6)) * SIbairitu)
 						If AsaHiruBanF(LeftStrS(Trim(y_youhouT(Iprint_ID).Text), "("), 4) Then
 							SIct_top = (raku_SItop + 1 * Scom_width) * SIbairitu
 							Sifont = New System.Drawing.Font(Aw_font_type, 16 * Scom_width * SIbairitu, FontStyle.Bold)
 							Dim brushColor As New SolidBrush(Color.FromArgb(255, 255, 255, 150))
-							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(5) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), CSng(13 * SIbairitu), CSng(7.5 * Scom_width * SIbairitu))
+							Gr.FillRectangle(brushColor, CSng((ct_top + raku_ct(5) + 0.5) * SIbairitu), CSng((raku_SItop + 0.5 * Scom_width) * SIbairitu), 13 * SIbairitu, CSng(7.5 * Scom_width * SIbairitu))
 							brushColor.Dispose()
 						Else
 							SIct_top = CSng((raku_SItop + 1.6 * Scom_width) * SIbairitu)
@@ -475,16 +475,16 @@ Partial Friend Class DX_yakutaiF
 						Sifont = 調剤支援v12.PrintB.Font_EngJap_Tai(Sifont, -2, Benglish(IpresNo))
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
-						Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
-						Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(2)) * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(2)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
-						Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(3)) * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(3)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
-						Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(4)) * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(4)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
-						Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(5)) * SIbairitu), CSng(raku_SItop * SIbairitu), CSng((ct_top + raku_ct(5)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
+						Gr.DrawLine(SIpen, (ct_top + raku_ct(1)) * SIbairitu, raku_SItop * SIbairitu, (ct_top + raku_ct(1)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
+						Gr.DrawLine(SIpen, (ct_top + raku_ct(2)) * SIbairitu, raku_SItop * SIbairitu, (ct_top + raku_ct(2)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
+						Gr.DrawLine(SIpen, (ct_top + raku_ct(3)) * SIbairitu, raku_SItop * SIbairitu, (ct_top + raku_ct(3)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
+						Gr.DrawLine(SIpen, (ct_top + raku_ct(4)) * SIbairitu, raku_SItop * SIbairitu, (ct_top + raku_ct(4)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
+						Gr.DrawLine(SIpen, (ct_top + raku_ct(5)) * SIbairitu, raku_SItop * SIbairitu, (ct_top + raku_ct(5)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width) * SIbairitu))
 					End If
 
 					' Each slot's top line sits under the 8.5*Scom_width header, plus Scom_space
 					' for each slot.
-					Gr.DrawLine(SIpen, CSng(ct_top * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
+					Gr.DrawLine(SIpen, ct_top * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu), (ct_top + raku_ct(6)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
 
 					If line_tai_suu > 3 Then '写真であれば
 						' A photo needs picture printing on, a stored file name longer than one
@@ -571,7 +571,7 @@ Partial Friend Class DX_yakutaiF
 						SIprint_str = SIprint_str & ConvUnitPrintInsu(Mid(InsuDataB.Spres_drug(IpresNo, 2, c), Len(Format(Val(InsuDataB.Spres_drug(IpresNo, 2, c)), "")) + 1))
 						SiCLF = New PrintFontLen(SIprint_str, Aw_font_type, CShort(14 * SIbairitu * Scom_width), (ct_top + raku_ct(1)) * SIbairitu - (ct_top + 100) * SIbairitu)
 						Sifont = SiCLF.ChSiseFont(e)
-						ct_left = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu))
+						ct_left = 調剤支援v12.PrintB.RightX(e, SIprint_str, Sifont, (ct_top + raku_ct(1)) * SIbairitu)
 						SIct_top = CSng((raku_SItop + 10.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu)
 						Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 					End If
@@ -816,23 +816,23 @@ Partial Friend Class DX_yakutaiF
 					End If
 
 					SIprint_str = Trim(y_okiT(c).Text)
-					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(1)) * SIbairitu), CSng((ct_top + raku_ct(2)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(1)) * SIbairitu, (ct_top + raku_ct(2)) * SIbairitu)
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_asaT(c).Text)
-					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(2)) * SIbairitu), CSng((ct_top + raku_ct(3)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(2)) * SIbairitu, (ct_top + raku_ct(3)) * SIbairitu)
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_hiruT(c).Text)
-					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(3)) * SIbairitu), CSng((ct_top + raku_ct(4)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(3)) * SIbairitu, (ct_top + raku_ct(4)) * SIbairitu)
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_yuuT(c).Text)
-					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(4)) * SIbairitu), CSng((ct_top + raku_ct(5)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(4)) * SIbairitu, (ct_top + raku_ct(5)) * SIbairitu)
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					SIprint_str = Trim(y_neruT(c).Text)
-					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, CSng((ct_top + raku_ct(5)) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu))
+					ct_left = 調剤支援v12.PrintB.CenterX(e, SIprint_str, Sifont, (ct_top + raku_ct(5)) * SIbairitu, (ct_top + raku_ct(6)) * SIbairitu)
 					Gr.DrawString(SIprint_str, Sifont, SIfn_color, ct_left, SIct_top)
 
 					st_Siimage = CShort(st_Siimage + 1)
@@ -843,14 +843,14 @@ Partial Friend Class DX_yakutaiF
 				raku_SItop = raku_SItop + SIzaikei_height
 			Next c
 
-			Gr.DrawLine(SIpen, CSng(ct_top * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
-			Gr.DrawLine(SIpen, CSng((ct_top + 0) * SIbairitu), CSng(raku_bottom * SIbairitu), CSng((ct_top + 0) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
+			Gr.DrawLine(SIpen, ct_top * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu), (ct_top + raku_ct(6)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
+			Gr.DrawLine(SIpen, (ct_top + 0) * SIbairitu, raku_bottom * SIbairitu, (ct_top + 0) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
 			' The photo column divider exists only in layouts 4 to 6.
 			If line_tai_suu = 4 Or line_tai_suu = 5 Or line_tai_suu = 6 Then
-				Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(0)) * SIbairitu), CSng(raku_bottom * SIbairitu), CSng((ct_top + raku_ct(0)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
+				Gr.DrawLine(SIpen, (ct_top + raku_ct(0)) * SIbairitu, raku_bottom * SIbairitu, (ct_top + raku_ct(0)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
 			End If
 
-			Gr.DrawLine(SIpen, CSng((ct_top + raku_ct(6)) * SIbairitu), CSng(raku_bottom * SIbairitu), CSng((ct_top + raku_ct(6)) * SIbairitu), CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
+			Gr.DrawLine(SIpen, (ct_top + raku_ct(6)) * SIbairitu, raku_bottom * SIbairitu, (ct_top + raku_ct(6)) * SIbairitu, CSng((raku_SItop + 8.5 * Scom_width + Scom_space * st_Siimage) * SIbairitu))
 
 			' Layout 6 draws its dose column lines per row over the dose strip only. Full-height
 			' lines are skipped so the effect text can span the width.
