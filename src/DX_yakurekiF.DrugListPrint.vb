@@ -97,7 +97,7 @@ Partial Public Class DX_yakurekiF
                     ' SCX1 holds 0 until the first date is drawn and is then set to True. So the
                     ' separator line is drawn only above the second and later dates.
                     If SCX1 = True Then
-                        .DrawLine(PKP, CSng(SIx - 15.0 * SIbairitu), CSng(SXX2 + SIy), SIx, CSng(SXX2 + SIy))
+                        .DrawLine(PKP, CSng(SIx - 15.0 * SIbairitu), SXX2 + SIy, SIx, SXX2 + SIy)
                     End If
 
                     If TKF IsNot Nothing Then TKF.Dispose()
@@ -139,7 +139,7 @@ Partial Public Class DX_yakurekiF
 
                     SXX2 = SCX2
 
-                    .DrawLine(PKP, SIx, CSng(SXX2 + SIy), CSng(34.0 * SIbairitu + SIx), CSng(SXX2 + SIy))
+                    .DrawLine(PKP, SIx, SXX2 + SIy, CSng(34.0 * SIbairitu + SIx), SXX2 + SIy)
 
                     TKB.Color = BRI(7)
 
@@ -186,7 +186,7 @@ Partial Public Class DX_yakurekiF
 
                     SXX4 = SCX2
 
-                    .DrawLine(PKP, CSng(25.0 * SIbairitu + SIx), CSng(SXX4 + SIy), CSng(34.0 * SIbairitu + SIx), CSng(SXX4 + SIy))
+                    .DrawLine(PKP, CSng(25.0 * SIbairitu + SIx), SXX4 + SIy, CSng(34.0 * SIbairitu + SIx), SXX4 + SIy)
 
                     TKB.Color = BRI(1)
 
@@ -299,7 +299,7 @@ Partial Public Class DX_yakurekiF
                 ' The last row gets no separator, because the closing rule below spans the full
                 ' width.
                 If siz < UBound(Szai_data) Then
-                    .DrawLine(PKP, CSng(34.0 * SIbairitu + SIx), CSng(SXX3 + SIy), CSng(105.0 * SIbairitu + SIx), CSng(SXX3 + SIy))
+                    .DrawLine(PKP, CSng(34.0 * SIbairitu + SIx), SXX3 + SIy, CSng(105.0 * SIbairitu + SIx), SXX3 + SIy)
                 End If
 
                 SCX2 = SXX3
@@ -315,7 +315,7 @@ Partial Public Class DX_yakurekiF
             End If
 
 
-            .DrawLine(PKP, SIx, CSng(SCX2), CSng(105.0 * SIbairitu + SIx), CSng(SCX2))
+            .DrawLine(PKP, SIx, SCX2, CSng(105.0 * SIbairitu + SIx), SCX2)
 
             Sdrug = SCX2
 
@@ -417,7 +417,7 @@ Err_exit:
                     SXX2 = SCX2
 
                     If SCX1 = True Then
-                        .DrawLine(PKP, CSng(SIx - 15.0 * SIbairitu), CSng(SXX2 + SIy), SIx, CSng(SXX2 + SIy))
+                        .DrawLine(PKP, CSng(SIx - 15.0 * SIbairitu), SXX2 + SIy, SIx, SXX2 + SIy)
                     End If
 
                     If TKF IsNot Nothing Then TKF.Dispose()
@@ -456,7 +456,7 @@ Err_exit:
 
                     SXX2 = SCX2
 
-                    .DrawLine(PKP, SIx, CSng(SXX2 + SIy), CSng(34.0 * SIbairitu + SIx), CSng(SXX2 + SIy))
+                    .DrawLine(PKP, SIx, SXX2 + SIy, CSng(34.0 * SIbairitu + SIx), SXX2 + SIy)
 
                     TKB.Color = BRI(7)
 
@@ -495,7 +495,7 @@ Err_exit:
 
                     SXX4 = SCX2
 
-                    .DrawLine(PKP, CSng(25.0 * SIbairitu + SIx), CSng(SXX4 + SIy), CSng(34.0 * SIbairitu + SIx), CSng(SXX4 + SIy))
+                    .DrawLine(PKP, CSng(25.0 * SIbairitu + SIx), SXX4 + SIy, CSng(34.0 * SIbairitu + SIx), SXX4 + SIy)
 
                     TKB.Color = BRI(1)
 
@@ -597,7 +597,7 @@ Err_exit:
                 End If
 
                 If siz < UBound(Szai_data) Then
-                    .DrawLine(PKP, CSng(34.0 * SIbairitu + SIx), CSng(SXX3 + SIy), CSng(105.0 * SIbairitu + SIx), CSng(SXX3 + SIy))
+                    .DrawLine(PKP, CSng(34.0 * SIbairitu + SIx), SXX3 + SIy, CSng(105.0 * SIbairitu + SIx), SXX3 + SIy)
                 End If
 
                 SCX2 = SXX3
@@ -611,7 +611,7 @@ Err_exit:
             End If
 
 
-            .DrawLine(PKP, SIx, CSng(SCX2), CSng(105.0 * SIbairitu + SIx), CSng(SCX2))
+            .DrawLine(PKP, SIx, SCX2, CSng(105.0 * SIbairitu + SIx), SCX2)
 
             Sdrug = SCX2
 
