@@ -154,10 +154,10 @@ Partial Friend Class DX_yakutaiF
 
 
             ''名前項目印字
-            Pen.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(4)))
+            Pen.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(4))
 
 
-            Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(0)))
+            Brush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(0))
 
 
             '苗字印字
@@ -176,7 +176,7 @@ Partial Friend Class DX_yakutaiF
             ''様
             .DrawString("様", PFont, Brush, P_namaeX, P_titleY)
             ''用法印字
-            Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(1)))
+            Brush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(1))
 
             PFont = New Font(FontN, CShort(30 * SIbairitu * Mm4X), FontStyle.Bold)
             Adds = Trim(y_youhouT(Iprint_ID).Text)
@@ -189,7 +189,7 @@ Partial Friend Class DX_yakutaiF
                 Iy_iti = CShort(Iy_iti + (P_aidaY - (Iy_iti + 78 * P_thight) * SIbairitu) / SIbairitu)
             End If
             If IthisPoint > 1 Then
-                Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(2)))
+                Brush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(2))
 
                 PFont = New Font(FontN, CShort(30 * SIbairitu * Mm4X), FontStyle.Bold)
                 Adds = Trim(y_suuT(Iprint_ID).Text) & " " & Trim(y_taniT(Iprint_ID).Text)
@@ -230,7 +230,7 @@ Partial Friend Class DX_yakutaiF
                         If Myokuyou_y > Mokuyou_y Then Mokuyou_y = Myokuyou_y
 
 
-                        Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(4)))
+                        Brush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(4))
 
                         ' The header and its top rule are drawn once, before the first printed
                         ' row.
@@ -574,7 +574,7 @@ Partial Friend Class DX_yakutaiF
                             P_titleY = (Mokuyou_y + (9.5 * A_width) + Maxyokuyou_y * i) * SIbairitu
 
                         End If
-                        Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(3)))
+                        Brush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(3))
 
 
                         ' The day count is printed only with IthisPoint 1, centred between 120 and
@@ -637,7 +637,7 @@ Partial Friend Class DX_yakutaiF
                 ''コメント
                 Adds = IniB.Simg_blank
                 PFont = New Font(FontN, CShort(18 * SIbairitu * Mm4X))
-                Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(5)))
+                Brush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(5))
 
                 P_aidaY = 調剤支援v12.PrintB.PrintTextYmm(e, Adds, PFont, Brush, (Ix_iti + (1 * (1 / P_thight))) * SIbairitu, _
                                             (Iy_iti + 180 + (40 * (1 - Mm4X)) + (15 * Mm4X)) * SIbairitu, _
@@ -662,7 +662,7 @@ Partial Friend Class DX_yakutaiF
             Sm = (Ix_iti + 85)
             Smokuyou_y = (Iy_iti + 190) + (40 * (1 - Mm4X)) + (15 * Mm4X)
 
-            Brush.Color = ColorTranslator.FromOle(CInt(IniB.Lcolor_nai(5)))
+            Brush.Color = ColorTranslator.FromOle(IniB.Lcolor_nai(5))
 
             PFont = New Font(FontN, CShort(16 * SIbairitu * Mm4X))
             P_aidaY = 調剤支援v12.PrintB.PrintTextYmm(e, PrivateB7.C_addres, PFont, Brush, (Sm * SIbairitu), Smokuyou_y * SIbairitu, _
