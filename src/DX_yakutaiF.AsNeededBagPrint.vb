@@ -193,7 +193,7 @@ Partial Friend Class DX_yakutaiF
                 T_naiyou = str_kizamis(0)
                 ' PrintFontLen gets the title and the 140-wide band between x 20 and 160 as its
                 ' limit; without a title, a fixed size is used.
-                PFL = New PrintFontLen(T_naiyou, Sfont, CShort(30 * SIbairitu * Fsize2), CShort(CShort((Ix_iti + 160) * SIbairitu) - CShort((Ix_iti + 20) * SIbairitu)))
+                PFL = New PrintFontLen(T_naiyou, Sfont, CShort(30 * SIbairitu * Fsize2), CShort((Ix_iti + 160) * SIbairitu) - CShort((Ix_iti + 20) * SIbairitu))
                 myFont = PFL.ChSiseFont(e)
 
                 myFont = New Font(myFont, FontStyle.Bold)
@@ -211,7 +211,7 @@ Partial Friend Class DX_yakutaiF
             If IniB.Btai_hosp_print Then
                 If Len(str_kizamis(16)) > 0 Then
                     T_naiyou = str_kizamis(16)
-                    PFL = New PrintFontLen(T_naiyou, Sfont, CShort(20 * SIbairitu * Fsize2), CShort(CShort((Ix_iti + 100) * SIbairitu) - CShort((Ix_iti + 0) * SIbairitu)))
+                    PFL = New PrintFontLen(T_naiyou, Sfont, CShort(20 * SIbairitu * Fsize2), CShort((Ix_iti + 100) * SIbairitu) - CShort((Ix_iti + 0) * SIbairitu))
                     myFont = PFL.ChSiseFont(e)
                     ix_pos = (Ix_iti + 0) * SIbairitu
                     iy_pos = (Iy_iti + (32 * Fsize3)) * SIbairitu
