@@ -78,43 +78,43 @@ Friend Class DX_iniF
 						'旧バージョンの印刷プリンタの処理
 						printerT0.Text = UseFle.SeekStrRight(mpR, ",", 1)
 						' Older layouts stored no scale, so every scale is set to 100.
-						print_baiT0.Text = CStr(100)
+						print_baiT0.Text = "100"
 						printerT1.Text = UseFle.SeekStrRight(mpR, ",", 2)
-						print_baiT1.Text = CStr(100)
+						print_baiT1.Text = "100"
 						' Documents absent from an older layout fall back to the printer currently
 						' set on mainB.PrinDocu.
 						printerT2.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT2.Text = CStr(100)
+						print_baiT2.Text = "100"
 						printerT3.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT3.Text = CStr(100)
+						print_baiT3.Text = "100"
 						printerT4.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT4.Text = CStr(100)
+						print_baiT4.Text = "100"
 						reki_hyouCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 3))
 						rekiCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 4))
 					ElseIf UseFle.SeekStrRight(mpR, ",", 7) = "" Then 
 						printerT0.Text = UseFle.SeekStrRight(mpR, ",", 1)
-						print_baiT0.Text = CStr(100)
+						print_baiT0.Text = "100"
 						printerT1.Text = UseFle.SeekStrRight(mpR, ",", 2)
-						print_baiT1.Text = CStr(100)
+						print_baiT1.Text = "100"
 						printerT2.Text = UseFle.SeekStrRight(mpR, ",", 3)
-						print_baiT2.Text = CStr(100)
+						print_baiT2.Text = "100"
 						printerT3.Text = UseFle.SeekStrRight(mpR, ",", 4)
-						print_baiT3.Text = CStr(100)
+						print_baiT3.Text = "100"
 						printerT4.Text = mainB.PrinDocu.PrinterSettings.PrinterName
-						print_baiT4.Text = CStr(100)
+						print_baiT4.Text = "100"
 						reki_hyouCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 5))
 						rekiCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 6))
 					ElseIf UseFle.SeekStrRight(mpR, ",", 8) = "" Then 
 						printerT0.Text = UseFle.SeekStrRight(mpR, ",", 1)
-						print_baiT0.Text = CStr(100)
+						print_baiT0.Text = "100"
 						printerT1.Text = UseFle.SeekStrRight(mpR, ",", 2)
-						print_baiT1.Text = CStr(100)
+						print_baiT1.Text = "100"
 						printerT2.Text = UseFle.SeekStrRight(mpR, ",", 3)
-						print_baiT2.Text = CStr(100)
+						print_baiT2.Text = "100"
 						printerT3.Text = UseFle.SeekStrRight(mpR, ",", 4)
-						print_baiT3.Text = CStr(100)
+						print_baiT3.Text = "100"
 						printerT4.Text = UseFle.SeekStrRight(mpR, ",", 5)
-						print_baiT4.Text = CStr(100)
+						print_baiT4.Text = "100"
 						reki_hyouCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 6))
 						rekiCH.CheckState = CShort(UseFle.SeekStrRight(mpR, ",", 7))
 					Else
@@ -237,25 +237,25 @@ ERR_Renamed:
 	Private Sub printer_drLI_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles printer_drLI.SelectedIndexChanged
 		
 		'薬歴手帳プリンター
-		If printerT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then
+		If printerT0.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then
 			printerT0.Text = printer_drLI.Text
-			printerT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT1.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT1.Text = printer_drLI.Text
-			printerT1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT1.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT2.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT2.Text = printer_drLI.Text
-			printerT2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT2.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT3.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT3.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT3.Text = printer_drLI.Text
-			printerT3.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT3.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
-		ElseIf printerT4.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer)) Then 
+		ElseIf printerT4.BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200) Then 
 			printerT4.Text = printer_drLI.Text
-			printerT4.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+			printerT4.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
 			
 		End If
 	End Sub
@@ -265,7 +265,7 @@ ERR_Renamed:
 		
 		' Clears the box and marks it so the next list selection fills it.
 		CType(eventSender, System.Windows.Forms.TextBox).Text = ""
-		CType(eventSender, System.Windows.Forms.TextBox).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+		CType(eventSender, System.Windows.Forms.TextBox).BackColor = System.Drawing.Color.FromArgb(255, 200, 255, 200)
 	End Sub
 	
 	
