@@ -37,7 +37,6 @@ Friend Class DX_iniF
 			Application.Exit()
 		End If
 		myMutex.Close()
-		Dim myColor As Integer = mainB.TaTo
 		
 		Call Usefle.Frm_Center(Me)
 		'初期設定データファイルを読み込む

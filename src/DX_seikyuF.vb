@@ -1186,7 +1186,6 @@ Err_Renamed:
         defo_mutexF.Close()
 
 
-        Dim Careseq As Integer = mainB.TaTo
 
         Usefle.Frm_Center(Me)
 

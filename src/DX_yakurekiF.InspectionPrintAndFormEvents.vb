@@ -165,7 +165,6 @@ Partial Public Class DX_yakurekiF
         End If
 
         mutex.Close()
-        Dim TaTo As Boolean = mainB.TaTo
         Call Frm_Center(Me)
 
         ' The password is required only above grade 3 with electronic records on. A failed login

@@ -17,7 +17,6 @@ Public Class DX_yakusokuF
     Private Sub DX_yakusokuF_Load(ByVal sender As System.Object, _
                ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErrorHandle
-        Dim TaTo As Integer
         Dim Isyu As Integer
 
 #If DEBUG = 0 Then
@@ -32,7 +31,6 @@ Public Class DX_yakusokuF
         mtx.Close()
         mtx = Nothing
 #End If
-        TaTo = mainB.TaTo
 
         Call Usefle.Frm_Center(Me)
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor

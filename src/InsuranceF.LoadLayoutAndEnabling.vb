@@ -70,8 +70,6 @@ Partial Friend Class InsuranceF
         End If
         Mut.Close()
 
-        Dim j As Integer
-        j = mainB.TaTo
 
         Cursor.Current = Cursors.WaitCursor
 

@@ -265,7 +265,6 @@ ERR_PrescriptionF_doDGV_Click:
     Private Sub PrescriptionF_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
-        Dim Zts As Boolean = mainB.TaTo
         FormInstance = Me
 
         Call PrescriptionBringToFront()

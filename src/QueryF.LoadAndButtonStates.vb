@@ -37,7 +37,6 @@ Partial Public Class QueryF
         End If
         mObject.Close()
 
-        Dim TaTo As String = mainB.TaTo
 
         Dim conn As OleDbConnection
         Dim comm As OleDbCommand

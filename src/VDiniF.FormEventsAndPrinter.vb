@@ -86,7 +86,6 @@ Partial Public Class VDiniF
             Return
         End If
         objMutex.Close()
-        Dim Dt_p As String = mainB.TaTo
 
         'フォームセンタリング
         Usefle.Frm_Center(Me)
