@@ -213,13 +213,13 @@ Partial Friend Class mainF
                             f_name_len = 調剤支援v12.PrintB.PrintEndX(e, f_name, f_len.ChSiseFont(e), brush1, f_name_len, (SSy + 3) * SIbairitu)
 
                             f_name = SrankingName(2)
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType(f_name_len + (7 * SIbairitu), Single), CType((SSy + 0) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, f_name_len + (7 * SIbairitu), (SSy + 0) * SIbairitu)
 
                             ' When TaTo is set, the medical institution line is left out.
                             If TaTo = False Then
                                 f_name = SrankingName(3)
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(9.0! * SIbairitu), ((Sx + 170) * SIbairitu - (f_name_len + (7 * SIbairitu))))
-                                e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType(f_name_len + (6.5 * SIbairitu), Single), CType((SSy + 5) * SIbairitu, Single))
+                                e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType(f_name_len + (6.5 * SIbairitu), Single), (SSy + 5) * SIbairitu)
                             End If
 
                             f_name = SrankingName(4)
@@ -238,17 +238,17 @@ Partial Friend Class mainF
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), ((Sx + 235) * SIbairitu - (Sx + 160) * SIbairitu))
 
                             brush1.Color() = SGcolor(0)
-                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType((Sx + 160.0!) * SIbairitu, Single), CType((SSy + 0) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, (Sx + 160.0!) * SIbairitu, (SSy + 0) * SIbairitu)
 
                             f_name = SrankingName(6)
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType((Sx + 180.0!) * SIbairitu, Single), CType((SSy + 4.5) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, (Sx + 180.0!) * SIbairitu, CType((SSy + 4.5) * SIbairitu, Single))
 
                             f_name = SrankingName(7)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(13.0! * SIbairitu), ((Sx + 235) * SIbairitu - (Sx + 170.0!) * SIbairitu))
-                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType((Sx + 170.0!) * SIbairitu, Single), CType((SSy + 9.5) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, (Sx + 170.0!) * SIbairitu, CType((SSy + 9.5) * SIbairitu, Single))
 
                             f_name = SrankingName(8)
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType((Sx + 167) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, (Sx + 167) * SIbairitu, (SSy + 15) * SIbairitu)
 
                             Sx = SIx
                             ' The title block is 23 units tall and the heading band 15, so the
@@ -260,34 +260,34 @@ Partial Friend Class mainF
                             ' Column edges used on every row are name 0 to 65, usage 65 to 110,
                             ' action 110 to 170 and cautions 170 to 230. Within the name column,
                             ' No is 0 to 8, the picture 8 to 28 and the text 28 to 65.
-                            e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType(SSy * SIbairitu, Single)) '一番上
-                            e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType(Sx * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '左端
-                            e.Graphics.DrawLine(pens, CType((Sx + 230) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右端
+                            e.Graphics.DrawLine(pens, Sx * SIbairitu, SSy * SIbairitu, (Sx + 230) * SIbairitu, SSy * SIbairitu) '一番上
+                            e.Graphics.DrawLine(pens, Sx * SIbairitu, SSy * SIbairitu, Sx * SIbairitu, (SSy + 15) * SIbairitu) '左端
+                            e.Graphics.DrawLine(pens, (Sx + 230) * SIbairitu, SSy * SIbairitu, (Sx + 230) * SIbairitu, (SSy + 15) * SIbairitu) '右端
 
                             pens.Width = 0.3
-                            e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single)) '一番上
-                            e.Graphics.DrawLine(pens, CType((Sx + 65) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右名前下
-                            e.Graphics.DrawLine(pens, CType((Sx + 110) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右下作用下
-                            e.Graphics.DrawLine(pens, CType((Sx + 170) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右注意下
+                            e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + 7) * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 7) * SIbairitu) '一番上
+                            e.Graphics.DrawLine(pens, (Sx + 65) * SIbairitu, SSy * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 15) * SIbairitu) '右名前下
+                            e.Graphics.DrawLine(pens, (Sx + 110) * SIbairitu, SSy * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 15) * SIbairitu) '右下作用下
+                            e.Graphics.DrawLine(pens, (Sx + 170) * SIbairitu, SSy * SIbairitu, (Sx + 170) * SIbairitu, (SSy + 15) * SIbairitu) '右注意下
 
-                            e.Graphics.DrawLine(pens, CType((Sx + 8) * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) 'Nо下
+                            e.Graphics.DrawLine(pens, (Sx + 8) * SIbairitu, (SSy + 7) * SIbairitu, (Sx + 8) * SIbairitu, (SSy + 15) * SIbairitu) 'Nо下
 
                             For Sk = 0 To 3
-                                e.Graphics.DrawLine(pens, CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single), CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single))
+                                e.Graphics.DrawLine(pens, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + 7) * SIbairitu, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + 15) * SIbairitu)
                             Next Sk
 
                             brush1.Color() = SGcolor(0)
-                            e.Graphics.DrawString(SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType(Sx * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), Sx * SIbairitu, (Sx + 65) * SIbairitu), (SSy + 2) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 65) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 110) * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 110) * SIbairitu, (Sx + 170) * SIbairitu), (SSy + 6) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 170) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
+                            e.Graphics.DrawString(SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 170) * SIbairitu, (Sx + 230) * SIbairitu), (SSy + 6) * SIbairitu)
 
                             Sfont = New Font(IniB.Spr_font(0), 11.0! * SIbairitu)
                             f_name = "No"
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, Sx * SIbairitu, (Sx + 8) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             ' The photo-column heading must follow the same condition as the band
                             ' layout drawn for each row.
@@ -306,7 +306,7 @@ Partial Friend Class mainF
                             Else
                                 Sfont = New Font(IniB.Spr_font(0), 10.0! * SIbairitu)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 8) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 8) * SIbairitu, (Sx + 65) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             f_name = SrankingName(15)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
@@ -315,7 +315,7 @@ Partial Friend Class mainF
                             Else
                                 Sfont = New Font(IniB.Spr_font(0), 11.0! * SIbairitu)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 65) * SIbairitu, (Sx + 74) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             ' In Japanese, this and the remaining timing labels reuse the 11-point
                             ' font set for the first one.
@@ -324,31 +324,31 @@ Partial Friend Class mainF
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 74) * SIbairitu, (Sx + 83) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             f_name = SrankingName(17)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 83) * SIbairitu, (Sx + 92) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             f_name = SrankingName(18)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 92) * SIbairitu, (Sx + 101) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             f_name = SrankingName(19)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 101) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             f_name = ""
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), CType((Sx + 20.0!) * SIbairitu, Single), CType((Sx + 160.0!) * SIbairitu, Single)), Single), CType((SSy + 10.0!) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), brush1, 調剤支援v12.PrintB.CenterX(e, f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), (Sx + 20.0!) * SIbairitu, (Sx + 160.0!) * SIbairitu), (SSy + 10.0!) * SIbairitu)
 
                             Sx = SIx
                             SSy = SSy + 15
@@ -362,31 +362,31 @@ Partial Friend Class mainF
                         ' WW_cnt starts at zero on every call, so it counts rows on this page
                         ' only. For example, with SIintervals_y of 26, the third row (WW_cnt 2)
                         ' starts 52 units below the headings.
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '一番上
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType(Sx * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '左端
-                        e.Graphics.DrawLine(pens, CType((Sx + 230) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '右端
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 230) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu) '一番上
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Sx * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu) '左端
+                        e.Graphics.DrawLine(pens, (Sx + 230) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 230) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu) '右端
 
                         pens.Width = 0.1
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '上薬の名前から用法名まで
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu) '上薬の名前から用法名まで
                         ' Japanese sheets with generic info on get three bands, with dividers at
                         ' 12 and 19. Otherwise there are two bands, divided at 16, holding
                         ' ingredient and type. The same condition picks the heading text and what
                         ' is printed in the bands, so these must change together.
                         If InsuDataB.Benglish(InsuDataB.IpresNo) = False And j_kouhatuPriCB.Checked Then
-                            e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '薬の名前から用法名まで
+                            e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu) '薬の名前から用法名まで
                         Else
-                            e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         End If
-                        e.Graphics.DrawLine(pens, CType((Sx + 8) * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawLine(pens, (Sx + 8) * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 8) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
-                        e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 28) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 28) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         pens.Width = 0.3
-                        e.Graphics.DrawLine(pens, CType((Sx + 65) * SIbairitu, Single), CType((SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) 'UP薬の名前から用法名まで
-                        e.Graphics.DrawLine(pens, CType((Sx + 65) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                        e.Graphics.DrawLine(pens, CType((Sx + 110) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                        e.Graphics.DrawLine(pens, CType((Sx + 170) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawLine(pens, (Sx + 65) * SIbairitu, (SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu) 'UP薬の名前から用法名まで
+                        e.Graphics.DrawLine(pens, (Sx + 65) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                        e.Graphics.DrawLine(pens, (Sx + 110) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                        e.Graphics.DrawLine(pens, (Sx + 170) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 170) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         PPzai_name = InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), 6)
 
@@ -396,7 +396,7 @@ Partial Friend Class mainF
                             ' the five timing cells at 74, 83, 92 and 101, matching the dividers
                             ' drawn under the headings.
                             For Sk = 0 To 3
-                                e.Graphics.DrawLine(pens, CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                                e.Graphics.DrawLine(pens, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu)
                             Next Sk
                         End If
 
@@ -426,7 +426,7 @@ Partial Friend Class mainF
                         ' characters. The 64-unit width is one short of the 65-unit name column.
                         f_len = New PrintFontLen(Swf, IniB.Spr_font(0), CInt(12.0! * SIbairitu), 64 * SIbairitu)
 
-                        e.Graphics.DrawString(Swf, New Font(f_len.ChSiseFont(e), FontStyle.Bold), brush1, CType((Sx + 1) * SIbairitu, Single), CType((SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawString(Swf, New Font(f_len.ChSiseFont(e), FontStyle.Bold), brush1, (Sx + 1) * SIbairitu, (SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         '色を設定
                         brush1.Color() = SGcolor(0)
@@ -434,7 +434,7 @@ Partial Friend Class mainF
                         '通常フォント
                         Sfont = New Font(IniB.Spr_font(0), 10.0! * SIbairitu)
                         Swf = Trim(j_noL(i).Text)
-                        e.Graphics.DrawString(Swf, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, Swf, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 8 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawString(Swf, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, Swf, Sfont, Sx * SIbairitu, (Sx + 8) * SIbairitu), (SSy + 8 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         'Hマーク
                         If InsuB.BoolHiRiskDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, i)) And Igrade > 3 Then
@@ -442,7 +442,7 @@ Partial Friend Class mainF
                             Swf = "H"
                             ' The H mark sits in the bottom-left of the No cell. It is printed
                             ' only for high-risk drugs when Igrade is above 3.
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 8.0! * SIbairitu), brush1, CType((Sx + 5.5!) * SIbairitu, Single), CType((SSy + 23 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 8.0! * SIbairitu), brush1, (Sx + 5.5!) * SIbairitu, (SSy + 23 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         End If
 
                         '写真印刷
@@ -558,11 +558,11 @@ Partial Friend Class mainF
                         ' slot, each centred in its 9-unit cell between 65 and 110. Anything else
                         ' gets one string centred across the whole usage column.
                         If AcquZaikeiRese(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 5, i), "") = "内用薬" And PPzai_name <> "屯服" Then
-                            e.Graphics.DrawString(Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 65) * SIbairitu, (Sx + 74) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 74) * SIbairitu, (Sx + 83) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 83) * SIbairitu, (Sx + 92) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 92) * SIbairitu, (Sx + 101) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 101) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         Else
                             '頓服表示
                             If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, CType(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), Integer)) = "屯服" Then
@@ -574,7 +574,7 @@ Partial Friend Class mainF
                             Else
                                 Swf = Trim(j_okiT(i).Text)
                             End If
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.CenterX(e, Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), brush1, 調剤支援v12.PrintB.CenterX(e, Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), (Sx + 65) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         End If
 
                         '従来は薬の作用が色変化あり⇒なしへ
@@ -625,7 +625,7 @@ Partial Friend Class mainF
                                 brush1.Color() = SGcolor(6)
                             End If
 
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.RightX(e, Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), CType((Sx + 109) * SIbairitu, Single)), Single), CType((SSy + 21 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, 調剤支援v12.PrintB.RightX(e, Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), (Sx + 109) * SIbairitu), (SSy + 21 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         End If
 
@@ -690,7 +690,7 @@ Partial Friend Class mainF
 
                         pens.Width = 0.5
 
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '一番下
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 230) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu) '一番下
 
                         SIy_end = (SSy + (SIintervals_y * WW_cnt))
 
