@@ -62,8 +62,8 @@ Partial Friend Class mainF
 
         ' One brush draws all text and is recoloured per item, so each draw uses whatever colour
         ' was set last. Keep the ZI_bu_cs assignments ahead of the draws they belong to.
-        BRSH_Red = New SolidBrush(System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(0, Byte), CType(200, Byte)))
-        PEN = New System.Drawing.Pen(System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(0, Byte), CType(0, Byte)), 1)
+        BRSH_Red = New SolidBrush(System.Drawing.Color.FromArgb(255, 0, 0, 200))
+        PEN = New System.Drawing.Pen(System.Drawing.Color.FromArgb(255, 0, 0, 0), 1)
 
         PFlen1 = New PrintFontLen()
 
@@ -608,7 +608,7 @@ Partial Friend Class mainF
                         If IniB.Bpicture And Microsoft.VisualBasic.Len(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 4, Idrug_i)) > 1 And My.Computer.FileSystem.FileExists(IniB.Spic_dir & InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 4, Idrug_i)) Then
 
                             Img = System.Drawing.Image.FromFile(IniB.Spic_dir & InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 4, Idrug_i))
-                            rec1 = New System.Drawing.RectangleF(CType(((9 + FJx) * SIbairitu), Single), CType(((7 + FlenB + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu), Single), CType((IniB.SIimg_iti(0) * SIbairitu), Single), CType((IniB.SIimg_iti(1) * SIbairitu), Single))
+                            rec1 = New System.Drawing.RectangleF((9 + FJx) * SIbairitu, (7 + FlenB + (SIintervals_y * (Rec_dr_co - 1))) * SIbairitu, IniB.SIimg_iti(0) * SIbairitu, IniB.SIimg_iti(1) * SIbairitu)
                             ' rec2 is a source crop in image pixels taken from SIimg_iti(2..5).
                             ' rec1 places it at column 9, sized SIimg_iti(0) by SIimg_iti(1) and
                             ' scaled.
