@@ -255,33 +255,33 @@ Partial Friend Class mainF
     Private Sub PrepareButtonColore(ByVal SHid As Integer)
         ' Every step button is first reset to opaque light gray (224,224,224) before the current
         ' one turns yellow.
-        pre_custB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_drugB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_jyouB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_noteB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_accoB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        pre_custB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_drugB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_jyouB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_noteB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_accoB.BackColor = Color.FromArgb(255, 224, 224, 224)
 
         Select Case SHid
             Case 1
-                pre_custB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_custB.BackColor = Color.FromArgb(255, 255, 0)
                 ' Only the patient step enables the date boxes. Later steps lock the prescription
                 ' date, and the consultation date too unless TaTo is set.
                 cons_co_dateT.Enabled = True
                 cons_pr_dateT.Enabled = True
             Case 2
-                pre_drugB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_drugB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
             Case 3
-                pre_jyouB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_jyouB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
             Case 4
-                pre_noteB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_noteB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
             Case 5
-                pre_accoB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_accoB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
         End Select
