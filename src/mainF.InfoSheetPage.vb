@@ -483,15 +483,15 @@ Partial Friend Class mainF
                             ' an ingredient name. Any other code gets a fixed message.
                             If InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 9, i) = "1" Then
                                 '後発品がない
-                                Swf = CStr("ジェネリックはありません")
+                                Swf = "ジェネリックはありません"
                             ElseIf InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 9, i) = "2" Then
                                 '後発医薬品に変更できる
                                 If Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i)) = 9 Then
-                                    Swf = CStr(InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更")
+                                    Swf = InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更"
                                 Else
                                     If Microsoft.VisualBasic.Right(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 3) = "ZZZ" Then
                                         '変更後の成分コード　includeInsu.vb
-                                        Swf = CStr(InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更")
+                                        Swf = InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更"
                                     Else
                                         '変更後の一般名がない
                                         Swf = "ジェネリックがあります"
@@ -500,11 +500,11 @@ Partial Friend Class mainF
                             ElseIf InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 9, i) = "3" Then
                                 '後発医薬品がある
                                 If Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i)) = 9 Then
-                                    Swf = CStr(InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更")
+                                    Swf = InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更"
                                 Else
                                     If Microsoft.VisualBasic.Right(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 3) = "ZZZ" Then
                                         '変更後の成分コード　includeInsu.vb
-                                        Swf = CStr(InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更")
+                                        Swf = InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更"
                                     Else
                                         '変更後の一般名がない
                                         Swf = "ジェネリック医薬品です"
