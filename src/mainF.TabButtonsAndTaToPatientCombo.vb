@@ -405,7 +405,7 @@ Err_L:
         ' OleDb binds ? parameters by position, so the two AddWithValue calls must stay in this
         ' order.
         COM.CommandText = "UPDATE insu_custs SET IC_mode=? WHERE IC_custTelID=?"
-        COM.Parameters.AddWithValue("?", CStr(Scust_pres_mode(IpresNo)))
+        COM.Parameters.AddWithValue("?", Scust_pres_mode(IpresNo))
         ' If() sends an empty string instead of Nothing when no phone ID is held.
         COM.Parameters.AddWithValue("?", If(Scust_pres_tel(IpresNo), ""))
         RecordsAffected = COM.ExecuteNonQuery()
