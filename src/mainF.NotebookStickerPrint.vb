@@ -16,7 +16,7 @@ Partial Friend Class mainF
         Dim Lin_last As Single
         Dim aw As Single
 
-        Dim Adata_s, Bmaker As String
+        Dim Slast_dhd, Sdoct_name As String
 
         Dim Istencil As Integer
         Dim Z, k, IkeepDX As Integer
@@ -26,11 +26,11 @@ Partial Friend Class mainF
         Dim Pn_size As System.Drawing.Pen
         Dim ASize As Single
         Dim Cpw() As Single
-        Dim posymed As Single
-        Dim Privat0 As String = ""
-        Dim Privat1 As String = ""
-        Dim Privat4 As String = ""
-        Dim Privat7 As String = ""
+        Dim SsY As Single
+        Dim Slast_suu As String = ""
+        Dim Slast_zai As String = ""
+        Dim Sdepa_name As String = ""
+        Dim Slast_youhou As String = ""
 
         ReDim CbackL(8)
         ReDim Cpw(2)
@@ -72,8 +72,8 @@ Partial Friend Class mainF
             Cpw(2) = 98
         End If
         Dim outstr As String
-        Dim con3main, con4main As OleDbConnection
-        Dim Lxokk, Refx, Refy, Mxok, Mxyy, Mlen As Single
+        Dim drugCON, tyouzaiCON As OleDbConnection
+        Dim SsX, Refx, Refy, Mxok, Mxyy, Mlen As Single
         Dim memeRect As RectangleF
         Dim StsrcRect As RectangleF
 
@@ -86,11 +86,11 @@ Partial Friend Class mainF
         Refy = Mlen / Mxyy
         CSolid.Color = CbackL(7)
         meFont = New System.Drawing.Font(IniB.Spr_font(1), IFont_size + 1)
-        Lxokk = SIw * 8 * SIbairitu + SIx
+        SsX = SIw * 8 * SIbairitu + SIx
         ' aw is still 0 here, so the name line sits 0.6 × SIbairitu below SIy.
-        posymed = aw + 0.6 * SIbairitu + SIy
+        SsY = aw + 0.6 * SIbairitu + SIy
         outstr = AcquNameInsu(custT0.Text) & " 様のお薬です"
-        g.DrawString(outstr, meFont, CSolid, Lxokk, posymed)
+        g.DrawString(outstr, meFont, CSolid, SsX, SsY)
         ASize = 3
         ' This leaves 3 × SIbairitu of space below the name line before the date line.
         aw = aw + 0.6 * SIbairitu + SIy + ASize * SIbairitu
@@ -101,19 +101,19 @@ Partial Friend Class mainF
             outstr = DateJapan(CDate(Scons_pres_date(IpresNo)), 1) & "　　" & SharpRemoveInsu(cons_hospT0.Text)
             aw = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 5 * SIbairitu + SIx, aw + 0.6 * SIbairitu, SIw * Cpw(2) * SIbairitu + SIx, 0.2, 0, 300)
         End If
-        con4main = OpenNewTyouzaiCON()
+        tyouzaiCON = OpenNewTyouzaiCON()
 
-        con3main = OpenNewDrugCON()
+        drugCON = OpenNewDrugCON()
 
         aw = aw + 0.4
         Lin_mae = aw
         For Z = 0 To Izai_array_suu(IpresNo)
             ' The prescriber header is printed only when field 2 changes between groups, so
             ' consecutive groups with the same value share one header.
-            If Adata_s <> Spres_zai(IpresNo, 2, Z) Then
-                Adata_s = Spres_zai(IpresNo, 2, Z)
-                Bmaker = AcquNameInsu(ConvDHDInsu(con4main, Spres_zai(IpresNo, 2, Z), 0, False))
-                Privat4 = ConvDHDInsu(con4main, Spres_zai(IpresNo, 2, Z), 2, False)
+            If Slast_dhd <> Spres_zai(IpresNo, 2, Z) Then
+                Slast_dhd = Spres_zai(IpresNo, 2, Z)
+                Sdoct_name = AcquNameInsu(ConvDHDInsu(tyouzaiCON, Spres_zai(IpresNo, 2, Z), 0, False))
+                Sdepa_name = ConvDHDInsu(tyouzaiCON, Spres_zai(IpresNo, 2, Z), 2, False)
                 If Z > 0 Then
                     Pn_size.Width = 0.1
                     g.DrawLine(Pn_size, SIw * 1 * SIbairitu + SIx, Lin_mae, SIw * 20 * SIbairitu + SIx, Lin_mae)
@@ -123,7 +123,7 @@ Partial Friend Class mainF
                     g.DrawLine(Pn_size, SIw * 19 * SIbairitu + SIx, Lin_last, SIw * 19 * SIbairitu + SIx, Lin_mae)
                 End If
                 CSolid.Color = CbackL(7)
-                outstr = Privat4 + "　　" + Bmaker + " 医師"
+                outstr = Sdepa_name + "　　" + Sdoct_name + " 医師"
                 Lin_last = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 20 * SIbairitu + SIx, Lin_mae + 0.6 * SIbairitu, SIw * Cpw(2) * SIbairitu + SIx, 0.2, 0, 300)
                 Pn_size.Width = 0.1
                 g.DrawLine(Pn_size, SIw * 1 * SIbairitu + SIx, Lin_last, SIw * Cpw(0) * SIbairitu + SIx, Lin_last)
@@ -133,13 +133,13 @@ Partial Friend Class mainF
             ' printed under it.
             For k = 0 To Idrug_array_suu(IpresNo)
                 If Spres_drug(IpresNo, 0, k) = Spres_zai(IpresNo, 0, Z) Then
-                    ' This reads as (j_suuT(k).Text = Privat0) = False. The day or dose label is
+                    ' This reads as (j_suuT(k).Text = Slast_suu) = False. The day or dose label is
                     ' drawn only when the count, field 7 or the dosage type differs from the
                     ' previous drug, so consecutive matching drugs share one label.
-                    If j_suuT(k).Text = Privat0 = False Or Privat7 <> PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 7) Or Privat1 <> PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 6) Then
-                        Privat0 = j_suuT(k).Text
+                    If j_suuT(k).Text = Slast_suu = False Or Slast_youhou <> PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 7) Or Slast_zai <> PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 6) Then
+                        Slast_suu = j_suuT(k).Text
 
-                        Privat7 = PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 7)
+                        Slast_youhou = PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 7)
 
                         Linep1 = Lin_mae
                         If k > 0 Then
@@ -147,20 +147,20 @@ Partial Friend Class mainF
                         End If
 
                         CSolid.Color = CbackL(7)
-                        Privat1 = PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 6)
+                        Slast_zai = PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, k), 6)
 
                         ' These dosage types count in days (日分), 屯服 counts in doses (回分), and any
                         ' other type shows the bare number.
-                        If Privat1 = "内服" Or Privat1 = "一包" Or Privat1 = "内服_1" Or Privat1 = "湯" Or Privat1 = "内滴" Or Privat1 = "浸煎" Then
-                            outstr = Privat0 & "日分"
-                        ElseIf Privat1 = "屯服" Then
-                            outstr = Privat0 & "回分"
+                        If Slast_zai = "内服" Or Slast_zai = "一包" Or Slast_zai = "内服_1" Or Slast_zai = "湯" Or Slast_zai = "内滴" Or Slast_zai = "浸煎" Then
+                            outstr = Slast_suu & "日分"
+                        ElseIf Slast_zai = "屯服" Then
+                            outstr = Slast_suu & "回分"
                         Else
-                            outstr = Privat0
+                            outstr = Slast_suu
                         End If
-                        Lxokk = SIw * 3 * SIbairitu + SIx
-                        posymed = Linep1 + 0.6 * SIbairitu
-                        g.DrawString(outstr, meFont, CSolid, Lxokk, posymed)
+                        SsX = SIw * 3 * SIbairitu + SIx
+                        SsY = Linep1 + 0.6 * SIbairitu
+                        g.DrawString(outstr, meFont, CSolid, SsX, SsY)
                     End If
                     ' Linep2 keeps the row's top so the quantity column starts level with the drug
                     ' name.
@@ -181,7 +181,7 @@ Partial Friend Class mainF
 
                     ' Internal drugs that are not 屯服 get the internal colour. A group typed 屯服
                     ' gets its own colour, and everything else gets the external colour.
-                    If AcquZaikeiRese(Sdrug_pres_Data(IpresNo, 5, k), "") = "内用薬" And Privat1 <> "屯服" Then
+                    If AcquZaikeiRese(Sdrug_pres_Data(IpresNo, 5, k), "") = "内用薬" And Slast_zai <> "屯服" Then
                         CSolid.Color = CbackL(3) '内服色
                     ElseIf Spres_zai(IpresNo, 6, Spres_drug(IpresNo, 0, k)) = "屯服" Then
                         CSolid.Color = CbackL(2) '屯服色
@@ -204,11 +204,11 @@ Partial Friend Class mainF
                     ' 9-character code is printed with the 【処】 prefix.
                     If no_stGeneCH.Checked And Strings.Right(Spres_drug(IpresNo, 12, k), 3) = "ZZZ" Then
                         CSolid.Color = CbackL(8)
-                        outstr = ConvGeneralInsu(con3main, Spres_drug(IpresNo, 12, k), 2, False)
+                        outstr = ConvGeneralInsu(drugCON, Spres_drug(IpresNo, 12, k), 2, False)
                         Lin_mae = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 20 * SIbairitu + SIx, Lin_mae + 0.4 * SIbairitu, SIw * Cpw(1) * SIbairitu + SIx, 0.1, 0, 300)
                     ElseIf no_stGeneCH.Checked = True AndAlso Len(Spres_drug(IpresNo, 12, k)) = 9 Then
                         CSolid.Color = CbackL(8)
-                        outstr = "【処】" + ConvDrugInsu(con3main, Spres_drug(IpresNo, 12, k), 1, False)
+                        outstr = "【処】" + ConvDrugInsu(drugCON, Spres_drug(IpresNo, 12, k), 1, False)
                         Lin_mae = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 20 * SIbairitu + SIx, Lin_mae + 0.4 * SIbairitu, SIw * Cpw(1) * SIbairitu + SIx, 0.1, 0, 300)
                     End If
 
@@ -229,12 +229,12 @@ Partial Friend Class mainF
                 Linep2 = Lin_mae
             Next k
             CSolid.Color = CbackL(6)
-            outstr = Privat1 & "　" & Trim(j_youhouT(IkeepDX).Text)
+            outstr = Slast_zai & "　" & Trim(j_youhouT(IkeepDX).Text)
             Lin_mae = PrintTextYmm(e, outstr, meFont, CSolid, SIw * 30 * SIbairitu + SIx, Lin_mae, SIw * Cpw(2) * SIbairitu + SIx, 0.2, 0, 300)
             If Z < Izai_array_suu(IpresNo) Then g.DrawLine(Pn_size, SIw * 20 * SIbairitu + SIx, Lin_mae, SIw * Cpw(0) * SIbairitu + SIx, Lin_mae)
         Next Z
-        CloseNewTyouzaiCON(con4main)
-        CloseNewDrugCON(con3main)
+        CloseNewTyouzaiCON(tyouzaiCON)
+        CloseNewDrugCON(drugCON)
 
         g.DrawLine(Pn_size, SIw * 1 * SIbairitu + SIx, Lin_mae, SIw * Cpw(0) * SIbairitu + SIx, Lin_mae)
         g.DrawLine(Pn_size, SIw * 19 * SIbairitu + SIx, Lin_last, SIw * 19 * SIbairitu + SIx, Lin_mae)
@@ -279,12 +279,12 @@ Partial Friend Class mainF
             outstr = "見本です"
             meFont.Dispose()
             meFont = New System.Drawing.Font(IniB.Spr_font(1), 15, FontStyle.Bold)
-            Lxokk = SIx
-            posymed = SIy
-            g.DrawString(outstr, meFont, CSolid, Lxokk, posymed)
-            Lxokk = SIx + 10
-            posymed = SIy + 20
-            g.DrawString(outstr, meFont, CSolid, Lxokk, posymed)
+            SsX = SIx
+            SsY = SIy
+            g.DrawString(outstr, meFont, CSolid, SsX, SsY)
+            SsX = SIx + 10
+            SsY = SIy + 20
+            g.DrawString(outstr, meFont, CSolid, SsX, SsY)
         End If
 
         meFont.Dispose()
@@ -299,8 +299,8 @@ Partial Friend Class mainF
 ' is only set below. Any other error skips the failing statement and drawing goes on.
 err_PriPrint:
         If Err.Number = 9 Then
-            CloseNewTyouzaiCON(con4main)
-            CloseNewDrugCON(con3main)
+            CloseNewTyouzaiCON(tyouzaiCON)
+            CloseNewDrugCON(drugCON)
             Exit Function
         End If
         Resume Next
