@@ -10,9 +10,9 @@ Partial Friend Class mainF
                             ByRef Bsize As Boolean) As Single
         '処方箋イメージ印刷処理
         Dim Qii, Qk, Mi As Integer
-        Dim Q_by_ku As String = "", Q_kigou As String = ""
-        Dim Q_contents As String = "", Sbef_gene_rp_No As String = ""
-        Dim Q_day_use_ku As String = "", Q_ku As String = ""
+        Dim Slast_zai As String = "", Sdepa_name As String = ""
+        Dim Sdoct_name As String = "", Slast_dhd As String = ""
+        Dim Slast_suu As String = "", Slast_youhou As String = ""
         Dim StateSGra As String
         Dim Sbrush(8) As Color
         Dim Gyou_spaces(2) As Single
@@ -24,8 +24,8 @@ Partial Friend Class mainF
         Dim MMXY As Single, MM2XY As Single
         Dim share_length_tate As Single
 
-        Dim CADC As OleDbConnection
-        Dim MKYC As OleDbConnection
+        Dim tyouzaiCON As OleDbConnection
+        Dim drugCON As OleDbConnection
 
         SPblue_br = New SolidBrush(Color.FromArgb(255, 0, 0, 200))
         Spen1 = New System.Drawing.Pen(Color.FromArgb(255, 0, 0, 0), 1)
@@ -89,17 +89,17 @@ Partial Friend Class mainF
         End If
 
         '医薬品名印刷
-        CADC = mainB.OpenNewTyouzaiCON() : MKYC = mainB.OpenNewDrugCON()
+        tyouzaiCON = mainB.OpenNewTyouzaiCON() : drugCON = mainB.OpenNewDrugCON()
 
         BaseYw = BaseYw + 0.4
         For Qii = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
             ' The doctor header prints only when the doctor code changes between groups.
-            ' Sbef_gene_rp_No starts empty, so the first group prints unless its code is empty
+            ' Slast_dhd starts empty, so the first group prints unless its code is empty
             ' too.
-            If Sbef_gene_rp_No <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii) Then
-                Sbef_gene_rp_No = InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii)
-                Q_contents = InsuB.AcquNameInsu(InsuB.ConvDHDInsu(CADC, InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii), 0, False))
-                Q_kigou = InsuB.ConvDHDInsu(CADC, InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii), 2, False)
+            If Slast_dhd <> InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii) Then
+                Slast_dhd = InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii)
+                Sdoct_name = InsuB.AcquNameInsu(InsuB.ConvDHDInsu(tyouzaiCON, InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii), 0, False))
+                Sdepa_name = InsuB.ConvDHDInsu(tyouzaiCON, InsuDataB.Spres_zai(InsuDataB.IpresNo, 2, Qii), 2, False)
                 If Qii > 0 Then
                     Spen1.Width = 0.1
                     gra.DrawLine(Spen1, (SIw * 1 * SIbairitu) + SIx, BaseYw, SIw * 20 * SIbairitu + SIx, BaseYw)    'up line
@@ -108,7 +108,7 @@ Partial Friend Class mainF
                     gra.DrawLine(Spen1, SIw * 19 * SIbairitu + SIx, DocYw, (SIw * 19 * SIbairitu) + SIx, BaseYw)  'left line
                 End If
                 SPblue_br.Color = Sbrush(7)
-                StateSGra = Q_kigou & "　　" & Q_contents & " 医師"
+                StateSGra = Sdepa_name & "　　" & Sdoct_name & " 医師"
                 ' DocYw keeps the header bottom for the vertical lines drawn at the next doctor
                 ' and at the end.
                 DocYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.6 * SIbairitu, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
@@ -125,20 +125,20 @@ Partial Friend Class mainF
                     ' Days and usage are printed only when days text, column 7 or kind (column 6)
                     ' differs from the previous drug, so consecutive drugs with equal values share
                     ' one header.
-                    If j_suuT(Qk).Text <> Q_day_use_ku Or Q_ku <> InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 7) Or Q_by_ku <> InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 6) Then
-                        Q_day_use_ku = j_suuT(Qk).Text : Q_ku = InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 7)
+                    If j_suuT(Qk).Text <> Slast_suu Or Slast_youhou <> InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 7) Or Slast_zai <> InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 6) Then
+                        Slast_suu = j_suuT(Qk).Text : Slast_youhou = InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 7)
                         BaseYw2 = BaseYw
                         If Qk > 0 Then
                             gra.DrawLine(Spen1, (SIw * 1 * SIbairitu) + SIx, BaseYw2, (SIw * 20 * SIbairitu) + SIx, BaseYw2) 'item up line
                         End If
                         SPblue_br.Color = Sbrush(7)
-                        Q_by_ku = InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 6)  'Item main Printing
-                        If Q_by_ku = "内服" Or Q_by_ku = "一包" Or Q_by_ku = "内服_1" Or Q_by_ku = "湯" Or Q_by_ku = "内滴" Or Q_by_ku = "浸煎" Then
-                            StateSGra = Q_day_use_ku & "日分"
-                        ElseIf Q_by_ku = "屯服" Then
-                            StateSGra = Q_day_use_ku & "回分"
+                        Slast_zai = InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, Qk), 6)  'Item main Printing
+                        If Slast_zai = "内服" Or Slast_zai = "一包" Or Slast_zai = "内服_1" Or Slast_zai = "湯" Or Slast_zai = "内滴" Or Slast_zai = "浸煎" Then
+                            StateSGra = Slast_suu & "日分"
+                        ElseIf Slast_zai = "屯服" Then
+                            StateSGra = Slast_suu & "回分"
                         Else
-                            StateSGra = Q_day_use_ku
+                            StateSGra = Slast_suu
                         End If
                         SsX = SIw * 3 * SIbairitu + SIx : SsY = BaseYw2 + 0.6 * SIbairitu
                         gra.DrawString(StateSGra, Sfont, SPblue_br, SsX, SsY)
@@ -163,7 +163,7 @@ Partial Friend Class mainF
 
                     ' Internal medicine that is not 屯服 prints in blue, 屯服 groups in green, and
                     ' everything else in red.
-                    If ReseB.AcquZaikeiRese(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 5, Qk), "") = "内用薬" And Q_by_ku <> "屯服" Then
+                    If ReseB.AcquZaikeiRese(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 5, Qk), "") = "内用薬" And Slast_zai <> "屯服" Then
                         SPblue_br.Color = Sbrush(3)     'Item Naifuku Blue Printing
                     Else
                         ' The drug's group key is used directly as the group index to read the
@@ -195,12 +195,12 @@ Partial Friend Class mainF
                     If no_stGeneCH.Checked = True AndAlso Microsoft.VisualBasic.Right(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk), 3) = "ZZZ" Then
                         'general medicine
                         SPblue_br.Color = Sbrush(8)
-                        StateSGra = InsuB.ConvGeneralInsu(MKYC, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk), 2, False)
+                        StateSGra = InsuB.ConvGeneralInsu(drugCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk), 2, False)
                         BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
                     ElseIf no_stGeneCH.Checked = True AndAlso Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk)) = 9 Then
                         'general medicine
                         SPblue_br.Color = Sbrush(8)
-                        StateSGra = "【処】" & InsuB.ConvDrugInsu(MKYC, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk), 1, False)
+                        StateSGra = "【処】" & InsuB.ConvDrugInsu(drugCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, Qk), 1, False)
                         BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 20 * SIbairitu + SIx, BaseYw + 0.4 * SIbairitu, SIw * Gyou_spaces(1) * SIbairitu + SIx, 0.1, 0, 300)
                     End If
                     If IniB.Btack_kounou = True And no_stEffectCH.Checked = True Then
@@ -221,8 +221,8 @@ Partial Friend Class mainF
             Next
 
             SPblue_br.Color = Sbrush(6)     'Item Ca day Blue Printing
-            ' Q_by_ku is the kind of the last drug that changed the header.
-            StateSGra = Q_by_ku & "　" & Trim(j_youhouT(Mi).Text)
+            ' Slast_zai is the kind of the last drug that changed the header.
+            StateSGra = Slast_zai & "　" & Trim(j_youhouT(Mi).Text)
             BaseYw = 調剤支援v12.PrintB.PrintTextYmmPic(e, StateSGra, Sfont, SPblue_br, SIw * 30 * SIbairitu + SIx, BaseYw, SIw * Gyou_spaces(2) * SIbairitu + SIx, 0.2, 0, 300)
             'next line
             If Qii < InsuDataB.Izai_array_suu(InsuDataB.IpresNo) Then
@@ -230,7 +230,7 @@ Partial Friend Class mainF
             End If
         Next
 
-        mainB.CloseNewTyouzaiCON(CADC) : mainB.CloseNewDrugCON(MKYC)
+        mainB.CloseNewTyouzaiCON(tyouzaiCON) : mainB.CloseNewDrugCON(drugCON)
         gra.DrawLine(Spen1, (SIw * 1 * SIbairitu) + SIx, BaseYw, SIw * Gyou_spaces(0) * SIbairitu + SIx, BaseYw)
         gra.DrawLine(Spen1, SIw * 19 * SIbairitu + SIx, DocYw, (SIw * 19 * SIbairitu) + SIx, BaseYw)   'last drug left line
 
@@ -288,7 +288,7 @@ Err_CP:
         ' Error 9 (subscript out of range) leaves at once. If this happens before the return value
         ' is set below, the function returns 0 and the footer is not drawn.
         If Err.Number = 9 Then
-            mainB.CloseNewTyouzaiCON(CADC) : mainB.CloseNewDrugCON(MKYC)
+            mainB.CloseNewTyouzaiCON(tyouzaiCON) : mainB.CloseNewDrugCON(drugCON)
             If Sfont IsNot Nothing Then Sfont.Dispose()
             SPblue_br.Dispose() : Spen1.Dispose()
             Exit Function
