@@ -449,11 +449,11 @@ Partial Class mainF
                     If Val(Sdata(1, Iarray)) > 0 Then
                         cons_dr_suuT.Text = Format(Val(Sdata(1, Iarray)), "")
                     Else
-                        cons_dr_suuT.Text = CStr(1)
+                        cons_dr_suuT.Text = "1"
                     End If
 
                     ' The dosage count defaults to 1 and is derived only for 内服.
-                    cons_dr_bunT.Text = CStr(1)
+                    cons_dr_bunT.Text = "1"
                     If cons_dr_zaiCO.Text = "内服" Then
                         If InStr(cons_dr_youhouT.Text, "日") > 0 AndAlso InStr(cons_dr_youhouT.Text, "回") > 0 Then
                             cons_dr_bunT.Text = ChrCnd(LeftStrS(RightStrS(cons_dr_youhouT.Text, "日"), "回"))
