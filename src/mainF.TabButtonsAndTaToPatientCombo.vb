@@ -415,9 +415,7 @@ Err_L:
 
     '先に全てに対する処理を行う 
     Private Sub tato_custCO0_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tato_custCO0.Enter, tato_custCO1.Enter
-        Dim CMB As New ComboBox
-        CMB = CType(sender, ComboBox)
-        Call SelCtlCo(CMB)
+        Call SelCtlCo(CType(sender, ComboBox))
     End Sub
 
     Private Sub tato_custCO0_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tato_custCO0.KeyDown, tato_custCO1.KeyDown
