@@ -214,13 +214,12 @@ ReceiveBasicErr: '  特殊エラー時
     Public Sub cust_selectL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cust_selectL0.Click, cust_selectL1.Click, cust_selectL2.Click
         '患者選択
         Dim SenderObj As Label = CType(sender, Label)
-        Dim Iname As String
         Dim Ino As Short
 
         ' The slot number is the text after the first 12 characters of the label name. For
         ' example, "cust_selectL2" gives 2. Every label wired to this handler must end in digits,
         ' or CShort throws.
-        Iname = Mid(SenderObj.Name, 13) : Ino = CShort(Iname)
+        Ino = CShort(Mid(SenderObj.Name, 13))
         If Igrade < 3 Then Exit Sub
         If InsuDataB.Bpres_change = False Then Exit Sub '伝票変更中かどうか。
         ' Clicking the slot that is already current and filled returns before anything is saved or
