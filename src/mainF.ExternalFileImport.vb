@@ -48,7 +48,6 @@ Partial Class mainF
         Dim Ikensaku As Integer
         Dim IsiteiR As Integer
         Dim Sdata As String
-        Dim custcodeSt As String
         Dim Icount As Integer
         Dim Ive As Integer
         Dim NumArr As Integer
@@ -153,9 +152,8 @@ Partial Class mainF
                         For Ivar = 0 To IsiteiR
                             If SLine_q(0, IsiteiR) = False Then
                                 If LeftStr(Sline(Ivar), Sdivide) = SconnectCuSign Then
-                                    custcodeSt = SeekStrRight(Sline(Ivar), Sdivide, SHconnectCuCodeIti)
                                     '//--- 顧客情報セット
-                                    custT0.Text = custcodeSt
+                                    custT0.Text = SeekStrRight(Sline(Ivar), Sdivide, SHconnectCuCodeIti)
                                     SLine_q(0, Ivar) = True
                                 End If
 
