@@ -35,7 +35,7 @@ Partial Friend Class mainF
         Dim SmojiX As Single, SmojiY As Single
         Dim StringX As String
         Dim RecF As RectangleF
-        Dim Iname As Single, Iname1 As Single
+        Dim SIorg_x As Single, SIorg_y As Single
         Dim com As OleDbCommand
         Dim con As OleDbConnection
         Dim reader As OleDbDataReader
@@ -45,33 +45,33 @@ Partial Friend Class mainF
             ' Every coordinate is offset from this origin and multiplied by SIbairitu, so the
             ' whole block scales together. At scale 1 the notice lines sit at SIy + 98, 102 and
             ' 106.
-            Iname = SIx + 0
-            Iname1 = SIy + 90
+            SIorg_x = SIx + 0
+            SIorg_y = SIy + 90
 
             ' The text starts 15 units in, which leaves room for the 15 × 20 picture drawn at the
             ' origin.
-            StringX = "お薬に関する相談は、" : SmojiX = (15 + Iname) * SIbairitu : SmojiY = (8 + Iname1) * SIbairitu
+            StringX = "お薬に関する相談は、" : SmojiX = (15 + SIorg_x) * SIbairitu : SmojiY = (8 + SIorg_y) * SIbairitu
             .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
-            StringX = "メールでもお受けいたします。" : SmojiX = (15 + Iname) * SIbairitu : SmojiY = (12 + Iname1) * SIbairitu
+            StringX = "メールでもお受けいたします。" : SmojiX = (15 + SIorg_x) * SIbairitu : SmojiY = (12 + SIorg_y) * SIbairitu
             .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
-            StringX = "info@pharmacy.example" : SmojiX = (15 + Iname) * SIbairitu : SmojiY = (16 + Iname1) * SIbairitu
+            StringX = "info@pharmacy.example" : SmojiX = (15 + SIorg_x) * SIbairitu : SmojiY = (16 + SIorg_y) * SIbairitu
             .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
 
             ' A missing picture file leaves its area blank and does not stop the print.
             If My.Computer.FileSystem.FileExists(mainB.SinfoDir & "\img\matmsg.jpg") Then
                 '   "x:\DS\sinfo\img\matmsg.jpg"は利用可能です
                 ImageBuf = Image.FromFile(mainB.SinfoDir & "\img\matmsg.jpg")
-                RecF = New RectangleF((0 + Iname) * SIbairitu, (0 + Iname1) * SIbairitu, 15 * SIbairitu, 20 * SIbairitu)
+                RecF = New RectangleF((0 + SIorg_x) * SIbairitu, (0 + SIorg_y) * SIbairitu, 15 * SIbairitu, 20 * SIbairitu)
                 .DrawImage(ImageBuf, RecF)
             End If
 
-            Iname = SIx + 105
-            Iname1 = SIy + 115
+            SIorg_x = SIx + 105
+            SIorg_y = SIy + 115
             '画面への張り付け
             If My.Computer.FileSystem.FileExists(mainB.sRoot & "YRAT\img\odaizi.jpg") Then
                 '   "x:\DS\YRAT\img\odaizi.jpg"は利用可能です
                 ImageBuf = Image.FromFile(mainB.sRoot & "YRAT\img\odaizi.jpg")
-                RecF = New RectangleF(Iname * SIbairitu, Iname1 * SIbairitu, 47 * SIbairitu, 40 * SIbairitu)
+                RecF = New RectangleF(SIorg_x * SIbairitu, SIorg_y * SIbairitu, 47 * SIbairitu, 40 * SIbairitu)
                 .DrawImage(ImageBuf, RecF)
             End If
 
@@ -90,15 +90,15 @@ Partial Friend Class mainF
                 reader = com.ExecuteReader()
                 If reader.HasRows Then
                     While reader.Read()
-                        ' Wrap limits of Iname + 100 and Iname + 105 work out to SIx + 95 and SIx
+                        ' Wrap limits of SIorg_x + 100 and SIorg_x + 105 work out to SIx + 95 and SIx
                         ' + 100. Both end before the picture drawn from SIx + 105, so the upper
                         ' text stays left of it. The memo is allowed to run to SIx + 165.
-                        Iname = SIx - 5 : Iname1 = SIy + 115
+                        SIorg_x = SIx - 5 : SIorg_y = SIy + 115
                         SpenB.Width = 0.1
                         SpenB.DashStyle = Drawing2D.DashStyle.Dash
                         ' The dashed rule uses fixed x positions from 12 to 165 and is not offset
                         ' by SIx.
-                        .DrawLine(SpenB, 12 * SIbairitu, (Iname1 - 1.5F) * SIbairitu, 165 * SIbairitu, (Iname1 - 1.5F) * SIbairitu)
+                        .DrawLine(SpenB, 12 * SIbairitu, (SIorg_y - 1.5F) * SIbairitu, 165 * SIbairitu, (SIorg_y - 1.5F) * SIbairitu)
                         SpenB.DashStyle = Drawing2D.DashStyle.Solid
 
 
@@ -106,11 +106,11 @@ Partial Friend Class mainF
                         ' must come before the draw it is meant for. The dash style is set back to
                         ' Solid right after the rule is drawn.
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 255) : SfontS = New Font(IniB.Spr_font(3), 12 * SIbairitu)
-                        StringX = "気になる食材" : SmojiX = (2 + Iname) * SIbairitu : SmojiY = Iname1 * SIbairitu
+                        StringX = "気になる食材" : SmojiX = (2 + SIorg_x) * SIbairitu : SmojiY = SIorg_y * SIbairitu
                         .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
 
                         SBrush1.Color = Color.FromArgb(255, 255, 0, 0) : SfontS = New Font(IniB.Spr_font(3), 15 * SIbairitu)
-                        StringX = Usefle.StrCheck(reader("SO_name")) : SmojiX = (40 + Iname) * SIbairitu : SmojiY = (0 + Iname1) * SIbairitu
+                        StringX = Usefle.StrCheck(reader("SO_name")) : SmojiX = (40 + SIorg_x) * SIbairitu : SmojiY = (0 + SIorg_y) * SIbairitu
                         .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
                         SBrush1.Color = Color.FromArgb(255, 0, 100, 0)
                         StringX = Usefle.ClearKaigyou(Usefle.StrCheck(reader("SO_gaiyou")))
@@ -118,31 +118,31 @@ Partial Friend Class mainF
                         ' psp holds the y value that PrintTextYmm returns. Each later heading is
                         ' placed at psp + 1.5 units and each body at psp + 7.5 units, so the
                         ' sections stack by the real height of the wrapped text.
-                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, (Iname1 + 8) * SIbairitu, (Iname + 100) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + SIorg_x) * SIbairitu, (SIorg_y + 8) * SIbairitu, (SIorg_x + 100) * SIbairitu, 0.6, 0, 300)
 
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 150) : SfontS = New Font(IniB.Spr_font(3), 12 * SIbairitu)
-                        StringX = "主な栄養素" : SmojiX = (2 + Iname) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
+                        StringX = "主な栄養素" : SmojiX = (2 + SIorg_x) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
                         .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 0)
                         StringX = Usefle.ClearKaigyou(Usefle.StrCheck(reader("SO_eiyou")))
                         SfontS = New Font(IniB.Spr_font(3), 10 * SIbairitu)
-                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 105) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + SIorg_x) * SIbairitu, psp + 7.5 * SIbairitu, (SIorg_x + 105) * SIbairitu, 0.6, 0, 300)
 
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 150) : SfontS = New Font(IniB.Spr_font(3), 12 * SIbairitu)
-                        StringX = "主な効能" : SmojiX = (2 + Iname) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
+                        StringX = "主な効能" : SmojiX = (2 + SIorg_x) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
                         .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 0)
                         StringX = Usefle.ClearKaigyou(Usefle.StrCheck(reader("SO_kounou")))
                         SfontS = New Font(IniB.Spr_font(3), 10 * SIbairitu)
-                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 105) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + SIorg_x) * SIbairitu, psp + 7.5 * SIbairitu, (SIorg_x + 105) * SIbairitu, 0.6, 0, 300)
 
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 150) : SfontS = New Font(IniB.Spr_font(3), 12 * SIbairitu)
-                        StringX = Usefle.StrCheck(reader("SO_name")) & "は、こんなにすばらしい" : SmojiX = (2 + Iname) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
+                        StringX = Usefle.StrCheck(reader("SO_name")) & "は、こんなにすばらしい" : SmojiX = (2 + SIorg_x) * SIbairitu : SmojiY = psp + 1.5 * SIbairitu
                         .DrawString(StringX, SfontS, SBrush1, SmojiX, SmojiY)
                         SBrush1.Color = Color.FromArgb(255, 0, 0, 0)
                         StringX = Usefle.ClearKaigyou(Usefle.StrCheck(reader("SO_memo")))
                         SfontS = New Font(IniB.Spr_font(3), 10 * SIbairitu)
-                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + Iname) * SIbairitu, psp + 7.5 * SIbairitu, (Iname + 170) * SIbairitu, 0.6, 0, 300)
+                        psp = 調剤支援v12.PrintB.PrintTextYmm(e, StringX, SfontS, SBrush1, (2 + SIorg_x) * SIbairitu, psp + 7.5 * SIbairitu, (SIorg_x + 170) * SIbairitu, 0.6, 0, 300)
 
                         ' Only the first row is ever printed, even if the ID matches more than one
                         ' row.
