@@ -1223,14 +1223,14 @@ P_ErrerJump:
         ' and returns False, because the return value was never assigned. Retry runs the failing
         ' statement again, and Ignore continues after it.
         Select Case errMsg
-            Case 3 ' 中止が押された場合の処理
+            Case MsgBoxResult.Abort ' 中止が押された場合の処理
                 CloseNewTyouzaiCON(tyouCon)
                 CloseNewDrugCON(drugCon)
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Function
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Function
