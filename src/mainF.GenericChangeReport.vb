@@ -253,12 +253,12 @@ ErrHand:
         ' caller shows its failure message and stops. Retry runs the failing line again. Ignore
         ' carries on with the next line.
         Select Case intresult
-            Case 3
+            Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Function
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Function
@@ -335,12 +335,12 @@ ErrHand:
         stErrormsg = Err.Number & " - " & ErrorToString(Err.Number)
         intresult = MsgBox(stErrormsg, MsgBoxStyle.AbortRetryIgnore)
         Select Case intresult
-            Case 3
+            Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Exit Function
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Function
@@ -454,13 +454,13 @@ ErrHand:
         stErrormsg = Err.Number & " - " & ErrorToString(Err.Number)
         intresult = MsgBox(stErrormsg, MsgBoxStyle.AbortRetryIgnore)
         Select Case intresult
-            Case 3
+            Case MsgBoxResult.Abort
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 CloseNewDrugCON(cnn)
                 Exit Function
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Function
