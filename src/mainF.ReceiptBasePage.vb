@@ -473,15 +473,15 @@ ErrHandler:
         ' can leave parts of the receipt undrawn.
         answer = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case answer
-            Case 3
+            Case MsgBoxResult.Abort
                 If prFont IsNot Nothing Then prFont.Dispose()
                 blackBrush.Dispose()
                 linePen.Dispose()
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Exit Function
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Function
