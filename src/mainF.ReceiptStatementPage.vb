@@ -737,15 +737,15 @@ ErrorHandler:
         ' MsgBox returns 3, 4 or 5 for Abort, Retry and Ignore.
         j = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case j
-            Case 3 'Abort ボタン
+            Case MsgBoxResult.Abort 'Abort ボタン
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 mainB.CloseNewDrugCON(yCON)
                 Exit Function
-            Case 4 'Retry ボタン
+            Case MsgBoxResult.Retry 'Retry ボタン
                 ' This re-runs the failing statement. A persistent failure brings the dialog back
                 ' each time.
                 Resume
-            Case 5 'Ignore ボタン
+            Case MsgBoxResult.Ignore 'Ignore ボタン
                 Resume Next
         End Select
         Exit Function
