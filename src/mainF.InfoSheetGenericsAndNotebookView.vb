@@ -30,7 +30,7 @@ Partial Friend Class mainF
         Dim Sprny As Single 'プリント・ｙ点
         Dim SIp1 As Single  '印刷の長さ
         Dim Stenst As String    'データグリッドビューに出力する編集文字列
-        Dim febi As Integer
+        Dim Ianswer As Integer
         Dim SIden_yakka As Single '電子薬価
         Dim SIfontx As Single
         Dim SIfonty As Single
@@ -152,9 +152,9 @@ ErrSection:
         If Err.Number = 450 Then
             Resume Next
         Else
-            febi = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
+            Ianswer = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
 
-            Select Case febi
+            Select Case Ianswer
                 Case MsgBoxResult.Abort
                     Cursor.Current = Cursors.Default
                     Exit Function
@@ -194,7 +194,7 @@ ErrSection:
         Dim SIp6 As Single  'フィールドカウンター
         Dim SIp7 As Single  'フィールドカウンター
         On Error GoTo ErrSection
-        Dim feissu As Integer
+        Dim Ianswer As Integer
         Dim g As Graphics = e.Graphics
         SItenx = (SIx)
         SItieny = (SIy)
@@ -212,9 +212,9 @@ ErrSection:
         If Err.Number = 450 Then
             Resume Next
         Else
-            feissu = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
+            Ianswer = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
 
-            Select Case feissu
+            Select Case Ianswer
                 Case MsgBoxResult.Abort
                     Cursor.Current = Cursors.Default
                     Exit Function
@@ -268,7 +268,7 @@ ErrSection:
         Dim xmp As Integer
         Dim ymp As Integer
         Dim rcolor As Color
-        Dim looway As Integer
+        Dim Ilabel As Integer
         Dim ilp As Integer
         Dim ilaw As Short
         Dim jlp As Integer
@@ -277,8 +277,8 @@ ErrSection:
         Dim klaw As Short
         Dim nlp As Short
         Dim nlaw As Short
-        Dim klpiro As Integer '選択既存位置
-        Dim klayiro As Integer '色付き処方位置
+        Dim Isel_col As Integer '選択既存位置
+        Dim Isel_row As Integer '色付き処方位置
         Dim Sx As Integer '色付き処方位置
         Dim Sy As Integer '色付き処方位置
         Dim SIx As Integer
@@ -290,8 +290,8 @@ ErrSection:
         yp = 0
         Sx = 0
         Sy = 0
-        klpiro = 0
-        klayiro = 0
+        Isel_col = 0
+        Isel_row = 0
         On Error Resume Next    'エラーの場合でも無視して続行
         Me.SuspendLayout()
         If no_positionL IsNot Nothing Then
@@ -302,15 +302,15 @@ ErrSection:
                     ' The blue cell is remembered as a column and row, not an index, so the
                     ' selection survives the rebuild at the same place if that place still exists.
                     If no_positionL(Sindex).BackColor = System.Drawing.Color.FromArgb(255, 0, 0, 255) Then
-                        klpiro = jlp
-                        klayiro = klp
+                        Isel_col = jlp
+                        Isel_row = klp
                     End If
                     Sindex = Sindex + 1
                 Next klp
             Next jlp
             'ユ－ザーコントロール削除
-            For looway = no_positionL.Length - 1 To 0 Step -1
-                prep_notePA.Controls.Remove(no_positionL(looway))
+            For Ilabel = no_positionL.Length - 1 To 0 Step -1
+                prep_notePA.Controls.Remove(no_positionL(Ilabel))
             Next
         End If
         no_positionL = Nothing
@@ -333,7 +333,7 @@ ErrSection:
                 AddHandler no_positionL(Sindex).Click, AddressOf no_positionL_Click
                 prep_notePA.Controls.Add(no_positionL(Sindex))
                 no_positionL(Sindex).Text = CStr(Sindex + 1)
-                If klpiro = ilp And klayiro = jlp Then
+                If Isel_col = ilp And Isel_row = jlp Then
                     no_positionL(Sindex).BackColor = System.Drawing.Color.FromArgb(255, 0, 0, 255)
                 End If
                 Sindex = Sindex + 1
@@ -345,22 +345,22 @@ ErrSection:
     End Sub
     Private Sub NoteComment(ByRef dr_ncCON As OleDbConnection)
         Dim Blafeiss As Boolean
-        Dim bvar As Boolean
-        Dim fome As String
+        Dim Bfull As Boolean
+        Dim Stext As String
         Dim rand As System.Random
-        Dim bar() As Boolean
-        Dim bumn As Integer
-        Dim SIat As Integer
+        Dim Bpicked() As Boolean
+        Dim Imax_drug As Integer
+        Dim Inext_no As Integer
         Dim sayou As Boolean
         Dim tyuui As Boolean
         Dim idrug As Integer
         Dim ibat As Integer
-        Dim ban As Integer
-        Dim Sindex As String
-        bvar = False
-        fome = ""
-        bumn = Val(no_stCoNumCO.Text)
-        SIat = 1
+        Dim Idraw As Integer
+        Dim Skikime_code As String
+        Bfull = False
+        Stext = ""
+        Imax_drug = Val(no_stCoNumCO.Text)
+        Inext_no = 1
         sayou = no_stCoSayouCH.Checked
         tyuui = no_stCoTyuuiCH.Checked
         no_commentT.Text = ""
@@ -370,21 +370,21 @@ ErrSection:
             For idrug = 0 To InsuDataB.Idrug_array_suu(InsuDataB.IpresNo)
                 ' With both boxes unchecked nothing is added, but the count still advances.
                 If sayou = True Or tyuui = True Then
-                    fome = fome & InsuB.ConvDrugInsu(dr_ncCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, idrug), 1, False) & vbCrLf
+                    Stext = Stext & InsuB.ConvDrugInsu(dr_ncCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, idrug), 1, False) & vbCrLf
                 End If
                 If sayou = True Then
-                    fome = fome & "[作用]　" & Sdr_data(2, idrug) & vbCrLf
+                    Stext = Stext & "[作用]　" & Sdr_data(2, idrug) & vbCrLf
                 End If
                 If tyuui = True Then
-                    fome = fome & "[注意]　" & Sdr_data(3, idrug) & vbCrLf
+                    Stext = Stext & "[注意]　" & Sdr_data(3, idrug) & vbCrLf
                 End If
                 If sayou = True Or tyuui = True Then
-                    fome = fome & vbCrLf
+                    Stext = Stext & vbCrLf
                 End If
-                SIat = SIat + 1
-                ' SIat counts the drugs listed plus one, so at most bumn drugs are listed. At
+                Inext_no = Inext_no + 1
+                ' Inext_no counts the drugs listed plus one, so at most Imax_drug drugs are listed. At
                 ' least one is always listed, even when the count box is empty and Val gives 0.
-                If SIat > bumn Or SIat > (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) Then
+                If Inext_no > Imax_drug Or Inext_no > (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) Then
                     Exit For
                 End If
             Next
@@ -395,63 +395,63 @@ ErrSection:
                     ' A drug is listed only when the first three characters of field 2 match an
                     ' Skikime entry. Drugs matching no entry are omitted, and the order follows
                     ' Skikime.
-                    Sindex = Microsoft.VisualBasic.Left(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 2, (idrug)), 3)
-                    If IniB.Skikime(0, ibat) = Sindex Then
+                    Skikime_code = Microsoft.VisualBasic.Left(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 2, (idrug)), 3)
+                    If IniB.Skikime(0, ibat) = Skikime_code Then
                         If sayou = True Or tyuui = True Then
-                            fome = fome & InsuB.ConvDrugInsu(dr_ncCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, idrug), 1, False) & vbCrLf
+                            Stext = Stext & InsuB.ConvDrugInsu(dr_ncCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, idrug), 1, False) & vbCrLf
                         End If
                         If sayou = True Then
-                            fome = fome & "[作用]　" & Sdr_data(2, idrug) & vbCrLf
+                            Stext = Stext & "[作用]　" & Sdr_data(2, idrug) & vbCrLf
                         End If
                         If tyuui = True Then
-                            fome = fome & "[注意]　" & Sdr_data(3, idrug) & vbCrLf
+                            Stext = Stext & "[注意]　" & Sdr_data(3, idrug) & vbCrLf
                         End If
                         If sayou = True Or tyuui = True Then
-                            fome = fome & vbCrLf
+                            Stext = Stext & vbCrLf
                         End If
-                        SIat = SIat + 1
-                        If SIat > bumn Or SIat > (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) Then
-                            bvar = True
+                        Inext_no = Inext_no + 1
+                        If Inext_no > Imax_drug Or Inext_no > (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) Then
+                            Bfull = True
                             Exit For
                         End If
                     End If
                 Next
-                If bvar = True Then
+                If Bfull = True Then
                     Exit For
                 End If
             Next
         ElseIf no_stCoRandRB.Checked = True Then
             '薬剤の数だけランダムな数字を作る
             rand = New Random()
-            ReDim bar(InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
-            Dim from As Integer
-            ' There are at most (count + 1) * 10 + 1 draws. Repeats are skipped via bar, so
+            ReDim Bpicked(InsuDataB.Idrug_array_suu(InsuDataB.IpresNo))
+            Dim Ipick As Integer
+            ' There are at most (count + 1) * 10 + 1 draws. Repeats are skipped via Bpicked, so
             ' unlucky draws can list fewer drugs than the limit.
-            For ban = 0 To (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) * 10
+            For Idraw = 0 To (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) * 10
                 ' Next with n + 1 returns 0 to n, matching the drug indexes.
-                from = rand.Next(InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1)
-                If bar(from) = False Then
+                Ipick = rand.Next(InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1)
+                If Bpicked(Ipick) = False Then
                     If sayou = True Or tyuui = True Then
-                        fome = fome & InsuB.ConvDrugInsu(dr_ncCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, from), 1, False) & vbCrLf
+                        Stext = Stext & InsuB.ConvDrugInsu(dr_ncCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, Ipick), 1, False) & vbCrLf
                     End If
                     If sayou = True Then
-                        fome = fome & "[作用]　" & Sdr_data(2, from) & vbCrLf
+                        Stext = Stext & "[作用]　" & Sdr_data(2, Ipick) & vbCrLf
                     End If
                     If tyuui = True Then
-                        fome = fome & "[注意]　" & Sdr_data(3, from) & vbCrLf
+                        Stext = Stext & "[注意]　" & Sdr_data(3, Ipick) & vbCrLf
                     End If
                     If sayou = True Or tyuui = True Then
-                        fome = fome & vbCrLf
+                        Stext = Stext & vbCrLf
                     End If
-                    SIat = SIat + 1
-                    bar(from) = True
-                    If SIat > bumn Or SIat > (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) Then
+                    Inext_no = Inext_no + 1
+                    Bpicked(Ipick) = True
+                    If Inext_no > Imax_drug Or Inext_no > (InsuDataB.Idrug_array_suu(InsuDataB.IpresNo) + 1) Then
                         Exit For
                     End If
                 End If
             Next
         End If
-        no_commentT.Text = fome
+        no_commentT.Text = Stext
 
     End Sub
 
