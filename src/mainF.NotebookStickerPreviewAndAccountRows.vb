@@ -317,7 +317,7 @@ Err_CP:
     ''' height plus 1; with height 19 they sit at 0, 20, 40.
     ''' </summary>
     Public Sub AccountShowBaseAdd()
-        Dim ii, i, j, K_buf, Cp_to_point, Ctop, Cpos As Integer
+        Dim ii, i, j, K_buf, Irow_gap, Irow_pitch, Irow_top As Integer
         Dim StemP, Stem As String
 
         Me.SuspendLayout()
@@ -330,8 +330,8 @@ Err_CP:
         End If
         acc_bas_addL = Nothing : acc_bas_addT = Nothing
         Ibas_copy_suu = 0   '個数
-        Cp_to_point = 1
-        Ctop = bas_addT0.Height + Cp_to_point
+        Irow_gap = 1
+        Irow_pitch = bas_addT0.Height + Irow_gap
         If InsuDataB.Spres_bas_add(InsuDataB.IpresNo) <> "" Then
             Stem = InsuDataB.Spres_bas_add(InsuDataB.IpresNo) : j = 0
             Do Until Stem = ""
@@ -359,9 +359,9 @@ Err_CP:
                     ' CShort raises on values beyond the Short range.
                     j = CShort(InsuB.AcquKasanSplitInsu(StemP, 3))
                 End If
-                Cpos = Ctop * i
-                acc_bas_addL(i) = New Label() : Usefle.CtlCopyArrayLbl(bas_addL0, acc_bas_addL(i), bas_addL0.Left, bas_addL0.Top + Cpos) : bas_addGB.Controls.Add(acc_bas_addL(i)) : acc_bas_addL(i).BringToFront()
-                acc_bas_addT(i) = New TextBox() : Usefle.CtlCopyArrayTxt(bas_addT0, acc_bas_addT(i), bas_addT0.Left, bas_addT0.Top + Cpos) : bas_addGB.Controls.Add(acc_bas_addT(i)) : acc_bas_addT(i).BringToFront()
+                Irow_top = Irow_pitch * i
+                acc_bas_addL(i) = New Label() : Usefle.CtlCopyArrayLbl(bas_addL0, acc_bas_addL(i), bas_addL0.Left, bas_addL0.Top + Irow_top) : bas_addGB.Controls.Add(acc_bas_addL(i)) : acc_bas_addL(i).BringToFront()
+                acc_bas_addT(i) = New TextBox() : Usefle.CtlCopyArrayTxt(bas_addT0, acc_bas_addT(i), bas_addT0.Left, bas_addT0.Top + Irow_top) : bas_addGB.Controls.Add(acc_bas_addT(i)) : acc_bas_addT(i).BringToFront()
 
                 If InStr(StemP, "x") = 0 Then acc_bas_addL(i).Text = ReseB.AcquTyouMastRese(StemP, 5) Else acc_bas_addL(i).Text = ReseB.AcquTyouMastRese(InsuB.AcquKasanSplitInsu(StemP, 2), 5)
                 acc_bas_addT(i).Text = j : i = i + 1
@@ -376,7 +376,7 @@ Err_CP:
     ''' plus 3.
     ''' </summary>
     Public Sub AccountShowConsAdd()
-        Dim ii, i, j, K_buf, Cp_to_point, Ctop, Cpos As Integer
+        Dim ii, i, j, K_buf, Irow_gap, Irow_pitch, Irow_top As Integer
         Dim StemP, Stem As String
 
         Me.SuspendLayout()
@@ -389,8 +389,8 @@ Err_CP:
         End If
         acc_co_addL = Nothing : acc_co_addT = Nothing
         Ico_copy_suu = 0   '個数
-        Cp_to_point = 3
-        Ctop = co_addT0.Height + Cp_to_point
+        Irow_gap = 3
+        Irow_pitch = co_addT0.Height + Irow_gap
         If InsuDataB.Spres_co_add(InsuDataB.IpresNo) <> "" Then
             Stem = InsuDataB.Spres_co_add(InsuDataB.IpresNo) : j = 0
             Do Until Stem = ""
@@ -411,9 +411,9 @@ Err_CP:
                 Else
                     j = CShort(InsuB.AcquKasanSplitInsu(StemP, 3))
                 End If
-                Cpos = Ctop * i
-                acc_co_addL(i) = New Label() : Usefle.CtlCopyArrayLbl(co_addL0, acc_co_addL(i), co_addL0.Left, co_addL0.Top + Cpos) : co_addGB.Controls.Add(acc_co_addL(i)) : acc_co_addL(i).BringToFront()
-                acc_co_addT(i) = New TextBox() : Usefle.CtlCopyArrayTxt(co_addT0, acc_co_addT(i), co_addT0.Left, co_addT0.Top + Cpos) : co_addGB.Controls.Add(acc_co_addT(i)) : acc_co_addT(i).BringToFront()
+                Irow_top = Irow_pitch * i
+                acc_co_addL(i) = New Label() : Usefle.CtlCopyArrayLbl(co_addL0, acc_co_addL(i), co_addL0.Left, co_addL0.Top + Irow_top) : co_addGB.Controls.Add(acc_co_addL(i)) : acc_co_addL(i).BringToFront()
+                acc_co_addT(i) = New TextBox() : Usefle.CtlCopyArrayTxt(co_addT0, acc_co_addT(i), co_addT0.Left, co_addT0.Top + Irow_top) : co_addGB.Controls.Add(acc_co_addT(i)) : acc_co_addT(i).BringToFront()
 
                 If InStr(StemP, "x") = 0 Then acc_co_addL(i).Text = ReseB.AcquTyouMastRese(StemP, 5) Else acc_co_addL(i).Text = ReseB.AcquTyouMastRese(InsuB.AcquKasanSplitInsu(StemP, 2), 5)
                 acc_co_addT(i).Text = j : i = i + 1
