@@ -6,7 +6,7 @@ Partial Friend Class mainF
 
     Public Sub AccountShowDrugAdd()
         Dim Bflag As Boolean
-        Dim Ii, Ico, Itop, Iup_dn, Itujyou_med, Ihenkou_value, Ij As Integer
+        Dim Ii, Ico, Irow_pitch, Irow_gap, Itujyou_med, Irow_top, Ij As Integer
         Dim Skigou As String
         Me.SuspendLayout()
         '追加して下さい処理(コントロールワーク削除)
@@ -22,9 +22,9 @@ Partial Friend Class mainF
         ReDim acc_dr_addL(11) : ReDim acc_dr_addT(11)
         ' Row count, and also the index of the next row to create.
         Idr_copy_suu = 0
-        Iup_dn = 3 'はみ出し行をキープする変数ﾜｰｸの初期化
-        Itop = dr_addT0.Height + Iup_dn
-        Ihenkou_value = 0
+        Irow_gap = 3 'はみ出し行をキープする変数ﾜｰｸの初期化
+        Irow_pitch = dr_addT0.Height + Irow_gap
+        Irow_top = 0
         Bflag = False
         Const Iarray_suu4 As Integer = 5
         For Ii = 0 To InsuDataB.Izai_array_suu(InsuDataB.IpresNo)
@@ -34,12 +34,12 @@ Partial Friend Class mainF
                     Itujyou_med = CShort(Val(InsuDataB.Spres_zai(InsuDataB.IpresNo, Iarray_suu4, Ii)))
                 End If
                 Skigou = ""
-                Dim Syobyou_temp2 As String = InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Ii)
-                Do Until Syobyou_temp2 = ""
+                Dim Skasan_list As String = InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, Ii)
+                Do Until Skasan_list = ""
                     ' Ico restarts at 0 for every code, so a merged row receives only this code's
                     ' points.
-                    Ico = 0 : Dim Swork_kasan As String = Usefle.LeftStrS(Syobyou_temp2, ",")
-                    Syobyou_temp2 = Usefle.RightStr(Syobyou_temp2, ",")
+                    Ico = 0 : Dim Swork_kasan As String = Usefle.LeftStrS(Skasan_list, ",")
+                    Skasan_list = Usefle.RightStr(Skasan_list, ",")
                     If InStr(Swork_kasan, "x") = 0 Then
                         Skigou = Skigou & " " & ReseB.AcquKigouRese(Swork_kasan)
                         ' When master field 10 is "5", points are based on Lpres_tyouzairyou
@@ -68,15 +68,15 @@ Partial Friend Class mainF
                     End If
                     If Bflag = False Then
 
-                        ' Rows stack Itop apart. With dr_addT0.Height 19, Itop is 22 and the third
+                        ' Rows stack Irow_pitch apart. With dr_addT0.Height 19, Irow_pitch is 22 and the third
                         ' row (index 2) sits 44 below dr_addL0 and dr_addT0.
-                        Ihenkou_value = (Itop) * Idr_copy_suu
+                        Irow_top = (Irow_pitch) * Idr_copy_suu
                         acc_dr_addL(Idr_copy_suu) = New Label()
-                        Usefle.CtlCopyArrayLbl(dr_addL0, acc_dr_addL(Idr_copy_suu), dr_addL0.Left, dr_addL0.Top + (Ihenkou_value))
+                        Usefle.CtlCopyArrayLbl(dr_addL0, acc_dr_addL(Idr_copy_suu), dr_addL0.Left, dr_addL0.Top + (Irow_top))
                         dr_addGB.Controls.Add(acc_dr_addL(Idr_copy_suu))
                         acc_dr_addL(Idr_copy_suu).BringToFront()
                         acc_dr_addT(Idr_copy_suu) = New TextBox()
-                        Usefle.CtlCopyArrayTxt(dr_addT0, acc_dr_addT(Idr_copy_suu), dr_addT0.Left, dr_addT0.Top + (Ihenkou_value))
+                        Usefle.CtlCopyArrayTxt(dr_addT0, acc_dr_addT(Idr_copy_suu), dr_addT0.Left, dr_addT0.Top + (Irow_top))
                         dr_addGB.Controls.Add(acc_dr_addT(Idr_copy_suu))
                         acc_dr_addT(Idr_copy_suu).BringToFront()
                         If InStr(Swork_kasan, "x") = 0 Then
