@@ -37,7 +37,7 @@ Partial Friend Class mainF
     End Function
 
     Private Sub TaTo_ReadTI_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TaToReadB.Click
-        Dim BumcURepead As String = ""
+        Dim Sfile_text As String = ""
 
         If My.Computer.FileSystem.DirectoryExists(TT_insu.SconnectName) = False Then
             Exit Sub
@@ -47,12 +47,12 @@ Partial Friend Class mainF
         End If
 
         Dim sr As New StreamReader(GetOneFileName(TT_insu.SconnectName), System.Text.Encoding.Default)
-        BumcURepead = sr.ReadToEnd()
+        Sfile_text = sr.ReadToEnd()
         sr.Close()
 
         ' Skips a file already handled, matched by last write time or identical text, and deletes
         ' it if deletion is on. The `Or` evaluates both sides.
-        If TT_insu.BconnectAuto = True AndAlso (DateTime.Compare(TT_insu.DcreaationTime, File.GetLastWriteTime(GetOneFileName(TT_insu.SconnectName))) = 0 Or TT_insu.SreadText = BumcURepead) Then
+        If TT_insu.BconnectAuto = True AndAlso (DateTime.Compare(TT_insu.DcreaationTime, File.GetLastWriteTime(GetOneFileName(TT_insu.SconnectName))) = 0 Or TT_insu.SreadText = Sfile_text) Then
             If TT_insu.BconnectDelete = True Then
                 Kill(GetOneFileName(TT_insu.SconnectName))
             End If
@@ -61,7 +61,7 @@ Partial Friend Class mainF
             ' Time and text are recorded before processing, so the next tick recognises this file
             ' even if processing fails partway.
             TT_insu.DcreaationTime = File.GetLastWriteTime(GetOneFileName(TT_insu.SconnectName))
-            TT_insu.SreadText = BumcURepead
+            TT_insu.SreadText = Sfile_text
             ' A prescription already on screen (drug slot 1 filled) is cancelled first, so the new
             ' file's drugs are not added to it.
             If Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, 0)) > 0 Then
@@ -197,7 +197,7 @@ L0:
     Private Function TaTo_ReadRendou(ByRef yr_ttrrCON As OleDbConnection, ByRef dr_ttrrCON As OleDbConnection, ByRef st_ttrrCON As OleDbConnection, ByVal Sfile As String) As Boolean
         Dim Iread_data As Integer, I_DATA_RES As Integer
         Dim Sline As String = ""
-        Dim Sdrgen As String = ""
+        Dim Syouhou_code As String = ""
 
         ' Error 53 (file not found) ends reading and returns True. Any other error resumes at the
         ' next statement, so one bad line does not stop the file.
@@ -240,28 +240,28 @@ L0:
                     Call TaTo_REN_CUST_YOMI(Sline)
                     TT_insu.Bauto_PT = True
                 Case "DR" '医療行為情報レコード
-                    Dim yr_ttrrCOMMAND As OleDbCommand, yr_ttrrREADER As OleDbDataReader
+                    Dim dr_ttrrCOMMAND As OleDbCommand, dr_ttrrREADER As OleDbDataReader
                     '■薬品名取得
-                    yr_ttrrCOMMAND = New OleDbCommand
-                    yr_ttrrCOMMAND.Connection = dr_ttrrCON
-                    yr_ttrrCOMMAND.CommandText = "SELECT * FROM DrugDatas WHERE D_picture=?"
-                    yr_ttrrCOMMAND.Parameters.AddWithValue("@D_picture", If(SeekStrRight(Sline, vbTab, 1), ""))
-                    yr_ttrrREADER = yr_ttrrCOMMAND.ExecuteReader
+                    dr_ttrrCOMMAND = New OleDbCommand
+                    dr_ttrrCOMMAND.Connection = dr_ttrrCON
+                    dr_ttrrCOMMAND.CommandText = "SELECT * FROM DrugDatas WHERE D_picture=?"
+                    dr_ttrrCOMMAND.Parameters.AddWithValue("@D_picture", If(SeekStrRight(Sline, vbTab, 1), ""))
+                    dr_ttrrREADER = dr_ttrrCOMMAND.ExecuteReader
                     ' Only a 12-character code in field 1 is accepted. Otherwise the not-found
                     ' message is shown even if rows matched.
-                    If yr_ttrrREADER.HasRows AndAlso Len(SeekStrRight(Sline, vbTab, 1)) = 12 Then
-                        Do Until Not yr_ttrrREADER.Read
-                            cons_dr_zaiCO.Text = ZAIGATA_DrData("内服", StrCheck(yr_ttrrREADER("D_data")))
-                            cons_drugCO0.Text = StrCheck(yr_ttrrREADER("D_name"))
+                    If dr_ttrrREADER.HasRows AndAlso Len(SeekStrRight(Sline, vbTab, 1)) = 12 Then
+                        Do Until Not dr_ttrrREADER.Read
+                            cons_dr_zaiCO.Text = ZAIGATA_DrData("内服", StrCheck(dr_ttrrREADER("D_data")))
+                            cons_drugCO0.Text = StrCheck(dr_ttrrREADER("D_name"))
                             cons_dr_ryouT.Text = Val(SeekStrRight(Sline, vbTab, 2))
 
                             If TT_insu.Bauto_PT = True Then
-                                Sdrgen = SeekStrRight(Sline, vbTab, 4)
+                                Syouhou_code = SeekStrRight(Sline, vbTab, 4)
                                 Dim dr_syo As Integer, dr_tai As Integer = -1
                                 ' The usage code in field 4 is looked up in row 0 of Syouhou_Ren.
                                 ' The usage text comes from row 2 of the same column.
                                 For dr_syo = 0 To UBound(TT_insu.Syouhou_Ren, 2)
-                                    If Sdrgen = TT_insu.Syouhou_Ren(0, dr_syo) Then
+                                    If Syouhou_code = TT_insu.Syouhou_Ren(0, dr_syo) Then
                                         dr_tai = dr_syo
                                         Exit For
                                     End If
@@ -288,9 +288,9 @@ L0:
                     Else
                         MsgBox("コード " & SeekStrRight(Sline, vbTab, 1) & "は、医薬品データベースに見つかりませんでした。")
                     End If
-                    If yr_ttrrREADER.IsClosed = False Then yr_ttrrREADER.Close()
-                    If Not yr_ttrrCOMMAND Is Nothing Then
-                        yr_ttrrCOMMAND.Dispose()
+                    If dr_ttrrREADER.IsClosed = False Then dr_ttrrREADER.Close()
+                    If Not dr_ttrrCOMMAND Is Nothing Then
+                        dr_ttrrCOMMAND.Dispose()
                     End If
                 Case "ME"
             End Select
