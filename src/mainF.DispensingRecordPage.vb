@@ -20,7 +20,7 @@ Partial Friend Class mainF
         Dim MyCon As System.Data.OleDb.OleDbConnection
         Dim i As Integer
         Dim kigou2Asu As Short
-        Dim myPen As New System.Drawing.SolidBrush(Color.FromArgb(255, 0, 0, 0))
+        Dim myBrush As New System.Drawing.SolidBrush(Color.FromArgb(255, 0, 0, 0))
         Dim myFont As System.Drawing.Font
         Dim myPenL As New System.Drawing.Pen(Color.FromArgb(255, 0, 0, 0), 1)
         Dim addY As Single
@@ -95,25 +95,25 @@ Partial Friend Class mainF
         ' margin.
         StartX = 65 * SIbairitu
         StartY = 5 * SIbairitu
-        g.DrawString("調剤録", myFont, myPen, StartX, StartY)
+        g.DrawString("調剤録", myFont, myBrush, StartX, StartY)
 
         ' 日付を印刷
         myFont = New Font(Spr_font(2), (10 * SIbairitu))
         StartX = 130 * SIbairitu
         StartY = 7 * SIbairitu
-        g.DrawString(dateT.Text, myFont, myPen, StartX, StartY)
+        g.DrawString(dateT.Text, myFont, myBrush, StartX, StartY)
 
         StartX = addX * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("調剤コード", myFont, myPen, StartX, StartY)
+        g.DrawString("調剤コード", myFont, myBrush, StartX, StartY)
 
         StartX = (19 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(Scons_pres_ID(IpresNo), myFont, myPen, StartX, StartY)
+        g.DrawString(Scons_pres_ID(IpresNo), myFont, myBrush, StartX, StartY)
 
         StartX = (57 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("氏名", myFont, myPen, StartX, StartY)
+        g.DrawString("氏名", myFont, myBrush, StartX, StartY)
 
         Sname = Trim(custT0.Text)
         Sname = AcquNameInsu(Sname) & " 様"
@@ -126,61 +126,61 @@ Partial Friend Class mainF
 
         StartX = (66 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(Sname, myFont, myPen, StartX, StartY)
+        g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
         myFont = New Font(Spr_font(2), (10 * SIbairitu))
 
         StartX = (110 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("生年月日", myFont, myPen, StartX, StartY)
+        g.DrawString("生年月日", myFont, myBrush, StartX, StartY)
 
         Sname = custT2.Text
 
         StartX = (128 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(Sname, myFont, myPen, StartX, StartY)
+        g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
         StartX = (0 + addX) * SIbairitu
         StartY = (10 + addY) * SIbairitu
-        g.DrawString("年齢", myFont, myPen, StartX, StartY)
+        g.DrawString("年齢", myFont, myBrush, StartX, StartY)
 
         StartX = (10 + addX) * SIbairitu
         StartY = (10 + addY) * SIbairitu
-        g.DrawString(custT3.Text & " 歳", myFont, myPen, StartX, StartY)
+        g.DrawString(custT3.Text & " 歳", myFont, myBrush, StartX, StartY)
 
         ' 患者情報を印刷
         If Ipres_kubun(IpresNo) = 0 Then '被保険者の場合のみ表示
             StartX = (25 + addX) * SIbairitu
             StartY = (10 + addY) * SIbairitu
-            g.DrawString(ConvHonninKazokuInsu(Scust_pres_kubun(IpresNo)), myFont, myPen, StartX, StartY)
+            g.DrawString(ConvHonninKazokuInsu(Scust_pres_kubun(IpresNo)), myFont, myBrush, StartX, StartY)
 
             StartX = (50 + addX) * SIbairitu
             StartY = (10 + addY) * SIbairitu
-            g.DrawString("保険者番号", myFont, myPen, StartX, StartY)
+            g.DrawString("保険者番号", myFont, myBrush, StartX, StartY)
 
             StartX = (75 + addX) * SIbairitu
             StartY = (10 + addY) * SIbairitu
-            g.DrawString(custT5.Text, myFont, myPen, StartX, StartY)
+            g.DrawString(custT5.Text, myFont, myBrush, StartX, StartY)
 
             StartX = (100 + addX) * SIbairitu
             StartY = (10 + addY) * SIbairitu
-            g.DrawString("記号番号", myFont, myPen, StartX, StartY)
+            g.DrawString("記号番号", myFont, myBrush, StartX, StartY)
 
             Sname = custT6k.Text & "・" & custT6b.Text
 
             StartX = (116 + addX) * SIbairitu
             StartY = (10 + addY) * SIbairitu
-            g.DrawString(Sname, myFont, myPen, StartX, StartY)
+            g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
             addY = addY + 16
 
             StartX = (100 + addX) * SIbairitu
             StartY = (addY) * SIbairitu
-            g.DrawString("負担割合", myFont, myPen, StartX, StartY)
+            g.DrawString("負担割合", myFont, myBrush, StartX, StartY)
 
             StartX = (116 + addX) * SIbairitu
             StartY = (addY) * SIbairitu
-            g.DrawString(custT7.Text & " ％", myFont, myPen, StartX, StartY)
+            g.DrawString(custT7.Text & " ％", myFont, myBrush, StartX, StartY)
 
             ' Each subsidy row is printed only when its number field is non-empty, and each
             ' printed row moves addY down 6 units.
@@ -188,135 +188,135 @@ Partial Friend Class mainF
                 addY = addY + 6
                 StartX = (addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("公費①　番号", myFont, myPen, StartX, StartY)
+                g.DrawString("公費①　番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (25 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT8.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT8.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (50 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("受給番号", myFont, myPen, StartX, StartY)
+                g.DrawString("受給番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (75 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT9.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT9.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (100 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("負担割合", myFont, myPen, StartX, StartY)
+                g.DrawString("負担割合", myFont, myBrush, StartX, StartY)
 
                 StartX = (116 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT10.Text & " ％", myFont, myPen, StartX, StartY)
+                g.DrawString(custT10.Text & " ％", myFont, myBrush, StartX, StartY)
             End If
 
             If Len(custT11.Text) > 0 Then
                 addY = addY + 6
                 StartX = (addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("公費②　番号", myFont, myPen, StartX, StartY)
+                g.DrawString("公費②　番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (25 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT11.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT11.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (50 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("受給番号", myFont, myPen, StartX, StartY)
+                g.DrawString("受給番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (75 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT12.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT12.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (100 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("負担割合", myFont, myPen, StartX, StartY)
+                g.DrawString("負担割合", myFont, myBrush, StartX, StartY)
 
                 StartX = (116 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT13.Text & " ％", myFont, myPen, StartX, StartY)
+                g.DrawString(custT13.Text & " ％", myFont, myBrush, StartX, StartY)
             End If
 
             If Len(custT14.Text) > 0 Then
                 addY = addY + 6
                 StartX = (addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("公費③　番号", myFont, myPen, StartX, StartY)
+                g.DrawString("公費③　番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (25 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT14.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT14.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (50 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("受給番号", myFont, myPen, StartX, StartY)
+                g.DrawString("受給番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (75 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT15.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT15.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (100 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("負担割合", myFont, myPen, StartX, StartY)
+                g.DrawString("負担割合", myFont, myBrush, StartX, StartY)
 
                 StartX = (116 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT16.Text & " ％", myFont, myPen, StartX, StartY)
+                g.DrawString(custT16.Text & " ％", myFont, myBrush, StartX, StartY)
             End If
 
             If Len(custT17.Text) > 0 Then
                 addY = addY + 6
                 StartX = (addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("公費④　番号", myFont, myPen, StartX, StartY)
+                g.DrawString("公費④　番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (25 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT17.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT17.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (50 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("受給番号", myFont, myPen, StartX, StartY)
+                g.DrawString("受給番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (75 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT18.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT18.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (100 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("負担割合", myFont, myPen, StartX, StartY)
+                g.DrawString("負担割合", myFont, myBrush, StartX, StartY)
 
                 StartX = (116 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT19.Text & " ％", myFont, myPen, StartX, StartY)
+                g.DrawString(custT19.Text & " ％", myFont, myBrush, StartX, StartY)
             End If
 
             If Len(custT20.Text) > 0 Then
                 addY = addY + 6
                 StartX = (addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("地方公費記号", myFont, myPen, StartX, StartY)
+                g.DrawString("地方公費記号", myFont, myBrush, StartX, StartY)
 
                 StartX = (25 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT20.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT20.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (50 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("地方公費番号", myFont, myPen, StartX, StartY)
+                g.DrawString("地方公費番号", myFont, myBrush, StartX, StartY)
 
                 StartX = (75 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT21.Text, myFont, myPen, StartX, StartY)
+                g.DrawString(custT21.Text, myFont, myBrush, StartX, StartY)
 
                 StartX = (100 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString("負担割合", myFont, myPen, StartX, StartY)
+                g.DrawString("負担割合", myFont, myBrush, StartX, StartY)
 
                 StartX = (116 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(custT22.Text & " ％", myFont, myPen, StartX, StartY)
+                g.DrawString(custT22.Text & " ％", myFont, myBrush, StartX, StartY)
             End If
         Else ' 労災、自賠の場合
             addY = addY + 12
@@ -327,24 +327,24 @@ Partial Friend Class mainF
 
         StartX = (addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("医療機関", myFont, myPen, StartX, StartY)
+        g.DrawString("医療機関", myFont, myBrush, StartX, StartY)
 
         myFont = New Font(Spr_font(2), (9 * SIbairitu))
 
         StartX = (20 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(cons_hospT2.Text & "  " & SharpRemoveInsu(cons_hospT0.Text), myFont, myPen, StartX, StartY)
+        g.DrawString(cons_hospT2.Text & "  " & SharpRemoveInsu(cons_hospT0.Text), myFont, myBrush, StartX, StartY)
 
         ' 調剤日を印刷
         addY = addY + 6
 
         StartX = (0 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("調剤日", myFont, myPen, StartX, StartY)
+        g.DrawString("調剤日", myFont, myBrush, StartX, StartY)
 
         StartX = (21 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(cons_co_dateT.Text, myFont, myPen, StartX, StartY)
+        g.DrawString(cons_co_dateT.Text, myFont, myBrush, StartX, StartY)
 
         ' 受付時間
         If InStr(Spres_bas_add(IpresNo), "450000470") > 0 Or InStr(Spres_bas_add(IpresNo), "450000570") > 0 _
@@ -358,7 +358,7 @@ Partial Friend Class mainF
                 Sname = "受付時間　　　" & Mid(Scons_pres_ID(IpresNo), 12, 2) & ":" & Mid(Scons_pres_ID(IpresNo), 15, 2)
                 StartX = (51 + addX) * SIbairitu
                 StartY = addY * SIbairitu
-                g.DrawString(Sname, myFont, myPen, StartX, StartY)
+                g.DrawString(Sname, myFont, myBrush, StartX, StartY)
             End If
         End If
 
@@ -366,27 +366,27 @@ Partial Friend Class mainF
         addY = addY + 8
         StartX = (addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("Ｎｏ", myFont, myPen, StartX, StartY)
+        g.DrawString("Ｎｏ", myFont, myBrush, StartX, StartY)
 
         StartX = (10 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("剤 型", myFont, myPen, StartX, StartY)
+        g.DrawString("剤 型", myFont, myBrush, StartX, StartY)
 
         StartX = (40 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("処 方 薬", myFont, myPen, StartX, StartY)
+        g.DrawString("処 方 薬", myFont, myBrush, StartX, StartY)
 
         StartX = (75 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("用　　法", myFont, myPen, StartX, StartY)
+        g.DrawString("用　　法", myFont, myBrush, StartX, StartY)
 
         StartX = (120 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("量", myFont, myPen, StartX, StartY)
+        g.DrawString("量", myFont, myBrush, StartX, StartY)
 
         StartX = (140 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("数", myFont, myPen, StartX, StartY)
+        g.DrawString("数", myFont, myBrush, StartX, StartY)
 
 
         addY = addY + 5
@@ -409,13 +409,13 @@ Jump1:
             StartY = addY * SIbairitu
 
             ' The stored group number is zero-based, so a stored "0" prints as 1.
-            g.DrawString(Format(Val(Spres_drug(IpresNo, 0, Ie)) + 1, ""), myFont, myPen, StartX, StartY)
+            g.DrawString(Format(Val(Spres_drug(IpresNo, 0, Ie)) + 1, ""), myFont, myBrush, StartX, StartY)
 
             stamp = PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, Ie), 6)
 
             StartX = (10 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(stamp, myFont, myPen, StartX, StartY)
+            g.DrawString(stamp, myFont, myBrush, StartX, StartY)
 
             Sname = ConvDrugInsu(drugCon, Spres_drug(IpresNo, 1, Ie), 1, False)
             ' The width passed is the drug-name column from 22 to 75, i.e. 53 × SIbairitu; addX
@@ -426,7 +426,7 @@ Jump1:
 
             StartX = (22 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(Sname, myFont, myPen, StartX, StartY)
+            g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
             ' 用法
             If PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, Ie), 6) = "外用" AndAlso Val(PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, Ie), 5)) > 1 Then
@@ -442,7 +442,7 @@ Jump1:
 
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(Sname, myFont, myPen, StartX, StartY)
+            g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
             ' 数量
             myFont = New Font(Spr_font(2), (9 * SIbairitu))
@@ -464,13 +464,13 @@ Jump1:
 
             StartX = (115 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(StrL(Sname, 13), myFont, myPen, StartX, StartY)
+            g.DrawString(StrL(Sname, 13), myFont, myBrush, StartX, StartY)
             C_drugMeiAa = C_drugMeiAa & Mid(ChrCndK(Spres_drug(IpresNo, 2, Ie)), Len(Format(Val(Spres_drug(IpresNo, 2, Ie)), "")) + 1, 2)
 
             StartX = (140 + addX) * SIbairitu
             StartY = addY * SIbairitu
 
-            g.DrawString(StrL(C_drugMeiAa, 6), myFont, myPen, StartX, StartY)
+            g.DrawString(StrL(C_drugMeiAa, 6), myFont, myBrush, StartX, StartY)
 
             ' 次の行の改ページ検索
             addY = addL + addY
@@ -496,27 +496,27 @@ Jump1:
         ' 表題を印字
         StartX = (addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("Ｎｏ", myFont, myPen, StartX, StartY)
+        g.DrawString("Ｎｏ", myFont, myBrush, StartX, StartY)
 
         StartX = (12 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("処方日", myFont, myPen, StartX, StartY)
+        g.DrawString("処方日", myFont, myBrush, StartX, StartY)
 
         StartX = (35 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("医師名", myFont, myPen, StartX, StartY)
+        g.DrawString("医師名", myFont, myBrush, StartX, StartY)
 
         StartX = (70 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("調剤料", myFont, myPen, StartX, StartY)
+        g.DrawString("調剤料", myFont, myBrush, StartX, StartY)
 
         StartX = (85 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("薬剤料", myFont, myPen, StartX, StartY)
+        g.DrawString("薬剤料", myFont, myBrush, StartX, StartY)
 
         StartX = (100 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("加算", myFont, myPen, StartX, StartY)
+        g.DrawString("加算", myFont, myBrush, StartX, StartY)
 
         addY = addY + 5
         addX2 = 30
@@ -532,15 +532,15 @@ Jump2:
         For Ie = Ii To Izai_array_suu(IpresNo)
             StartX = addX * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(Format(Val(Spres_zai(IpresNo, 0, Ie)) + 1, ""), myFont, myPen, StartX, StartY)
+            g.DrawString(Format(Val(Spres_zai(IpresNo, 0, Ie)) + 1, ""), myFont, myBrush, StartX, StartY)
 
             StartX = (10 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(Spres_zai(IpresNo, 3, Ie), myFont, myPen, StartX, StartY)
+            g.DrawString(Spres_zai(IpresNo, 3, Ie), myFont, myBrush, StartX, StartY)
 
             StartX = (35 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(ConvDHDInsu(tyouCon, Spres_zai(IpresNo, 2, Ie), 0, False), myFont, myPen, StartX, StartY)
+            g.DrawString(ConvDHDInsu(tyouCon, Spres_zai(IpresNo, 2, Ie), 0, False), myFont, myBrush, StartX, StartY)
 
             StartX = (62 + addX) * SIbairitu
             StartY = addY * SIbairitu
@@ -549,16 +549,16 @@ Jump2:
             ' 1,234". "B" is tested first, so a flag holding both letters prints B. A fee of 0
             ' formats as empty under "###,###", which leaves just the letter.
             If InStr(Spres_zai(IpresNo, 18, Ie), "B") > 0 Then
-                g.DrawString(Strings.Right(Space(10) & "B " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myPen, StartX, StartY)
+                g.DrawString(Strings.Right(Space(10) & "B " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myBrush, StartX, StartY)
             ElseIf InStr(Spres_zai(IpresNo, 18, Ie), "T") > 0 Then
-                g.DrawString(Strings.Right(Space(10) & "T " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myPen, StartX, StartY)
+                g.DrawString(Strings.Right(Space(10) & "T " & Format(Lpres_tyouzairyou(IpresNo, 0, Ie), "###,###"), 8), myFont, myBrush, StartX, StartY)
             Else
-                g.DrawString(NumLenZ(Lpres_tyouzairyou(IpresNo, 0, Ie), 8), myFont, myPen, StartX, StartY)
+                g.DrawString(NumLenZ(Lpres_tyouzairyou(IpresNo, 0, Ie), 8), myFont, myBrush, StartX, StartY)
             End If
 
             StartX = (80 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(Lpres_yakuzairyou(IpresNo, 0, Ie), 8), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(Lpres_yakuzairyou(IpresNo, 0, Ie), 8), myFont, myBrush, StartX, StartY)
 
 
             C_drugMeiAa = Spres_zai(IpresNo, 9, Ie)
@@ -611,7 +611,7 @@ Jump2:
 
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(Sname, myFont, myPen, StartX, StartY)
+            g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
             ' 次の行の改ページ検索
             addY = addL + addY
@@ -632,28 +632,28 @@ Jump2:
         addY = addY + 5
         StartX = (addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("調剤料計", myFont, myPen, StartX, StartY)
+        g.DrawString("調剤料計", myFont, myBrush, StartX, StartY)
         StartX = (20 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(NumLenZ(considerationT4.Text, 7), myFont, myPen, StartX, StartY)
+        g.DrawString(NumLenZ(considerationT4.Text, 7), myFont, myBrush, StartX, StartY)
 
         ' 薬剤料計 
         StartX = (50 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("薬剤料計", myFont, myPen, StartX, StartY)
+        g.DrawString("薬剤料計", myFont, myBrush, StartX, StartY)
         StartX = (70 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(NumLenZ(Val(considerationT3.Text), 7), myFont, myPen, StartX, StartY)
+        g.DrawString(NumLenZ(Val(considerationT3.Text), 7), myFont, myBrush, StartX, StartY)
 
         ' 基本料
         StartX = (100 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("基本料", myFont, myPen, StartX, StartY)
+        g.DrawString("基本料", myFont, myBrush, StartX, StartY)
         StartX = (120 + addX) * SIbairitu
         StartY = addY * SIbairitu
         ' Basic-fee points are computed here from Spres_kihon with a base of 0, not read from a
         ' form field.
-        g.DrawString(NumLenZ(AcquKasanPointInsu(Spres_kihon(IpresNo), 0), 7), myFont, myPen, StartX, StartY)
+        g.DrawString(NumLenZ(AcquKasanPointInsu(Spres_kihon(IpresNo), 0), 7), myFont, myBrush, StartX, StartY)
 
         ' 次の行の改ページ検索
         If addY > 210 Then
@@ -690,11 +690,11 @@ Jump2:
                 If Not (acc_bas_addT(Ie) Is Nothing) Then
                     StartX = (addX + addX2) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(Strings.Left(acc_bas_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
+                    g.DrawString(Strings.Left(acc_bas_addL(Ie).Text, 10), myFont, myBrush, StartX, StartY)
 
                     StartX = (addX + addX2 + 37) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(NumLenZ(acc_bas_addT(Ie).Text, 5), myFont, myPen, StartX, StartY)
+                    g.DrawString(NumLenZ(acc_bas_addT(Ie).Text, 5), myFont, myBrush, StartX, StartY)
 
 
                     ' The wrap test runs after the item is drawn. addX2 goes 0, 50, 100, and after
@@ -735,11 +735,11 @@ Jump2:
                 If Not (acc_co_addT(Ie) Is Nothing) Then
                     StartX = (addX + addX2) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(Strings.Left(acc_co_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
+                    g.DrawString(Strings.Left(acc_co_addL(Ie).Text, 10), myFont, myBrush, StartX, StartY)
 
                     StartX = (addX + addX2 + 37) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(NumLenZ(acc_co_addT(Ie).Text, 5), myFont, myPen, StartX, StartY)
+                    g.DrawString(NumLenZ(acc_co_addT(Ie).Text, 5), myFont, myBrush, StartX, StartY)
 
 
                     If Ie < Ico_copy_suu And addX2 > 50 Then
@@ -775,11 +775,11 @@ Jump5:
                 If Not (acc_dr_addT(Ie) Is Nothing) Then
                     StartX = (addX + addX2) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(Strings.Left(acc_dr_addL(Ie).Text, 10), myFont, myPen, StartX, StartY)
+                    g.DrawString(Strings.Left(acc_dr_addL(Ie).Text, 10), myFont, myBrush, StartX, StartY)
 
                     StartX = (addX + addX2 + 37) * SIbairitu
                     StartY = (addY + addL) * SIbairitu
-                    g.DrawString(NumLenZ(acc_dr_addT(Ie).Text, 5), myFont, myPen, StartX, StartY)
+                    g.DrawString(NumLenZ(acc_dr_addT(Ie).Text, 5), myFont, myBrush, StartX, StartY)
 
 
                     If Ie < Idr_copy_suu And addX2 > 50 Then
@@ -811,54 +811,54 @@ Jump6:
         myFont = New Font(Spr_font(2), (10 * SIbairitu))
         StartX = (addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("点数合計", myFont, myPen, StartX, StartY)
+        g.DrawString("点数合計", myFont, myBrush, StartX, StartY)
         StartX = (25 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(NumLenZ(considerationT5.Text, 10), myFont, myPen, StartX, StartY)
+        g.DrawString(NumLenZ(considerationT5.Text, 10), myFont, myBrush, StartX, StartY)
 
         ' 患者負担金
         StartX = (70 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("患者負担金", myFont, myPen, StartX, StartY)
+        g.DrawString("患者負担金", myFont, myBrush, StartX, StartY)
         StartX = (100 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(NumLenZ(considerationT6.Text, 10), myFont, myPen, StartX, StartY)
+        g.DrawString(NumLenZ(considerationT6.Text, 10), myFont, myBrush, StartX, StartY)
 
         addY = 7 + addY
 
         StartX = (addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString("保険外販売", myFont, myPen, StartX, StartY)
+        g.DrawString("保険外販売", myFont, myBrush, StartX, StartY)
         StartX = (25 + addX) * SIbairitu
         StartY = addY * SIbairitu
-        g.DrawString(NumLenZ(considerationT7.Text, 10), myFont, myPen, StartX, StartY)
+        g.DrawString(NumLenZ(considerationT7.Text, 10), myFont, myBrush, StartX, StartY)
 
         ' A zero surplus/shortage prints only the amount paid; an empty field also counts as zero,
         ' since Val gives 0. Otherwise both amounts are printed and the payment is shifted right.
         If CInt(Val(enoughT.Text)) = 0 Then
             StartX = (70 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("支払金額", myFont, myPen, StartX, StartY)
+            g.DrawString("支払金額", myFont, myBrush, StartX, StartY)
 
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(considerationT8.Text, 10), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(considerationT8.Text, 10), myFont, myBrush, StartX, StartY)
         Else
             StartX = (55 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("過不足金額", myFont, myPen, StartX, StartY)
+            g.DrawString("過不足金額", myFont, myBrush, StartX, StartY)
             StartX = (80 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(enoughT.Text, 10), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(enoughT.Text, 10), myFont, myBrush, StartX, StartY)
 
             StartX = (115 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("支払金額", myFont, myPen, StartX, StartY)
+            g.DrawString("支払金額", myFont, myBrush, StartX, StartY)
 
 
             StartX = (130 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(considerationT8.Text, 10), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(considerationT8.Text, 10), myFont, myBrush, StartX, StartY)
         End If
 
         ' 次の行の改ページ検索
@@ -880,57 +880,57 @@ Jump7:
             addY = 12 + addY
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("公費1 分", myFont, myPen, StartX, StartY)
+            g.DrawString("公費1 分", myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 基本料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("基本料", myFont, myPen, StartX, StartY)
+            g.DrawString("基本料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi1T0.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi1T0.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 調剤料計
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("調剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("調剤料計", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi1T4.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi1T4.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 薬剤料計 
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("薬剤料計", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi1T3.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi1T3.Text, 7), myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 薬学管理料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬学管理料", myFont, myPen, StartX, StartY)
+            g.DrawString("薬学管理料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi1T1.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi1T1.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 技術料加算
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("技術料加算", myFont, myPen, StartX, StartY)
+            g.DrawString("技術料加算", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi1T2.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi1T2.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 総点数
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("総点数", myFont, myPen, StartX, StartY)
+            g.DrawString("総点数", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi1T5.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi1T5.Text, 7), myFont, myBrush, StartX, StartY)
         End If
 
         ' 次の行の改ページ検索
@@ -952,57 +952,57 @@ Jump8:
             addY = 12 + addY
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("公費2 分", myFont, myPen, StartX, StartY)
+            g.DrawString("公費2 分", myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 基本料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("基本料", myFont, myPen, StartX, StartY)
+            g.DrawString("基本料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi2T0.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi2T0.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 調剤料計
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("調剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("調剤料計", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi2T4.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi2T4.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 薬剤料計 
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("薬剤料計", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi2T3.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi2T3.Text, 7), myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 薬学管理料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬学管理料", myFont, myPen, StartX, StartY)
+            g.DrawString("薬学管理料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi2T1.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi2T1.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 技術料加算
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("技術料加算", myFont, myPen, StartX, StartY)
+            g.DrawString("技術料加算", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi2T2.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi2T2.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 総点数
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("総点数", myFont, myPen, StartX, StartY)
+            g.DrawString("総点数", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi2T5.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi2T5.Text, 7), myFont, myBrush, StartX, StartY)
         End If
 
         ' 次の行の改ページ検索
@@ -1025,57 +1025,57 @@ Jump9:
 
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("公費3 分", myFont, myPen, StartX, StartY)
+            g.DrawString("公費3 分", myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 基本料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("基本料", myFont, myPen, StartX, StartY)
+            g.DrawString("基本料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi3T0.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi3T0.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 調剤料計
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("調剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("調剤料計", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi3T4.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi3T4.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 薬剤料計 
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("薬剤料計", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi3T3.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi3T3.Text, 7), myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 薬学管理料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬学管理料", myFont, myPen, StartX, StartY)
+            g.DrawString("薬学管理料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi3T1.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi3T1.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 技術料加算
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("技術料加算", myFont, myPen, StartX, StartY)
+            g.DrawString("技術料加算", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi3T2.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi3T2.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 総点数
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("総点数", myFont, myPen, StartX, StartY)
+            g.DrawString("総点数", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi3T5.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi3T5.Text, 7), myFont, myBrush, StartX, StartY)
         End If
 
         If addY > 210 Then
@@ -1096,57 +1096,57 @@ Jump10:
 
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("公費4 分", myFont, myPen, StartX, StartY)
+            g.DrawString("公費4 分", myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 基本料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("基本料", myFont, myPen, StartX, StartY)
+            g.DrawString("基本料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi4T0.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi4T0.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 調剤料計
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("調剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("調剤料計", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi4T4.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi4T4.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 薬剤料計 
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬剤料計", myFont, myPen, StartX, StartY)
+            g.DrawString("薬剤料計", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi4T3.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi4T3.Text, 7), myFont, myBrush, StartX, StartY)
 
             addY = 7 + addY
             ' 薬学管理料
             StartX = (addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("薬学管理料", myFont, myPen, StartX, StartY)
+            g.DrawString("薬学管理料", myFont, myBrush, StartX, StartY)
             StartX = (25 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi4T1.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi4T1.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 技術料加算
             StartX = (50 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("技術料加算", myFont, myPen, StartX, StartY)
+            g.DrawString("技術料加算", myFont, myBrush, StartX, StartY)
             StartX = (75 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi4T2.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi4T2.Text, 7), myFont, myBrush, StartX, StartY)
 
             ' 総点数
             StartX = (100 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString("総点数", myFont, myPen, StartX, StartY)
+            g.DrawString("総点数", myFont, myBrush, StartX, StartY)
             StartX = (125 + addX) * SIbairitu
             StartY = addY * SIbairitu
-            g.DrawString(NumLenZ(kouhi4T5.Text, 7), myFont, myPen, StartX, StartY)
+            g.DrawString(NumLenZ(kouhi4T5.Text, 7), myFont, myBrush, StartX, StartY)
         End If
 
         If addY > 210 Then
@@ -1167,7 +1167,7 @@ Jump11:
         myFont = New Font(Spr_font(2), (11 * SIbairitu))
         StartX = (addX) * SIbairitu
         StartY = (addY) * SIbairitu
-        g.DrawString(C_addres, myFont, myPen, StartX, StartY)
+        g.DrawString(C_addres, myFont, myBrush, StartX, StartY)
 
         ' 名称
         Sname = C_tenmei
@@ -1175,26 +1175,26 @@ Jump11:
         myFont = myFontLen.ChSiseFont(e)
         StartX = (10 + addX) * SIbairitu
         StartY = (5.3 + addY) * SIbairitu
-        g.DrawString(Sname, myFont, myPen, StartX, StartY)
+        g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
         Sname = C_tel
         myFont = New Font(Spr_font(2), (11 * SIbairitu))
         StartX = (10 + addX) * SIbairitu
         StartY = (11.6 + addY) * SIbairitu
-        g.DrawString(Sname, myFont, myPen, StartX, StartY)
+        g.DrawString(Sname, myFont, myBrush, StartX, StartY)
 
         ' 20091210
         myFont = New Font(Spr_font(2), (11 * SIbairitu), FontStyle.Bold)
         StartX = (10 + addX) * SIbairitu
         StartY = (16.8 + addY) * SIbairitu
-        g.DrawString(C_position & "　" & S_yakuzai, myFont, myPen, StartX, StartY)
+        g.DrawString(C_position & "　" & S_yakuzai, myFont, myBrush, StartX, StartY)
 
         ' With NoPrivate set, a large sample mark is drawn across the middle of the page.
         If NoPrivate = True Then
             myFont = New Font(Spr_font(2), (25 * SIbairitu), FontStyle.Bold)
             StartX = 70 * SIbairitu
             StartY = 100 * SIbairitu
-            g.DrawString("見本です", myFont, myPen, StartX, StartY)
+            g.DrawString("見本です", myFont, myBrush, StartX, StartY)
 
         End If
         g = Nothing
@@ -1216,13 +1216,13 @@ P_ErrerJump:
         If Err.Number = 450 Then
             Resume Next
         End If
-        Dim errMsg As Short
-        errMsg = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
+        Dim answer As Short
+        answer = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
 
         ' MsgBox returns 3 for Abort, 4 for Retry and 5 for Ignore. Abort closes both connections
         ' and returns False, because the return value was never assigned. Retry runs the failing
         ' statement again, and Ignore continues after it.
-        Select Case errMsg
+        Select Case answer
             Case MsgBoxResult.Abort ' 中止が押された場合の処理
                 CloseNewTyouzaiCON(tyouCon)
                 CloseNewDrugCON(drugCon)
