@@ -426,7 +426,7 @@ Err_L:
         Dim TB, TP As String
         Dim I As Integer
         Dim KeyAscii As Integer = Asc(e.KeyChar)
-        Dim CO As New ComboBox
+        Dim CO As ComboBox
 
         CO = CType(sender, ComboBox)
 
@@ -486,7 +486,7 @@ Err_L:
 
     Private Sub tato_custCO0_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tato_custCO0.Leave, tato_custCO1.Leave
         Dim J As Integer
-        Dim CO As New ComboBox
+        Dim CO As ComboBox
 
         CO = CType(sender, ComboBox)
 
