@@ -35,7 +35,7 @@ Partial Friend Class mainF
         Dim Swf As String
         Dim PPzai_name As String
         Dim Yy As Single
-        Dim SI As String
+        Dim Stotal As String
         Dim insu_table As String
         Dim Wf As String
         Dim Wd As String
@@ -82,20 +82,20 @@ Partial Friend Class mainF
         td_connect = OpenNewTyouzaiCON()
         Id_connect = OpenNewDrugCON()
 
-        Dim SrankingName() As String
+        Dim Sheader_text() As String
         ' The slots hold the header texts: 0 to 8 the title block, 9 to 12 the column headings, 13
         ' and 14 the photo-column heading, and 15 to 21 the timing and count labels.
-        SrankingName = New String(24) {}
+        Sheader_text = New String(24) {}
 
         ' English sheets romanize the reading. The furigana from insu_custs is made full-width and
         ' then hiragana before HiraRoma (&H411 is the Japanese locale). With no reading on file,
         ' the Japanese name with " 様" is used instead.
         If InsuDataB.Benglish(InsuDataB.IpresNo) Then
             If TaTo = True Then
-                SrankingName(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
+                Sheader_text(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
                 Dim cultureInfo As New System.Globalization.CultureInfo("en-US")
                 ' The en-US "d" format prints the short month/day/year form.
-                SrankingName(2) = "Date " & CDate(cons_co_dateT.Text).ToString("d", cultureInfo)
+                Sheader_text(2) = "Date " & CDate(cons_co_dateT.Text).ToString("d", cultureInfo)
             Else
                 insu_table = "insu_custs"
                 Wf = "IC_customer"
@@ -104,75 +104,75 @@ Partial Friend Class mainF
                 Sw = StrConv(Sj, VbStrConv.Hiragana, &H411)
 
                 If Len(Sw) > 0 Then
-                    SrankingName(0) = "Dear " & HiraRoma(Sw, "", 0)
+                    Sheader_text(0) = "Dear " & HiraRoma(Sw, "", 0)
                 Else
-                    SrankingName(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
+                    Sheader_text(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
                 End If
 
                 Dim cultureInfo As New System.Globalization.CultureInfo("en-US")
-                SrankingName(2) = "Date " & CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)).ToString("d", cultureInfo)
+                Sheader_text(2) = "Date " & CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)).ToString("d", cultureInfo)
             End If
             ' The page number is shown as this page over Ij_page_suu.
-            SrankingName(1) = "It is a manual of medicine.(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")"
+            Sheader_text(1) = "It is a manual of medicine.(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")"
             insu_table = "hospitals"
             Wf = "HO_medical"
             Wd = "HO_furigana"
             Sw = RefData(td_connect, insu_table, Wf, cons_hospT0.Text, Wd)
             Sj = StrConv(Sw, VbStrConv.Wide, &H411)
             Swf = StrConv(Sj, VbStrConv.Hiragana, &H411)
-            SrankingName(3) = "Medical institution " & HiraRoma(Swf, "", 0)
-            SrankingName(4) = InsuB.ConvPrivEngInsu("COM", False)
-            SrankingName(5) = InsuB.ConvPrivEngInsu("ADD", False)
-            SrankingName(6) = InsuB.ConvPrivEngInsu("TEL", False)
-            SrankingName(7) = InsuB.ConvPrivEngInsu("NAME", False)
-            SrankingName(8) = "Pharmacist  " & InsuB.ConvPrivEngInsu(IniB.S_yakuzai.ToString, False)
-            SrankingName(9) = "Name of medicine"
-            SrankingName(10) = "Usage"
-            SrankingName(11) = "Action of the medicine"
-            SrankingName(12) = "Attention"
-            SrankingName(13) = "Photos" & "|" & "form-generic information, ingredient name, type"
-            SrankingName(14) = "Photo" & "|" & "Color(sign), an ingredient name, type"
-            SrankingName(15) = "Wake"
-            SrankingName(16) = "Morning"
-            SrankingName(17) = "Noon"
-            SrankingName(18) = "Evening"
-            SrankingName(19) = "Sleep"
-            SrankingName(20) = "times"
-            SrankingName(21) = "days"
-            SrankingName(22) = ""
-            SrankingName(23) = ""
-            SrankingName(24) = ""
+            Sheader_text(3) = "Medical institution " & HiraRoma(Swf, "", 0)
+            Sheader_text(4) = InsuB.ConvPrivEngInsu("COM", False)
+            Sheader_text(5) = InsuB.ConvPrivEngInsu("ADD", False)
+            Sheader_text(6) = InsuB.ConvPrivEngInsu("TEL", False)
+            Sheader_text(7) = InsuB.ConvPrivEngInsu("NAME", False)
+            Sheader_text(8) = "Pharmacist  " & InsuB.ConvPrivEngInsu(IniB.S_yakuzai.ToString, False)
+            Sheader_text(9) = "Name of medicine"
+            Sheader_text(10) = "Usage"
+            Sheader_text(11) = "Action of the medicine"
+            Sheader_text(12) = "Attention"
+            Sheader_text(13) = "Photos" & "|" & "form-generic information, ingredient name, type"
+            Sheader_text(14) = "Photo" & "|" & "Color(sign), an ingredient name, type"
+            Sheader_text(15) = "Wake"
+            Sheader_text(16) = "Morning"
+            Sheader_text(17) = "Noon"
+            Sheader_text(18) = "Evening"
+            Sheader_text(19) = "Sleep"
+            Sheader_text(20) = "times"
+            Sheader_text(21) = "days"
+            Sheader_text(22) = ""
+            Sheader_text(23) = ""
+            Sheader_text(24) = ""
         Else '日本語
             If TaTo = True Then
-                SrankingName(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
-                SrankingName(2) = "調剤日 " & Format$(CDate(cons_co_dateT.Text), "yyyy年M月d日")
+                Sheader_text(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
+                Sheader_text(2) = "調剤日 " & Format$(CDate(cons_co_dateT.Text), "yyyy年M月d日")
             Else
-                SrankingName(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
-                SrankingName(2) = "調剤日 " & Format$(CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)), "yyyy年M月d日")
+                Sheader_text(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
+                Sheader_text(2) = "調剤日 " & Format$(CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)), "yyyy年M月d日")
             End If
-            SrankingName(1) = " のお薬の説明書です。(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")枚"
-            SrankingName(3) = "医療機関 " & InsuB.SharpRemoveInsu(cons_hospT0.Text)
-            SrankingName(4) = memoT.Text
-            SrankingName(5) = PrivateB7.C_addres
-            SrankingName(6) = PrivateB7.C_tel
-            SrankingName(7) = PrivateB7.C_tenmei
-            SrankingName(8) = PrivateB7.C_position & "  " & IniB.S_yakuzai.ToString
-            SrankingName(9) = "薬　の　名　前"
-            SrankingName(10) = "使　用　法"
-            SrankingName(11) = "薬　の　作　用"
-            SrankingName(12) = "注　　　意"
-            SrankingName(13) = "写真|形・後発情報・成分名・種類"
-            SrankingName(14) = "写真|色(記号)・成分名・種類"
-            SrankingName(15) = "起"
-            SrankingName(16) = "朝"
-            SrankingName(17) = "昼"
-            SrankingName(18) = "夕"
-            SrankingName(19) = "寝"
-            SrankingName(20) = "回分"
-            SrankingName(21) = "日分"
-            SrankingName(22) = ""
-            SrankingName(23) = ""
-            SrankingName(24) = ""
+            Sheader_text(1) = " のお薬の説明書です。(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")枚"
+            Sheader_text(3) = "医療機関 " & InsuB.SharpRemoveInsu(cons_hospT0.Text)
+            Sheader_text(4) = memoT.Text
+            Sheader_text(5) = PrivateB7.C_addres
+            Sheader_text(6) = PrivateB7.C_tel
+            Sheader_text(7) = PrivateB7.C_tenmei
+            Sheader_text(8) = PrivateB7.C_position & "  " & IniB.S_yakuzai.ToString
+            Sheader_text(9) = "薬　の　名　前"
+            Sheader_text(10) = "使　用　法"
+            Sheader_text(11) = "薬　の　作　用"
+            Sheader_text(12) = "注　　　意"
+            Sheader_text(13) = "写真|形・後発情報・成分名・種類"
+            Sheader_text(14) = "写真|色(記号)・成分名・種類"
+            Sheader_text(15) = "起"
+            Sheader_text(16) = "朝"
+            Sheader_text(17) = "昼"
+            Sheader_text(18) = "夕"
+            Sheader_text(19) = "寝"
+            Sheader_text(20) = "回分"
+            Sheader_text(21) = "日分"
+            Sheader_text(22) = ""
+            Sheader_text(23) = ""
+            Sheader_text(24) = ""
         End If
 
         ' Output follows group order. Each pass over ij scans the drug rows and prints only those
@@ -199,7 +199,7 @@ Partial Friend Class mainF
                             SSy = SIy
 
                             '上タイトル部分
-                            f_name = SrankingName(0)
+                            f_name = Sheader_text(0)
                             Sfont = New Font(IniB.Spr_font(0), 14.0! * SIbairitu, FontStyle.Bold)
                             brush1.Color() = SGcolor(0)
                             ' Each PrintEndX result is used as the x where the next header text
@@ -208,21 +208,21 @@ Partial Friend Class mainF
                             ' the name to 106.
                             f_name_len = 調剤支援v12.PrintB.PrintEndX(e, f_name, Sfont, brush1, Sx * SIbairitu, (SSy + 2) * SIbairitu)
 
-                            f_name = SrankingName(1)
+                            f_name = Sheader_text(1)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(14.0! * SIbairitu), ((Sx + 106) * SIbairitu - f_name_len))
                             f_name_len = 調剤支援v12.PrintB.PrintEndX(e, f_name, f_len.ChSiseFont(e), brush1, f_name_len, (SSy + 3) * SIbairitu)
 
-                            f_name = SrankingName(2)
+                            f_name = Sheader_text(2)
                             e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, f_name_len + (7 * SIbairitu), (SSy + 0) * SIbairitu)
 
                             ' When TaTo is set, the medical institution line is left out.
                             If TaTo = False Then
-                                f_name = SrankingName(3)
+                                f_name = Sheader_text(3)
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(9.0! * SIbairitu), ((Sx + 170) * SIbairitu - (f_name_len + (7 * SIbairitu))))
                                 e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType(f_name_len + (6.5 * SIbairitu), Single), (SSy + 5) * SIbairitu)
                             End If
 
-                            f_name = SrankingName(4)
+                            f_name = Sheader_text(4)
                             ' This text wraps between 1 and 145, starting 9 units down. English
                             ' uses a non-bold 7-point font.
                             If InsuDataB.Benglish(InsuDataB.IpresNo) Then
@@ -234,20 +234,20 @@ Partial Friend Class mainF
                             brush1.Color() = SGcolor(6)
                             f_name_len = 調剤支援v12.PrintB.PrintTextYmm(e, f_name, Sfont, brush1, (Sx + 1) * SIbairitu, (SSy + 9) * SIbairitu, (Sx + 145) * SIbairitu, (0.8 * SIbairitu), 0, 300 * SIbairitu)
 
-                            f_name = SrankingName(5)
+                            f_name = Sheader_text(5)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), ((Sx + 235) * SIbairitu - (Sx + 160) * SIbairitu))
 
                             brush1.Color() = SGcolor(0)
                             e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, (Sx + 160.0!) * SIbairitu, (SSy + 0) * SIbairitu)
 
-                            f_name = SrankingName(6)
+                            f_name = Sheader_text(6)
                             e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, (Sx + 180.0!) * SIbairitu, CType((SSy + 4.5) * SIbairitu, Single))
 
-                            f_name = SrankingName(7)
+                            f_name = Sheader_text(7)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(13.0! * SIbairitu), ((Sx + 235) * SIbairitu - (Sx + 170.0!) * SIbairitu))
                             e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, (Sx + 170.0!) * SIbairitu, CType((SSy + 9.5) * SIbairitu, Single))
 
-                            f_name = SrankingName(8)
+                            f_name = Sheader_text(8)
                             e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, (Sx + 167) * SIbairitu, (SSy + 15) * SIbairitu)
 
                             Sx = SIx
@@ -277,13 +277,13 @@ Partial Friend Class mainF
                             Next Sk
 
                             brush1.Color() = SGcolor(0)
-                            e.Graphics.DrawString(SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), Sx * SIbairitu, (Sx + 65) * SIbairitu), (SSy + 2) * SIbairitu)
+                            e.Graphics.DrawString(Sheader_text(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), Sx * SIbairitu, (Sx + 65) * SIbairitu), (SSy + 2) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 65) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2) * SIbairitu)
+                            e.Graphics.DrawString(Sheader_text(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 65) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 110) * SIbairitu, (Sx + 170) * SIbairitu), (SSy + 6) * SIbairitu)
+                            e.Graphics.DrawString(Sheader_text(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 110) * SIbairitu, (Sx + 170) * SIbairitu), (SSy + 6) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 170) * SIbairitu, (Sx + 230) * SIbairitu), (SSy + 6) * SIbairitu)
+                            e.Graphics.DrawString(Sheader_text(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 170) * SIbairitu, (Sx + 230) * SIbairitu), (SSy + 6) * SIbairitu)
 
                             Sfont = New Font(IniB.Spr_font(0), 11.0! * SIbairitu)
                             f_name = "No"
@@ -292,9 +292,9 @@ Partial Friend Class mainF
                             ' The photo-column heading must follow the same condition as the band
                             ' layout drawn for each row.
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = False And j_kouhatuPriCB.Checked Then
-                                f_name = SrankingName(13)
+                                f_name = Sheader_text(13)
                             Else
-                                f_name = SrankingName(14)
+                                f_name = Sheader_text(14)
                             End If
 
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
@@ -308,7 +308,7 @@ Partial Friend Class mainF
                             End If
                             e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 8) * SIbairitu, (Sx + 65) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(15)
+                            f_name = Sheader_text(15)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
@@ -319,28 +319,28 @@ Partial Friend Class mainF
 
                             ' In Japanese, this and the remaining timing labels reuse the 11-point
                             ' font set for the first one.
-                            f_name = SrankingName(16)
+                            f_name = Sheader_text(16)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
                             e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 74) * SIbairitu, (Sx + 83) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(17)
+                            f_name = Sheader_text(17)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
                             e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 83) * SIbairitu, (Sx + 92) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(18)
+                            f_name = Sheader_text(18)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
                             e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 92) * SIbairitu, (Sx + 101) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(19)
+                            f_name = Sheader_text(19)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
@@ -601,27 +601,27 @@ Partial Friend Class mainF
                             ' AcquTyouzaiSuuInsu for this group, followed by the first two
                             ' characters of the unit field. For example, an amount of 3 with a
                             ' count of 7 gives "21" followed by the unit.
-                            SI = Format$(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, i)) * InsuB.AcquTyouzaiSuuInsu(CType(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), Short), 1), "") & Microsoft.VisualBasic.Left(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 3, i), 2)
+                            Stotal = Format$(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, i)) * InsuB.AcquTyouzaiSuuInsu(CType(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), Short), 1), "") & Microsoft.VisualBasic.Left(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 3, i), 2)
 
                             ' Val reads only the leading number. A zero, negative or non-numeric
                             ' total therefore prints nothing. In English only the number is kept,
                             ' so "21" followed by a unit becomes " (21)".
-                            If Val(SI) < 1 Then
-                                SI = ""
+                            If Val(Stotal) < 1 Then
+                                Stotal = ""
                             ElseIf InsuDataB.Benglish(InsuDataB.IpresNo) Then
-                                SI = " (" & Format$(Val(SI), "") & ")"
+                                Stotal = " (" & Format$(Val(Stotal), "") & ")"
                             Else
-                                SI = " (" & SI & ")"
+                                Stotal = " (" & Stotal & ")"
                             End If
 
                             ' As-needed quantities use ConvTonSuuryouEngInsu in SGcolor(2). Other
                             ' internal medicines use ConvNaiSuuryouEngInsu in SGcolor(6). Both are
                             ' right-aligned to 109 in the usage column.
                             If PPzai_name = "屯服" Then
-                                Swf = InsuB.ConvTonSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & SI
+                                Swf = InsuB.ConvTonSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & Stotal
                                 brush1.Color() = SGcolor(2)
                             Else
-                                Swf = InsuB.ConvNaiSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & SI
+                                Swf = InsuB.ConvNaiSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & Stotal
                                 brush1.Color() = SGcolor(6)
                             End If
 
