@@ -29,7 +29,7 @@ Partial Friend Class mainF
 
         Dim Px, Py As Single
         Dim MojiW As String
-        Dim yCON As System.Data.OleDb.OleDbConnection
+        Dim drCON As System.Data.OleDb.OleDbConnection
         Dim Sf As System.Drawing.StringFormat
         Dim qd As String
         Dim qrs As Single
@@ -205,7 +205,7 @@ Partial Friend Class mainF
 
         '薬剤
 
-        yCON = mainB.OpenNewDrugCON()
+        drCON = mainB.OpenNewDrugCON()
 
         ' This is the row pitch. Row i is drawn at 4.1 × (i + 1) + 3 units below the box top.
         now_line = 4.1F
@@ -225,7 +225,7 @@ Partial Friend Class mainF
                 G.DrawString(MojiW, Font1, Brs, Px, Py)
                 Exit For
             End If
-            MojiW = Format(i + 1, "") & " " & InsuB.ConvDrugInsu(yCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, i), 1, False)
+            MojiW = Format(i + 1, "") & " " & InsuB.ConvDrugInsu(drCON, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, i), 1, False)
 
             FontLen = New PrintFontLen(MojiW, IniB.Spr_font(3), CInt(10 * SIbairitu), 78 * SIbairitu)
             Font1 = FontLen.ChSiseFont(e)
@@ -266,7 +266,7 @@ Partial Friend Class mainF
 
         Next i
 
-        mainB.CloseNewDrugCON(yCON)
+        mainB.CloseNewDrugCON(drCON)
 
         Xpos = SIx
         ' This breakdown box spans SIy+147 to SIy+232. The separator at 78 puts the total row at
@@ -739,7 +739,7 @@ ErrorHandler:
         Select Case j
             Case MsgBoxResult.Abort 'Abort ボタン
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-                mainB.CloseNewDrugCON(yCON)
+                mainB.CloseNewDrugCON(drCON)
                 Exit Function
             Case MsgBoxResult.Retry 'Retry ボタン
                 ' This re-runs the failing statement. A persistent failure brings the dialog back
