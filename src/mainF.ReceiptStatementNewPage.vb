@@ -212,8 +212,8 @@ Partial Friend Class mainF
 			FZY = (1.55 + SIline_y) * SIbairitu
 			.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 			
-			Dim yr_rsCON As System.Data.OleDb.OleDbConnection
-			yr_rsCON = mainB.OpenNewDrugCON
+			Dim dr_rsCON As System.Data.OleDb.OleDbConnection
+			dr_rsCON = mainB.OpenNewDrugCON
 			
 			'点数欄行間隔------------------------------------------------------------
 			SIline = 4.1
@@ -246,7 +246,7 @@ Partial Friend Class mainF
 						End If
 						
 						' Numbers the rows from 1.
-						syohou_mei = Format(J_0 + 1, "") & " " & InsuB.ConvDrugInsu(yr_rsCON, Spres_drug(IpresNo, 1, J_0), 1, False)
+						syohou_mei = Format(J_0 + 1, "") & " " & InsuB.ConvDrugInsu(dr_rsCON, Spres_drug(IpresNo, 1, J_0), 1, False)
 						print_item_class = New PrintFontLen(syohou_mei, IniB.Spr_font(3), 10 * SIbairitu, 59 * SIbairitu)
 						fontMINtyo = print_item_class.ChSiseFont(e)
 						FZS = (1 + SIline_x) * SIbairitu
@@ -317,7 +317,7 @@ Partial Friend Class mainF
 				End If
 			Next i
 
-			mainB.CloseNewDrugCON(yr_rsCON)
+			mainB.CloseNewDrugCON(dr_rsCON)
 			
 			'点数------------------------------------------------------------
 			SIline_x = SIx
