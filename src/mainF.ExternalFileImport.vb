@@ -48,7 +48,6 @@ Partial Class mainF
         Dim Ikensaku As Integer
         Dim IsiteiR As Integer
         Dim Sdata As String
-        Dim custcodeSt As String
         Dim Icount As Integer
         Dim Ive As Integer
         Dim NumArr As Integer
@@ -153,9 +152,8 @@ Partial Class mainF
                         For Ivar = 0 To IsiteiR
                             If SLine_q(0, IsiteiR) = False Then
                                 If LeftStr(Sline(Ivar), Sdivide) = SconnectCuSign Then
-                                    custcodeSt = SeekStrRight(Sline(Ivar), Sdivide, SHconnectCuCodeIti)
                                     '//--- 顧客情報セット
-                                    custT0.Text = custcodeSt
+                                    custT0.Text = SeekStrRight(Sline(Ivar), Sdivide, SHconnectCuCodeIti)
                                     SLine_q(0, Ivar) = True
                                 End If
 
@@ -449,11 +447,11 @@ Partial Class mainF
                     If Val(Sdata(1, Iarray)) > 0 Then
                         cons_dr_suuT.Text = Format(Val(Sdata(1, Iarray)), "")
                     Else
-                        cons_dr_suuT.Text = CStr(1)
+                        cons_dr_suuT.Text = "1"
                     End If
 
                     ' The dosage count defaults to 1 and is derived only for 内服.
-                    cons_dr_bunT.Text = CStr(1)
+                    cons_dr_bunT.Text = "1"
                     If cons_dr_zaiCO.Text = "内服" Then
                         If InStr(cons_dr_youhouT.Text, "日") > 0 AndAlso InStr(cons_dr_youhouT.Text, "回") > 0 Then
                             cons_dr_bunT.Text = ChrCnd(LeftStrS(RightStrS(cons_dr_youhouT.Text, "日"), "回"))

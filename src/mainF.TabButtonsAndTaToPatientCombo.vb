@@ -255,33 +255,33 @@ Partial Friend Class mainF
     Private Sub PrepareButtonColore(ByVal SHid As Integer)
         ' Every step button is first reset to opaque light gray (224,224,224) before the current
         ' one turns yellow.
-        pre_custB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_drugB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_jyouB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_noteB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        pre_accoB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        pre_custB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_drugB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_jyouB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_noteB.BackColor = Color.FromArgb(255, 224, 224, 224)
+        pre_accoB.BackColor = Color.FromArgb(255, 224, 224, 224)
 
         Select Case SHid
             Case 1
-                pre_custB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_custB.BackColor = Color.FromArgb(255, 255, 0)
                 ' Only the patient step enables the date boxes. Later steps lock the prescription
                 ' date, and the consultation date too unless TaTo is set.
                 cons_co_dateT.Enabled = True
                 cons_pr_dateT.Enabled = True
             Case 2
-                pre_drugB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_drugB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
             Case 3
-                pre_jyouB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_jyouB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
             Case 4
-                pre_noteB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_noteB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
             Case 5
-                pre_accoB.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+                pre_accoB.BackColor = Color.FromArgb(255, 255, 0)
                 If TaTo = False Then cons_co_dateT.Enabled = False
                 cons_pr_dateT.Enabled = False
         End Select
@@ -405,7 +405,7 @@ Err_L:
         ' OleDb binds ? parameters by position, so the two AddWithValue calls must stay in this
         ' order.
         COM.CommandText = "UPDATE insu_custs SET IC_mode=? WHERE IC_custTelID=?"
-        COM.Parameters.AddWithValue("?", CStr(Scust_pres_mode(IpresNo)))
+        COM.Parameters.AddWithValue("?", Scust_pres_mode(IpresNo))
         ' If() sends an empty string instead of Nothing when no phone ID is held.
         COM.Parameters.AddWithValue("?", If(Scust_pres_tel(IpresNo), ""))
         RecordsAffected = COM.ExecuteNonQuery()
@@ -415,9 +415,7 @@ Err_L:
 
     '先に全てに対する処理を行う 
     Private Sub tato_custCO0_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tato_custCO0.Enter, tato_custCO1.Enter
-        Dim CMB As New ComboBox
-        CMB = CType(sender, ComboBox)
-        Call SelCtlCo(CMB)
+        Call SelCtlCo(CType(sender, ComboBox))
     End Sub
 
     Private Sub tato_custCO0_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tato_custCO0.KeyDown, tato_custCO1.KeyDown
@@ -428,7 +426,7 @@ Err_L:
         Dim TB, TP As String
         Dim I As Integer
         Dim KeyAscii As Integer = Asc(e.KeyChar)
-        Dim CO As New ComboBox
+        Dim CO As ComboBox
 
         CO = CType(sender, ComboBox)
 
@@ -488,7 +486,7 @@ Err_L:
 
     Private Sub tato_custCO0_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tato_custCO0.Leave, tato_custCO1.Leave
         Dim J As Integer
-        Dim CO As New ComboBox
+        Dim CO As ComboBox
 
         CO = CType(sender, ComboBox)
 

@@ -35,7 +35,7 @@ Partial Friend Class mainF
         Dim Swf As String
         Dim PPzai_name As String
         Dim Yy As Single
-        Dim SI As String
+        Dim Stotal As String
         Dim insu_table As String
         Dim Wf As String
         Dim Wd As String
@@ -82,20 +82,20 @@ Partial Friend Class mainF
         td_connect = OpenNewTyouzaiCON()
         Id_connect = OpenNewDrugCON()
 
-        Dim SrankingName() As String
+        Dim Sheader_text() As String
         ' The slots hold the header texts: 0 to 8 the title block, 9 to 12 the column headings, 13
         ' and 14 the photo-column heading, and 15 to 21 the timing and count labels.
-        SrankingName = New String(24) {}
+        Sheader_text = New String(24) {}
 
         ' English sheets romanize the reading. The furigana from insu_custs is made full-width and
         ' then hiragana before HiraRoma (&H411 is the Japanese locale). With no reading on file,
         ' the Japanese name with " 様" is used instead.
         If InsuDataB.Benglish(InsuDataB.IpresNo) Then
             If TaTo = True Then
-                SrankingName(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
+                Sheader_text(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
                 Dim cultureInfo As New System.Globalization.CultureInfo("en-US")
                 ' The en-US "d" format prints the short month/day/year form.
-                SrankingName(2) = "Date " & CDate(cons_co_dateT.Text).ToString("d", cultureInfo)
+                Sheader_text(2) = "Date " & CDate(cons_co_dateT.Text).ToString("d", cultureInfo)
             Else
                 insu_table = "insu_custs"
                 Wf = "IC_customer"
@@ -104,75 +104,75 @@ Partial Friend Class mainF
                 Sw = StrConv(Sj, VbStrConv.Hiragana, &H411)
 
                 If Len(Sw) > 0 Then
-                    SrankingName(0) = "Dear " & HiraRoma(Sw, "", 0)
+                    Sheader_text(0) = "Dear " & HiraRoma(Sw, "", 0)
                 Else
-                    SrankingName(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
+                    Sheader_text(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
                 End If
 
                 Dim cultureInfo As New System.Globalization.CultureInfo("en-US")
-                SrankingName(2) = "Date " & CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)).ToString("d", cultureInfo)
+                Sheader_text(2) = "Date " & CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)).ToString("d", cultureInfo)
             End If
             ' The page number is shown as this page over Ij_page_suu.
-            SrankingName(1) = "It is a manual of medicine.(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")"
+            Sheader_text(1) = "It is a manual of medicine.(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")"
             insu_table = "hospitals"
             Wf = "HO_medical"
             Wd = "HO_furigana"
             Sw = RefData(td_connect, insu_table, Wf, cons_hospT0.Text, Wd)
             Sj = StrConv(Sw, VbStrConv.Wide, &H411)
             Swf = StrConv(Sj, VbStrConv.Hiragana, &H411)
-            SrankingName(3) = "Medical institution " & HiraRoma(Swf, "", 0)
-            SrankingName(4) = InsuB.ConvPrivEngInsu("COM", False)
-            SrankingName(5) = InsuB.ConvPrivEngInsu("ADD", False)
-            SrankingName(6) = InsuB.ConvPrivEngInsu("TEL", False)
-            SrankingName(7) = InsuB.ConvPrivEngInsu("NAME", False)
-            SrankingName(8) = "Pharmacist  " & InsuB.ConvPrivEngInsu(IniB.S_yakuzai.ToString, False)
-            SrankingName(9) = "Name of medicine"
-            SrankingName(10) = "Usage"
-            SrankingName(11) = "Action of the medicine"
-            SrankingName(12) = "Attention"
-            SrankingName(13) = "Photos" & "|" & "form-generic information, ingredient name, type"
-            SrankingName(14) = "Photo" & "|" & "Color(sign), an ingredient name, type"
-            SrankingName(15) = "Wake"
-            SrankingName(16) = "Morning"
-            SrankingName(17) = "Noon"
-            SrankingName(18) = "Evening"
-            SrankingName(19) = "Sleep"
-            SrankingName(20) = "times"
-            SrankingName(21) = "days"
-            SrankingName(22) = ""
-            SrankingName(23) = ""
-            SrankingName(24) = ""
+            Sheader_text(3) = "Medical institution " & HiraRoma(Swf, "", 0)
+            Sheader_text(4) = InsuB.ConvPrivEngInsu("COM", False)
+            Sheader_text(5) = InsuB.ConvPrivEngInsu("ADD", False)
+            Sheader_text(6) = InsuB.ConvPrivEngInsu("TEL", False)
+            Sheader_text(7) = InsuB.ConvPrivEngInsu("NAME", False)
+            Sheader_text(8) = "Pharmacist  " & InsuB.ConvPrivEngInsu(IniB.S_yakuzai.ToString, False)
+            Sheader_text(9) = "Name of medicine"
+            Sheader_text(10) = "Usage"
+            Sheader_text(11) = "Action of the medicine"
+            Sheader_text(12) = "Attention"
+            Sheader_text(13) = "Photos" & "|" & "form-generic information, ingredient name, type"
+            Sheader_text(14) = "Photo" & "|" & "Color(sign), an ingredient name, type"
+            Sheader_text(15) = "Wake"
+            Sheader_text(16) = "Morning"
+            Sheader_text(17) = "Noon"
+            Sheader_text(18) = "Evening"
+            Sheader_text(19) = "Sleep"
+            Sheader_text(20) = "times"
+            Sheader_text(21) = "days"
+            Sheader_text(22) = ""
+            Sheader_text(23) = ""
+            Sheader_text(24) = ""
         Else '日本語
             If TaTo = True Then
-                SrankingName(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
-                SrankingName(2) = "調剤日 " & Format$(CDate(cons_co_dateT.Text), "yyyy年M月d日")
+                Sheader_text(0) = InsuB.AcquNameInsu(TT_insu.Spres_name_tato) & " 様"
+                Sheader_text(2) = "調剤日 " & Format$(CDate(cons_co_dateT.Text), "yyyy年M月d日")
             Else
-                SrankingName(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
-                SrankingName(2) = "調剤日 " & Format$(CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)), "yyyy年M月d日")
+                Sheader_text(0) = InsuB.AcquNameInsu(InsuDataB.Scust_pres_name(InsuDataB.IpresNo)) & " 様"
+                Sheader_text(2) = "調剤日 " & Format$(CDate(InsuDataB.Scons_pres_date(InsuDataB.IpresNo)), "yyyy年M月d日")
             End If
-            SrankingName(1) = " のお薬の説明書です。(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")枚"
-            SrankingName(3) = "医療機関 " & InsuB.SharpRemoveInsu(cons_hospT0.Text)
-            SrankingName(4) = memoT.Text
-            SrankingName(5) = PrivateB7.C_addres
-            SrankingName(6) = PrivateB7.C_tel
-            SrankingName(7) = PrivateB7.C_tenmei
-            SrankingName(8) = PrivateB7.C_position & "  " & IniB.S_yakuzai.ToString
-            SrankingName(9) = "薬　の　名　前"
-            SrankingName(10) = "使　用　法"
-            SrankingName(11) = "薬　の　作　用"
-            SrankingName(12) = "注　　　意"
-            SrankingName(13) = "写真|形・後発情報・成分名・種類"
-            SrankingName(14) = "写真|色(記号)・成分名・種類"
-            SrankingName(15) = "起"
-            SrankingName(16) = "朝"
-            SrankingName(17) = "昼"
-            SrankingName(18) = "夕"
-            SrankingName(19) = "寝"
-            SrankingName(20) = "回分"
-            SrankingName(21) = "日分"
-            SrankingName(22) = ""
-            SrankingName(23) = ""
-            SrankingName(24) = ""
+            Sheader_text(1) = " のお薬の説明書です。(" & Format$(Ipage, "") & "/" & Format$(Ij_page_suu, "") & ")枚"
+            Sheader_text(3) = "医療機関 " & InsuB.SharpRemoveInsu(cons_hospT0.Text)
+            Sheader_text(4) = memoT.Text
+            Sheader_text(5) = PrivateB7.C_addres
+            Sheader_text(6) = PrivateB7.C_tel
+            Sheader_text(7) = PrivateB7.C_tenmei
+            Sheader_text(8) = PrivateB7.C_position & "  " & IniB.S_yakuzai.ToString
+            Sheader_text(9) = "薬　の　名　前"
+            Sheader_text(10) = "使　用　法"
+            Sheader_text(11) = "薬　の　作　用"
+            Sheader_text(12) = "注　　　意"
+            Sheader_text(13) = "写真|形・後発情報・成分名・種類"
+            Sheader_text(14) = "写真|色(記号)・成分名・種類"
+            Sheader_text(15) = "起"
+            Sheader_text(16) = "朝"
+            Sheader_text(17) = "昼"
+            Sheader_text(18) = "夕"
+            Sheader_text(19) = "寝"
+            Sheader_text(20) = "回分"
+            Sheader_text(21) = "日分"
+            Sheader_text(22) = ""
+            Sheader_text(23) = ""
+            Sheader_text(24) = ""
         End If
 
         ' Output follows group order. Each pass over ij scans the drug rows and prints only those
@@ -199,7 +199,7 @@ Partial Friend Class mainF
                             SSy = SIy
 
                             '上タイトル部分
-                            f_name = SrankingName(0)
+                            f_name = Sheader_text(0)
                             Sfont = New Font(IniB.Spr_font(0), 14.0! * SIbairitu, FontStyle.Bold)
                             brush1.Color() = SGcolor(0)
                             ' Each PrintEndX result is used as the x where the next header text
@@ -208,21 +208,21 @@ Partial Friend Class mainF
                             ' the name to 106.
                             f_name_len = 調剤支援v12.PrintB.PrintEndX(e, f_name, Sfont, brush1, Sx * SIbairitu, (SSy + 2) * SIbairitu)
 
-                            f_name = SrankingName(1)
+                            f_name = Sheader_text(1)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(14.0! * SIbairitu), ((Sx + 106) * SIbairitu - f_name_len))
                             f_name_len = 調剤支援v12.PrintB.PrintEndX(e, f_name, f_len.ChSiseFont(e), brush1, f_name_len, (SSy + 3) * SIbairitu)
 
-                            f_name = SrankingName(2)
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType(f_name_len + (7 * SIbairitu), Single), CType((SSy + 0) * SIbairitu, Single))
+                            f_name = Sheader_text(2)
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, f_name_len + (7 * SIbairitu), (SSy + 0) * SIbairitu)
 
                             ' When TaTo is set, the medical institution line is left out.
                             If TaTo = False Then
-                                f_name = SrankingName(3)
+                                f_name = Sheader_text(3)
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(9.0! * SIbairitu), ((Sx + 170) * SIbairitu - (f_name_len + (7 * SIbairitu))))
-                                e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType(f_name_len + (6.5 * SIbairitu), Single), CType((SSy + 5) * SIbairitu, Single))
+                                e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType(f_name_len + (6.5 * SIbairitu), Single), (SSy + 5) * SIbairitu)
                             End If
 
-                            f_name = SrankingName(4)
+                            f_name = Sheader_text(4)
                             ' This text wraps between 1 and 145, starting 9 units down. English
                             ' uses a non-bold 7-point font.
                             If InsuDataB.Benglish(InsuDataB.IpresNo) Then
@@ -234,21 +234,21 @@ Partial Friend Class mainF
                             brush1.Color() = SGcolor(6)
                             f_name_len = 調剤支援v12.PrintB.PrintTextYmm(e, f_name, Sfont, brush1, (Sx + 1) * SIbairitu, (SSy + 9) * SIbairitu, (Sx + 145) * SIbairitu, (0.8 * SIbairitu), 0, 300 * SIbairitu)
 
-                            f_name = SrankingName(5)
+                            f_name = Sheader_text(5)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), ((Sx + 235) * SIbairitu - (Sx + 160) * SIbairitu))
 
                             brush1.Color() = SGcolor(0)
-                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType((Sx + 160.0!) * SIbairitu, Single), CType((SSy + 0) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, (Sx + 160.0!) * SIbairitu, (SSy + 0) * SIbairitu)
 
-                            f_name = SrankingName(6)
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType((Sx + 180.0!) * SIbairitu, Single), CType((SSy + 4.5) * SIbairitu, Single))
+                            f_name = Sheader_text(6)
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, (Sx + 180.0!) * SIbairitu, CType((SSy + 4.5) * SIbairitu, Single))
 
-                            f_name = SrankingName(7)
+                            f_name = Sheader_text(7)
                             f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(13.0! * SIbairitu), ((Sx + 235) * SIbairitu - (Sx + 170.0!) * SIbairitu))
-                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, CType((Sx + 170.0!) * SIbairitu, Single), CType((SSy + 9.5) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, f_len.ChSiseFont(e), brush1, (Sx + 170.0!) * SIbairitu, CType((SSy + 9.5) * SIbairitu, Single))
 
-                            f_name = SrankingName(8)
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType((Sx + 167) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single))
+                            f_name = Sheader_text(8)
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, (Sx + 167) * SIbairitu, (SSy + 15) * SIbairitu)
 
                             Sx = SIx
                             ' The title block is 23 units tall and the heading band 15, so the
@@ -260,41 +260,41 @@ Partial Friend Class mainF
                             ' Column edges used on every row are name 0 to 65, usage 65 to 110,
                             ' action 110 to 170 and cautions 170 to 230. Within the name column,
                             ' No is 0 to 8, the picture 8 to 28 and the text 28 to 65.
-                            e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType(SSy * SIbairitu, Single)) '一番上
-                            e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType(Sx * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '左端
-                            e.Graphics.DrawLine(pens, CType((Sx + 230) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右端
+                            e.Graphics.DrawLine(pens, Sx * SIbairitu, SSy * SIbairitu, (Sx + 230) * SIbairitu, SSy * SIbairitu) '一番上
+                            e.Graphics.DrawLine(pens, Sx * SIbairitu, SSy * SIbairitu, Sx * SIbairitu, (SSy + 15) * SIbairitu) '左端
+                            e.Graphics.DrawLine(pens, (Sx + 230) * SIbairitu, SSy * SIbairitu, (Sx + 230) * SIbairitu, (SSy + 15) * SIbairitu) '右端
 
                             pens.Width = 0.3
-                            e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single)) '一番上
-                            e.Graphics.DrawLine(pens, CType((Sx + 65) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右名前下
-                            e.Graphics.DrawLine(pens, CType((Sx + 110) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右下作用下
-                            e.Graphics.DrawLine(pens, CType((Sx + 170) * SIbairitu, Single), CType(SSy * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) '右注意下
+                            e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + 7) * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 7) * SIbairitu) '一番上
+                            e.Graphics.DrawLine(pens, (Sx + 65) * SIbairitu, SSy * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 15) * SIbairitu) '右名前下
+                            e.Graphics.DrawLine(pens, (Sx + 110) * SIbairitu, SSy * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 15) * SIbairitu) '右下作用下
+                            e.Graphics.DrawLine(pens, (Sx + 170) * SIbairitu, SSy * SIbairitu, (Sx + 170) * SIbairitu, (SSy + 15) * SIbairitu) '右注意下
 
-                            e.Graphics.DrawLine(pens, CType((Sx + 8) * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single)) 'Nо下
+                            e.Graphics.DrawLine(pens, (Sx + 8) * SIbairitu, (SSy + 7) * SIbairitu, (Sx + 8) * SIbairitu, (SSy + 15) * SIbairitu) 'Nо下
 
                             For Sk = 0 To 3
-                                e.Graphics.DrawLine(pens, CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + 7) * SIbairitu, Single), CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + 15) * SIbairitu, Single))
+                                e.Graphics.DrawLine(pens, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + 7) * SIbairitu, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + 15) * SIbairitu)
                             Next Sk
 
                             brush1.Color() = SGcolor(0)
-                            e.Graphics.DrawString(SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType(Sx * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
+                            e.Graphics.DrawString(Sheader_text(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(9), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), Sx * SIbairitu, (Sx + 65) * SIbairitu), (SSy + 2) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2) * SIbairitu, Single))
+                            e.Graphics.DrawString(Sheader_text(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(10), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 65) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 110) * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
+                            e.Graphics.DrawString(Sheader_text(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(11), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 110) * SIbairitu, (Sx + 170) * SIbairitu), (SSy + 6) * SIbairitu)
 
-                            e.Graphics.DrawString(SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, SrankingName(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 170) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single)), Single), CType((SSy + 6) * SIbairitu, Single))
+                            e.Graphics.DrawString(Sheader_text(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Sheader_text(12), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 170) * SIbairitu, (Sx + 230) * SIbairitu), (SSy + 6) * SIbairitu)
 
                             Sfont = New Font(IniB.Spr_font(0), 11.0! * SIbairitu)
                             f_name = "No"
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, Sx * SIbairitu, (Sx + 8) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             ' The photo-column heading must follow the same condition as the band
                             ' layout drawn for each row.
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = False And j_kouhatuPriCB.Checked Then
-                                f_name = SrankingName(13)
+                                f_name = Sheader_text(13)
                             Else
-                                f_name = SrankingName(14)
+                                f_name = Sheader_text(14)
                             End If
 
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
@@ -306,49 +306,49 @@ Partial Friend Class mainF
                             Else
                                 Sfont = New Font(IniB.Spr_font(0), 10.0! * SIbairitu)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 8) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 8) * SIbairitu, (Sx + 65) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(15)
+                            f_name = Sheader_text(15)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             Else
                                 Sfont = New Font(IniB.Spr_font(0), 11.0! * SIbairitu)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 65) * SIbairitu, (Sx + 74) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             ' In Japanese, this and the remaining timing labels reuse the 11-point
                             ' font set for the first one.
-                            f_name = SrankingName(16)
+                            f_name = Sheader_text(16)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 74) * SIbairitu, (Sx + 83) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(17)
+                            f_name = Sheader_text(17)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 83) * SIbairitu, (Sx + 92) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(18)
+                            f_name = Sheader_text(18)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 92) * SIbairitu, (Sx + 101) * SIbairitu), (SSy + 9) * SIbairitu)
 
-                            f_name = SrankingName(19)
+                            f_name = Sheader_text(19)
                             If InsuDataB.Benglish(InsuDataB.IpresNo) = True Then
                                 f_len = New PrintFontLen(f_name, IniB.Spr_font(0), CInt(11.0! * SIbairitu), 9 * SIbairitu)
                                 Sfont = f_len.ChSiseFont(e)
                             End If
-                            e.Graphics.DrawString(f_name, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, Sfont, CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 9) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, f_name, Sfont, (Sx + 101) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 9) * SIbairitu)
 
                             f_name = ""
-                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.CenterX(e, f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), CType((Sx + 20.0!) * SIbairitu, Single), CType((Sx + 160.0!) * SIbairitu, Single)), Single), CType((SSy + 10.0!) * SIbairitu, Single))
+                            e.Graphics.DrawString(f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), brush1, 調剤支援v12.PrintB.CenterX(e, f_name, New Font(IniB.Spr_font(0), 10.0! * SIbairitu), (Sx + 20.0!) * SIbairitu, (Sx + 160.0!) * SIbairitu), (SSy + 10.0!) * SIbairitu)
 
                             Sx = SIx
                             SSy = SSy + 15
@@ -362,31 +362,31 @@ Partial Friend Class mainF
                         ' WW_cnt starts at zero on every call, so it counts rows on this page
                         ' only. For example, with SIintervals_y of 26, the third row (WW_cnt 2)
                         ' starts 52 units below the headings.
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '一番上
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType(Sx * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '左端
-                        e.Graphics.DrawLine(pens, CType((Sx + 230) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '右端
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 230) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu) '一番上
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Sx * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu) '左端
+                        e.Graphics.DrawLine(pens, (Sx + 230) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 230) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu) '右端
 
                         pens.Width = 0.1
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '上薬の名前から用法名まで
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu) '上薬の名前から用法名まで
                         ' Japanese sheets with generic info on get three bands, with dividers at
                         ' 12 and 19. Otherwise there are two bands, divided at 16, holding
                         ' ingredient and type. The same condition picks the heading text and what
                         ' is printed in the bands, so these must change together.
                         If InsuDataB.Benglish(InsuDataB.IpresNo) = False And j_kouhatuPriCB.Checked Then
-                            e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '薬の名前から用法名まで
+                            e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 12 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 19 + (SIintervals_y * WW_cnt)) * SIbairitu) '薬の名前から用法名まで
                         Else
-                            e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 16 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         End If
-                        e.Graphics.DrawLine(pens, CType((Sx + 8) * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawLine(pens, (Sx + 8) * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 8) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
-                        e.Graphics.DrawLine(pens, CType((Sx + 28) * SIbairitu, Single), CType((SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 28) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawLine(pens, (Sx + 28) * SIbairitu, (SSy + 6 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 28) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         pens.Width = 0.3
-                        e.Graphics.DrawLine(pens, CType((Sx + 65) * SIbairitu, Single), CType((SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) 'UP薬の名前から用法名まで
-                        e.Graphics.DrawLine(pens, CType((Sx + 65) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 65) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                        e.Graphics.DrawLine(pens, CType((Sx + 110) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                        e.Graphics.DrawLine(pens, CType((Sx + 170) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 170) * SIbairitu, Single), CType((SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawLine(pens, (Sx + 65) * SIbairitu, (SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu) 'UP薬の名前から用法名まで
+                        e.Graphics.DrawLine(pens, (Sx + 65) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 65) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                        e.Graphics.DrawLine(pens, (Sx + 110) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 110) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                        e.Graphics.DrawLine(pens, (Sx + 170) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 170) * SIbairitu, (SSy + 26 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         PPzai_name = InsuDataB.PD_PZdataInDa(InsuDataB.IpresNo, InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), 6)
 
@@ -396,7 +396,7 @@ Partial Friend Class mainF
                             ' the five timing cells at 74, 83, 92 and 101, matching the dividers
                             ' drawn under the headings.
                             For Sk = 0 To 3
-                                e.Graphics.DrawLine(pens, CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 74 + (9 * Sk)) * SIbairitu, Single), CType((SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                                e.Graphics.DrawLine(pens, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 74 + (9 * Sk)) * SIbairitu, (SSy + 10 + (SIintervals_y * WW_cnt)) * SIbairitu)
                             Next Sk
                         End If
 
@@ -426,7 +426,7 @@ Partial Friend Class mainF
                         ' characters. The 64-unit width is one short of the 65-unit name column.
                         f_len = New PrintFontLen(Swf, IniB.Spr_font(0), CInt(12.0! * SIbairitu), 64 * SIbairitu)
 
-                        e.Graphics.DrawString(Swf, New Font(f_len.ChSiseFont(e), FontStyle.Bold), brush1, CType((Sx + 1) * SIbairitu, Single), CType((SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawString(Swf, New Font(f_len.ChSiseFont(e), FontStyle.Bold), brush1, (Sx + 1) * SIbairitu, (SSy + 1 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         '色を設定
                         brush1.Color() = SGcolor(0)
@@ -434,7 +434,7 @@ Partial Friend Class mainF
                         '通常フォント
                         Sfont = New Font(IniB.Spr_font(0), 10.0! * SIbairitu)
                         Swf = Trim(j_noL(i).Text)
-                        e.Graphics.DrawString(Swf, Sfont, brush1, CType(調剤支援v12.PrintB.CenterX(e, Swf, Sfont, CType(Sx * SIbairitu, Single), CType((Sx + 8) * SIbairitu, Single)), Single), CType((SSy + 8 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                        e.Graphics.DrawString(Swf, Sfont, brush1, 調剤支援v12.PrintB.CenterX(e, Swf, Sfont, Sx * SIbairitu, (Sx + 8) * SIbairitu), (SSy + 8 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         'Hマーク
                         If InsuB.BoolHiRiskDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 1, i)) And Igrade > 3 Then
@@ -442,7 +442,7 @@ Partial Friend Class mainF
                             Swf = "H"
                             ' The H mark sits in the bottom-left of the No cell. It is printed
                             ' only for high-risk drugs when Igrade is above 3.
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 8.0! * SIbairitu), brush1, CType((Sx + 5.5!) * SIbairitu, Single), CType((SSy + 23 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 8.0! * SIbairitu), brush1, (Sx + 5.5!) * SIbairitu, (SSy + 23 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         End If
 
                         '写真印刷
@@ -483,15 +483,15 @@ Partial Friend Class mainF
                             ' an ingredient name. Any other code gets a fixed message.
                             If InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 9, i) = "1" Then
                                 '後発品がない
-                                Swf = CStr("ジェネリックはありません")
+                                Swf = "ジェネリックはありません"
                             ElseIf InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 9, i) = "2" Then
                                 '後発医薬品に変更できる
                                 If Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i)) = 9 Then
-                                    Swf = CStr(InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更")
+                                    Swf = InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更"
                                 Else
                                     If Microsoft.VisualBasic.Right(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 3) = "ZZZ" Then
                                         '変更後の成分コード　includeInsu.vb
-                                        Swf = CStr(InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更")
+                                        Swf = InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更"
                                     Else
                                         '変更後の一般名がない
                                         Swf = "ジェネリックがあります"
@@ -500,11 +500,11 @@ Partial Friend Class mainF
                             ElseIf InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 9, i) = "3" Then
                                 '後発医薬品がある
                                 If Len(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i)) = 9 Then
-                                    Swf = CStr(InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更")
+                                    Swf = InsuB.ConvDrugInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 1, False) & "を変更"
                                 Else
                                     If Microsoft.VisualBasic.Right(InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 3) = "ZZZ" Then
                                         '変更後の成分コード　includeInsu.vb
-                                        Swf = CStr(InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更")
+                                        Swf = InsuB.ConvGeneralInsu(Id_connect, InsuDataB.Spres_drug(InsuDataB.IpresNo, 12, i), 2, False) & "を変更"
                                     Else
                                         '変更後の一般名がない
                                         Swf = "ジェネリック医薬品です"
@@ -558,11 +558,11 @@ Partial Friend Class mainF
                         ' slot, each centred in its 9-unit cell between 65 and 110. Anything else
                         ' gets one string centred across the whole usage column.
                         If AcquZaikeiRese(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 5, i), "") = "内用薬" And PPzai_name <> "屯服" Then
-                            e.Graphics.DrawString(Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 74) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 74) * SIbairitu, Single), CType((Sx + 83) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 83) * SIbairitu, Single), CType((Sx + 92) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 92) * SIbairitu, Single), CType((Sx + 101) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
-                            e.Graphics.DrawString(Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, CType(調剤支援v12.PrintB.CenterX(e, Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), CType((Sx + 101) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_okiT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 65) * SIbairitu, (Sx + 74) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_asaT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 74) * SIbairitu, (Sx + 83) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_hiruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 83) * SIbairitu, (Sx + 92) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_yuuT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 92) * SIbairitu, (Sx + 101) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
+                            e.Graphics.DrawString(Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), brush1, 調剤支援v12.PrintB.CenterX(e, Trim(j_neruT(i).Text), New Font(IniB.Spr_font(0), 12.0! * SIbairitu, FontStyle.Bold), (Sx + 101) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         Else
                             '頓服表示
                             If InsuDataB.Spres_zai(InsuDataB.IpresNo, 6, CType(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), Integer)) = "屯服" Then
@@ -574,7 +574,7 @@ Partial Friend Class mainF
                             Else
                                 Swf = Trim(j_okiT(i).Text)
                             End If
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.CenterX(e, Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), CType((Sx + 65) * SIbairitu, Single), CType((Sx + 110) * SIbairitu, Single)), Single), CType((SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), brush1, 調剤支援v12.PrintB.CenterX(e, Swf, New Font(IniB.Spr_font(0), 12.0! * SIbairitu), (Sx + 65) * SIbairitu, (Sx + 110) * SIbairitu), (SSy + 2 + (SIintervals_y * WW_cnt)) * SIbairitu)
                         End If
 
                         '従来は薬の作用が色変化あり⇒なしへ
@@ -601,31 +601,31 @@ Partial Friend Class mainF
                             ' AcquTyouzaiSuuInsu for this group, followed by the first two
                             ' characters of the unit field. For example, an amount of 3 with a
                             ' count of 7 gives "21" followed by the unit.
-                            SI = Format$(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, i)) * InsuB.AcquTyouzaiSuuInsu(CType(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), Short), 1), "") & Microsoft.VisualBasic.Left(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 3, i), 2)
+                            Stotal = Format$(Val(InsuDataB.Spres_drug(InsuDataB.IpresNo, 2, i)) * InsuB.AcquTyouzaiSuuInsu(CType(InsuDataB.Spres_drug(InsuDataB.IpresNo, 0, i), Short), 1), "") & Microsoft.VisualBasic.Left(InsuDataB.Sdrug_pres_Data(InsuDataB.IpresNo, 3, i), 2)
 
                             ' Val reads only the leading number. A zero, negative or non-numeric
                             ' total therefore prints nothing. In English only the number is kept,
                             ' so "21" followed by a unit becomes " (21)".
-                            If Val(SI) < 1 Then
-                                SI = ""
+                            If Val(Stotal) < 1 Then
+                                Stotal = ""
                             ElseIf InsuDataB.Benglish(InsuDataB.IpresNo) Then
-                                SI = " (" & Format$(Val(SI), "") & ")"
+                                Stotal = " (" & Format$(Val(Stotal), "") & ")"
                             Else
-                                SI = " (" & SI & ")"
+                                Stotal = " (" & Stotal & ")"
                             End If
 
                             ' As-needed quantities use ConvTonSuuryouEngInsu in SGcolor(2). Other
                             ' internal medicines use ConvNaiSuuryouEngInsu in SGcolor(6). Both are
                             ' right-aligned to 109 in the usage column.
                             If PPzai_name = "屯服" Then
-                                Swf = InsuB.ConvTonSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & SI
+                                Swf = InsuB.ConvTonSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & Stotal
                                 brush1.Color() = SGcolor(2)
                             Else
-                                Swf = InsuB.ConvNaiSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & SI
+                                Swf = InsuB.ConvNaiSuuryouEngInsu(Val(j_suuT(i).Text), InsuDataB.Benglish(InsuDataB.IpresNo)) & Stotal
                                 brush1.Color() = SGcolor(6)
                             End If
 
-                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, CType(調剤支援v12.PrintB.RightX(e, Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), CType((Sx + 109) * SIbairitu, Single)), Single), CType((SSy + 21 + (SIintervals_y * WW_cnt)) * SIbairitu, Single))
+                            e.Graphics.DrawString(Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), brush1, 調剤支援v12.PrintB.RightX(e, Swf, New Font(IniB.Spr_font(0), 11.0! * SIbairitu), (Sx + 109) * SIbairitu), (SSy + 21 + (SIintervals_y * WW_cnt)) * SIbairitu)
 
                         End If
 
@@ -690,7 +690,7 @@ Partial Friend Class mainF
 
                         pens.Width = 0.5
 
-                        e.Graphics.DrawLine(pens, CType(Sx * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single), CType((Sx + 230) * SIbairitu, Single), CType((SSy + (SIintervals_y * WW_cnt)) * SIbairitu, Single)) '一番下
+                        e.Graphics.DrawLine(pens, Sx * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu, (Sx + 230) * SIbairitu, (SSy + (SIintervals_y * WW_cnt)) * SIbairitu) '一番下
 
                         SIy_end = (SSy + (SIintervals_y * WW_cnt))
 
