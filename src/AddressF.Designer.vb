@@ -7,7 +7,7 @@ Partial Class AddressF
         MyBase.New()
         'この呼び出しは、Windows フォーム デザイナーで必要です。
         InitializeComponent()
-        Form_Initialize_Renamed()
+        Form_Initialize()
     End Sub
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。

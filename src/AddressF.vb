@@ -27,7 +27,7 @@ Friend Class AddressF
 	'下項目の三つの関数で処理している
 	Dim Bsize_flug As Boolean
 	''' <summary>
-	''' Size captured once in Form_Initialize_Renamed, before any resize. Paint restores the form to
+	''' Size captured once in Form_Initialize, before any resize. Paint restores the form to
 	''' it.
 	''' </summary>
 	Dim Ix_original_form As Integer
@@ -98,9 +98,9 @@ Friend Class AddressF
 	''' Runs from the constructor right after InitializeComponent, so Width and Height are still the
 	''' designer size. The centred position set here is replaced by Load and Paint.
 	''' </summary>
-	Private Sub Form_Initialize_Renamed()
+	Private Sub Form_Initialize()
 		'******************************************
-		'　機能   Form_Initialize_Renamed（デザイナーサポート用ルーチン）
+		'　機能   Form_Initialize（デザイナーサポート用ルーチン）
 		'
 		'　関数名　
 		'

@@ -8,10 +8,10 @@ Partial Public Class CustDataF
         Dim ctl As TextBox = CType(sender, TextBox)
         ' "data_custT" is 10 characters, so the name must end in the field number, as in
         ' data_custT3 giving 3. This runs before On Error, so a name without a numeric suffix is
-        ' not caught by Err_Renamed.
+        ' not caught by ErrHand.
         Dim index As Short = CShort(Mid(ctl.Name, 11))
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         ' On Enter, only field 0 acts: a numeric code goes to the address lookup, anything else
         ' moves on. Field 6 and fields 1 to 5 and 7 let Enter through unchanged.
         If i_syori = 13 Then
@@ -52,7 +52,7 @@ Partial Public Class CustDataF
 
         GoTo EventExitSub
 ' After the message, control falls through into EventExitSub, so the key is still rewritten.
-Err_Renamed:
+ErrHand:
         MsgBox(ErrorToString)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 EventExitSub:
@@ -196,7 +196,7 @@ EventExitSub:
     End Sub
 
     Private Sub CustDataF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         FormInstance = Me
 
         Dim m As New System.Threading.Mutex(False, Application.ProductName)
@@ -289,7 +289,7 @@ EventExitSub:
         GuideB7.GuideIndicateGu("DaMaCu", 1)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
-Err_Renamed:
+ErrHand:
         ' Errors 438 and 393 are skipped silently. Retry reruns the failed statement, and Ignore
         ' continues after it.
         If Err.Number = 438 Or Err.Number = 393 Then
@@ -342,7 +342,7 @@ Err_Renamed:
         Dim Ires As Short
         Ires = 0
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim Crl As Control
         Dim Ix As Single
@@ -408,7 +408,7 @@ Err_Renamed:
         Me.Visible = True
         Exit Sub
 
-Err_Renamed:
+ErrHand:
         If Err.Number = 438 Or Err.Number = 393 Then
             Resume Next
         End If

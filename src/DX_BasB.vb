@@ -105,7 +105,7 @@ Public Function YouhouMoziDX(ByVal Szai As String, ByVal SHkaisi As Integer, ByV
     Dim Slogu As String
     Dim Swork As String
 
-    On Error GoTo ERROR_Renamed
+    On Error GoTo ErrHand
     Swork = ""
 
     If Szai = "内服" Or Szai = "一包" Or Szai = "浸煎" Or Szai = "湯" Or Szai = "内滴" Then
@@ -133,7 +133,7 @@ Public Function YouhouMoziDX(ByVal Szai As String, ByVal SHkaisi As Integer, ByV
 
 ' Error 450 is skipped silently. Any other error asks Abort/Retry/Ignore, and Abort returns
 ' whatever text was built so far.
-ERROR_Renamed: 
+ErrHand: 
     If Err.Number = 450 Then
         Resume Next
     End If
@@ -164,7 +164,7 @@ Public Function YouhouMoziTimingDX(ByRef Initi As Integer, ByVal SHkaisi As Inte
     Dim Itai As Short
     Dim Swork As String
 
-    On Error GoTo ERROR_Renamed
+    On Error GoTo ErrHand
     Swork = ""
     Initi = 0
     Select Case SHkaisi
@@ -268,7 +268,7 @@ Public Function YouhouMoziTimingDX(ByRef Initi As Integer, ByVal SHkaisi As Inte
     End Select
     Exit Function
 
-ERROR_Renamed: 
+ErrHand: 
     If Err.Number = 450 Then
         Resume Next
     End If
@@ -994,7 +994,7 @@ Public Sub ReadKounouDX()
     Seffect = Nothing
     On Error GoTo 0
 
-    On Error GoTo ERROR_Renamed
+    On Error GoTo ErrHand
     '------------------------
     ' 効能コード (ファイル読み込み)
     '------------------------
@@ -1025,7 +1025,7 @@ Public Sub ReadKounouDX()
     Leffe_suu = Ipoint
     Exit Sub
 
-ERROR_Renamed: 
+ErrHand: 
 End Sub
 
 ''' <summary>
@@ -1041,7 +1041,7 @@ Public Sub ReadKikimeDX()
     Skikime = Nothing
     On Error GoTo 0
 
-    On Error GoTo ERROR_Renamed
+    On Error GoTo ErrHand
     '------------------------
     ' 効き目コード (ファイル読み込み)
     '------------------------
@@ -1070,7 +1070,7 @@ Public Sub ReadKikimeDX()
     Lkiki_suu = Ipoint
     Exit Sub
 
-ERROR_Renamed: 
+ErrHand: 
 End Sub
 
 ''' <summary>
@@ -1145,7 +1145,7 @@ Public Function ReadKinkiDrugDX() As Boolean
     Dim Sdummy As String
 
     Ipoint = 0
-    On Error GoTo ERROR_Renamed
+    On Error GoTo ErrHand
 
     ' A first pass only counts lines, so Sinteraction can be sized once before it is filled.
     Lcode = FreeFile()
@@ -1196,7 +1196,7 @@ Public Function ReadKinkiDrugDX() As Boolean
     ReadKinkiDrugDX = True
     Exit Function
 
-ERROR_Renamed: 
+ErrHand: 
     Itai = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
     Select Case Itai
         Case 3 '中止

@@ -173,7 +173,7 @@ Friend Class DX_iniF
 	''' trailing comma, and the file is overwritten in Shift_JIS.
 	''' </summary>
 	Private Sub DX_SYOKI_DATA_WRITE()
-		On Error GoTo ERR_Renamed
+		On Error GoTo ErrHand
 		Dim iR As Integer
 		Dim strWK As String
 		Dim strOUT As String
@@ -212,7 +212,7 @@ Friend Class DX_iniF
 		My.Computer.FileSystem.WriteAllText(mainB.SinfoDir & "\TaData\Initial\DXInit.dat", strWK, False, System.Text.Encoding.GetEncoding("shift_jis"))
 		
 		Exit Sub
-ERR_Renamed: 
+ErrHand: 
 		' Errors 58 and 75 resume at the next statement instead of showing a message.
 		If Err.Number = 58 Or Err.Number = 75 Then
 			Resume Next
@@ -302,7 +302,7 @@ ERR_Renamed:
 	
 	
 	Private Sub stock_fileT_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles stock_fileT.DoubleClick
-		On Error GoTo ERR_Renamed
+		On Error GoTo ErrHand
 		' The text is cleared before the dialog opens, so Cancel leaves the field empty.
 		stock_fileT.Text = ""
 		d_dirCDOpen.ShowReadOnly = False
@@ -313,7 +313,7 @@ ERR_Renamed:
 		If d_dirCDOpen.ShowDialog = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
 		stock_fileT.Text = d_dirCDOpen.FileName
 		Exit Sub
-ERR_Renamed: 
+ErrHand: 
 		
 	End Sub
 End Class

@@ -27,7 +27,7 @@ Public Class DX_seikyuF
     ''' written.
     ''' </summary>
     Private Sub makeB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles makeB.Click
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
 
         Dim Icol, Irow As Integer
         Dim Ldata(4), Lsai_data(4), Lkoho_data_y(4) As Integer
@@ -316,7 +316,7 @@ Public Class DX_seikyuF
 
         Cursor.Current = Cursors.Default
         Exit Sub
-Err_Renamed:
+ErrHand:
         progressF.Close()
         ' Retry runs the failing statement again, and Ignore carries on with the next one.
         ' progressF is already closed in both cases.
@@ -401,7 +401,7 @@ Err_Renamed:
     '******************************************************************************
     '*** フォーム表示時の処理
     '******************************************************************************
-    Private Sub Form_Initialize_Renamed()
+    Private Sub Form_Initialize()
 
 
         Ix_original_form = Me.Width

@@ -162,7 +162,7 @@ Partial Public Class DoctDataF
 
     Private Sub ClickDoctDoctCO(ByRef yr_dcCON As OleDb.OleDbConnection, ByRef objCO As ComboBox)
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -214,7 +214,7 @@ Partial Public Class DoctDataF
         Cursor.Current = Cursors.Default
 
         Exit Sub
-Err_Renamed:
+ErrHand:
         Dim ErrResponse = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case ErrResponse
             Case 3
@@ -240,7 +240,7 @@ Err_Renamed:
     End Sub
     Private Sub ClickDoctDepaCO(ByRef yr_cddcCON As OleDb.OleDbConnection, ByRef objCO As ComboBox)
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -289,7 +289,7 @@ Err_Renamed:
         Cursor.Current = Cursors.Default
 
         Exit Sub
-Err_Renamed:
+ErrHand:
         Dim ErrResponse = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case ErrResponse
             Case 3

@@ -82,7 +82,7 @@ Public Class DrugUpdateF
 
 #Region "更新開始ボタン"
     Private Sub kousinB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles kousinB.Click
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         Dim Ierro As Short
         Cursor.Current = Cursors.WaitCursor
         dataRT.Font = DataHyouziB.Font10
@@ -175,7 +175,7 @@ Public Class DrugUpdateF
         Cursor.Current = Cursors.Default
 
         Exit Sub
-Err_Renamed:
+ErrHand:
         Ierro = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case Ierro
             Case vbAbort
@@ -247,7 +247,7 @@ Err_Renamed:
 
 #Region "更新内容ファイル出力ボタン"
     Private Sub writeB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles writeB.Click
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         Dim Ft As Short
 
         Dim savedlg As New SaveFileDialog()
@@ -267,7 +267,7 @@ Err_Renamed:
         PrintLine(Ft, Trim(dataRT.Text))
         FileClose(Ft)
         Exit Sub
-Err_Renamed:
+ErrHand:
         If Err.Number = 58 Or Err.Number = 75 Then
             Resume Next
         Else
@@ -394,7 +394,7 @@ Err_Renamed:
         'データファイルオープン
         commCON = New System.Data.OleDb.OleDbConnection
         Keika = ""
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
 
         commCON.ConnectionString = mainB.ReadConnectDbMain(mainB.SinfoDir & "\TaData\Temporary\Update_drDB.mdb", "<DB_PASSWORD>")
         commCON.Open()
@@ -685,7 +685,7 @@ Err_Renamed:
         Drug_Update = True
 
         Exit Function
-Err_Renamed:
+ErrHand:
         Skekka &= "***更新失敗***　　　 "
         If commCON IsNot Nothing Then
             commCON.Close()
@@ -702,7 +702,7 @@ Err_Renamed:
         j = 0
         ReDim Spro(5)
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
 
         If My.Computer.FileSystem.FileExists(mainB.SinfoDir & "\TaData\Temporary\Update_general.dat") Then
 
@@ -870,7 +870,7 @@ Err_Renamed:
         General_Update = True
 
         Exit Function
-Err_Renamed:
+ErrHand:
         Skekka &= "***更新失敗***　　　 "
         Exit Function
     End Function
@@ -887,7 +887,7 @@ Err_Renamed:
         Isuu = 0
         j = 0
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         'データファイルオープン
         commCON = New System.Data.OleDb.OleDbConnection
 
@@ -977,7 +977,7 @@ Err_Renamed:
         English_Update = True
 
         Exit Function
-Err_Renamed:
+ErrHand:
         Skekka &= "***更新失敗***　　　 "
         If commCON IsNot Nothing Then
             commCON.Close()
@@ -988,7 +988,7 @@ Err_Renamed:
     Private Function English_UpdateYou(ByRef you_euyCON As System.Data.OleDb.OleDbConnection) As Boolean
         Dim Sstr() As String
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         If My.Computer.FileSystem.FileExists(mainB.SinfoDir & "\TaData\Temporary\JpEnYouhou.txt") Then
 
             Sstr = IO.File.ReadAllLines(mainB.SinfoDir & "\TaData\Temporary\JpEnYouhou.txt", System.Text.Encoding.GetEncoding("shift_jis"))
@@ -1003,7 +1003,7 @@ Err_Renamed:
         MsgBox("終了しました。")
         English_UpdateYou = True
         Exit Function
-Err_Renamed:
+ErrHand:
         Skekka &= "***更新失敗***　　　 "
         Exit Function
     End Function

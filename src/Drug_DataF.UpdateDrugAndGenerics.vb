@@ -460,12 +460,12 @@ Partial Public Class Drug_DataF
             MsgBox("登録後発医薬品が見つかりませんでした。")
             ' The jump keeps the connection close on the failure path. The Add and Delete buttons
             ' are left as they were.
-            GoTo Exit_Renamed
+            GoTo PROC_END
         End If
         ' A registered entry can only be deleted, not added again.
         kouAddB.Enabled = False
         kouDelB.Enabled = True
-Exit_Renamed:
+PROC_END:
         mainB.CloseNewDrugCON(dr_CON)
     End Sub
 

@@ -54,7 +54,7 @@ Partial Public Class InitialF
         'ガイド処理
         e.Cancel = Cancel
     End Sub
-    Private Sub Form_Initialize_Renamed()
+    Private Sub Form_Initialize()
         With Me
             Bsize_flug = True
             ' 画面の座標設定
@@ -76,7 +76,7 @@ Partial Public Class InitialF
     Private Sub InitialF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Ii As Integer
         Dim Cancel As Short '   キャンセルフラグ
-        On Error GoTo ERR_INITIALF_Click_Renamed
+        On Error GoTo ErrHand
         'フォームの移動
         Usefle.Frm_Center(Me)
         Call SetTyouComboDaHy(baseCO, 1, 1, False, "", "")
@@ -100,7 +100,7 @@ Partial Public Class InitialF
         'ガイド処理
 
         Exit Sub
-ERR_INITIALF_Click_Renamed:
+ErrHand:
         ' Error 340 is passed over silently and loading continues with the next statement.
         If Err.Number = 340 Then
             Resume Next

@@ -16,7 +16,7 @@ Friend Class NET_iniF
 	Private Sub fileT_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles fileT4.DoubleClick, fileT3.DoubleClick, fileT2.DoubleClick, fileT1.DoubleClick, fileT0.DoubleClick
 		' Tag is set to "0" to "4" in the designer, so Index picks the matching fileT box.
 		Dim Index As Short = eventSender.Tag
-		On Error GoTo Err_Renamed
+		On Error GoTo ErrHand
 
 		' The box is cleared first, so Cancel or a rejected file leaves it empty.
 		eventSender.Text = ""
@@ -60,7 +60,7 @@ Friend Class NET_iniF
 				fileT4.Text = vfileName
 		End Select
 		Exit Sub
-Err_Renamed:
+ErrHand:
 	End Sub
 	Private Sub N_DATA_SHOW()
 		fileT0.Text = IniB.StyouDB_Sien

@@ -35,7 +35,7 @@ Partial Public Class QueryF
         Dim reOne As New OleDbCommand
         Dim reTwo As New OleDbCommand
 
-        On Error GoTo Catch_Err_Renamed
+        On Error GoTo ErrHand
 
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -305,7 +305,7 @@ Partial Public Class QueryF
 
         Exit Sub
 
-Catch_Err_Renamed:
+ErrHand:
         Cursor.Current = System.Windows.Forms.Cursors.Default
         ' progressF may never have been shown if the error came before the first doctor row.
         If Usefle.FormLoad("progressF") Then

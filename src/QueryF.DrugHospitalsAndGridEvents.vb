@@ -13,7 +13,7 @@ Partial Public Class QueryF 'クエリーforｍ
         Dim queD As Integer
 
         ' Retry runs the failing statement again. Ignore continues with the statement after it.
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrHand
         If Trim(quDrugCO0.Text) = "" Then
             MsgBox("医薬品名が選択されていません。")
             Exit Sub
@@ -105,7 +105,7 @@ Partial Public Class QueryF 'クエリーforｍ
         End With
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
-Err_Renamed:
+ErrHand:
         If FormLoad("progressF") = True Then        '進行状況バーの表示
             progressF.Close()
         End If

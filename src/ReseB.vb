@@ -859,7 +859,7 @@ Module ReseB
     ''' exits without reading further.
     ''' </summary>
     Public Sub ReadFutanRese()
-        On Error GoTo Eroor_Renamed
+        On Error GoTo ErrHand
         If My.Computer.FileSystem.FileExists(sApplication & "\Code\futan.dat") = True Then   '見つかったら
             Dim Ifile As Integer, Iicnt As Integer, Ibcnt As Integer
             Dim Sdata As String
@@ -878,7 +878,7 @@ Module ReseB
             MsgBox("負担区分データファイル、futan.dat　が見つかりません。")
         End If
         Exit Sub
-Eroor_Renamed:
+ErrHand:
         Exit Sub
     End Sub
 
@@ -1025,7 +1025,7 @@ Eroor_Renamed:
         On Error Resume Next
         Erase Stani
         On Error GoTo 0
-        On Error GoTo Eroor_Renamed
+        On Error GoTo ErrHand
         Dim Ifile As Integer, Iudt As Integer
         Dim Sdata As String
         If My.Computer.FileSystem.FileExists(sApplication & "\Code\tani.dat") = True Then   '見つかったら
@@ -1043,7 +1043,7 @@ Eroor_Renamed:
         End If
         ReadTaniRese = False
         Exit Function
-Eroor_Renamed:
+ErrHand:
         ReadTaniRese = False
     End Function
 
@@ -1051,7 +1051,7 @@ Eroor_Renamed:
         On Error Resume Next
         Erase Skigou
         On Error GoTo 0
-        On Error GoTo Eroor_Renamed
+        On Error GoTo ErrHand
         Dim Ifile As Integer, Iudt As Integer
         Dim Sdata As String
         If My.Computer.FileSystem.FileExists(sApplication & "\Code\kigou.dat") = True Then   '見つかったら
@@ -1069,7 +1069,7 @@ Eroor_Renamed:
         End If
         ReadKigouRese = False
         Exit Function
-Eroor_Renamed:
+ErrHand:
         ReadKigouRese = False
     End Function
 
@@ -1081,7 +1081,7 @@ Eroor_Renamed:
         On Error Resume Next
         Erase SKouhiData
         On Error GoTo 0
-        On Error GoTo Eroor_Renamed
+        On Error GoTo ErrHand
         Dim Ifile As Integer, Iicnt As Integer, Jcnt As Integer
         Dim Sdata As String
         If My.Computer.FileSystem.FileExists(SinfoDir & "\TaData\public.dat") = True Then   '見つかったら
@@ -1111,7 +1111,7 @@ Eroor_Renamed:
         MsgBox("公費ファイル、public.dat　が見つかりません。")
         ReadLocalMasterRese = False
         Exit Function
-Eroor_Renamed:
+ErrHand:
         FileClose(Ifile)
         ReadLocalMasterRese = False
     End Function
@@ -1120,7 +1120,7 @@ Eroor_Renamed:
         On Error Resume Next
         Erase StyouMaster
         On Error GoTo 0
-        On Error GoTo Eroor_Renamed
+        On Error GoTo ErrHand
         Dim Ifile As Integer, Iicnt As Integer
         Dim Sdata As String
         Dim Sdata1, Scomma As String
@@ -1164,7 +1164,7 @@ Eroor_Renamed:
                "その他の場合は、再インストールしてください。")
         ReadTyouMasterRese = False
         Exit Function
-Eroor_Renamed:
+ErrHand:
         ReadTyouMasterRese = False
     End Function
 
@@ -1199,7 +1199,7 @@ Eroor_Renamed:
         Erase Scomment
         On Error GoTo 0
         ReDim Mstr(2, 0)
-        On Error GoTo Eroor_Renamed
+        On Error GoTo ErrHand
         If My.Computer.FileSystem.FileExists(sApplication & "\Code\comment.dat") = True Then   '見つかったら
             Ifile = FreeFile()
             FileOpen(Ifile, sApplication & "\Code\comment.dat", OpenMode.Input)
@@ -1313,7 +1313,7 @@ Eroor_Renamed:
 
         ReadCommMasterRese = False
         Exit Function
-Eroor_Renamed:
+ErrHand:
         ReadCommMasterRese = False
     End Function
 

@@ -80,8 +80,8 @@ Partial Friend Class mainF
         End If
         Cursor.Current = Cursors.WaitCursor
         ' The handler takes effect only from here, so failures in the loading and backup steps
-        ' above are not caught by err_Renamed.
-        On Error GoTo err_Renamed
+        ' above are not caught by ErrHand.
+        On Error GoTo ErrHand
         System.Windows.Forms.Application.DoEvents()
         ' Month counts and the reduction amount are read only for a new entry, not when correcting
         ' a past record.
@@ -263,14 +263,14 @@ Partial Friend Class mainF
         Exit Sub
 ' Error 5 resumes at the next statement without a prompt. For other errors, Retry re-runs the
 ' failing statement, Ignore skips it, and Abort restores the cursor and re-enables the button.
-err_Renamed:
+ErrHand:
         InsuDataB.Bpres_change = True
         If Err.Number = 5 Then
             Resume Next
         End If
-        Dim Istop_Renamed As Short
-        Istop_Renamed = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
-        Select Case Istop_Renamed
+        Dim Istop As Short
+        Istop = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
+        Select Case Istop
             Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
                 If Not comCONSs Is Nothing Then comCONSs.Dispose()
@@ -289,7 +289,7 @@ err_Renamed:
         '' Main_ClickTato
         '' 他登録
 
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHand
         ' Saving is refused while a correction is still open (Bteisei), so half-edited data is not
         ' stored.
         If MsgBox("処方内容を保存しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
@@ -321,7 +321,7 @@ err_Renamed:
         Cancel_insu()
         Cursor.Current = Cursors.Default
         Exit Sub
-err_Renamed:
+ErrHand:
         Dim Istop As Short
         Istop = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case Istop

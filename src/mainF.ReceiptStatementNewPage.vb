@@ -24,7 +24,7 @@ Partial Friend Class mainF
 		Dim print_item_class As New PrintFontLen
 		Dim FZS As Single
 		Dim FZY As Single
-		On Error GoTo Err_Renamed
+		On Error GoTo ErrHand
 		' Enlarges everything by 15% for this receipt type. It must come before any drawing,
 		' because every coordinate and font size uses SIbairitu; 50 becomes 57.5 at SIbairitu 1.
 		If IniB.Ireceipt = 3 Then
@@ -801,7 +801,7 @@ Partial Friend Class mainF
 		e.HasMorePages = False
 		ReceiveDetailNewPrint = True
 		Exit Function
-Err_Renamed: 
+ErrHand: 
 		Dim mm As Short
 		' Error 450 is skipped silently: the failing statement is dropped and drawing continues.
 		If Err.Number = 450 Then
