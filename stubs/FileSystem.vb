@@ -1,6 +1,7 @@
 ' Stand-in for one member of Visual Basic's run-time library: My.Computer.FileSystem.CopyFile with
-' a UIOption, which the backup and its restore (mainF.4, mainF.5), the mirror copies (VDiniF,
-' mainF.8) and the drug photo copy (DBin_outB.8) call. Under Mono that overload goes to
+' a UIOption, which the backup and its restore (mainF.DataAndMaintenanceMenus,
+' mainF.RestoreMenuLoadAndKeys), the mirror copies (VDiniF, mainF.DrugCopyClosingAndResize) and
+' the drug photo copy (DBin_outB.DrugSyncHospitalEdits) call. Under Mono that overload goes to
 ' CopyDirectory and throws DirectoryNotFoundException, so the file is copied by the run-time's
 ' own FileIO.FileSystem.CopyFile, replacing the old copy as the Windows shell does once asked.
 ' Every other member is the run-time's.

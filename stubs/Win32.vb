@@ -1,6 +1,6 @@
-' Stand-in for the Windows DLL calls (user32, imm32, imagehlp) that UseflePart.vb declared and
-' that the jobs reach. Under Mono there is no such DLL, so each is a managed member of the same
-' name doing the same work through Windows Forms.
+' Stand-in for the Windows DLL calls (user32, imm32, imagehlp) that Usefle.Win32StringHelpers.vb
+' declared and that the jobs reach. Under Mono there is no such DLL, so each is a managed member of
+' the same name doing the same work through Windows Forms.
 Partial Module Usefle
 
     ' user32 SetWindowPos: only the z-order part is used (-1 topmost, -2 not topmost).
