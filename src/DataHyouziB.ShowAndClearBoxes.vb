@@ -166,17 +166,17 @@ Partial Module DataHyouziB
         ' Each named control must exist in its container. Controls.Item returns Nothing for a
         ' missing name, and the next line would then throw.
         For i = 0 To 6
-            Dim L As New Label
+            Dim L As Label
             L = mainF.preparePA.Controls.Item("kouhiL" & i.ToString)
             L.Visible = False
         Next
         For i = 0 To 19
-            Dim T As New TextBox
+            Dim T As TextBox
             T = mainF.preparePA.Controls.Item("kouhiT" & i.ToString)
             T.Visible = False
         Next
         For i = 0 To 4
-            Dim CH As New CheckBox
+            Dim CH As CheckBox
             CH = mainF.futanFR.Controls.Item("futanCH" & i.ToString)
             CH.Checked = False
         Next
@@ -187,7 +187,7 @@ Partial Module DataHyouziB
         mainF.cons_sidouT.Text = ""
         Dim i As Integer
         For i = 0 To 8
-            Dim L As New Label
+            Dim L As Label
             L = mainF.prep_custPA.Controls.Item("cust_zyouL" & i.ToString)
             L.Text = ""
         Next
@@ -210,12 +210,12 @@ Partial Module DataHyouziB
         ' custT6 is skipped here; the insurer symbol and number boxes custT6k and custT6b are
         ' cleared below.
         For i = 1 To 5
-            Dim T As New TextBox
+            Dim T As TextBox
             T = mainF.custFR.Controls.Item("custT" & i.ToString)
             T.Text = ""
         Next
         For i = 7 To 22
-            Dim T As New TextBox
+            Dim T As TextBox
             T = mainF.custFR.Controls.Item("custT" & i.ToString)
             T.Text = ""
         Next
@@ -265,7 +265,7 @@ Partial Module DataHyouziB
             ' example, 2 and 4 clear considerationT2 to considerationT4, and a start above the end
             ' clears none.
             If SHstart <= i And SHend >= i Then
-                Dim T As New TextBox
+                Dim T As TextBox
                 T = mainF.preparePA.Controls.Item("considerationT" & i.ToString)
                 T.Text = ""
             End If

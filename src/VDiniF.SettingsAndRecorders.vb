@@ -242,7 +242,7 @@ Partial Public Class VDiniF
     Private Sub entryT1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles entryT1.KeyPress, entryT2.KeyPress, entryT3.KeyPress, entryT4.KeyPress, entryT5.KeyPress, entryT6.KeyPress, entryT7.KeyPress, entryT8.KeyPress, entryT9.KeyPress, entryT10.KeyPress, entryT11.KeyPress, entryT12.KeyPress
         Dim Inum As Integer = Asc(e.KeyChar)
         Dim Itag As Integer = Nothing 'タグ格納変数
-        Dim Box_w As New TextBox
+        Dim Box_w As TextBox
 
         Box_w = sender
         Itag = CShort(Mid(Box_w.Name, 7))
@@ -272,7 +272,7 @@ Partial Public Class VDiniF
 
     Private Sub entryT1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles entryT1.Leave, entryT2.Leave, entryT3.Leave, entryT4.Leave, entryT5.Leave, entryT6.Leave, entryT7.Leave, entryT8.Leave, entryT9.Leave, entryT10.Leave, entryT11.Leave, entryT12.Leave
         Dim Itag As Integer = Nothing 'タグ格納変数
-        Dim Box_w As New TextBox
+        Dim Box_w As TextBox
 
         Box_w = sender
         Itag = CShort(Mid(Box_w.Name, 7))
@@ -401,7 +401,7 @@ Partial Public Class VDiniF
 
     Private Sub entryRB_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles entryRB1.CheckedChanged, entryRB2.CheckedChanged, entryRB3.CheckedChanged, entryRB4.CheckedChanged, entryRB5.CheckedChanged, entryRB6.CheckedChanged, entryRB7.CheckedChanged, entryRB8.CheckedChanged, entryRB9.CheckedChanged, entryRB10.CheckedChanged, entryRB11.CheckedChanged, entryRB12.CheckedChanged
         Dim Itag As Integer = Nothing 'タグ格納変数
-        Dim Box_w As New RadioButton
+        Dim Box_w As RadioButton
 
         Box_w = sender
         ' Mid from position 8 skips "entryRB" (7 characters).
