@@ -140,13 +140,13 @@ ErrHand:
 
     Itai = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
     Select Case Itai
-        Case 3 '中止
+        Case MsgBoxResult.Abort '中止
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             YouhouMoziDX = Swork
             Exit Function
-        Case 4
+        Case MsgBoxResult.Retry
             Resume : '再試行
-        Case 5
+        Case MsgBoxResult.Ignore
             Resume Next : '無視
     End Select
     YouhouMoziDX = Swork
@@ -275,13 +275,13 @@ ErrHand:
 
     Itai = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
     Select Case Itai
-        Case 3 '中止
+        Case MsgBoxResult.Abort '中止
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             YouhouMoziTimingDX = Swork
             Exit Function
-        Case 4
+        Case MsgBoxResult.Retry
             Resume : '再試行
-        Case 5
+        Case MsgBoxResult.Ignore
             Resume Next : '無視
     End Select
     YouhouMoziTimingDX = Swork
@@ -1199,12 +1199,12 @@ Public Function ReadKinkiDrugDX() As Boolean
 ErrHand: 
     Itai = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
     Select Case Itai
-        Case 3 '中止
+        Case MsgBoxResult.Abort '中止
             Exit Function
-        Case 4
+        Case MsgBoxResult.Retry
             Resume
             '再試行
-        Case 5
+        Case MsgBoxResult.Ignore
             Resume Next
             '無視
     End Select

@@ -346,9 +346,9 @@ ErrorHandler:
         Imsg = CShort(MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
 
         Select Case Imsg
-            Case 3 : Cursor.Current = Cursors.Default : Exit Sub
-            Case 4 : Resume
-            Case 5 : Resume Next
+            Case MsgBoxResult.Abort : Cursor.Current = Cursors.Default : Exit Sub
+            Case MsgBoxResult.Retry : Resume
+            Case MsgBoxResult.Ignore : Resume Next
             Case Else : Exit Sub
         End Select
 
@@ -488,8 +488,8 @@ ErrorHandler:
         Imsg = CShort(MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
 
         Select Case Imsg
-            Case 4 : Resume
-            Case 5 : Resume Next
+            Case MsgBoxResult.Retry : Resume
+            Case MsgBoxResult.Ignore : Resume Next
             ' Abort and any other answer besides Retry or Ignore still close the progress window
             ' and show the form again.
             Case Else

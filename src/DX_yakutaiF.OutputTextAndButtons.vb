@@ -332,11 +332,11 @@ updata_err:
 			msgbox_sw = MsgBox(Err().Number & " - " & ErrorToString(Err().Number), MsgBoxStyle.AbortRetryIgnore)
 			' 3 = Abort restores the cursor, 4 = Retry reruns the failing statement, and 5 =
 			' Ignore continues after it.
-			If msgbox_sw = 3 Then
+			If msgbox_sw = MsgBoxResult.Abort Then
 				Cursor.Current = System.Windows.Forms.Cursors.Default
-			ElseIf msgbox_sw = 4 Then 
+			ElseIf msgbox_sw = MsgBoxResult.Retry Then 
 				Resume
-			ElseIf msgbox_sw = 5 Then 
+			ElseIf msgbox_sw = MsgBoxResult.Ignore Then 
 				Resume Next
 			End If
 		End If

@@ -217,11 +217,11 @@ Partial Public Class DoctDataF
 ErrHand:
         Dim ErrResponse = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case ErrResponse
-            Case 3
+            Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
                 Exit Sub
-            Case 4 : Resume
-            Case 5 : Resume Next
+            Case MsgBoxResult.Retry : Resume
+            Case MsgBoxResult.Ignore : Resume Next
         End Select
     End Sub
     Private Sub departmentCO_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles departmentCO0.SelectionChangeCommitted, departmentCO1.SelectionChangeCommitted
@@ -292,11 +292,11 @@ ErrHand:
 ErrHand:
         Dim ErrResponse = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
         Select Case ErrResponse
-            Case 3
+            Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
                 Exit Sub
-            Case 4 : Resume
-            Case 5 : Resume Next
+            Case MsgBoxResult.Retry : Resume
+            Case MsgBoxResult.Ignore : Resume Next
         End Select
     End Sub
     Private Sub doctorCO_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles doctorCO0.Enter, doctorCO1.Enter

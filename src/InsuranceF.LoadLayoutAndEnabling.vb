@@ -191,11 +191,11 @@ L0:
         errorflug = CShort(MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore))
 
         Select Case errorflug
-            Case 3
+            Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
             Case Else
         End Select
@@ -359,13 +359,13 @@ L0:
         ' The message box returns 3 for Abort, 4 for Retry (rerun the failing statement) and 5 for
         ' Ignore (skip it).
         Select Case errorflug
-            Case 3
+            Case MsgBoxResult.Abort
                 If Not My.Forms.m_progressF Is Nothing Then progressF.Close()
                 Me.Visible = True
                 Exit Sub
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
             ' Any other result closes the progress form and shows the form again.
             Case Else

@@ -179,12 +179,12 @@ ErrorHandling:
         ' statement again, and Ignore goes on with the next one.
         Ido = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case Ido
-            Case 3
+            Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
                 Exit Sub
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
 
@@ -456,15 +456,15 @@ ErrorHandling:
 ErrorHandler:
         Ierr = MsgBox(Err.Number & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
         Select Case Ierr
-            Case 3
+            Case MsgBoxResult.Abort
                 Cursor.Current = Cursors.Default
                 If Not Ado_reader1 Is Nothing AndAlso Not Ado_reader1.IsClosed Then Ado_reader1.Close()
                 If Not Ado_cmd Is Nothing Then Ado_cmd.Dispose()
                 If Not Ado_con Is Nothing Then mainB.CloseNewTyouzaiCON(Ado_con)
                 Exit Sub
-            Case 4
+            Case MsgBoxResult.Retry
                 Resume
-            Case 5
+            Case MsgBoxResult.Ignore
                 Resume Next
         End Select
     End Sub

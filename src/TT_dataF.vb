@@ -469,12 +469,12 @@ TT_dataF_Load_ERR:
 		' The 3/4/5 branches are for Abort/Retry/Ignore results.
 		Iret = MsgBox(CStr(Err.Number) & " - " & ErrorToString(Err.Number), MsgBoxStyle.AbortRetryIgnore)
 		Select Case Iret
-			Case 3
+			Case MsgBoxResult.Abort
 				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 				Exit Sub
-			Case 4
+			Case MsgBoxResult.Retry
 				Resume
-			Case 5
+			Case MsgBoxResult.Ignore
 				
 				Resume Next
 			Case Else
