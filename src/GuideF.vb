@@ -117,8 +117,8 @@ Public Class GuideF
         Me.seekT.Text = ""
         Me.zorderCH.CheckState = CheckState.Checked
         Call FormShow()
-        Me.basePA.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.zorderCH.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.basePA.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 0)
+        Me.zorderCH.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 0)
         mainB.Bguide_zorder = False
         Exit Sub
 EndSub:
@@ -596,14 +596,14 @@ Command2a_Click:
         ' visible at a glance.
         If Me.zorderCH.CheckState = CheckState.Checked Then
             Call FormShow()
-            Me.basePA.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
-            Me.zorderCH.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+            Me.basePA.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 0)
+            Me.zorderCH.BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 0)
             mainB.Bguide_zorder = False
             Me.Text = "ガイド"
         ElseIf Me.zorderCH.CheckState = CheckState.Unchecked Then
             Call FormHide()
-            Me.basePA.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(200, Byte), Integer))
-            Me.zorderCH.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(200, Byte), Integer))
+            Me.basePA.BackColor = System.Drawing.Color.FromArgb(255, 200, 200, 200)
+            Me.zorderCH.BackColor = System.Drawing.Color.FromArgb(255, 200, 200, 200)
             mainB.Bguide_zorder = True
             Me.Text = "操作する場合は、操作するウィンドウをアクティブにしてください。"
         End If

@@ -396,7 +396,7 @@ Public Class KubunF
         kubunCO0.Enabled = True
         ' The light yellow (255, 255, 200) background marks the inputs that are in use for the
         ' current kind. Hidden controls keep their designer colour.
-        kubunCO0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
 
         kubunCO0.Items.Clear()
@@ -420,7 +420,7 @@ Public Class KubunF
         '表示する()
         kubunCO1.Visible = True
         kubunCO1.Enabled = True
-        kubunCO1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO1.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
 
         kubunCO1.Items.Clear()
@@ -441,7 +441,7 @@ Public Class KubunF
         '表示する()
         kubunT0.Visible = True
         kubunT0.Enabled = True
-        kubunT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
         kubunT0.ImeMode = Windows.Forms.ImeMode.Off
         ' Input length limits: certificate number 3, reduction rate 3, reduction amount 6
         ' characters. MaxLength only limits typing, not text set from code.
@@ -453,7 +453,7 @@ Public Class KubunF
         '表示する()
         kubunT1.Visible = True
         kubunT1.Enabled = True
-        kubunT1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT1.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
         kubunT1.ImeMode = Windows.Forms.ImeMode.Off
         kubunT1.MaxLength = 3
         kubunT1.Text = mainB.Skubun_form(3)
@@ -463,7 +463,7 @@ Public Class KubunF
         '表示する()
         kubunT2.Visible = True
         kubunT2.Enabled = True
-        kubunT2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT2.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
         kubunT2.ImeMode = Windows.Forms.ImeMode.Off
         kubunT2.MaxLength = 6
         kubunT2.Text = mainB.Skubun_form(4)
@@ -570,7 +570,7 @@ Public Class KubunF
         '表示する()
         kubunCO0.Visible = True
         kubunCO0.Enabled = True
-        kubunCO0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
         ' No row is preselected here. MakeDrug and MakeTyouzai match slot 0 against the list
         ' afterwards; the other callers leave the list at its initial text.
@@ -611,7 +611,7 @@ Public Class KubunF
         '表示する()
         kubunCO1.Visible = True
         kubunCO1.Enabled = True
-        kubunCO1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO1.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
         kubunCO1.Items.Clear()
         kubunCO1.Items.Add("0,記載しない") '1行目　追加行
@@ -631,7 +631,7 @@ Public Class KubunF
         '表示する()
         kubunT0.Visible = True
         kubunT0.Enabled = True
-        kubunT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
         kubunT0.ImeMode = Windows.Forms.ImeMode.Off
         ' The mixing branch and incompatibility fields take one character each.
         kubunT0.MaxLength = 1
@@ -641,7 +641,7 @@ Public Class KubunF
         '表示する()
         kubunT1.Visible = True
         kubunT1.Enabled = True
-        kubunT1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT1.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
         kubunT1.ImeMode = Windows.Forms.ImeMode.Off
         kubunT1.MaxLength = 1
         kubunT1.Text = mainB.Skubun_form(3)
@@ -659,7 +659,7 @@ Public Class KubunF
         '表示する()
         kubunCO0.Visible = True
         kubunCO0.Enabled = True
-        kubunCO0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
         kubunCO0.Items.Clear()
         ' The ",なし" row has an empty code part, so choosing it stores an empty string in slot 0.
@@ -677,7 +677,7 @@ Public Class KubunF
         '表示する()
         kubunCO1.Visible = True
         kubunCO1.Enabled = True
-        kubunCO1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO1.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
         kubunCO1.Items.Clear()
         kubunCO1.Items.Add("0,記載しない") '1行目　追加行
@@ -694,7 +694,7 @@ Public Class KubunF
         '表示する()
         kubunCO0.Visible = True
         kubunCO0.Enabled = True
-        kubunCO0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
         kubunCO0.Items.Clear()
         kubunCO0.Items.Add("") '1行目　追加行
@@ -723,7 +723,7 @@ Public Class KubunF
         '表示する()
         kubunCO1.Visible = True
         kubunCO1.Enabled = True
-        kubunCO1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO1.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
         kubunCO1.Items.Clear()
         kubunCO1.Items.Add("0,記載しない") '1行目　追加行
@@ -743,7 +743,7 @@ Public Class KubunF
         '表示する()
         kubunT0.Visible = True
         kubunT0.Enabled = True
-        kubunT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
         kubunT0.ImeMode = Windows.Forms.ImeMode.Off
         ' The target number field allows 2 characters.
         kubunT0.MaxLength = 2
@@ -757,7 +757,7 @@ Public Class KubunF
         '表示する()
         kubunCO0.Visible = True
         kubunCO0.Enabled = True
-        kubunCO0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
         kubunCO0.Items.Clear()
         kubunCO0.Items.Add("0,記載しない") '1行目　追加行
@@ -773,7 +773,7 @@ Public Class KubunF
         kubunL5.Text = "コメント・摘要欄、文字データ"
         kubunT2.Visible = True
         kubunT2.Enabled = True
-        kubunT2.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT2.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
     End Sub
 
@@ -806,7 +806,7 @@ Public Class KubunF
         '表示する()
         kubunCO0.Visible = True
         kubunCO0.Enabled = True
-        kubunCO0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunCO0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
 
 
         kubunCO0.Items.Clear()
@@ -820,7 +820,7 @@ Public Class KubunF
         '表示する()
         kubunT0.Visible = True
         kubunT0.Enabled = True
-        kubunT0.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+        kubunT0.BackColor = System.Drawing.Color.FromArgb(255, 255, 200)
         kubunT0.ImeMode = Windows.Forms.ImeMode.Off
         ' The special-note field allows 10 characters and is also filled with the list code
         ' whenever the first list changes.

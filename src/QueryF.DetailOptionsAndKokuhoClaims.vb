@@ -331,7 +331,7 @@ CommboSetErr:
             .Visible = False
             .ColumnHeadersHeight = 25
             .ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
-            .ColumnHeadersDefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
+            .ColumnHeadersDefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(255, 255, 0)
             .ColumnHeadersDefaultCellStyle.Font = DataHyouziB.Font12
             .ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             .ColumnCount = 9
@@ -471,8 +471,8 @@ CommboSetErr:
 
                 For ii = 0 To 8
                     ' With four arguments FromArgb takes alpha first, so both colours are opaque.
-                    queryDGV(ii, queryDGV.RowCount - 1).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(50, Byte), Integer))
-                    queryDGV(ii, queryDGV.RowCount - 1).Style.ForeColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(0, Byte), Integer))
+                    queryDGV(ii, queryDGV.RowCount - 1).Style.BackColor = Color.FromArgb(255, 0, 0, 50)
+                    queryDGV(ii, queryDGV.RowCount - 1).Style.ForeColor = Color.FromArgb(255, 250, 200, 0)
                     queryDGV(ii, queryDGV.RowCount - 1).Style.Font = DataHyouziB.FontBold12
                     queryDGV(ii, queryDGV.RowCount - 1).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 Next

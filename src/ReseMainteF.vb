@@ -813,9 +813,9 @@ Err_chk:
             .RowCount = Irow
 
             For Irow = 0 To .RowCount - 1
-                mainteDGV(0, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
-                mainteDGV(1, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
-                mainteDGV(2, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(0, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
+                mainteDGV(1, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
+                mainteDGV(2, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
             Next
 
             .Visible = True
@@ -956,11 +956,11 @@ Err_chk:
             If Not MyCmd Is Nothing Then MyCmd.Dispose()
 
             For Irow = 0 To .RowCount - 1
-                mainteDGV(0, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(0, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
                 mainteDGV(0, Irow).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                mainteDGV(1, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(1, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
                 mainteDGV(1, Irow).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                mainteDGV(2, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(2, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
                 mainteDGV(2, Irow).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 mainteDGV(3, Irow).Style.Alignment = DataGridViewContentAlignment.TopLeft
             Next
@@ -1110,13 +1110,13 @@ Err_chk:
             If Not MyCmd_A Is Nothing Then MyCmd_A.Dispose()
 
             For Irow = 0 To .RowCount - 1
-                mainteDGV(0, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(0, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
                 mainteDGV(0, Irow).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                mainteDGV(1, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(1, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
                 mainteDGV(1, Irow).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                mainteDGV(2, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(2, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
                 mainteDGV(2, Irow).Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                mainteDGV(3, Irow).Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(200, Byte), Integer))
+                mainteDGV(3, Irow).Style.BackColor = Color.FromArgb(255, 200, 255, 200)
                 mainteDGV(3, Irow).Style.Alignment = DataGridViewContentAlignment.TopLeft
                 mainteDGV(4, Irow).Style.Alignment = DataGridViewContentAlignment.TopLeft
             Next
