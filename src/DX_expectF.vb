@@ -455,8 +455,8 @@ Form_Load_Err:
             ElseIf planCustCO.Items.Count = 1 Then
                 planCustCO.Text = CStr(planCustCO.Items.Item(0))
             ElseIf planCustCO.Items.Count > 1 Then
-                ' &H14F is CB_SHOWDROPDOWN, and wParam 1 opens the list.
-                SendMessage(planCustCO.Handle.ToInt32, &H14F, 1, 0)
+                ' CB_SHOWDROPDOWN with wParam 1 opens the list.
+                SendMessage(planCustCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
                 Cursor.Current = Cursors.Default
             End If
 

@@ -57,9 +57,8 @@ Public Class DX_sougoF
             kinkiLI.Visible = False
         End If
 
-        ' The -1 passed to SetWindowPos is the Win32 HWND_TOPMOST value, which keeps this window
-        ' above the others.
-        GuideIndicateGu("PrIn9_1", 1) : SetWindowPos(Me.Handle.ToInt32, -1, Me.Left, Me.Top, Me.Width, Me.Height, 0)
+        ' HWND_TOPMOST keeps this window above the others.
+        GuideIndicateGu("PrIn9_1", 1) : SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, Me.Left, Me.Top, Me.Width, Me.Height, 0)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
         FormEnabledGuide("DX_sougoF", False)

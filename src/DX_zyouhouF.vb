@@ -72,7 +72,7 @@ Friend Class DX_zyouhouF
 		'Sita(BOTTOM)	フォーカスを持たず他のウィンドウの最後にくる
 		'前面(TOP)	フォーカスを持たず他のウィンドウの最前面にくる
 		'固定	指定された場所に固定される
-		Call Usefle.SetWindowPos(win_hnd, -1, Me.Left, Me.Top, Me.Width, Me.Height, 0)
+		Call Usefle.SetWindowPos(win_hnd, HWND_TOPMOST, Me.Left, Me.Top, Me.Width, Me.Height, 0)
 
 		'画面初期化
 		DOCUMENT_HYOUZI(0)

@@ -158,7 +158,7 @@ Public Class KubunF
                 Text = "負担区分処理"
                 Bnokubun = True  'IDあり
                 'ここでウインドウの位置を移動
-                Usefle.SetWindowPos(Me.Handle.ToInt32, -1, Me.Left, Me.Top, Me.Width, Me.Height, 0)
+                Usefle.SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, Me.Left, Me.Top, Me.Width, Me.Height, 0)
                 MakeFutanDr()
 
             Case 12 '特殊な飲み方処理

@@ -40,7 +40,7 @@ Partial Public Class PrescriptionF
                         doctNameCO.Items.Add(daread.Item("DO_name"))
                     Loop
                     doctNameCO.Focus()
-                    ' &H14F is the Win32 CB_SHOWDROPDOWN message; wParam 1 opens the doctor list
+                    ' CB_SHOWDROPDOWN with wParam 1 opens the doctor list
                     ' so the user can pick one of several matches. Leaving here skips DepaSet, and
                     ' the cursor is reset first because the exit bypasses the rest.
                     Call SendMessage(Me.doctNameCO.Handle.ToInt32, CB_SHOWDROPDOWN, 1, 0)
