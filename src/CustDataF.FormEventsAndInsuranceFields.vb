@@ -117,9 +117,9 @@ EventExitSub:
     Private Sub distiRB0_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles distiRB0.CheckedChanged, distiRB1.CheckedChanged
         ' This handles both buttons; with neither checked, the value is still "2".
         If distiRB0.Checked = True Then
-            cust_distiT.Text = CStr(1)
+            cust_distiT.Text = "1"
         Else
-            cust_distiT.Text = CStr(2)
+            cust_distiT.Text = "2"
         End If
     End Sub
 

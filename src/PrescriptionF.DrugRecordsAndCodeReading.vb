@@ -508,7 +508,7 @@ ErrorHandler:
                 ryouL.Text = "１回用量"
                 drSuuT.Text = ""
                 drYouhouT.Text = ""
-                drBunT.Text = CStr(1)
+                drBunT.Text = "1"
                 youhouRB1.Checked = True
                 bunGB.Enabled = False
                 ziGB.Enabled = False
@@ -520,9 +520,9 @@ ErrorHandler:
                 ryouL.Font = New Font(ryouL.Font.Name, ryouL.Font.Size, FontStyle.Bold)
                 suuL.Text = "調剤数量"
                 ryouL.Text = "全用量"
-                drSuuT.Text = CStr(1)
+                drSuuT.Text = "1"
                 drYouhouT.Text = ""
-                drBunT.Text = CStr(1)
+                drBunT.Text = "1"
                 bunGB.Enabled = False
                 ziGB.Enabled = False
                 youhouRB2.Checked = True

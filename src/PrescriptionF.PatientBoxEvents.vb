@@ -28,17 +28,17 @@ Partial Public Class PrescriptionF
             ' for today; flag 6 sets the insured; any other flag leaves both unchanged.
             If Inenrei_flug = 1 Then
                 custKubunRB1.Checked = True
-                custKubunT.Text = CStr(2) '本人・家族=家族
+                custKubunT.Text = "2" '本人・家族=家族
 
                 custKindCO.Text = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "4")
             ElseIf Inenrei_flug = 2 Then
                 custKubunRB1.Checked = True
-                custKubunT.Text = CStr(2)
+                custKubunT.Text = "2"
 
                 custKindCO.Text = AcquGairaiInsu(Format(Now, "yyyy/MM/dd"), "6")
             ElseIf Inenrei_flug = 6 Then
                 custKubunRB0.Checked = True
-                custKubunT.Text = CStr(1)
+                custKubunT.Text = "1"
             End If
 
             ' The automatic patient search runs only when both the insurance number and the name
