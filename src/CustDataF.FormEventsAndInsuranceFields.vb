@@ -440,15 +440,9 @@ ErrHand:
     End Sub
 
     Private Sub CustDataF_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The cancel flag is captured and written back, so the guide calls leave the close
-        ' decision unchanged.
-        Dim cancel As Boolean = e.Cancel
-        Dim closeReason As System.Windows.Forms.CloseReason = e.CloseReason
-
         GuideB7.FormEnabledGuide("CustDataF", True)
         GuideB7.GuideRelationBackGu("DataMaintenance", "DataMaintenanceCust", "DataMaintenanceDoctorHospital")
 
-        e.Cancel = cancel
 
     End Sub
 

@@ -448,14 +448,9 @@ ERR_PUT:
 	End Sub
 
     Private Sub DX_taisetF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The cancel flag is taken before the guide calls and put back afterwards, so they cannot
-        ' change whether the form closes.
-        Dim cancel As Boolean = e.Cancel
-        Dim CloseReason As System.Windows.Forms.CloseReason = e.CloseReason
         '******************************************************************
         Call FormEnabledGuide("DX_taisetF", True)
         Call GuideRelationBackGu("Useful", "InitialMaintenance", "")
-        e.Cancel = cancel
     End Sub
 
     Private Sub t_outT_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _

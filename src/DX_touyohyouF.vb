@@ -1069,12 +1069,9 @@ err_exit: '//エラー時の処理
     ''' </summary>
     Private Sub DX_touyohyouF_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        Dim Cancel As Boolean = e.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
 
         ' DX_yakutaiF を表示する
         DX_yakutaiF.Show()
-        e.Cancel = Cancel
     End Sub
     ''' <summary>
     ''' The grid is read-only, so besides clearing this is the only way cells change. Header rows

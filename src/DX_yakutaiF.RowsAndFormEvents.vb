@@ -555,8 +555,6 @@ End Sub
 	
 	
 Private Sub DX_yakutaiF_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		Dim Cancel As Boolean = e.Cancel
-		Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
 		Dim I_ctr As Integer
 		
 		' Closing a form removes it from OpenForms, so the loop runs backward. DoEvents can shrink
@@ -570,7 +568,6 @@ Private Sub DX_yakutaiF_FormClosing(ByVal sender As System.Object, ByVal e As Sy
 		Next I_ctr
 		Ilabel_flug = 0
 		Call GuideB7.GuideRelationBackGu("Useful", "", "")
-		e.Cancel = Cancel
 	End Sub
 	
 	''' <summary>

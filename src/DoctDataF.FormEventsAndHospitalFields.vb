@@ -180,15 +180,9 @@ DT_set_Err:
         End If
     End Sub
     Private Sub DoctDataF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The incoming Cancel value is restored after the guide calls, so they cannot change
-        ' whether the form closes.
-        Dim ext As Boolean = e.Cancel
-        Dim rs As CloseReason = e.CloseReason
-
         GuideB7.FormEnabledGuide("DoctDataF", True)
         GuideB7.GuideRelationBackGu("DataMaintenance", "DataMaintenanceCust", "DataMaintenanceDoctorHospital")
 
-        e.Cancel = ext
     End Sub
     Private Sub Focus_Main_DA()
         If doctorCO0.Enabled Then

@@ -80,11 +80,8 @@ Public Class DrugImportF
 
     Private Sub DrugImportF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        Dim cc As Boolean = e.Cancel
-        Dim cr As CloseReason = e.CloseReason
         GuideB7.FormEnabledGuide("DrugImportF", True)
         GuideB7.GuideRelationBackGu("DataMaintenanceDrugUpdate", "", "")
-        e.Cancel = cc
 
     End Sub
 

@@ -18,12 +18,9 @@ Public Class DrugUpdateF
 
 #Region "フォーム・クロージング時の処理"
     Private Sub DrugUpdateF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim cancel As Boolean = e.Cancel
-        Dim reason As System.Windows.Forms.CloseReason = e.CloseReason
 
         Call GuideB7.FormEnabledGuide("DrugUpdateF", True)
         Call GuideB7.GuideRelationBackGu("DataMaintenanceDrugUpdate", "", "")
-        e.Cancel = cancel
     End Sub
 #End Region
 

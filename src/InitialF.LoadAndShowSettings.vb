@@ -44,15 +44,11 @@ Partial Public Class InitialF
         'ガイド処理
     End Sub
     Private Sub InitialF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Cancel is copied and written back unchanged, so closing is never stopped here.
-        Dim Cancel As Boolean = e.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
         'fl:無視
         'ガイド処理
         FormEnabledGuide("InitialF", True)
         GuideRelationBackGu("Useful", "InitialMaintenance", "")
         'ガイド処理
-        e.Cancel = Cancel
     End Sub
     Private Sub Form_Initialize()
         With Me

@@ -128,8 +128,6 @@ ErrHand:
 		GuideB7.FormEnabledGuide("NET_iniF", False)
 	End Sub
 	Private Sub NET_ini7_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim Cancel As Boolean = e.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
         ' Compare before N_DATA_YOMI overwrites IniB. Trimming on both sides means surrounding
         ' spaces alone never count as a change.
         If (IniB.StyouDB_Sien = Trim(Me.fileT0.Text) _
@@ -145,8 +143,6 @@ ErrHand:
         IniB.INI_NET_WRITE()
         GuideB7.FormEnabledGuide("NET_iniF", True)
         GuideB7.GuideRelationBackGu("Useful", "InitialMaintenance", "")
-        ' The incoming Cancel value is put back, so this handler never stops the close.
-        e.Cancel = Cancel
     End Sub
     Private Sub set_closeC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles set_closeC.Click
         If Me Is Nothing = False Then Me.Close()

@@ -232,8 +232,6 @@ ERR_PrescriptionF_doDGV_Click:
     End Sub
 
     Private Sub PrescriptionF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim Cancel As Boolean = e.Cancel
-        Dim CloseReason As System.Windows.Forms.CloseReason = e.CloseReason
 
         GuideB7.FormEnabledGuide("PrescriptionF", True)
 
@@ -259,7 +257,6 @@ ERR_PrescriptionF_doDGV_Click:
             InsuDataB.Bqr_code = False
         End If
 
-        e.Cancel = Cancel
     End Sub
 
     Private Sub PrescriptionF_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
