@@ -18,8 +18,6 @@ Friend Class NET_iniF
 		Dim Index As Short = eventSender.Tag
 		On Error GoTo ErrHand
 
-		' The box is cleared first, so Cancel or a rejected file leaves it empty.
-		eventSender.Text = ""
 		fileCDOpen.Filter = "データベース ファイル (*.mdb)|*.mdb|すべてのファイル (*.*)|*.*"
 		fileCDOpen.FilterIndex = 1
 		fileCDOpen.InitialDirectory = "c:"

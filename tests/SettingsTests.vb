@@ -57,6 +57,16 @@ Public Class SettingsTests
         Dim main = AppHost.Start()
         AppHost.Ui(Sub() main.set_netM.PerformClick())
         Dim f = Opened(Of NET_iniF)()
+        ' A double-click on a path box opens the file dialog; it is cancelled.
+        AppHost.ModalHandler = Function(dialog)
+                                   dialog.Close()
+                                   Return True
+                               End Function
+        Try
+            AppHost.Ui(Sub() Run(f, "fileT_DoubleClick", f.fileT0, EventArgs.Empty))
+        Finally
+            AppHost.ModalHandler = Nothing
+        End Try
         AppHost.Ui(Sub()
                        f.always_openCH.Checked = True
                        f.set_closeC.PerformClick()
