@@ -136,10 +136,10 @@ Partial Module Usefle
         End Try
     End Function
     ''' <summary>
-    ''' The Xor with &amp;HC00000 flips the caption bits of the window style, whichever way they
-    ''' were. 12582912 is that same value, so the later tests ask whether the caption bits are now
-    ''' on. That decides whether frame and caption sizes are added to the window size or taken from
-    ''' it. Flags 38 in SetWindowPos keep position and z-order and make the new style take effect.
+    ''' And Not &amp;HC00000 clears the caption bits of the window style. 12582912 is that same
+    ''' value, so the later tests find the caption bits off and the frame and caption sizes are taken
+    ''' from the window size. Flags 38 in SetWindowPos keep position and z-order and make the new
+    ''' style take effect.
     ''' </summary>
     Public Sub sTitleReleace2(ByRef myForm As Form, Optional ByVal blnMenu As Boolean = False)
 
@@ -200,7 +200,7 @@ Partial Module Usefle
             'ウィンドウスタイルの現在の設定を取得（GWL_STYLE）
             uStyle = GetWindowLong(CLng(.Handle), -16)
             'ウィンドウの外枠ボーダーを削除（あるフラグを0にすればよい）
-            uStyle = uStyle Xor &HC00000
+            uStyle = uStyle And Not &HC00000
 
             '外枠スタイルの設定
             Select Case style
