@@ -1265,7 +1265,7 @@ Result:
             'こういった ACL(Access Control List) を追加する
             Dim rule As New FileSystemAccessRule( _
             "Everyone", _
-            FileSystemRights.FullControl, _
+            FileSystemRights.Modify, _
             InheritanceFlags.ContainerInherit, _
             PropagationFlags.None, _
             AccessControlType.Allow)
