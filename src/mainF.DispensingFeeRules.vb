@@ -130,7 +130,7 @@ Partial Friend Class mainF
             Kcmd.Connection = yr_mfCON
 
             ' Slots are zeroed first so a repeat call does not add onto earlier totals. On any
-            ' error the slots keep what was summed so far, and no error reaches the caller.
+            ' error the slots keep what was summed so far, and the error is shown.
             For i = 0 To 5
                 InsuDataB.Lm_futankin(InsuDataB.IpresNo, i) = 0
             Next
@@ -140,13 +140,13 @@ Partial Friend Class mainF
 
             COdr = COcmd.ExecuteReader
             While COdr.Read
-                ' CInt on a null column throws, which stops the totalling at that row.
-                InsuDataB.Lm_futankin(InsuDataB.IpresNo, 0) += CInt(COdr("CO_hutan_wari"))
+                ' A null copayment counts as 0, as everywhere else these columns are read.
+                InsuDataB.Lm_futankin(InsuDataB.IpresNo, 0) += CInt(ValCheck(COdr("CO_hutan_wari")))
 
                 Kcmd.CommandText = SqlB.KouhiSQL("K1_hutan_wari", CType(COdr("CO_ID"), String), 2, 1)
                 Kdr = Kcmd.ExecuteReader
                 While Kdr.Read
-                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 1) += CInt(Kdr("K1_hutan_wari"))
+                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 1) += CInt(ValCheck(Kdr("K1_hutan_wari")))
                 End While
                 ' Kcmd is reused for every query, so its reader is closed before the next
                 ' ExecuteReader.
@@ -155,28 +155,28 @@ Partial Friend Class mainF
                 Kcmd.CommandText = SqlB.KouhiSQL("K2_hutan_wari", CType(COdr("CO_ID"), String), 2, 2)
                 Kdr = Kcmd.ExecuteReader
                 While Kdr.Read
-                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 2) += CInt(Kdr("K2_hutan_wari"))
+                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 2) += CInt(ValCheck(Kdr("K2_hutan_wari")))
                 End While
                 If Not Kdr.IsClosed Then Kdr.Close()
 
                 Kcmd.CommandText = SqlB.KouhiSQL("K3_hutan_wari", CType(COdr("CO_ID"), String), 2, 3)
                 Kdr = Kcmd.ExecuteReader
                 While Kdr.Read
-                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 3) += CInt(Kdr("K3_hutan_wari"))
+                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 3) += CInt(ValCheck(Kdr("K3_hutan_wari")))
                 End While
                 If Not Kdr.IsClosed Then Kdr.Close()
 
                 Kcmd.CommandText = SqlB.KouhiSQL("K4_hutan_wari", CType(COdr("CO_ID"), String), 2, 4)
                 Kdr = Kcmd.ExecuteReader
                 While Kdr.Read
-                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 4) += CInt(Kdr("K4_hutan_wari"))
+                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 4) += CInt(ValCheck(Kdr("K4_hutan_wari")))
                 End While
                 If Not Kdr.IsClosed Then Kdr.Close()
 
                 Kcmd.CommandText = SqlB.HokenSQL("HK_hutan_wari", CType(COdr("CO_ID"), String), 2)
                 Kdr = Kcmd.ExecuteReader
                 While Kdr.Read
-                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 5) += CInt(Kdr("HK_hutan_wari"))
+                    InsuDataB.Lm_futankin(InsuDataB.IpresNo, 5) += CInt(ValCheck(Kdr("HK_hutan_wari")))
                 End While
                 If Not Kdr.IsClosed Then Kdr.Close()
 
@@ -185,6 +185,7 @@ Partial Friend Class mainF
 
 
         Catch excpt As Exception
+            MsgBox(excpt.Message)
         Finally
             If Not Kdr Is Nothing AndAlso Not Kdr.IsClosed Then Kdr.Close()
             If Not COdr Is Nothing AndAlso Not COdr.IsClosed Then COdr.Close()

@@ -218,6 +218,22 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub AStoredVisitWithoutAShareLeavesTheMonthTotalOfTheOthers()
+        Dim m = Main()
+        AppHost.Ui(Sub()
+                       Dim con = mainB.OpenNewTyouzaiCON()
+                       Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_memo) VALUES ('2018/01/05/10/0000',?,'0399998888','2018/01/05',0,'')", Tel)
+                       Sql(con, "INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_memo,CO_hutan_wari) VALUES ('2018/01/06/10/0000',?,'0399998888','2018/01/06',0,'',300)", Tel)
+                       mainB.CloseNewTyouzaiCON(con)
+                   End Sub)
+        Start(m, "2018/01/10")
+        DrugLine(m, "14", "3")
+        Calculate(m)
+        ' 今月のお支払い: the visit of the 5th has no share stored; the 6th's 300 yen still counts.
+        Assert.Equal("300", AppHost.Ui(Function() m.m_receT.Text))
+    End Sub
+
+    <Fact>
     Public Sub F10SavesThePrescriptionWithItsDrugRows()
         Dim m = Main()
         Dim id = Saved(m, "2018/04/03", "14")
