@@ -199,8 +199,8 @@ L0:
         Dim Sline As String = ""
         Dim Syouhou_code As String = ""
 
-        ' Error 53 (file not found) ends reading and returns True. Any other error resumes at the
-        ' next statement, so one bad line does not stop the file.
+        ' Error 53 (file not found) ends reading and returns True. Any other error ends reading
+        ' and returns False, so the caller reports the failure.
         On Error GoTo L4
 
         I_ii_continue(InsuDataB.IpresNo) = 1
@@ -308,7 +308,7 @@ L4:
             TaTo_ReadRendou = True
             Exit Function
         End If
-        Resume Next
+        FileClose(Iread_data)
     End Function
 #End Region
 
