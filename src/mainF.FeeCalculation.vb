@@ -349,7 +349,7 @@ Partial Friend Class mainF
 					' The result is rounded to the nearest 10 yen. With slots 1, 2 and 4 at zero,
 					' 253 points at 30% gives 253 * 3 + 5 = 764, times 0.1 floored to 76, which is
 					' 760 yen.
-					Lkubun_futan = CInt(Int((((Lpres_point(IpresNo, 4, 0) - Lpres_point(IpresNo, 4, 1) - Lpres_point(IpresNo, 4, 2) + Lpres_point(IpresNo, 4, 4)) * (Val(CStr(Ilo_pres_futan(IpresNo))) / 10) + 5) * 0.1)) * 10)
+					Lkubun_futan = CInt(Int((((Lpres_point(IpresNo, 4, 0) - Lpres_point(IpresNo, 4, 1) - Lpres_point(IpresNo, 4, 2) - Lpres_point(IpresNo, 4, 4)) * (Val(CStr(Ilo_pres_futan(IpresNo))) / 10) + 5) * 0.1)) * 10)
 					
 					' The local subsidy charge can never exceed what the patient was already
 					' charged.
