@@ -62,6 +62,7 @@ Friend Class AddressF
                 .Connection = Mst_con
                 '患者データ読込み
                 .CommandText = SqlB.SdataCustSQL("*", mainB.Scust_name, 2)
+                .Parameters.AddWithValue("?", If(mainB.Scust_name, ""))
                 ' If several rows match, the last row's values stay. If none match, the labels
                 ' keep their previous text.
                 Dim Mst_dtr As OleDbDataReader = .ExecuteReader

@@ -24,6 +24,7 @@ Partial Module DBin_outB
 			' this one, so Sic_ID wins. A key of length 0 or 1 is ignored.
 			If Len(Sdata) > 1 Then
 				myCmd.CommandText = SqlB.SdataCustSQL("*", Sdata, 2)
+				myCmd.Parameters.AddWithValue("?", Sdata)
 			End If
 			If Len(Sic_ID) > 1 Then
 				myCmd.CommandText = SqlB.SdataCustSQL("*", Sic_ID, 1)

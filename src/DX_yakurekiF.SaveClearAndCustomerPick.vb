@@ -292,6 +292,7 @@ Partial Public Class DX_yakurekiF
         insp_cust_nameCO0.BringToFront()
         If objCO.SelectedIndex > -1 Then insp_cust_nameCO0.Text = objCO.Items(objCO.SelectedIndex) Else Exit Sub
         yr_ccncCMD.CommandText = SdataCustSQL("IC_custTelID", Trim(insp_cust_nameCO0.Text), 2)
+        yr_ccncCMD.Parameters.AddWithValue("?", Trim(insp_cust_nameCO0.Text))
         Dim yr_ccncREADER As OleDb.OleDbDataReader = yr_ccncCMD.ExecuteReader
         If yr_ccncREADER.HasRows Then
             ' If several rows match, the last one read wins.

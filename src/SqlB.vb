@@ -150,7 +150,7 @@ Module SqlB
             Case 1
                 SpriStr = "IC_custTelID ='" & Sdata & "'"
             Case 2
-                SpriStr = "IC_customer ='" & Sdata & "'"
+                SpriStr = "IC_customer =?"
             Case 3
                 SpriStr = Sdata
         End Select

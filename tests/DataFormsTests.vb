@@ -240,6 +240,20 @@ Public Class DataFormsTests
         Next
     End Sub
 
+    ' A name with an apostrophe is looked up by its value.
+    <Fact>
+    Public Sub FindsAPatientWhoseNameHasAnApostrophe()
+        Dim main = AppHost.Start()
+        Dim f = Opened(Of CustDataF)(main.data_custM)
+        EnterPatient(f, "0312340010", "O'Neil　Anna", "ｵﾆｰﾙ ｱﾝﾅ", "1970/01/01", "06130017", "21130018", "1234566")
+        AppHost.Ui(Sub()
+                       f.cancelB.PerformClick()
+                       f.cust_nameCO0.Text = "O'Neil"
+                       Key(f.cust_nameCO0, ChrW(13))
+                   End Sub)
+        Assert.Equal({"O'Neil　Anna", "0312340010"}, AppHost.Ui(Function() {f.cust_nameT.Text, f.cust_telT.Text}))
+    End Sub
+
     Private Shared Sub EnterDoctor(f As DoctDataF, doctor As String, doctorKana As String, hospitalTel As String, hospital As String, hospitalKana As String, department As String)
         AppHost.Ui(Sub()
                        f.addB.PerformClick()
