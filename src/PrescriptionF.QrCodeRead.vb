@@ -62,6 +62,8 @@ Partial Public Class PrescriptionF
                     ' it is shown.
                     Dim sdoct As String = Usefle.SeekStrRight(s1qr, ",", 3).Replace(" ", "　")
                     comyrqr.CommandText = SqlB.DoctSQL("*", sdoct, 2)
+                    comyrqr.Parameters.Clear()
+                    comyrqr.Parameters.AddWithValue("?", sdoct)
                     Dim doctcord As OleDbDataReader
 
                     Dim d_coquant As Integer = 0

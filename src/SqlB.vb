@@ -184,7 +184,7 @@ Module SqlB
             Case 1
                 SpriStr = "DO_doctID ='" & Sdata & "'"
             Case 2
-                SpriStr = "DO_name ='" & Sdata & "'"
+                SpriStr = "DO_name =?"
             Case 3
                 SpriStr = Sdata
         End Select

@@ -330,6 +330,21 @@ Public Class PrescriptionTests
     End Function
 
     <Fact>
+    Public Sub QrTextNamingADoctorWithAnApostropheFillsInThatDoctor()
+        Dim m = Main()
+        Dim kana = AppHost.Ui(Function()
+                                  Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                  Sql(con, "INSERT INTO doctors (DO_doctID,DO_name,DO_furigana,DO_flugs,DO_reserve) VALUES ('D992',?,'ｵﾊﾗ ｹﾝ',0,'')", "O'Hara　Ken")
+                                  mainB.CloseNewTyouzaiCON(con)
+                                  Dim f = QrForm(m, QrText.Replace("5,,,処方 医師", "5,,,O'Hara Ken"))
+                                  Dim r = f.doctFuriT.Text
+                                  f.Close()
+                                  Return r
+                              End Function)
+        Assert.Equal("ｵﾊﾗ ｹﾝ", kana)
+    End Sub
+
+    <Fact>
     Public Sub AnUnreadableDateInThePrescriptionFormIsReportedAndTheFormStaysInUse()
         Dim m = Main()
         Dim usable = AppHost.Ui(Function()
