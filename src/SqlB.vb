@@ -497,7 +497,7 @@ Module SqlB
             Case 1
                 Scom = "DR_ID=" & Sdata
             Case 2
-                Scom = "DR_name='" & Sdata & "'"
+                Scom = "DR_name=?"
             Case 3
                 Scom = Sdata
         End Select
@@ -548,7 +548,7 @@ Module SqlB
             Case 1
                 Scom = "AND DR_resecode='" & Sdata & "'"
             Case 2
-                Scom = "AND DR_name='" & Sdata & "'"
+                Scom = "AND DR_name=?"
             Case 3
                 Scom = Sdata
         End Select
