@@ -63,9 +63,9 @@ Module SqlB
         drdMhp = dcmMhp.ExecuteReader()
         If drdMhp.HasRows Then
             While drdMhp.Read()
-                Lpoin = CLng(drdMhp("Point_sum"))
-                Lfutanwari = CLng(drdMhp("Futanwari_sum"))
-                Lfutan = CLng(drdMhp("Futan_sum"))
+                Lpoin = CLng(ValCheck(drdMhp("Point_sum")))
+                Lfutanwari = CLng(ValCheck(drdMhp("Futanwari_sum")))
+                Lfutan = CLng(ValCheck(drdMhp("Futan_sum")))
             End While
         End If
         If Not drdMhp.IsClosed Then drdMhp.Close()
