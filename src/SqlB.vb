@@ -75,6 +75,7 @@ Module SqlB
         Dim Scom As String
         Dim dcmMcs As OleDbCommand
         Dim drdMcs As OleDbDataReader
+        Dim Shosp As String = ""
 
         Scom = ""
         If IsDate(Smonth) = False Then
@@ -91,8 +92,9 @@ Module SqlB
                 drdMcs = dcmMcs.ExecuteReader()
                 If drdMcs.HasRows Then
                     While drdMcs.Read = True
+                        Shosp = Shosp & ",'" & CStr(drdMcs("HO_telID")) & "'"
                         Scom = "SELECT * FROM considerations WHERE IC_custTelID='" & Scust & "'" & _
-                               " AND HO_telID='" & CStr(drdMcs("HO_telID")) & "'" & _
+                               " AND HO_telID IN (" & Mid(Shosp, 2) & ")" & _
                                " AND left(CO_consdate,7)='" & Left(Format(CDate(Smonth), "yyyy/MM/dd"), 7) & "' ORDER BY CO_consdate"
                     End While
                 End If
@@ -116,6 +118,7 @@ Module SqlB
         Dim Scom As String
         Dim dcmDcs As OleDbCommand
         Dim drdDcs As OleDbDataReader
+        Dim Shosp As String = ""
 
         Scom = ""
         If Sdoct = "" Then
@@ -130,8 +133,9 @@ Module SqlB
             drdDcs = dcmDcs.ExecuteReader()
             If drdDcs.HasRows Then
                 While drdDcs.Read = True
+                    Shosp = Shosp & ",'" & CStr(drdDcs("HO_telID")) & "'"
                     Scom = "SELECT * FROM considerations WHERE IC_custTelID='" & Scust & "'" & _
-                           " AND HO_telID='" & CStr(drdDcs("HO_telID")) & "'" & _
+                           " AND HO_telID IN (" & Mid(Shosp, 2) & ")" & _
                            " AND CO_consdate='" & Format(CDate(Smonth), "yyyy/MM/dd") & "' ORDER BY CO_ID"
                 End While
             End If
