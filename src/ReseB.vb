@@ -696,7 +696,7 @@ Module ReseB
             MsgBox(LeftStrS(Smozi, " ") & " は、" & AcquTyouMastRese(Scode, 53) & " 才以上に適用されます。")
             BoolNenreiRese = True
             Exit Function
-        ElseIf CDbl(AcquTyouMastRese(Scode, 54)) <= Itosi And Val(AcquTyouMastRese(Scode, 54)) > 0 Then
+        ElseIf Val(AcquTyouMastRese(Scode, 54)) <= Itosi And Val(AcquTyouMastRese(Scode, 54)) > 0 Then
             MsgBox(LeftStrS(Smozi, " ") & " は、" & AcquTyouMastRese(Scode, 54) & " 才未満に適用されます。")
             BoolNenreiRese = True
         End If

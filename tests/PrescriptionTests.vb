@@ -465,6 +465,29 @@ Public Class PrescriptionTests
     End Sub
 
     <Fact>
+    Public Sub ADrugAddOnWhoseMasterRowHasNoUpperAgeStaysChosen()
+        Dim m = Main()
+        Start(m, "2018/04/14")
+        Dim row = AppHost.Ui(Function() Enumerable.Range(0, ReseB.StyouMaster.GetLength(1)).First(Function(r) ReseB.StyouMaster(2, r) = "430004770"))
+        Dim chosen = AppHost.Ui(Function()
+                                    ' 一包化加算 with its upper age (column 54) left empty, clicked for a drug line of 内服.
+                                    ReseB.StyouMaster(53, row) = ""
+                                    m.cons_drugCO0.Text = Drug
+                                    m.cons_drugCO_SelectionChangeCommitted(m.cons_drugCO0, EventArgs.Empty)
+                                    m.cons_dr_zaiCO.Text = "内服"
+                                    Click(m, "dr_addLI_Enter", m.dr_addLI)
+                                    Dim i = m.dr_addLI.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CStr(d.Value) = "430004770")
+                                    m.dr_addLI.TopIndex = i
+                                    m.dr_addLI.SetSelected(i, True)
+                                    Dim r = m.dr_addLI.GetItemRectangle(i)
+                                    m.GetType().GetMethod("dr_addLI_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.dr_addLI, New MouseEventArgs(MouseButtons.Left, 1, r.X + 1, r.Y + 1, 0)})
+                                    ReseB.StyouMaster(53, row) = "0"
+                                    Return m.dr_addLI.GetSelected(i)
+                                End Function)
+        Assert.True(chosen)
+    End Sub
+
+    <Fact>
     Public Sub AFeeThatTheComprehensiveFeeIncludesAddsNoPoints()
         Dim m = Main()
         Start(m, "2018/03/20")
