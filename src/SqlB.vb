@@ -63,9 +63,9 @@ Module SqlB
         drdMhp = dcmMhp.ExecuteReader()
         If drdMhp.HasRows Then
             While drdMhp.Read()
-                Lpoin = CLng(drdMhp("Point_sum"))
-                Lfutanwari = CLng(drdMhp("Futanwari_sum"))
-                Lfutan = CLng(drdMhp("Futan_sum"))
+                Lpoin = CLng(ValCheck(drdMhp("Point_sum")))
+                Lfutanwari = CLng(ValCheck(drdMhp("Futanwari_sum")))
+                Lfutan = CLng(ValCheck(drdMhp("Futan_sum")))
             End While
         End If
         If Not drdMhp.IsClosed Then drdMhp.Close()
@@ -75,6 +75,7 @@ Module SqlB
         Dim Scom As String
         Dim dcmMcs As OleDbCommand
         Dim drdMcs As OleDbDataReader
+        Dim Shosp As String = ""
 
         Scom = ""
         If IsDate(Smonth) = False Then
@@ -91,8 +92,9 @@ Module SqlB
                 drdMcs = dcmMcs.ExecuteReader()
                 If drdMcs.HasRows Then
                     While drdMcs.Read = True
+                        Shosp = Shosp & ",'" & CStr(drdMcs("HO_telID")) & "'"
                         Scom = "SELECT * FROM considerations WHERE IC_custTelID='" & Scust & "'" & _
-                               " AND HO_telID='" & CStr(drdMcs("HO_telID")) & "'" & _
+                               " AND HO_telID IN (" & Mid(Shosp, 2) & ")" & _
                                " AND left(CO_consdate,7)='" & Left(Format(CDate(Smonth), "yyyy/MM/dd"), 7) & "' ORDER BY CO_consdate"
                     End While
                 End If
@@ -116,6 +118,7 @@ Module SqlB
         Dim Scom As String
         Dim dcmDcs As OleDbCommand
         Dim drdDcs As OleDbDataReader
+        Dim Shosp As String = ""
 
         Scom = ""
         If Sdoct = "" Then
@@ -130,8 +133,9 @@ Module SqlB
             drdDcs = dcmDcs.ExecuteReader()
             If drdDcs.HasRows Then
                 While drdDcs.Read = True
+                    Shosp = Shosp & ",'" & CStr(drdDcs("HO_telID")) & "'"
                     Scom = "SELECT * FROM considerations WHERE IC_custTelID='" & Scust & "'" & _
-                           " AND HO_telID='" & CStr(drdDcs("HO_telID")) & "'" & _
+                           " AND HO_telID IN (" & Mid(Shosp, 2) & ")" & _
                            " AND CO_consdate='" & Format(CDate(Smonth), "yyyy/MM/dd") & "' ORDER BY CO_ID"
                 End While
             End If
@@ -150,7 +154,7 @@ Module SqlB
             Case 1
                 SpriStr = "IC_custTelID ='" & Sdata & "'"
             Case 2
-                SpriStr = "IC_customer ='" & Sdata & "'"
+                SpriStr = "IC_customer =?"
             Case 3
                 SpriStr = Sdata
         End Select
@@ -184,7 +188,7 @@ Module SqlB
             Case 1
                 SpriStr = "DO_doctID ='" & Sdata & "'"
             Case 2
-                SpriStr = "DO_name ='" & Sdata & "'"
+                SpriStr = "DO_name =?"
             Case 3
                 SpriStr = Sdata
         End Select
@@ -497,7 +501,7 @@ Module SqlB
             Case 1
                 Scom = "DR_ID=" & Sdata
             Case 2
-                Scom = "DR_name='" & Sdata & "'"
+                Scom = "DR_name=?"
             Case 3
                 Scom = Sdata
         End Select
@@ -548,7 +552,7 @@ Module SqlB
             Case 1
                 Scom = "AND DR_resecode='" & Sdata & "'"
             Case 2
-                Scom = "AND DR_name='" & Sdata & "'"
+                Scom = "AND DR_name=?"
             Case 3
                 Scom = Sdata
         End Select

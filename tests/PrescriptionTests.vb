@@ -346,6 +346,21 @@ Public Class PrescriptionTests
     End Function
 
     <Fact>
+    Public Sub QrTextNamingADoctorWithAnApostropheFillsInThatDoctor()
+        Dim m = Main()
+        Dim kana = AppHost.Ui(Function()
+                                  Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                  Sql(con, "INSERT INTO doctors (DO_doctID,DO_name,DO_furigana,DO_flugs,DO_reserve) VALUES ('D992',?,'ｵﾊﾗ ｹﾝ',0,'')", "O'Hara　Ken")
+                                  mainB.CloseNewTyouzaiCON(con)
+                                  Dim f = QrForm(m, QrText.Replace("5,,,処方 医師", "5,,,O'Hara Ken"))
+                                  Dim r = f.doctFuriT.Text
+                                  f.Close()
+                                  Return r
+                              End Function)
+        Assert.Equal("ｵﾊﾗ ｹﾝ", kana)
+    End Sub
+
+    <Fact>
     Public Sub AnUnreadableDateInThePrescriptionFormIsReportedAndTheFormStaysInUse()
         Dim m = Main()
         Dim usable = AppHost.Ui(Function()
@@ -463,6 +478,29 @@ Public Class PrescriptionTests
         DrugLine(m, "14", "3", Drug, "430004770")
         Assert.Equal("41,0,64,42,63,210,630,0,630", Calculate(m))
         Assert.Equal("1x430004770y64,", AppHost.Ui(Function() InsuDataB.Spres_zai(InsuDataB.IpresNo, 9, 0)))
+    End Sub
+
+    <Fact>
+    Public Sub ADrugAddOnWhoseMasterRowHasNoUpperAgeStaysChosen()
+        Dim m = Main()
+        Start(m, "2018/04/14")
+        Dim row = AppHost.Ui(Function() Enumerable.Range(0, ReseB.StyouMaster.GetLength(1)).First(Function(r) ReseB.StyouMaster(2, r) = "430004770"))
+        Dim chosen = AppHost.Ui(Function()
+                                    ' 一包化加算 with its upper age (column 54) left empty, clicked for a drug line of 内服.
+                                    ReseB.StyouMaster(53, row) = ""
+                                    m.cons_drugCO0.Text = Drug
+                                    m.cons_drugCO_SelectionChangeCommitted(m.cons_drugCO0, EventArgs.Empty)
+                                    m.cons_dr_zaiCO.Text = "内服"
+                                    Click(m, "dr_addLI_Enter", m.dr_addLI)
+                                    Dim i = m.dr_addLI.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CStr(d.Value) = "430004770")
+                                    m.dr_addLI.TopIndex = i
+                                    m.dr_addLI.SetSelected(i, True)
+                                    Dim r = m.dr_addLI.GetItemRectangle(i)
+                                    m.GetType().GetMethod("dr_addLI_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, New Object() {m.dr_addLI, New MouseEventArgs(MouseButtons.Left, 1, r.X + 1, r.Y + 1, 0)})
+                                    ReseB.StyouMaster(53, row) = "0"
+                                    Return m.dr_addLI.GetSelected(i)
+                                End Function)
+        Assert.True(chosen)
     End Sub
 
     <Fact>
