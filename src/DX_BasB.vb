@@ -1090,8 +1090,8 @@ Public Function ArraySeekDX(ByRef Sarray(,) As String, ByRef I_id As Integer, By
 
     '初期設定
     Lstno = Lstart
-    Lanno = Lend
-    Iscant = 0
+    Lanno = Lend + 1
+    Iscant = -1
 
     '検索開始
     Do

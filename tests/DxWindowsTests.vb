@@ -456,6 +456,26 @@ Public Class DxWindowsTests
     End Sub
 
     <Fact>
+    Public Sub InteractionInTheLastRowOfTheTableIsShown()
+        LoadPrescription()
+        Dim shown = AppHost.Ui(Function()
+                                   ' Both drugs are of 1149019, the last code of the table; the symptom table has one row.
+                                   DX_BasB.Sinteraction = New String(,) {{"0000001", "0000002", "1149019"}, {"0000002", "0000001", "1149019"}, {"S09", "S09", "S01"}}
+                                   DX_BasB.Linter_suu = 3
+                                   DX_BasB.Ssymptom = New String(,) {{"S01"}, {"作用が重なる"}, {""}}
+                                   DX_BasB.Lsymp_suu = 1
+                                   Dim con = mainB.OpenNewDrugCON()
+                                   DX_BasB.KinkiDrugCheckDX(con)
+                                   mainB.CloseNewDrugCON(con)
+                                   Dim r = {CStr(DX_BasB.Ihit_suu), If(DX_BasB.Ihit_suu > 0, DX_BasB.hitT_ctr(0).Text & "|" & DX_BasB.syouzyouT_ctr(0).Text, "")}
+                                   DX_BasB.Sinteraction = Nothing : DX_BasB.Ssymptom = Nothing : DX_BasB.Linter_suu = 0 : DX_BasB.Lsymp_suu = 0
+                                   If FormLoad("DX_sougoF") Then Click(F().DX_sougoF, "endC_Click")
+                                   Return r
+                               End Function)
+        Assert.Equal({"1", "袋テスト錠５ｍｇ" & vbCrLf & "袋サンプル散|作用が重なる"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub InputHelperShowsTheDrugsEffects()
         Dim main = LoadPrescription()
         AppHost.Ui(Sub() Click(main, "no_assistantB_Click", main.no_assistantB))
