@@ -295,9 +295,9 @@ ErrorHandle:
 
             Case 1
                 With yakunameCO
-                    Sname = .Text
-                    ' Duplicates are checked against the names in the list with an exact
-                    ' comparison.
+                    Sname = Trim$(.Text)
+                    ' Duplicates are checked by the name as AddOk saves it, trimmed, against the
+                    ' names in the list with an exact comparison.
                     For Isame = 0 To .Items.Count - 1
                         If Sname = CStr(.Items(Isame)) Then
                             MsgBox("約束処方データベースに同じ名前の約束処方が存在します。")

@@ -455,6 +455,53 @@ Public Class DxWindowsTests
         AppHost.Ui(Sub() yakusoku.Close())
     End Sub
 
+    ''' <summary>Registers a standing prescription of 袋テスト錠５ｍｇ 3, then opens the window again on it.</summary>
+    Private Shared Function SavedSet(name As String) As DX_yakusokuF
+        LoadPrescription()
+        AppHost.Ui(Sub()
+                       F().DX_yakusokuF.Show()
+                       Click(F().DX_yakusokuF, "addB_Click")
+                       F().DX_yakusokuF.yakunameCO.Text = name
+                       F().DX_yakusokuF.yakusokuDGV.Item(0, 0).Value = "袋テスト錠５ｍｇ"
+                       F().DX_yakusokuF.yakusokuDGV.Item(1, 0).Value = "3"
+                       Click(F().DX_yakusokuF, "okB_Click")
+                       F().DX_yakusokuF.Close()
+                   End Sub)
+        Return AppHost.Ui(Function()
+                              F().DX_yakusokuF.Show()
+                              F().DX_yakusokuF.yakunameCO.Text = name
+                              Return F().DX_yakusokuF
+                          End Function)
+    End Function
+
+    ''' <summary>The drug lines of the set as the window loads it again: name and amount of the first two rows.</summary>
+    Private Shared Function SetLines(name As String) As String
+        Return AppHost.Ui(Function()
+                              F().DX_yakusokuF.Show()
+                              F().DX_yakusokuF.yakunameCO.Text = name
+                              Dim g = F().DX_yakusokuF.yakusokuDGV
+                              Dim r = g.Item(0, 0).Value & "|" & g.Item(1, 0).Value & "|" & g.Item(0, 1).Value
+                              F().DX_yakusokuF.Close()
+                              Return r
+                          End Function)
+    End Function
+
+    <Fact>
+    Public Sub StandingPrescriptionNameWithASpaceIsRefusedAsTheSameName()
+        Dim yakusoku = SavedSet("風邪薬セット")
+        AppHost.Ui(Sub()
+                       Click(yakusoku, "addB_Click")
+                       yakusoku.yakunameCO.Text = "風邪薬セット "
+                       yakusoku.yakusokuDGV.Item(0, 0).Value = "袋サンプル散"
+                       yakusoku.yakusokuDGV.Item(1, 0).Value = "1"
+                       AppHost.Messages.Clear()
+                       Click(yakusoku, "okB_Click")
+                       yakusoku.Close()
+                   End Sub)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("同じ名前の約束処方が存在します"))
+        Assert.Equal("袋テスト錠５ｍｇ|3|", SetLines("風邪薬セット"))
+    End Sub
+
     <Fact>
     Public Sub InteractionInTheLastRowOfTheTableIsShown()
         LoadPrescription()
