@@ -256,7 +256,6 @@ ErrorHandle:
                     MsgBox("約束処方データベースの修正が正常に行われませんでした。")
                     Call mainB.CloseNewYakusokuCON(yr_okCON)
                     Call mainB.CloseNewDrugCON(dr_okCON)
-                    Lindex = 0
                     Return
                 End If
                 ' The mirror is written only after the main database succeeded. Add and update

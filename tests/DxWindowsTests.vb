@@ -503,6 +503,21 @@ Public Class DxWindowsTests
     End Sub
 
     <Fact>
+    Public Sub StandingPrescriptionUpdateDeclinedOnceIsSavedOnTheNextOk()
+        Dim yakusoku = SavedSet("胃薬セット")
+        AppHost.Ui(Sub()
+                       Click(yakusoku, "updateB_Click")
+                       yakusoku.yakusokuDGV.Item(1, 0).Value = "2"
+                       AppHost.Answers.Enqueue("No")
+                       Click(yakusoku, "okB_Click")
+                       AppHost.Answers.Enqueue("Yes")
+                       Click(yakusoku, "okB_Click")
+                       yakusoku.Close()
+                   End Sub)
+        Assert.Equal("袋テスト錠５ｍｇ|2|", SetLines("胃薬セット"))
+    End Sub
+
+    <Fact>
     Public Sub InteractionInTheLastRowOfTheTableIsShown()
         LoadPrescription()
         Dim shown = AppHost.Ui(Function()
