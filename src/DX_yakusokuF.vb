@@ -1,12 +1,12 @@
 ''' <summary>
-''' Library of standard prescription sets. Imode holds the edit mode, Lindex the YA_ID of the loaded
-''' set and S_y_name its name when editing began. IYAcontinue is 1 while an add or update is open,
-''' and Bmemo is True once a set has been loaded.
+''' Library of standard prescription sets. Imode holds the edit mode (3, browsing, when the window
+''' opens), Lindex the YA_ID of the loaded set and S_y_name the name it was loaded by. IYAcontinue
+''' is 1 while an add or update is open, and Bmemo is True once a set has been loaded.
 ''' </summary>
 Public Class DX_yakusokuF
 
     ' *********************************************
-    Private Imode As Integer
+    Private Imode As Integer = 3
     Private Lindex As Integer
     Private S_y_name As String
     Private IYAcontinue As Integer
@@ -211,8 +211,8 @@ ErrorHandle:
                    ByVal e As System.EventArgs) Handles updateB.Click
 
         ' Bmemo is True only after IN_YakuText has loaded a set, which also sets Lindex for the
-        ' UPDATE.
-        If Bmemo = False Then
+        ' UPDATE and S_y_name, the name the box must still show.
+        If Bmemo = False Or Trim$(yakunameCO.Text) <> S_y_name Then
             MsgBox("医薬品名をリストから選択してから、修正して下さい。")
             Exit Sub
         End If
@@ -225,7 +225,7 @@ ErrorHandle:
     Private Sub deleteB_Click(ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles deleteB.Click
 
-        If Bmemo = False Then
+        If Bmemo = False Or Trim$(yakunameCO.Text) <> S_y_name Then
             MsgBox("医薬品名をリストから選択してから、削除して下さい。")
             Exit Sub
         End If
@@ -551,6 +551,7 @@ ErrorHandle:
             While yrd1.Read = True
                 Call Me.YakuClear()
                 Lindex = yrd1.Item("YA_ID")
+                S_y_name = Sdata
                 Bmemo = True
 
                 zaigataCO.Text = Usefle.StrCheck(yrd1.Item("YA_kata"))

@@ -518,6 +518,20 @@ Public Class DxWindowsTests
     End Sub
 
     <Fact>
+    Public Sub StandingPrescriptionNameOfNoSetCannotBeDeleted()
+        Dim yakusoku = SavedSet("頭痛薬セット")
+        AppHost.Ui(Sub()
+                       yakusoku.yakunameCO.Text = "頭痛薬"
+                       Click(yakusoku, "deleteB_Click")
+                       AppHost.Answers.Enqueue("Yes")
+                       If yakusoku.okB.Enabled Then Click(yakusoku, "okB_Click")
+                       AppHost.Answers.Clear()
+                       yakusoku.Close()
+                   End Sub)
+        Assert.Equal("袋テスト錠５ｍｇ|3|", SetLines("頭痛薬セット"))
+    End Sub
+
+    <Fact>
     Public Sub InteractionInTheLastRowOfTheTableIsShown()
         LoadPrescription()
         Dim shown = AppHost.Ui(Function()
