@@ -1,12 +1,12 @@
 ''' <summary>
-''' Library of standard prescription sets. Imode holds the edit mode (3, browsing, when the window
-''' opens), Lindex the YA_ID of the loaded set and S_y_name the name it was loaded by. IYAcontinue
-''' is 1 while an add or update is open, and Bmemo is True once a set has been loaded.
+''' Library of standard prescription sets. Imode holds the edit mode, Lindex the YA_ID of the loaded
+''' set and S_y_name the name it was loaded by. IYAcontinue is 1 while an add or update is open,
+''' and Bmemo is True once a set has been loaded.
 ''' </summary>
 Public Class DX_yakusokuF
 
     ' *********************************************
-    Private Imode As Integer = 3
+    Private Imode As Integer
     Private Lindex As Integer
     Private S_y_name As String
     Private IYAcontinue As Integer

@@ -524,7 +524,7 @@ Public Class DxWindowsTests
                        yakusoku.yakunameCO.Text = "頭痛薬"
                        Click(yakusoku, "deleteB_Click")
                        AppHost.Answers.Enqueue("Yes")
-                       If yakusoku.okB.Enabled Then Click(yakusoku, "okB_Click")
+                       If yakusoku.Text = "削 除" Then Click(yakusoku, "okB_Click")
                        AppHost.Answers.Clear()
                        yakusoku.Close()
                    End Sub)
