@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Library of standard prescription sets. Imode holds the edit mode, Lindex the YA_ID of the loaded
-''' set and S_y_name its name when editing began. IYAcontinue is 1 while an add or update is open,
+''' set and S_y_name the name it was loaded by. IYAcontinue is 1 while an add or update is open,
 ''' and Bmemo is True once a set has been loaded.
 ''' </summary>
 Public Class DX_yakusokuF
@@ -211,8 +211,8 @@ ErrorHandle:
                    ByVal e As System.EventArgs) Handles updateB.Click
 
         ' Bmemo is True only after IN_YakuText has loaded a set, which also sets Lindex for the
-        ' UPDATE.
-        If Bmemo = False Then
+        ' UPDATE and S_y_name, the name the box must still show.
+        If Bmemo = False Or Trim$(yakunameCO.Text) <> S_y_name Then
             MsgBox("医薬品名をリストから選択してから、修正して下さい。")
             Exit Sub
         End If
@@ -225,7 +225,7 @@ ErrorHandle:
     Private Sub deleteB_Click(ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles deleteB.Click
 
-        If Bmemo = False Then
+        If Bmemo = False Or Trim$(yakunameCO.Text) <> S_y_name Then
             MsgBox("医薬品名をリストから選択してから、削除して下さい。")
             Exit Sub
         End If
@@ -256,7 +256,6 @@ ErrorHandle:
                     MsgBox("約束処方データベースの修正が正常に行われませんでした。")
                     Call mainB.CloseNewYakusokuCON(yr_okCON)
                     Call mainB.CloseNewDrugCON(dr_okCON)
-                    Lindex = 0
                     Return
                 End If
                 ' The mirror is written only after the main database succeeded. Add and update
@@ -295,9 +294,9 @@ ErrorHandle:
 
             Case 1
                 With yakunameCO
-                    Sname = .Text
-                    ' Duplicates are checked against the names in the list with an exact
-                    ' comparison.
+                    Sname = Trim$(.Text)
+                    ' Duplicates are checked by the name as AddOk saves it, trimmed, against the
+                    ' names in the list with an exact comparison.
                     For Isame = 0 To .Items.Count - 1
                         If Sname = CStr(.Items(Isame)) Then
                             MsgBox("約束処方データベースに同じ名前の約束処方が存在します。")
@@ -552,6 +551,7 @@ ErrorHandle:
             While yrd1.Read = True
                 Call Me.YakuClear()
                 Lindex = yrd1.Item("YA_ID")
+                S_y_name = Sdata
                 Bmemo = True
 
                 zaigataCO.Text = Usefle.StrCheck(yrd1.Item("YA_kata"))

@@ -455,6 +455,102 @@ Public Class DxWindowsTests
         AppHost.Ui(Sub() yakusoku.Close())
     End Sub
 
+    ''' <summary>Registers a standing prescription of 袋テスト錠５ｍｇ 3, then opens the window again on it.</summary>
+    Private Shared Function SavedSet(name As String) As DX_yakusokuF
+        LoadPrescription()
+        AppHost.Ui(Sub()
+                       F().DX_yakusokuF.Show()
+                       Click(F().DX_yakusokuF, "addB_Click")
+                       F().DX_yakusokuF.yakunameCO.Text = name
+                       F().DX_yakusokuF.yakusokuDGV.Item(0, 0).Value = "袋テスト錠５ｍｇ"
+                       F().DX_yakusokuF.yakusokuDGV.Item(1, 0).Value = "3"
+                       Click(F().DX_yakusokuF, "okB_Click")
+                       F().DX_yakusokuF.Close()
+                   End Sub)
+        Return AppHost.Ui(Function()
+                              F().DX_yakusokuF.Show()
+                              F().DX_yakusokuF.yakunameCO.Text = name
+                              Return F().DX_yakusokuF
+                          End Function)
+    End Function
+
+    ''' <summary>The drug lines of the set as the window loads it again: name and amount of the first two rows.</summary>
+    Private Shared Function SetLines(name As String) As String
+        Return AppHost.Ui(Function()
+                              F().DX_yakusokuF.Show()
+                              F().DX_yakusokuF.yakunameCO.Text = name
+                              Dim g = F().DX_yakusokuF.yakusokuDGV
+                              Dim r = g.Item(0, 0).Value & "|" & g.Item(1, 0).Value & "|" & g.Item(0, 1).Value
+                              F().DX_yakusokuF.Close()
+                              Return r
+                          End Function)
+    End Function
+
+    <Fact>
+    Public Sub StandingPrescriptionNameWithASpaceIsRefusedAsTheSameName()
+        Dim yakusoku = SavedSet("風邪薬セット")
+        AppHost.Ui(Sub()
+                       Click(yakusoku, "addB_Click")
+                       yakusoku.yakunameCO.Text = "風邪薬セット "
+                       yakusoku.yakusokuDGV.Item(0, 0).Value = "袋サンプル散"
+                       yakusoku.yakusokuDGV.Item(1, 0).Value = "1"
+                       AppHost.Messages.Clear()
+                       Click(yakusoku, "okB_Click")
+                       yakusoku.Close()
+                   End Sub)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("同じ名前の約束処方が存在します"))
+        Assert.Equal("袋テスト錠５ｍｇ|3|", SetLines("風邪薬セット"))
+    End Sub
+
+    <Fact>
+    Public Sub StandingPrescriptionUpdateDeclinedOnceIsSavedOnTheNextOk()
+        Dim yakusoku = SavedSet("胃薬セット")
+        AppHost.Ui(Sub()
+                       Click(yakusoku, "updateB_Click")
+                       yakusoku.yakusokuDGV.Item(1, 0).Value = "2"
+                       AppHost.Answers.Enqueue("No")
+                       Click(yakusoku, "okB_Click")
+                       AppHost.Answers.Enqueue("Yes")
+                       Click(yakusoku, "okB_Click")
+                       yakusoku.Close()
+                   End Sub)
+        Assert.Equal("袋テスト錠５ｍｇ|2|", SetLines("胃薬セット"))
+    End Sub
+
+    <Fact>
+    Public Sub StandingPrescriptionNameOfNoSetCannotBeDeleted()
+        Dim yakusoku = SavedSet("頭痛薬セット")
+        AppHost.Ui(Sub()
+                       yakusoku.yakunameCO.Text = "頭痛薬"
+                       Click(yakusoku, "deleteB_Click")
+                       AppHost.Answers.Enqueue("Yes")
+                       If yakusoku.Text = "削 除" Then Click(yakusoku, "okB_Click")
+                       AppHost.Answers.Clear()
+                       yakusoku.Close()
+                   End Sub)
+        Assert.Equal("袋テスト錠５ｍｇ|3|", SetLines("頭痛薬セット"))
+    End Sub
+
+    <Fact>
+    Public Sub InteractionInTheLastRowOfTheTableIsShown()
+        LoadPrescription()
+        Dim shown = AppHost.Ui(Function()
+                                   ' Both drugs are of 1149019, the last code of the table; the symptom table has one row.
+                                   DX_BasB.Sinteraction = New String(,) {{"0000001", "0000002", "1149019"}, {"0000002", "0000001", "1149019"}, {"S09", "S09", "S01"}}
+                                   DX_BasB.Linter_suu = 3
+                                   DX_BasB.Ssymptom = New String(,) {{"S01"}, {"作用が重なる"}, {""}}
+                                   DX_BasB.Lsymp_suu = 1
+                                   Dim con = mainB.OpenNewDrugCON()
+                                   DX_BasB.KinkiDrugCheckDX(con)
+                                   mainB.CloseNewDrugCON(con)
+                                   Dim r = {CStr(DX_BasB.Ihit_suu), If(DX_BasB.Ihit_suu > 0, DX_BasB.hitT_ctr(0).Text & "|" & DX_BasB.syouzyouT_ctr(0).Text, "")}
+                                   DX_BasB.Sinteraction = Nothing : DX_BasB.Ssymptom = Nothing : DX_BasB.Linter_suu = 0 : DX_BasB.Lsymp_suu = 0
+                                   If FormLoad("DX_sougoF") Then Click(F().DX_sougoF, "endC_Click")
+                                   Return r
+                               End Function)
+        Assert.Equal({"1", "袋テスト錠５ｍｇ" & vbCrLf & "袋サンプル散|作用が重なる"}, shown)
+    End Sub
+
     <Fact>
     Public Sub InputHelperShowsTheDrugsEffects()
         Dim main = LoadPrescription()
