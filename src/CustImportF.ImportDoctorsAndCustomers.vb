@@ -563,9 +563,10 @@ ErrIcust:
         End If
         Exit Sub
 
-' Unlike ImpDoct and ImpCust, errors here end the method with no message. No transaction is used,
-' so rows already written stay.
+' As in ImpDoct and ImpCust, an error ends the method and shows its message. No transaction is
+' used, so rows already written stay.
 ImpCoAdd_ErrEx:
+        MsgBox(ErrorToString(Err.Number))
         If odCoR Is Nothing = False Then
             odCoR.Dispose()
         End If
