@@ -116,7 +116,8 @@ Partial Friend Class InsuranceF
         ReseB.Bmayaku_r = False
         Skasan_time = ""
 
-        On Error Resume Next
+        ' A line that cannot be read ends the function through ErrorHandler.
+        On Error GoTo ErrorHandler
         Cursor.Current = Cursors.WaitCursor
 
         ' The four addition arrays are sized to the second dimension of StyouMaster so each master
@@ -199,6 +200,9 @@ Partial Friend Class InsuranceF
         Loop
 
         mainB.CloseNewDrugCON(YAC)
+        ' From here on an error is skipped: a record without SH lines, as RECEIPT writes for a claim
+        ' of additions only, leaves SSH and SCZ empty, and the loop over them below is passed over.
+        On Error Resume Next
 
 
         If Len(Shenrei_mozi) > 0 Then
@@ -347,6 +351,14 @@ Partial Friend Class InsuranceF
         ReseB.Skind_r = InsuB.AcquSyubetuDbReseInsu(ReseB.Skind_r, ReseB.Schoice_month & "/10") '/10はなくてもよい
 
         Cursor.Current = Cursors.Default
+        Exit Function
+
+ErrorHandler:
+        ' The callers take True as a record that could not be read and cancel its display.
+        Cursor.Current = Cursors.Default
+        mainB.CloseNewDrugCON(YAC)
+        MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
+        Return True
     End Function
     Private Sub CUST_Control()
 
