@@ -73,10 +73,10 @@ Partial Friend Class InsuranceF
         Next
         ReseB.Bmayaku_r = False
         Skasan_time = ""
-        ' From here to the end, any runtime error is skipped and the next statement runs. A
-        ' failing query, a missing column or a zero divisor leaves the affected value unset
-        ' instead of stopping the claim.
-        On Error Resume Next
+        ' From here to the end, a runtime error such as a failing query shows its message and ends
+        ' the build through the cleanup, and the function returns True, which the callers take as
+        ' a cancelled claim.
+        On Error GoTo RECEIPT_Err
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         ' Sized to the second bound of StyouMaster so each index matches a StyouMaster column. The
@@ -879,6 +879,7 @@ Partial Friend Class InsuranceF
         End If
 
 RECEIPT_Cleanup:
+        On Error Resume Next
         If Not cmk Is Nothing Then
             cmk.Dispose()
         End If
@@ -911,7 +912,12 @@ RECEIPT_Cleanup:
         End If
         Call CloseNewDrugCON(yr_drugdataCON)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        Exit Function
 
+RECEIPT_Err:
+        MsgBox(Err.Number & " - " & ErrorToString(Err.Number))
+        RECEIPT = True
+        Resume RECEIPT_Cleanup
     End Function
 
 End Class
