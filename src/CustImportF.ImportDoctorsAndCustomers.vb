@@ -24,6 +24,7 @@ Partial Public Class CustImportF
         '備考：doctors.doct_telID,hosp_telはDBin_outBの変数を使用することに！
         '################################################################################
         On Error GoTo ErrIdoct
+        Ldhd_ID = 0                         '見つからなければ0のまま
 
         '作業用宣言
         Dim Iacqu As Integer                'dhds検索結果
@@ -103,13 +104,14 @@ Partial Public Class CustImportF
             End If
         End If
         ' This final lookup passes Ldhd_ID, which the cons_regis insert later stores as CR_dhdID.
-        DBin_outB.AcquDHDsDataInOut(yr_idCON, odC_i, Ldhd_ID, False, DBin_outB.SdoctS_ID, DBin_outB.ShospS_tel, Format(DBin_outB.IdepaS_ID, ""), 0, 1, 1)
+        ' Like the check above, it also finds a combination hidden from the lists (DHD_flugs 1).
+        DBin_outB.AcquDHDsDataInOut(yr_idCON, odC_i, Ldhd_ID, True, DBin_outB.SdoctS_ID, DBin_outB.ShospS_tel, Format(DBin_outB.IdepaS_ID, ""), 0, 1, 1)
         Exit Sub
 
 ErrIdoct:
         Cursor.Current = Cursors.Default
         ' Error 13 is the VB type-mismatch error, reported here as an unreadable date. Any other
-        ' error shows its standard text. Either way the method returns and the caller carries on.
+        ' error shows its standard text. Either way Ldhd_ID stays 0 and the caller stops.
         If Err.Number = 13 Then
             MsgBox("年月日が認識できません。")
         Else
@@ -424,9 +426,11 @@ ErrIcust:
                             End If
                             '処方せん発行医師の登録
                             ImpDoct(yr_icaCON, CInt(Val(ReseB.SCZ(2, Icz))))
-                            ' The ImpDoct call above reports its own errors and returns, so the
-                            ' insert below still runs with whatever Ldhd_ID was left. A
-                            ' non-numeric SCZ(2, Icz) passes index 0.
+                            ' ImpDoct reports its own errors and leaves Ldhd_ID at 0 when the
+                            ' doctor or dhds row could not be found or added; this receipt's
+                            ' remaining rows are then not written, as when an error ends this
+                            ' method. A non-numeric SCZ(2, Icz) passes index 0.
+                            If Ldhd_ID = 0 Then Exit Sub
                             If InStr(ReseB.SCZ(10, Icz), ",") > 0 Then
                                 'カンマを除去して登録後、元の内容に更新
                                 Sadd_cr = ReseB.SCZ(10, Icz).Replace(",", "")
