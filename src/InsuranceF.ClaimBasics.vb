@@ -285,7 +285,7 @@ Partial Friend Class InsuranceF
                     End If
                     ' Slot 5 is the insurer's total.
                     ReseB.Ipoint_r(5) = ReseB.Ipoint_r(5) + ValCheck(readerk5("HK_point"))
-                    If AcquKouhiDataInsu(DBin_outB.SpubS3_No, 10) = "2" Then
+                    If AcquKouhiDataInsu(DBin_outB.SpubS1_No, 10) = "2" Then
                         ' In this branch the insurer charge comes from points and IinsuS_futan and
                         ' ignores HK_hutan_wari. For example, 1234 points at 30% give Int(1234 ×
                         ' 30 / 100 × 10) = 3702.

@@ -519,6 +519,50 @@ Public Class ClaimsTests
         Assert.Equal(3, pages())
     End Sub
 
+    ''' <summary>
+    ''' 田中　一夫 (協会けんぽ 30% and 難病 54136015 at 20%, no third programme) on 2018/01/10, 146点
+    ''' stored as 440円 to the insurer and 290円 to 難病; 難病's レセプト負担金額 is 四捨五入しない.
+    ''' </summary>
+    <Fact>
+    Public Sub InsurerChargeFollowsTheFirstProgrammesRounding()
+        Dim ins = Claims()
+        Dim i = AppHost.Ui(Function() Enumerable.Range(0, UBound(InsuB.SKouhiData, 2) + 1).First(Function(k) InsuB.SKouhiData(1, k) = "54"))
+        Dim db = Sub(text As String, values() As Object) AppHost.Ui(Sub()
+                                                                        Dim con As Object = mainB.OpenNewTyouzaiCON()
+                                                                        Sql(con, text, values)
+                                                                        mainB.CloseNewTyouzaiCON(con)
+                                                                    End Sub)
+        Dim co = "2018/01/10/10/0000"
+        Try
+            AppHost.Ui(Sub()
+                           Dim con As Object = mainB.OpenNewTyouzaiCON()
+                           Dim r As Object = Cmd(con, "SELECT MAX(DHD_ID) AS M FROM DHDs", {}).ExecuteReader()
+                           r.Read() : Dim dhd = CInt(r("M")) : r.Close()
+                           AddPatient(con, dhd, "0311110003", "田中　一夫", "ﾀﾅｶ ｶｽﾞｵ", "1", "1960/05/10", "01130012", "12", co, "2018/01/10", 3, 14, 63, 146, 290)
+                           mainB.CloseNewTyouzaiCON(con)
+                           InsuB.SKouhiData(10, i) = "2"
+                       End Sub)
+            db("INSERT INTO publics (PU_No,PU_bangou,PU_rate,PU_nini,PU_itibu,PU_recerve) VALUES ('54136015','1234567',20,'',0,'')", {})
+            db("UPDATE insu_custs SET PU_1ID=(SELECT MAX(PU_ID) FROM publics) WHERE IC_custTelID='0311110003'", {})
+            db("INSERT INTO kouhi1s (CO_ID,PU_ID,K1_point,K1_hutan_wari,K1_memo) SELECT ?,MAX(PU_ID),146,290,'' FROM publics", {co})
+            db("INSERT INTO hokens (CO_ID,IH_ID,HK_point,HK_hutan_wari,HK_memo) SELECT ?,IN_ID,146,440,'' FROM insu_custs WHERE IC_custTelID='0311110003'", {co})
+            AppHost.Ui(Sub()
+                           ins.monthCO.Text = "01"
+                           Click(ins, "matomeB_Click", ins.matomeB)
+                       End Sub)
+            Inspect(ins, "田中　一夫")
+            ' 146 × 30% unrounded, as 難病's own charge is (146 × 20% = 292).
+            Assert.Equal({"292", "438"}, AppHost.Ui(Function() {ins.kouhiT2.Text, ins.ihoT2.Text}))
+        Finally
+            AppHost.Ui(Sub() InsuB.SKouhiData(10, i) = "1")
+            For Each t In {"kouhi1s", "hokens", "cons_regis", "considerations"}
+                db("DELETE FROM " & t & " WHERE CO_ID=?", {co})
+            Next
+            db("DELETE FROM insu_custs WHERE IC_custTelID='0311110003'", {})
+            db("DELETE FROM recepts WHERE left(RE_ID,6)='201801'", {})
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ReturnedHoRecordKeepsTheOccupationalCode()
         AppHost.Start()
