@@ -252,6 +252,20 @@ ErrorHandle:
         ' to browse state.
         Select Case Imode
             Case 0
+                With yakunameCO
+                    Sname = Trim$(.Text)
+                    ' As on add, a name held by another set is refused; the set's own name,
+                    ' S_y_name, still saves.
+                    For Isame = 0 To .Items.Count - 1
+                        If Sname <> S_y_name And Sname = CStr(.Items(Isame)) Then
+                            MsgBox("約束処方データベースに同じ名前の約束処方が存在します。")
+                            Cursor.Current = Cursors.Default
+                            Call mainB.CloseNewYakusokuCON(yr_okCON)
+                            Call mainB.CloseNewDrugCON(dr_okCON)
+                            Exit Sub
+                        End If
+                    Next
+                End With
                 If UpdateOk(yr_okCON, dr_okCON, True) = False Then
                     MsgBox("約束処方データベースの修正が正常に行われませんでした。")
                     Call mainB.CloseNewYakusokuCON(yr_okCON)

@@ -518,6 +518,22 @@ Public Class DxWindowsTests
     End Sub
 
     <Fact>
+    Public Sub StandingPrescriptionIsNotRenamedToAnotherSetsName()
+        SavedSet("湿布セット")
+        Dim yakusoku = SavedSet("目薬セット")
+        AppHost.Ui(Sub()
+                       Click(yakusoku, "updateB_Click")
+                       yakusoku.yakunameCO.Text = "湿布セット"
+                       yakusoku.yakusokuDGV.Item(1, 0).Value = "2"
+                       AppHost.Messages.Clear()
+                       Click(yakusoku, "okB_Click")
+                       yakusoku.Close()
+                   End Sub)
+        Assert.Contains(AppHost.Messages, Function(t) t.Contains("同じ名前の約束処方が存在します"))
+        Assert.Equal("袋テスト錠５ｍｇ|3|", SetLines("目薬セット"))
+    End Sub
+
+    <Fact>
     Public Sub StandingPrescriptionNameOfNoSetCannotBeDeleted()
         Dim yakusoku = SavedSet("頭痛薬セット")
         AppHost.Ui(Sub()
