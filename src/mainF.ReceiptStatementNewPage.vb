@@ -222,8 +222,9 @@ Partial Friend Class mainF
 			pen.DashPattern = New Single() {3, 4, 2, 3}
 			
 			' Each group i prints its drugs on rows indexed by drug position J_0, not by i. Usage
-			' and fees go on the row of the group's last matching drug, kept in J. If no drug
-			' matches, J stays 0 and the group's usage and fees overlap row 0.
+			' and fees go on the row of the group's last matching drug, kept in J. A group with no
+			' row of its own, its drugs all past row 22, prints nothing more: the summary line
+			' counts them.
 			For i = 0 To Izai_array_suu(IpresNo)
 				'材料　特定保険材料金額判断
 				If Spres_zai(IpresNo, 6, i) = "材料" Then
@@ -231,17 +232,18 @@ Partial Friend Class mainF
 					' line only when above 0.
 					tokutei_jyou = tokutei_jyou + Lpres_yakuzairyou(IpresNo, 0, i)
 				End If
-				J = 0
+				J = -1
 				For J_0 = 0 To Idrug_array_suu(IpresNo)
 					If Spres_drug(IpresNo, 0, J_0) = Spres_zai(IpresNo, 0, i) Then
-						' Only drug indexes 0 to 22 get their own row. At index 23 a summary line
-						' counts the rest, Idrug_array_suu - J_0 + 1; with Idrug_array_suu = 30
-						' that is 8 (indexes 23 to 30). Exit For leaves J at the previous match.
+						' Only drug indexes 0 to 22 get their own row. The group holding index 23
+						' draws one summary line that counts the rest, Idrug_array_suu - J_0 + 1;
+						' with Idrug_array_suu = 30 that is 8 (indexes 23 to 30). Exit For leaves J
+						' at the previous match, or -1 when there is none.
 						If J_0 > 22 Then
 							syohou_mei = "その他、医薬品 " & Idrug_array_suu(IpresNo) - J_0 + 1 & " 種類、処方"
 							FZS = (3 + SIline_x) * SIbairitu
 							FZY = (SIline * (J_0 + 1) + (SIline_y + 3)) * SIbairitu
-							.DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
+							If J_0 = 23 Then .DrawString(syohou_mei, fontMINtyo, System.Drawing.Brushes.Black, FZS, FZY)
 							Exit For
 						End If
 						
@@ -273,6 +275,7 @@ Partial Friend Class mainF
 						J = J_0
 					End If
 				Next J_0
+				If J < 0 Then Continue For
 
 				' External-use groups with more than one day get "(N日分)" appended.
 				If PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, J), 6) = "外用" AndAlso Val(PD_PZdataInDa(IpresNo, Spres_drug(IpresNo, 0, J), 5)) > 1 Then

@@ -254,6 +254,32 @@ Public Class PrintTests
         Assert.True(dark > 0, "the drugs past the tenth are not on the report")
     End Sub
 
+    <Fact>
+    Public Sub StatementDrawsNothingForAGroupWhollyPastTheSummaryLine()
+        Dim main = Prescription()
+        Dim dark = AppHost.Ui(Function()
+                                  ' 24 drugs in the first group and 2 in the second: row 23 sums up all three past row 22.
+                                  Dim n = InsuDataB.IpresNo
+                                  InsuDataB.Idrug_array_suu(n) = 25
+                                  For i = 0 To 25
+                                      InsuDataB.Spres_drug(n, 0, i) = If(i < 24, "0", "1")
+                                      InsuDataB.Spres_drug(n, 1, i) = "620000011"
+                                      InsuDataB.Spres_drug(n, 2, i) = "3錠"
+                                  Next
+                                  ' The page with the second group is the page without it.
+                                  Return Enumerable.Range(0, 2).Select(Function(z)
+                                                                           InsuDataB.Izai_array_suu(n) = z
+                                                                           Using bmp As New Bitmap(827, 1169), g = Graphics.FromImage(bmp)
+                                                                               g.Clear(Color.White)
+                                                                               g.PageUnit = GraphicsUnit.Millimeter
+                                                                               main.ReceiveDetailNewPrint(Nothing, Nothing, Page(g), 10, 4, 1)
+                                                                               Return Ink(bmp)
+                                                                           End Using
+                                                                       End Function).ToArray()
+                              End Function)
+        Assert.Equal(dark(0), dark(1))
+    End Sub
+
     ''' <summary>An A4 page of 827 × 1169 pixels, for the routines that draw on any page.</summary>
     Private Shared Function Page(g As Graphics) As PrintPageEventArgs
         Return New PrintPageEventArgs(g, New Rectangle(0, 0, 748, 1090), New Rectangle(0, 0, 827, 1169), Nothing)
