@@ -66,6 +66,15 @@ Public Class ClaimsTests
         Return main
     End Function
 
+    ''' <summary>Runs one statement on Prepare12.mdb, on the UI thread.</summary>
+    Private Shared Sub Db(text As String, values() As Object)
+        AppHost.Ui(Sub()
+                       Dim con As Object = mainB.OpenNewTyouzaiCON()
+                       Sql(con, text, values)
+                       mainB.CloseNewTyouzaiCON(con)
+                   End Sub)
+    End Sub
+
     ''' <summary>Opens まとめとレセプト発行 on March 2018 and groups the month (answering Yes).</summary>
     Private Shared Function Claims() As InsuranceF
         Dim main = Month()
@@ -95,13 +104,8 @@ Public Class ClaimsTests
     <Fact>
     Public Sub RematomeKeepsSavedRemarksAndBuildsThoseOfANewClaim()
         Dim ins = Claims()
-        Dim db = Sub(text As String, values() As Object) AppHost.Ui(Sub()
-                                                                        Dim con As Object = mainB.OpenNewTyouzaiCON()
-                                                                        Sql(con, text, values)
-                                                                        mainB.CloseNewTyouzaiCON(con)
-                                                                    End Sub)
         ' A February prescription like the patient's March one, with the given addition.
-        Dim addFeb = Sub(tel As String, coId As String, basAdd As String) db("INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,CO_bas_add,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,CO_reserve,RE_ID,CO_data) " &
+        Dim addFeb = Sub(tel As String, coId As String, basAdd As String) Db("INSERT INTO considerations (CO_ID,IC_custTelID,HO_telID,CO_consdate,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,CO_bas_add,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,CO_reserve,RE_ID,CO_data) " &
             "SELECT ?,IC_custTelID,HO_telID,?,CO_kubun,CO_insu,CO_lo_pub,CO_wari,CO_bas_kubun,CO_basis,CO_cons_add,CO_dr_add,CO_yakuzai,CO_tyouzai,?,CO_add,CO_point,CO_hutan_wari,CO_except,CO_bear,CO_lo_bear,CO_kind,CO_memo,CO_gengaku,CO_tekiyou,'','',CO_data FROM considerations WHERE IC_custTelID=? AND left(CO_consdate,7)='2018/03'", {coId, Left(coId, 10), basAdd, tel})
         Dim matome = Sub() AppHost.Ui(Sub()
                                           ins.monthCO.Text = "02"
@@ -110,13 +114,13 @@ Public Class ClaimsTests
         Try
             addFeb("0311110001", "2018/02/05/10/3000", "")
             matome()
-            db("UPDATE recepts SET RE_tekiyou='820000167;,' WHERE left(RE_ID,6)='201802'", {})
+            Db("UPDATE recepts SET RE_tekiyou='820000167;,' WHERE left(RE_ID,6)='201802'", {})
             addFeb("0311110002", "2018/02/12/11/0000", "450000470")
             matome()
             Assert.Equal({"201802_S_1|840000028;02121100,", "201802_S_2|820000167;,"}, Rows("SELECT RE_ID,RE_tekiyou FROM recepts WHERE left(RE_ID,6)=? ORDER BY RE_ID", "201802").ToArray())
         Finally
-            db("DELETE FROM considerations WHERE left(CO_consdate,7)='2018/02'", {})
-            db("DELETE FROM recepts WHERE left(RE_ID,6)='201802'", {})
+            Db("DELETE FROM considerations WHERE left(CO_consdate,7)='2018/02'", {})
+            Db("DELETE FROM recepts WHERE left(RE_ID,6)='201802'", {})
         End Try
     End Sub
 
@@ -527,11 +531,6 @@ Public Class ClaimsTests
     Public Sub InsurerChargeFollowsTheFirstProgrammesRounding()
         Dim ins = Claims()
         Dim i = AppHost.Ui(Function() Enumerable.Range(0, UBound(InsuB.SKouhiData, 2) + 1).First(Function(k) InsuB.SKouhiData(1, k) = "54"))
-        Dim db = Sub(text As String, values() As Object) AppHost.Ui(Sub()
-                                                                        Dim con As Object = mainB.OpenNewTyouzaiCON()
-                                                                        Sql(con, text, values)
-                                                                        mainB.CloseNewTyouzaiCON(con)
-                                                                    End Sub)
         Dim co = "2018/01/10/10/0000"
         Try
             AppHost.Ui(Sub()
@@ -542,10 +541,10 @@ Public Class ClaimsTests
                            mainB.CloseNewTyouzaiCON(con)
                            InsuB.SKouhiData(10, i) = "2"
                        End Sub)
-            db("INSERT INTO publics (PU_No,PU_bangou,PU_rate,PU_nini,PU_itibu,PU_recerve) VALUES ('54136015','1234567',20,'',0,'')", {})
-            db("UPDATE insu_custs SET PU_1ID=(SELECT MAX(PU_ID) FROM publics) WHERE IC_custTelID='0311110003'", {})
-            db("INSERT INTO kouhi1s (CO_ID,PU_ID,K1_point,K1_hutan_wari,K1_memo) SELECT ?,MAX(PU_ID),146,290,'' FROM publics", {co})
-            db("INSERT INTO hokens (CO_ID,IH_ID,HK_point,HK_hutan_wari,HK_memo) SELECT ?,IN_ID,146,440,'' FROM insu_custs WHERE IC_custTelID='0311110003'", {co})
+            Db("INSERT INTO publics (PU_No,PU_bangou,PU_rate,PU_nini,PU_itibu,PU_recerve) VALUES ('54136015','1234567',20,'',0,'')", {})
+            Db("UPDATE insu_custs SET PU_1ID=(SELECT MAX(PU_ID) FROM publics) WHERE IC_custTelID='0311110003'", {})
+            Db("INSERT INTO kouhi1s (CO_ID,PU_ID,K1_point,K1_hutan_wari,K1_memo) SELECT ?,MAX(PU_ID),146,290,'' FROM publics", {co})
+            Db("INSERT INTO hokens (CO_ID,IH_ID,HK_point,HK_hutan_wari,HK_memo) SELECT ?,IN_ID,146,440,'' FROM insu_custs WHERE IC_custTelID='0311110003'", {co})
             AppHost.Ui(Sub()
                            ins.monthCO.Text = "01"
                            Click(ins, "matomeB_Click", ins.matomeB)
@@ -556,10 +555,10 @@ Public Class ClaimsTests
         Finally
             AppHost.Ui(Sub() InsuB.SKouhiData(10, i) = "1")
             For Each t In {"kouhi1s", "hokens", "cons_regis", "considerations"}
-                db("DELETE FROM " & t & " WHERE CO_ID=?", {co})
+                Db("DELETE FROM " & t & " WHERE CO_ID=?", {co})
             Next
-            db("DELETE FROM insu_custs WHERE IC_custTelID='0311110003'", {})
-            db("DELETE FROM recepts WHERE left(RE_ID,6)='201801'", {})
+            Db("DELETE FROM insu_custs WHERE IC_custTelID='0311110003'", {})
+            Db("DELETE FROM recepts WHERE left(RE_ID,6)='201801'", {})
         End Try
     End Sub
 
